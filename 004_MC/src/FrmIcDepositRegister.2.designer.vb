@@ -1,0 +1,75 @@
+Partial Class FrmIcDepositRegister
+    Inherits FormBasePage
+
+    Friend WithEvents BtnRead As System.Windows.Forms.Button
+    Friend WithEvents TxtDph As System.Windows.Forms.TextBox
+
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents TxtPzh As System.Windows.Forms.TextBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents TxtCllx As System.Windows.Forms.TextBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents TxtKhmc As System.Windows.Forms.TextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents TxtLxr As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents TxtLxdh As System.Windows.Forms.TextBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Txtmobile As System.Windows.Forms.TextBox
+    Friend WithEvents TxtIckh As System.Windows.Forms.TextBox
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents DgvTcxs As System.Windows.Forms.DataGridView
+    Friend WithEvents BtnLookPackage As System.Windows.Forms.Button
+    Friend WithEvents TxtDjh As System.Windows.Forms.TextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents TxtConsumeMoney As System.Windows.Forms.TextBox
+    Friend WithEvents TxtCount As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents CmbYwType As System.Windows.Forms.ComboBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Txtxsclf As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents TxtClf As System.Windows.Forms.TextBox
+    Friend WithEvents TxtGsf As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents TxtZje As System.Windows.Forms.TextBox
+    Friend WithEvents LblRecordCount As System.Windows.Forms.Label
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents TxtZqje As System.Windows.Forms.TextBox
+    Friend WithEvents Txtyhje As System.Windows.Forms.TextBox
+    Friend WithEvents TxtZhzje As System.Windows.Forms.TextBox
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents TxtDjq2 As System.Windows.Forms.TextBox
+    Friend WithEvents TxtJe2 As System.Windows.Forms.TextBox
+    Friend WithEvents TxtGsq2 As System.Windows.Forms.TextBox
+    Friend WithEvents TxtJf2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents TxtJe As System.Windows.Forms.TextBox
+    Friend WithEvents TxtGsq As System.Windows.Forms.TextBox
+    Friend WithEvents TxtDjq As System.Windows.Forms.TextBox
+    Friend WithEvents TxtJf As System.Windows.Forms.TextBox
+    Friend WithEvents LblDjq As System.Windows.Forms.Label
+    Friend WithEvents LblJe As System.Windows.Forms.Label
+    Friend WithEvents Lblgsq As System.Windows.Forms.Label
+    Friend WithEvents Lblknjf As System.Windows.Forms.Label
+    Friend WithEvents TxtClass As System.Windows.Forms.TextBox
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents Label46 As System.Windows.Forms.Label
+    Friend WithEvents Label47 As System.Windows.Forms.Label
+    Friend WithEvents TxtAddJe As System.Windows.Forms.TextBox
+    Friend WithEvents TxtAddGsq As System.Windows.Forms.TextBox
+    Friend WithEvents TxtAddDjq As System.Windows.Forms.TextBox
+    Friend WithEvents TxtAddJf As System.Windows.Forms.TextBox
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+
+End Class

@@ -1,0 +1,266 @@
+Partial Public Class frmCustomerCarManage_Edit
+    Inherits MC.FormBasePage
+
+    Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
+
+        Dim dr() As DataRow
+
+        Dim _mdst As DataSet
+
+        Dim strJtbh As String = ""
+        Dim strJtmc As String = ""
+
+        If txtKhh.Text.Trim() = "" Then
+            MsgBox("客户号码不能为空!", MsgBoxStyle.Exclamation, "系统提示")
+            txtKhh.Focus()
+
+            Exit Sub
+        End If
+
+        If txtKhmc.Text.Trim() = "" Then
+            MsgBox("客户名称不能为空值!", MsgBoxStyle.Exclamation, "系统提示")
+            txtKhmc.Focus()
+            Exit Sub
+        End If
+
+        If txtKhmc.Text.Trim() = "" Then
+            MsgBox("客户名称不能为空值!", MsgBoxStyle.Exclamation, "系统提示")
+            txtKhmc.Focus()
+            Exit Sub
+        End If
+
+        If cmbProvince.Text.Trim() = "" Then
+            MsgBox("省自治区不能为空!", MsgBoxStyle.Exclamation, "系统提示")
+            cmbProvince.Focus()
+            Exit Sub
+        End If
+        If cmbArea.Text.Trim() = "" Then
+            MsgBox("地市不能为空!", MsgBoxStyle.Exclamation, "系统提示")
+            cmbArea.Focus()
+            Exit Sub
+        End If
+        If txtYb.Text.Trim() = "" Then
+            MsgBox("客户邮编不能为空!", MsgBoxStyle.Exclamation, "系统提示")
+            txtYb.Focus()
+            Exit Sub
+        End If
+        If txtDz.Text.Trim() = "" Then
+            MsgBox("客户地址不能为空值!", MsgBoxStyle.Exclamation, "系统提示")
+            txtDz.Focus()
+            Exit Sub
+        End If
+
+        If Not (txtVin.Text.Trim() = "") Then
+            If txtPzh.Text.Trim() = "" Then
+                MsgBox("车辆牌照号不能为空!", MsgBoxStyle.Exclamation, "系统提示")
+                txtPzh.Focus()
+                Exit Sub
+            End If
+            If cmbCllx.Text.Trim() = "" Then
+                MsgBox("车型不能为空!", MsgBoxStyle.Exclamation, "系统提示")
+                cmbCllx.Focus()
+                Exit Sub
+            End If
+
+            If cmb_clxz.Text.Trim() = "" Then
+                MsgBox("车辆性质不能为空!", MsgBoxStyle.Exclamation, "系统提示")
+                cmb_clxz.Focus()
+                Exit Sub
+            End If
+
+            If cmbClyt.Text.Trim() = "" Then
+                MsgBox("车辆用途不能为空!", MsgBoxStyle.Exclamation, "系统提示")
+                cmbClyt.Focus()
+                Exit Sub
+            End If
+            If txtLxr_CL.Text.Trim() = "" Then
+                MsgBox("车辆联系人不能为空!", MsgBoxStyle.Exclamation, "系统提示")
+                txtLxr_CL.Focus()
+                Exit Sub
+            End If
+            If (txtLxdh_Cl.Text.Trim() = "" Or txtDhqh_cl.Text.Trim = "") And txtMobile_CL.Text = "" Then
+                MsgBox("车辆联系人电话不能为空!", MsgBoxStyle.Exclamation, "系统提示")
+                txtMobile_CL.Focus()
+                Exit Sub
+            End If
+            If dtpGcrq.Text.Trim() < "1990-01-01" Then
+                MsgBox("购车日期填写有误!", MsgBoxStyle.Exclamation, "系统提示")
+                dtpGcrq.Focus()
+                Exit Sub
+            End If
+        End If
+
+        If Not (dtpSprq.Text.Trim() = "1900-01-01") And dtpGcrq.Text.Trim() > dtpSprq.Text.Trim() Then
+            MsgBox("上牌日期不能小于购车日期", MsgBoxStyle.Exclamation, "系统提示")
+            dtpGcrq.Focus()
+            Exit Sub
+        End If
+
+        If Not cmbJtxx.Text.Trim() = "" Then
+            strJtmc = cmbJtxx.Text.Trim().Split("|"c)(1).ToString.Trim
+            strJtbh = cmbJtxx.Text.Trim().Split("|"c)(0).ToString.Trim
+        End If
+
+        strsql = "select * from tb_cl with(nolock) where fpzh ='" & txtPzh.Text.Trim & "' or (fdph ='" & txtVin.Text.Trim & "' and fpzh<>'" & txtPzh.Text.Trim & "')"
+
+        _mdst = GetDataset(strsql)
+        dr = _mdst.Tables(0).Select("fpzh='" & txtPzh.Text.Trim & "' and fkhh<>'" & txtKhh.Text.Trim & "'")
+        If dr.Length > 0 Then
+            MsgBox("牌照号[" & txtPzh.Text.Trim & "] 已经对应客户[" & dr(0)("fkhh").ToString.Trim & "]!", MsgBoxStyle.Exclamation, "系统提示")
+            Exit Sub
+        Else
+            If Not (txtPzh.Text.Trim() = "") Then
+                dr = _mdst.Tables(0).Select("fpzh<>'" & txtPzh.Text.Trim & "' and fdph='" & txtVin.Text.Trim & "'")
+                If dr.Length > 0 Then
+                    MsgBox("底盘号[" & txtVin.Text.Trim & "] 已经对应车辆 [" & dr(0)("fpzh").ToString.Trim & "],请核对!", MsgBoxStyle.Exclamation, "系统提示")
+                    Exit Sub
+                End If
+            End If
+        End If
+
+        Select Case strtype
+            Case "KH"
+
+                strsql = "update tb_kh set fkhmc='" & txtKhmc.Text.Trim() & "',fpydm='" & txtKhpy.Text.Trim() & "',fprovince='" & cmbProvince.Text.Trim() & "',"
+                strsql = strsql & "farea='" & cmbArea.Text.Trim() & "',fcity='" & cmbCity.Text & "',fyb='" & txtYb.Text.Trim() & "',fdz='" & txtDz.Text.Trim() & "',"
+                strsql = strsql & "flxr='" & txtLxr.Text.Trim() & "',fdhqh='" & txtDhqh.Text.Trim() & "',fdh='" & txtLxdh.Text.Trim() & "',fsfzh='" & TxtSFZH.Text & "',"
+                strsql = strsql & vbCrLf
+                strsql = strsql & "fkhlx='" & cmbKhlx.Text.Trim() & "',flb='" & cmbKhlb.Text.Substring(0, 1).ToString.Trim & "',fsh='" & txtsh.Text & "',fzh='" & txtZh.Text & "',"
+                strsql = strsql & "fremind ='" & IIf(chkFwtx.Checked = True, "Y", "N") & "',fxsj='" & cmbxsj.Text.Trim() & "',frate=" & txtRate.Text.ToString.Trim & ","
+                strsql = strsql & "fwxfljj='" & cmbwxfljj.Text.Trim & "',fwxfljjl=" & txtwxfljjl.Text.ToString.Trim & "," & vbCrLf
+                strsql = strsql & "fjtbh='" & strJtbh.Trim & "',fjtmc='" & strJtmc.Trim & "' " & vbCrLf
+                strsql = strsql & " where fkhh='" & txtKhh.Text.Trim() & "' " & vbCrLf
+
+                If Not ExecuteSQLCommand(strsql) Then
+                    MsgBox("编辑客户信息失败!", MsgBoxStyle.Exclamation, "系统提示")
+                    Exit Sub
+                Else
+                    Me.Close()
+                End If
+
+            Case "CL"
+
+                dr = _mdst.Tables(0).Select("fpzh='" & txtPzh.Text.Trim() & "'")
+                If dr.Length = 0 Then
+                    MsgBox("要修改的车辆[" & txtPzh.Text.Trim() & "]不存在!", MsgBoxStyle.Exclamation, "系统提示")
+                    Exit Sub
+                Else
+                    strsql = "update tb_kh set fkhmc='" & txtKhmc.Text.Trim() & "',fpydm='" & txtKhpy.Text.Trim() & "',fprovince='" & cmbProvince.Text.Trim() & "',"
+                    strsql = strsql & "farea='" & cmbArea.Text.Trim() & "',fcity='" & cmbCity.Text & "',fyb='" & txtYb.Text.Trim() & "',fdz='" & txtDz.Text.Trim() & "',"
+                    strsql = strsql & "flxr='" & txtLxr.Text.Trim() & "',fdhqh='" & txtDhqh.Text.Trim() & "',fdh='" & txtLxdh.Text.Trim() & "',fsfzh='" & TxtSFZH.Text & "',"
+                    strsql = strsql & vbCrLf
+                    strsql = strsql & "fkhlx='" & cmbKhlx.Text.Trim() & "',flb='" & cmbKhlb.Text.Substring(0, 1).ToString.Trim & "',fsh='" & txtsh.Text & "',fzh='" & txtZh.Text & "',"
+                    strsql = strsql & "fremind ='" & IIf(chkFwtx.Checked = True, "Y", "N") & "',fxsj='" & cmbxsj.Text.Trim() & "',frate=" & txtRate.Text.ToString.Trim & ","
+                    strsql = strsql & "fwxfljj='" & cmbwxfljj.Text.Trim & "',fwxfljjl=" & txtwxfljjl.Text.ToString.Trim & "," & vbCrLf
+                    strsql = strsql & "fjtbh='" & strJtbh.Trim & "',fjtmc='" & strJtmc.Trim & "' " & vbCrLf
+                    strsql = strsql & " where fkhh='" & txtKhh.Text.Trim() & "' " & vbCrLf
+                    strsql = strsql & "update tb_cl set fkhmc='" & txtKhmc.Text.Trim() & "',fdph='" & txtVin.Text & "',fcllx='" & cmbCllx.Text.Trim.Split("|"c)(0).Trim & "',"
+                    strsql = strsql & "ffdjh='" & TxtFDJH.Text.Trim & "',fclxz='" & cmb_clxz.Text.Trim & "',fclyt='" & cmbClyt.Text.Trim & "',"
+                    strsql = strsql & "flzrq='" & dtpGcrq.Text.Trim() & "',fgcrq='" & dtpSprq.Text.Trim() & "',fgls=" & txtGls.Text.ToString.Trim() & ","
+                    strsql = strsql & "fhbgl=" & txtHbgls.Text.ToString.Trim & ",fxsgls=" & txtXslc.Text.Trim & ",fbxkh='" & txtBxkh.Text.Trim() & "',"
+                    strsql = strsql & "fbygls=" & txt_txbygls.Text.ToString.Trim & ",fbytxrq='" & txt_txbyrq.Text.Trim & "',"
+                    strsql = strsql & "fesc=" & IIf(chkEsc.Checked = True, 1, 0).ToString.Trim & ","
+                    strsql = strsql & "fys='" & cmbYs.Text.Trim & "',fbzxsbz=" & IIf(chkBzxs.Checked = True, 1, 0).ToString.Trim & ","
+                    strsql = strsql & "fsbbz=" & IIf(chkSbbz.Checked = True, 1, 0).ToString.Trim & ",fxlbz=" & IIf(chkxlbz.Checked = True, 1, 0).ToString.Trim & ","
+                    strsql = strsql & "fspbz=" & IIf(chkSp.Checked = True, 1, 0).ToString.Trim & ",flxr='" & txtLxr_CL.Text.Trim & "',fsfzh='" & txtSfzh_CL.Text.Trim & "',"
+                    strsql = strsql & "fmobile='" & txtMobile_CL.Text.Trim & "',fdhqh='" & txtDhqh_cl.Text.Trim & "',flxdh='" & txtLxdh_Cl.Text.Trim & "',fprovince='" & cmbProvince_CL.Text.Trim() & "',"
+                    strsql = strsql & "farea='" & cmbArea_CL.Text.Trim() & "',fcity='" & cmbCity_CL.Text.Trim() & "',fyb='" & txtYb_CL.Text.Trim() & "',"
+                    strsql = strsql & "flxdz='" & txtLxdz_cl.Text.Trim() & "',femail='" & txtEmail_CL.Text.Trim() & "',fcfdphbz='F' "
+                    strsql = strsql & "where fpzh='" & txtPzh.Text.Trim() & "' " & vbCrLf
+
+                    If Not ExecuteSQLCommand(strsql) Then
+                        MsgBox("编辑车辆信息失败!", MsgBoxStyle.Exclamation, "系统提示")
+                        Exit Sub
+                    Else
+                        Me.Close()
+                    End If
+
+                End If
+            Case "NK"
+                strsql = "insert into tb_kh (fkhh,fkhmc,fpydm,fprovince,farea,fcity,fyb,fdz,flxr,fdhqh,fdh,fsfzh,fkhlx,flb,fsh,fzh,"
+                strsql = strsql & "fremind,fxsj,frate,fwxfljj,fwxfljjl,fjtbh,fjtmc)values('"
+                strsql = strsql & txtKhh.Text.Trim() & "','" & txtKhmc.Text.Trim() & "','" & txtKhpy.Text.Trim() & "','" & cmbProvince.Text.Trim() & "',"
+                strsql = strsql & "'" & cmbArea.Text.Trim() & "','" & cmbCity.Text & "','" & txtYb.Text.Trim() & "','" & txtDz.Text.Trim() & "',"
+                strsql = strsql & "'" & txtLxr.Text.Trim() & "','" & txtDhqh.Text.Trim() & "','" & txtLxdh.Text.Trim() & "','" & TxtSFZH.Text & "',"
+                strsql = strsql & "'" & cmbKhlx.Text.Trim() & "','" & cmbKhlb.Text.Substring(0, 1).ToString.Trim & "','" & txtsh.Text & "','" & txtZh.Text & "',"
+                strsql = strsql & "'" & IIf(chkFwtx.Checked = True, "Y", "N") & "','" & cmbxsj.Text.Trim() & "'," & txtRate.Text.ToString.Trim & ","
+                strsql = strsql & "'" & cmbwxfljj.Text.Trim & "'," & txtwxfljjl.Text.ToString.Trim & ","
+
+                strsql = strsql & "'" & strJtbh.Trim & "','" & strJtmc.Trim & "') " & vbCrLf
+
+                If Not ExecuteSQLCommand(strsql) Then
+                    MsgBox("新建客户信息失败!", MsgBoxStyle.Exclamation, "系统提示")
+                    Exit Sub
+                Else
+                    ShowOffKH(True)
+                    ClearKh()
+                    btnNewKh.Enabled = True
+                End If
+
+            Case "NC"  ''新车辆
+                If txtPzh.Text.Trim = "" Then
+                    MsgBox("牌照号不能为空!", MsgBoxStyle.Exclamation, "系统提示")
+                    Exit Sub
+                Else
+                    dr = _mdst.Tables(0).Select("fpzh='" & txtPzh.Text.Trim() & "'")
+                    If dr.Length > 0 Then
+                        MsgBox("要新加的车辆[" & txtPzh.Text.Trim() & "] 已经存在!", MsgBoxStyle.Exclamation, "系统提示")
+                        Exit Sub
+                    ElseIf btnNewKh.Enabled = False Then
+                        strsql = "insert into tb_kh (fkhh,fkhmc,fpydm,fprovince,farea,fcity,fyb,fdz,flxr,fdhqh,fdh,fsfzh,fkhlx,flb,fsh,fzh,"
+                        strsql = strsql & "fremind,fxsj,frate,fwxfljj,fwxfljjl,fjtbh,fjtmc)values('"
+                        strsql = strsql & txtKhh.Text.Trim() & "','" & txtKhmc.Text.Trim() & "','" & txtKhpy.Text.Trim() & "','" & cmbProvince.Text.Trim() & "',"
+                        strsql = strsql & "'" & cmbArea.Text.Trim() & "','" & cmbCity.Text & "','" & txtYb.Text.Trim() & "','" & txtDz.Text.Trim() & "',"
+                        strsql = strsql & "'" & txtLxr.Text.Trim() & "','" & txtDhqh.Text.Trim() & "','" & txtLxdh.Text.Trim() & "','" & TxtSFZH.Text & "',"
+                        strsql = strsql & "'" & cmbKhlx.Text.Trim() & "','" & cmbKhlb.Text.Substring(0, 1).ToString.Trim & "','" & txtsh.Text & "','" & txtZh.Text & "',"
+                        strsql = strsql & "'" & IIf(chkFwtx.Checked = True, "Y", "N") & "','" & cmbxsj.Text.Trim() & "'," & txtRate.Text.ToString.Trim & ","
+                        strsql = strsql & "'" & cmbwxfljj.Text.Trim & "'," & txtwxfljjl.Text.ToString.Trim & ","
+
+                        strsql = strsql & "'" & strJtbh.Trim & "','" & strJtmc.Trim & "') " & vbCrLf
+                        strsql = strsql & "insert into tb_crmkhxxls(fkhh,fpzh,fdph,fbgmk,fbgnr,fczy,fbgsj) values " & vbCrLf
+                        strsql = strsql & "('" & txtKhh.Text.Trim() & "','" & txtPzh.Text.Trim() & "','" & txtVin.Text.Trim() & "','车辆信息新建'," & vbCrLf
+                        strsql = strsql & "'新建客户','" & gPara.gstrUserName.Trim & "',getdate())" & vbCrLf
+                    Else
+                        strsql = "update tb_kh set fkhmc='" & txtKhmc.Text.Trim() & "',fpydm='" & txtKhpy.Text.Trim() & "',fprovince='" & cmbProvince.Text.Trim() & "',"
+                        strsql = strsql & "farea='" & cmbArea.Text.Trim() & "',fcity='" & cmbCity.Text & "',fyb='" & txtYb.Text.Trim() & "',fdz='" & txtDz.Text.Trim() & "',"
+                        strsql = strsql & "flxr='" & txtLxr.Text.Trim() & "',fdhqh='" & txtDhqh.Text.Trim() & "',fdh='" & txtLxdh.Text.Trim() & "',fsfzh='" & TxtSFZH.Text & "',"
+                        strsql = strsql & vbCrLf
+                        strsql = strsql & "fkhlx='" & cmbKhlx.Text.Trim() & "',flb='" & cmbKhlb.Text.Substring(0, 1).ToString.Trim & "',fsh='" & txtsh.Text & "',fzh='" & txtZh.Text & "',"
+                        strsql = strsql & "fremind ='" & IIf(chkFwtx.Checked = True, "Y", "N") & "',fxsj='" & cmbxsj.Text.Trim() & "',frate=" & txtRate.Text.ToString.Trim & ","
+                        strsql = strsql & "fwxfljj='" & cmbwxfljj.Text.Trim & "',fwxfljjl=" & txtwxfljjl.Text.ToString.Trim & "," & vbCrLf
+                        strsql = strsql & "fjtbh='" & strJtbh.Trim & "',fjtmc='" & strJtmc.Trim & "' " & vbCrLf
+                        strsql = strsql & " where fkhh='" & txtKhh.Text.Trim() & "' " & vbCrLf
+                    End If
+                    strsql = strsql & "insert into tb_cl(fkhh,fkhmc,fpzh,fdph,fcllx,ffdjh,fclxz,fclyt,flzrq,fgcrq,fgls,fhbgl,fxsgls,fbxkh,fbygls,fbytxrq,fesc,fys,"
+                    strsql = strsql & "fbzxsbz,fsbbz,fxlbz,fspbz,flxr,fsfzh,fmobile,fdhqh,flxdh,fprovince,farea,fcity,fyb,flxdz,femail,fjlr,fjlrq)values('"
+                    strsql = strsql & txtKhh.Text.Trim() & "','" & txtKhmc.Text.Trim() & "','" & txtPzh.Text.Trim() & "','" & txtVin.Text & "','" & cmbCllx.Text.Trim.Split("|"c)(0).Trim & "'," & vbCrLf
+                    strsql = strsql & "'" & TxtFDJH.Text.Trim & "','" & cmb_clxz.Text.Trim & "','" & cmbClyt.Text.Trim & "'," & vbCrLf
+                    strsql = strsql & "'" & dtpGcrq.Text.Trim() & "','" & dtpSprq.Text.Trim() & "'," & txtGls.Text.ToString.Trim() & "," & vbCrLf
+                    strsql = strsql & txtHbgls.Text.ToString.Trim & "," & txtXslc.Text.Trim & ",'" & txtBxkh.Text.Trim() & "',"
+                    strsql = strsql & txt_txbygls.Text.ToString.Trim & ",'" & txt_txbyrq.Text.Trim & "'," & IIf(chkEsc.Checked = True, 1, 0).ToString.Trim & ","
+                    strsql = strsql & "'" & cmbYs.Text.Trim & "'," & IIf(chkBzxs.Checked = True, 1, 0).ToString.Trim & "," & vbCrLf
+                    strsql = strsql & IIf(chkSbbz.Checked = True, 1, 0).ToString.Trim & "," & IIf(chkxlbz.Checked = True, 1, 0).ToString.Trim & "," & vbCrLf
+                    strsql = strsql & IIf(chkSp.Checked = True, 1, 0).ToString.Trim & ",'" & txtLxr_CL.Text.Trim & "','" & txtSfzh_CL.Text.Trim & "'," & vbCrLf
+                    strsql = strsql & "'" & txtMobile_CL.Text.Trim & "','" & txtDhqh_cl.Text.Trim & "','" & txtLxdh_Cl.Text.Trim & "','" & cmbProvince_CL.Text.Trim() & "'," & vbCrLf
+                    strsql = strsql & "'" & cmbArea_CL.Text.Trim() & "','" & cmbCity_CL.Text.Trim() & "','" & txtYb_CL.Text.Trim() & "'," & vbCrLf
+                    strsql = strsql & "'" & txtLxdz_cl.Text.Trim() & "','" & txtEmail_CL.Text.Trim() & "','" & gPara.gstrUserName.Trim() & "',getdate()) " & vbCrLf
+
+                    If Not ExecuteSQLCommand(strsql) Then
+                        MsgBox("新建车辆信息失败!", MsgBoxStyle.Exclamation, "系统提示")
+                        Exit Sub
+                    Else
+                        ClearCl()
+                        ClearClLxr()
+                        ShowOffKH(True)
+                        ShowOffCl(True)
+                        ShowOffClLxr(True)
+                        btnNewKh.Enabled = True
+                        btnNewcl.Enabled = True
+
+                    End If
+                End If
+
+        End Select
+    End Sub
+
+End Class
