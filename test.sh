@@ -1,0 +1,30 @@
+#!/bin/bash
+# Builds the whole solution, starts the stand-ins the tests need, runs every test project
+# under Mono with xunit.runner.console and prints one closing line "N passed, N failed".
+set -u
+cd "$(dirname "$0")"
+export MONO_IOMAP=all
+dotnet build Enterprise.sln -nologo -v q -clp:ErrorsOnly || { echo "0 passed, 1 failed"; exit 1; }
+bash stubs/start.sh || { echo "0 passed, 1 failed"; exit 1; }
+if [ -z "${DISPLAY:-}" ]; then
+  Xvfb :97 -screen 0 1280x1024x24 >/dev/null 2>&1 &
+  XVFB=$!; export DISPLAY=:97; sleep 1
+fi
+packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
+runner="$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+mkdir -p .run/results; rm -f .run/results/*.xml
+status=0
+for dll in $(find . -path '*/tests/bin/*' -name '*.Tests.dll' -not -path '*/obj/*' | sort); do
+  echo "== $dll"
+  mono "$runner" "$dll" -noshadow -xml ".run/results/$(basename "$dll" .dll).xml" || status=1
+done
+[ -n "${XVFB:-}" ] && kill $XVFB 2>/dev/null
+python3 - <<'PY'
+import glob, xml.etree.ElementTree as ET
+p = f = 0
+for x in glob.glob('.run/results/*.xml'):
+    for a in ET.parse(x).getroot().iter('assembly'):
+        p += int(a.get('passed', 0)); f += int(a.get('failed', 0)) + int(a.get('errors', 0))
+print(f'{p} passed, {f} failed')
+PY
+exit $status
