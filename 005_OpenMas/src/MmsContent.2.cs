@@ -130,9 +130,9 @@ namespace OpenMas
         /// <returns></returns>
         public static MmsContent CreateFromstring(String content)
         {
-            // Encodes with the system default encoding, while Charset stays "gb2312".
+            // Encodes with "gb2312", the charset the part records.
             MmsContent cents = new MmsContent(
-                Encoding.Default.GetBytes(content));
+                Encoding.GetEncoding("gb2312").GetBytes(content));
             return cents;
         }
 
