@@ -6,8 +6,6 @@ Partial Public Class FrmIcDepositRegister_CZ
 
     '开通套餐信息2014-11-13
 
-    Dim dblMoney As Double
-    Dim dblDjMoney As Double
 
 
     ''' <summary>

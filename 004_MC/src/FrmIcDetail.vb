@@ -93,7 +93,6 @@ Partial Public Class FrmIcDetail
     Friend WithEvents txtWxh As System.Windows.Forms.TextBox
 
 #Region "声明变量"
-    Private strCardno As String
     Private dstmp As DataSet
     ''' <summary>
     ''' Declare without Ansi, Unicode or Auto marshals both strings as ANSI, and a Declare member is

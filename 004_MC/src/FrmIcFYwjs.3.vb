@@ -2,10 +2,6 @@ Partial Public Class FrmIcFYwjs
     Inherits FormBasePage
 
 #Region "变量定义"
-    Private lnNewPoint As Double
-    Private lnGsmoney As Double
-    Private lnDjmoney As Double
-    Private lnMoney As Double
 #End Region
 
     Protected Overrides Sub OnKeyPress(ByVal e As System.Windows.Forms.KeyPressEventArgs)

@@ -4,7 +4,6 @@ Imports SendMessage
 Partial Public Class FrmIcOperateFK
     Inherits FormBasePage
 
-    Public Declare Ansi Function Readkey Lib "KB_dll.dll" (ByRef sett As String, ByRef rdata As String, ByVal cmd As Integer) As Integer
 
     Private Sub CmbfkFree_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbFkFree.SelectedIndexChanged
         ' The match is on display text, so the list items must read exactly "是". A free card

@@ -350,4 +350,14 @@ Partial Public Class frmIcJsdbdy
 
 #End Region
 
+
+    ''' <summary>
+    ''' Controls declared above stay Nothing until InitializeComponent runs, so no field or event
+    ''' code may touch them before this call finishes.
+    ''' </summary>
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+
+    End Sub
 End Class

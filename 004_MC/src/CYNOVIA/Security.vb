@@ -3,7 +3,7 @@ Imports System.Security.Cryptography
 Imports System.IO
 Imports System.Text
 
-Namespace Global.CYNOVIA
+Namespace Global.MC
 ''' <summary>
 ''' 【加密】机器码加密，用户密码加密，登录序列号加密，硬解序列号密码【解密】登录序列号解密 ，
 ''' </summary>

@@ -1,5 +1,5 @@
 Imports MC
-Namespace Global.CYNOVIA
+Namespace Global.MC
 Public Class frmDayWorkMenu
 
     Private Function SqlText(ByVal value As Object) As String

@@ -181,14 +181,5 @@ Partial Public Class frmIcJsdbdy
     Dim xsclyhl As Double
 
 
-    ''' <summary>
-    ''' Controls declared above stay Nothing until InitializeComponent runs, so no field or event
-    ''' code may touch them before this call finishes.
-    ''' </summary>
-    Public Sub New()
-        MyBase.New()
-        InitializeComponent()
-
-    End Sub
 End Class
 End Namespace

@@ -1,8 +1,8 @@
 Imports MC
-Namespace Global.CYNOVIA
+Namespace Global.MC
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmLookWts_BRADETO
-    Inherits CYNOVIA.FormBasePage
+    Inherits FormBasePage
 
     'Form 重写 Dispose，以清理组件列表。
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -1,7 +1,7 @@
 Imports MC
 Imports System.ComponentModel
 
-Namespace Global.CYNOVIA
+Namespace Global.MC
 Public Class frmLookWts_BRADETO
     Private strDph As String = ""
     Private strWtsh As String = ""

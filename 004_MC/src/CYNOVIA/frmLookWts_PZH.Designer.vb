@@ -1,5 +1,5 @@
 Imports MC
-Namespace Global.CYNOVIA
+Namespace Global.MC
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmLookWts_PZH
     Inherits FormBasePage

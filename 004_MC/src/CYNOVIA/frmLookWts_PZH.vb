@@ -1,5 +1,5 @@
 Imports MC
-Namespace Global.CYNOVIA
+Namespace Global.MC
 Public Class frmLookWts_PZH
 
     Dim str_pzh As String

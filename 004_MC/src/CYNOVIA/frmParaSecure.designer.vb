@@ -1,8 +1,8 @@
 Imports MC
-Namespace Global.CYNOVIA
+Namespace Global.MC
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmParaSecure
-    Inherits CYNOVIA.FormBasePage
+    Inherits FormBasePage
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -1,7 +1,7 @@
 Imports MC
-Namespace Global.CYNOVIA
+Namespace Global.MC
 Public Class frmParaSecure
-    Inherits CYNOVIA.FormBasePage
+    Inherits FormBasePage
     Private NodeIndex As Integer
 
     Private Sub cmdAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAdd.Click
