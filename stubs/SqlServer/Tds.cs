@@ -228,7 +228,7 @@ class TdsConnection
     {
         null or DBNull => "NULL",
         string s => "N'" + s.Replace("'", "''") + "'",
-        DateTime t => "'" + t.ToString("yyyy-MM-dd HH:mm:ss.fff") + "'",
+        DateTime t => "cast('" + t.ToString("yyyy-MM-dd HH:mm:ss.fff") + "' as datetime)",
         bool b => b ? "1" : "0",
         byte[] b => "0x" + Convert.ToHexString(b),
         IFormattable f => f.ToString(null, System.Globalization.CultureInfo.InvariantCulture),

@@ -121,10 +121,7 @@ class Translator
         var first = t[start];
         if (first.Is("if"))
         {
-            int j = start + 1;
-            if (j < t.Count && t[j].Is("not")) j++;
-            if (j < t.Count && t[j].Is("exists")) j++;
-            j = Close(t, j) + 1;
+            int j = CondEnd(t, start);
             return j < t.Count ? StatementEnd(t, j) : j;
         }
         bool body = false; int d = 0;
@@ -143,10 +140,22 @@ class Translator
                 if (first.Is("insert") && !body) { body = true; continue; }
                 if (prev.Is("union") || prev.Is("all") || prev.Is("except") || prev.Is("intersect")) continue;
             }
-            if (k.Is("drop") && first.Is("alter")) continue;
+            if ((k.Is("drop") || k.Is("alter")) && first.Is("alter") && i + 1 < t.Count && (t[i + 1].Is("column") || t[i + 1].Is("constraint"))) continue;
             if ((k.Is("begin") || k.Is("commit") || k.Is("rollback")) && first.Is("begin")) continue;
             if (k.Is("if") && prev.IsOp(",")) continue;
             return i;
+        }
+        return t.Count;
+    }
+
+    // IF <condition> <statement>: the condition ends where the next statement starts
+    static int CondEnd(List<Tok> t, int start)
+    {
+        int d = 0;
+        for (int i = start + 1; i < t.Count; i++)
+        {
+            if (t[i].IsOp("(")) d++; else if (t[i].IsOp(")")) d--;
+            else if (d == 0 && t[i].K == TK.Word && Starters.Contains(t[i].V)) return i;
         }
         return t.Count;
     }
@@ -164,11 +173,9 @@ class Translator
             {
                 case "if":
                     {
-                        int j = 1; bool not = t[j].Is("not"); if (not) j++;
-                        j++; int c = Close(t, j);
-                        var cond = (not ? "select not exists " : "select exists ") + "(" + Query(Range(t, j + 1, c)) + ")";
-                        var s = cur; s.Kind = StmtKind.If; s.Sql = cond;
-                        int bstart = start + c + 1; int bend = StatementEnd(all, bstart);
+                        int c = CondEnd(all, start) - start;
+                        var s = cur; s.Kind = StmtKind.If; s.Sql = "select (" + Expr(Range(t, 1, c)) + ")";
+                        int bstart = start + c; int bend = StatementEnd(all, bstart);
                         s.Body = new List<Stmt> { Statement(all, bstart, ref bend) };
                         foreach (var db in s.Body[0].Databases) s.Databases.Add(db);
                         end = bend; return s;
@@ -255,8 +262,7 @@ class Translator
             if (t[i].IsOp("(")) d++; else if (t[i].IsOp(")")) d--;
             else if (d == 0 && t[i].Is("into"))
             {
-                int j = i + 1; var name = new List<Tok>();
-                while (j < t.Count && (t[j].IsName || t[j].IsOp("."))) name.Add(t[j++]);
+                int j = NameEnd(t, i + 1); var name = Range(t, i + 1, j);
                 var rest = Range(t, 0, i); rest.AddRange(Range(t, j, t.Count));
                 cur.Cmd = Stmt.Insert;
                 bool temp = name[^1].V.StartsWith("#");
@@ -339,8 +345,7 @@ class Translator
     string Insert(List<Tok> t)
     {
         int i = 1; if (t[i].Is("into")) i++;
-        var name = new List<Tok>();
-        while (i < t.Count && (t[i].IsName || t[i].IsOp(".")) && !t[i].Is("values") && !t[i].Is("select")) name.Add(t[i++]);
+        int ne = NameEnd(t, i); var name = Range(t, i, ne); i = ne;
         var (schema, table) = SchemaTable(name);
         var cols = Columns(schema, table);
         List<string> targets;
@@ -523,8 +528,7 @@ class Translator
 
     string Alter(List<Tok> t)
     {
-        int i = 2; var name = new List<Tok>();
-        while (i < t.Count && (t[i].IsName || t[i].IsOp(".")) && !t[i].Is("add") && !t[i].Is("alter") && !t[i].Is("drop")) name.Add(t[i++]);
+        int i = NameEnd(t, 2); var name = Range(t, 2, i);
         var head = "alter table " + Name(name) + " ";
         var rest = Range(t, i + 1, t.Count);
         if (t[i].Is("add"))
@@ -548,6 +552,19 @@ class Translator
     }
 
     // ---------- names ----------
+    // end of a name like a, a.b, a.b.c, a..c starting at i
+    static int NameEnd(List<Tok> t, int i)
+    {
+        if (i >= t.Count || !t[i].IsName) return i;
+        i++;
+        while (i + 1 < t.Count && t[i].IsOp("."))
+        {
+            int j = i + 1; while (j < t.Count && t[j].IsOp(".")) j++;
+            if (j < t.Count && t[j].IsName) i = j + 1; else break;
+        }
+        return i;
+    }
+
     string Ident(string s)
     {
         var l = s.ToLowerInvariant();
@@ -591,7 +608,7 @@ class Translator
                 piece = "(" + (inner.Count > 0 && inner[0].Is("select") ? Query(inner) : Expr(inner)) + ")";
                 i = c;
             }
-            else if (k.K == TK.Word && i + 1 < t.Count && t[i + 1].IsOp("(") && ((!IsKeyword(k.V) && !IsSqlWord(k.V)) || k.Is("left") || k.Is("right")) && !(i > 0 && (t[i - 1].Is("table") || t[i - 1].Is("into") || t[i - 1].Is("join") || t[i - 1].Is("from"))))
+            else if (k.K == TK.Word && i + 1 < t.Count && t[i + 1].IsOp("(") && ((!IsKeyword(k.V) && !IsSqlWord(k.V)) || k.Is("left") || k.Is("right") || k.Is("cast")) && !(i > 0 && (t[i - 1].Is("table") || t[i - 1].Is("into") || t[i - 1].Is("join") || t[i - 1].Is("from"))))
             {
                 int c = Close(t, i + 1);
                 piece = Function(k.V.ToLowerInvariant(), SplitTop(Range(t, i + 2, c), x => x.IsOp(",")));

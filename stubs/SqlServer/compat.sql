@@ -46,6 +46,8 @@ begin
   return v;
 end $$;
 
+create or replace function compat._cv(x text, v text) returns text language sql immutable as $$ select v $$;
+
 -- CONVERT(char, x, style)
 create or replace function compat._str(x timestamp, style int) returns text language sql immutable as $$
   select case style

@@ -1,0 +1,83 @@
+using System;
+using System.Data;
+using System.IO;
+using Xunit;
+
+namespace SqlServer.Tests
+{
+    // T-SQL as the program writes it: DDL, catalogue probes, functions, conversions, joins.
+    public class SyntaxTests
+    {
+        [Fact]
+        public void TableDdlAndCatalogue()
+        {
+            using (var c = Db.Open())
+            {
+                Db.Exec(c, "if exists(select * from sysobjects where name='s_card') drop table s_card");
+                Db.Exec(c, "CREATE TABLE [dbo].[S_Card] ([fid] [int] IDENTITY (1, 1) NOT NULL, [Fcode] [varchar] (8) NOT NULL DEFAULT (''), " +
+                    "[fdate] [smalldatetime] NOT NULL DEFAULT (''), fmoney numeric(18,2) not null default(0), CONSTRAINT pk_s_card PRIMARY KEY clustered (fid) ON [PRIMARY] )");
+                Assert.Equal(1, Db.Scalar(c, "select count(*) from dbo.sysobjects where id = object_id(N'[dbo].[s_card]') and OBJECTPROPERTY(id, N'IsUserTable') = 1"));
+                Db.Exec(c, "insert into s_card values('A', '', '12.50')");
+                Db.Exec(c, "alter table S_card add fnew varchar(20) not null default('x') with values");
+                Db.Exec(c, "alter table s_card alter column fcode varchar(200) not null");
+                Assert.Equal(200, Convert.ToInt32(Db.Scalar(c, "select length from syscolumns where name='FCODE' and object_name(id)='S_Card'")));
+                Assert.Equal("pk_s_card", Db.Scalar(c, "select name from sysobjects where xtype='PK' and parent_obj=(select id from sysobjects where name='s_card')"));
+                var row = Db.Query(c, "select fid, fdate, fmoney, fnew from sqlserver_test.dbo.s_card with(nolock) where fcode='a '").Tables[0].Rows[0];
+                Assert.Equal(1, row["fid"]);
+                Assert.Equal(new DateTime(1900, 1, 1), row["fdate"]);
+                Assert.Equal(12.50m, row["fmoney"]);
+                Assert.Equal("x", row["fnew"]);
+            }
+        }
+
+        [Fact]
+        public void FunctionsAndConversions()
+        {
+            using (var c = Db.Open())
+            {
+                var r = Db.Query(c, "select convert(char(10), dateadd(month, 1, '2024-01-31'), 120) as d, datediff(month, '2024-01-31', '2024-02-01') dm, " +
+                    "len('ab  ') l, charindex('B', 'abc') ci, isnull(null, '') + 'x' n, fx = rtrim(12.50) + '|', str(3.6) s, " +
+                    "datepart(week, '2024-01-07') w, case when 'ABC' like '%b%' then 1 else 0 end lk").Tables[0].Rows[0];
+                Assert.Equal("2024-02-29", r["d"]);
+                Assert.Equal(1, r["dm"]);
+                Assert.Equal(2, r["l"]);
+                Assert.Equal(2, r["ci"]);
+                Assert.Equal("x", r["n"]);
+                Assert.Equal("12.50|", r["fx"]);
+                Assert.Equal("         4", r["s"]);
+                Assert.Equal(2, r["w"]);
+                Assert.Equal(1, r["lk"]);
+            }
+        }
+
+        [Fact]
+        public void UpdateFromJoinAndSelectInto()
+        {
+            using (var c = Db.Open())
+            {
+                Db.Exec(c, "if object_id('s_item') is not null drop table s_item");
+                Db.Exec(c, "if object_id('s_use') is not null drop table s_use");
+                Db.Exec(c, "create table s_item(fno varchar(5), fqty numeric(18,2)) create table s_use(fno varchar(5), fqty numeric(18,2))");
+                Db.Exec(c, "insert into s_item values('A', 5) insert into s_item values('b', 5) insert into s_use values('a', 2)");
+                Assert.Equal(1, Db.Exec(c, "update s_item set fqty=a.fqty-b.fqty from s_item a with(nolock) join s_use b on a.fno=b.fno"));
+                Db.Exec(c, "select top 1 fno, sum(fqty) as fqty into #s_sum from s_item group by fno order by fno");
+                var t = Db.Query(c, "select fno, fqty from #s_sum").Tables[0];
+                Assert.Equal(1, t.Rows.Count);
+                Assert.Equal(3.00m, t.Rows[0]["fqty"]);
+            }
+        }
+
+        [Fact]
+        public void BackupWritesADump()
+        {
+            var file = Path.Combine(Path.GetTempPath(), "sqlserver_test.bak");
+            File.Delete(file);
+            using (var c = Db.Open())
+            {
+                Db.Exec(c, "if object_id('s_backup') is null create table s_backup(fname varchar(10))");
+                Db.Exec(c, "backup database sqlserver_test to disk='" + file + "' with init");
+            }
+            Assert.Contains("s_backup", File.ReadAllText(file));
+        }
+    }
+}
