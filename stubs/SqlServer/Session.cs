@@ -94,7 +94,7 @@ class Session : IDisposable
             case StmtKind.Commit: Commit(); return;
             case StmtKind.Rollback: Rollback(); return;
             case StmtKind.Use: Use(s.Sql); return;
-            case StmtKind.Error: Console.WriteLine($"{DateTime.Now:s} {s.Sql}"); results.Add(new Result { Error = s.Sql, ErrorNumber = 102 }); return;
+            case StmtKind.Error: Console.WriteLine($"{DateTime.Now:s} {s.Sql} in: {s.Target}"); results.Add(new Result { Error = s.Sql, ErrorNumber = 102 }); return;
         }
         foreach (var db in s.Databases) EnsureSchema(db);
         if (InTransaction) Run("savepoint s");

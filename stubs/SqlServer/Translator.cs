@@ -200,7 +200,11 @@ class Translator
                 default: throw new Exception($"Incorrect syntax near '{first.V}'.");
             }
         }
-        catch (Exception e) when (e is not Npgsql.NpgsqlException) { cur.Kind = StmtKind.Error; cur.Sql = e.Message; }
+        catch (Exception e) when (e is not Npgsql.NpgsqlException)
+        {
+            cur.Kind = StmtKind.Error; cur.Sql = e is ArgumentOutOfRangeException or IndexOutOfRangeException ? $"Incorrect syntax near '{t[^1].V}'." : e.Message; if (Environment.GetEnvironmentVariable("MC_SQL_TRACE") != null) Console.WriteLine(e);
+            cur.Target = string.Join(" ", t.Select(x => x.V));
+        }
         return cur;
     }
 
@@ -282,7 +286,8 @@ class Translator
             if (p > 0) sb.Append(" union ");
             var part = parts[p];
             if (part.Count > 0 && part[0].Is("all")) { sb.Append("all "); part = Range(part, 1, part.Count); }
-            sb.Append(SelectCore(part));
+            var core = SelectCore(part);
+            sb.Append(parts.Count > 1 && part.Count > 1 && part[1].Is("top") ? "(" + core + ")" : core);
         }
         return sb.ToString();
     }
@@ -322,7 +327,7 @@ class Translator
             Remember(it[0].V);
             return Expr(Range(it, 2, it.Count)) + " as " + Ident(it[0].V);
         }
-        if (it.Count >= 2 && it[^1].IsName && !it[^1].Is("end") && !it[^2].IsOp(".") && (it[^1].K == TK.QWord || !IsKeyword(it[^1].V)))
+        if (it.Count >= 2 && it[^1].IsName && !it[^1].Is("end") && (it[^2].K != TK.Op || it[^2].IsOp(")")) && (it[^1].K == TK.QWord || !IsKeyword(it[^1].V)))
         {
             int body = it[^2].Is("as") ? it.Count - 2 : it.Count - 1;
             if (body > 0) { Remember(it[^1].V); return Expr(Range(it, 0, body)) + " as " + Ident(it[^1].V); }
@@ -595,6 +600,7 @@ class Translator
     // ---------- expressions ----------
     string Expr(List<Tok> t)
     {
+        t = CaseDates(t);
         var sb = new StringBuilder();
         for (int i = 0; i < t.Count; i++)
         {
@@ -636,7 +642,9 @@ class Translator
                 var v = i >= 1 && (t[i - 1].IsOp("=") || t[i - 1].IsOp("<>")) ? k.V.TrimEnd(' ') : k.V;
                 piece = Convert(v, type);
             }
+            else if (k.K == TK.Num && IsStringColumn(t, i)) piece = "'" + k.V + "'";
             else if (k.Is("like")) piece = "~~~";
+            else if (k.Is("not") && i + 1 < t.Count && t[i + 1].Is("like")) { piece = "!~~~"; i++; }
             else if (k.IsOp("*") && i + 1 < t.Count && t[i + 1].IsOp("=")) piece = "*";
             else if (k.K == TK.Word) piece = k.V.ToLowerInvariant();
             else piece = k.V;
@@ -644,6 +652,53 @@ class Translator
             sb.Append(piece);
         }
         return sb.ToString();
+    }
+
+    // a number compared with a char/varchar column is compared as SQL Server converts it
+    bool IsStringColumn(List<Tok> t, int i)
+    {
+        string col = null;
+        if (i >= 2 && IsCompare(t[i - 1]) && t[i - 2].IsName) col = t[i - 2].V;
+        else if (i + 2 < t.Count && IsCompare(t[i + 1]) && t[i + 2].IsName && !(i + 3 < t.Count && (t[i + 3].IsOp("(") || t[i + 3].IsOp(".")))) col = t[i + 2].V;
+        var type = col != null ? ColumnType(col) : null;
+        return type != null && (type.StartsWith("character") || type == "text");
+    }
+
+    // CASE with a date branch: a '' branch is 1900-01-01, as SQL Server's type precedence makes it
+    List<Tok> CaseDates(List<Tok> t)
+    {
+        for (int i = 0; i < t.Count; i++)
+        {
+            if (!t[i].Is("case")) continue;
+            var branches = new List<(int a, int b)>(); int d = 0, nest = 0, from = -1;
+            for (int j = i + 1; j < t.Count; j++)
+            {
+                var k = t[j];
+                if (k.IsOp("(")) d++; else if (k.IsOp(")")) d--;
+                if (d != 0) continue;
+                if (k.Is("case")) nest++;
+                else if (k.Is("end") && nest > 0) nest--;
+                else if (nest == 0 && (k.Is("when") || k.Is("else") || k.Is("end")))
+                {
+                    if (from >= 0) branches.Add((from, j));
+                    from = k.Is("else") ? j + 1 : -1;
+                    if (k.Is("end")) break;
+                }
+                else if (nest == 0 && k.Is("then")) from = j + 1;
+            }
+            bool date = branches.Any(b =>
+            {
+                var x = Range(t, b.a, b.b);
+                if (x.Count > 0 && (x[0].Is("getdate") || x[0].Is("dateadd"))) return true;
+                var last = x.Count == 1 || (x.Count == 3 && x[1].IsOp(".")) ? x[^1] : null;
+                return last != null && last.IsName && ColumnType(last.V) is string ty && ty.StartsWith("timestamp");
+            });
+            if (!date) continue;
+            t = new List<Tok>(t);
+            foreach (var b in branches)
+                if (b.b - b.a == 1 && t[b.a].K == TK.Str && t[b.a].V.Trim() == "") t[b.a] = new Tok(TK.Num, "'1900-01-01'");
+        }
+        return t;
     }
 
     static bool IsCompare(Tok k) => k.K == TK.Op && k.V is "=" or "<>" or "<" or ">" or "<=" or ">=";

@@ -48,6 +48,32 @@ end $$;
 
 create or replace function compat._cv(x text, v text) returns text language sql immutable as $$ select v $$;
 
+create or replace function compat._notlike(a text, b text) returns boolean language sql immutable as $$ select not compat._like(a, b) $$;
+-- a string compared with a date is read as a date
+create or replace function compat._tlt(a text, b timestamp) returns boolean language sql immutable as $$ select compat._dt(a) < b $$;
+create or replace function compat._tle(a text, b timestamp) returns boolean language sql immutable as $$ select compat._dt(a) <= b $$;
+create or replace function compat._tgt(a text, b timestamp) returns boolean language sql immutable as $$ select compat._dt(a) > b $$;
+create or replace function compat._tge(a text, b timestamp) returns boolean language sql immutable as $$ select compat._dt(a) >= b $$;
+create or replace function compat._teq(a text, b timestamp) returns boolean language sql immutable as $$ select compat._dt(a) = b $$;
+create or replace function compat._tne(a text, b timestamp) returns boolean language sql immutable as $$ select compat._dt(a) <> b $$;
+create or replace function compat._trlt(a timestamp, b text) returns boolean language sql immutable as $$ select a < compat._dt(b) $$;
+create or replace function compat._trle(a timestamp, b text) returns boolean language sql immutable as $$ select a <= compat._dt(b) $$;
+create or replace function compat._trgt(a timestamp, b text) returns boolean language sql immutable as $$ select a > compat._dt(b) $$;
+create or replace function compat._trge(a timestamp, b text) returns boolean language sql immutable as $$ select a >= compat._dt(b) $$;
+create or replace function compat._treq(a timestamp, b text) returns boolean language sql immutable as $$ select a = compat._dt(b) $$;
+create or replace function compat._trne(a timestamp, b text) returns boolean language sql immutable as $$ select a <> compat._dt(b) $$;
+do $$ declare o text[]; begin
+  if not exists (select 1 from pg_operator where oprname = '!~~~' and oprnamespace = 'compat'::regnamespace) then
+    create operator compat.!~~~ (leftarg = text, rightarg = text, function = compat._notlike);
+  end if;
+  foreach o slice 1 in array array[['<', 'lt', '>', 'gt'], ['<=', 'le', '>=', 'ge'], ['>', 'gt', '<', 'lt'], ['>=', 'ge', '<=', 'le'], ['=', 'eq', '=', 'eq'], ['<>', 'ne', '<>', 'ne']] loop
+    if not exists (select 1 from pg_operator where oprname = o[1] and oprnamespace = 'compat'::regnamespace and oprleft = 'text'::regtype) then
+      execute format('create operator compat.%s (leftarg = text, rightarg = timestamp, function = compat._t%s)', o[1], o[2]);
+      execute format('create operator compat.%s (leftarg = timestamp, rightarg = text, function = compat._tr%s)', o[3], o[4]);
+    end if;
+  end loop;
+end $$;
+
 -- CONVERT(char, x, style)
 create or replace function compat._str(x timestamp, style int) returns text language sql immutable as $$
   select case style
