@@ -1,6 +1,8 @@
 using System.Data;
 using System.Data.SqlClient;
 
+[assembly: Xunit.CollectionBehavior(DisableTestParallelization = true)]
+
 namespace SqlServer.Tests
 {
     // Connections to the running stand-in, database sqlserver_test.
