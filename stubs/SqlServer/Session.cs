@@ -97,6 +97,7 @@ class Session : IDisposable
             case StmtKind.Error: Console.WriteLine($"{DateTime.Now:s} {s.Sql} in: {s.Target}"); results.Add(new Result { Error = s.Sql, ErrorNumber = 102 }); return;
         }
         foreach (var db in s.Databases) EnsureSchema(db);
+        if (s.Cmd == 0) spellings.Clear();
         if (InTransaction) Run("savepoint s");
         try
         {
@@ -129,28 +130,49 @@ class Session : IDisposable
 
     Result Query(Stmt s)
     {
-        using var c = new NpgsqlCommand(s.Sql, pg);
-        using var r = c.ExecuteReader();
         var res = new Result { Cmd = s.Cmd };
-        if (r.FieldCount > 0)
+        System.Collections.ObjectModel.ReadOnlyCollection<Npgsql.Schema.NpgsqlDbColumn> schema = null;
+        using (var c = new NpgsqlCommand(s.Sql, pg))
+        using (var r = c.ExecuteReader())
         {
-            res.Rows = new List<object[]>();
-            while (r.Read()) { var row = new object[r.FieldCount]; r.GetValues(row); res.Rows.Add(row); }
-            res.Columns = Columns(r, res.Rows, s.Names);
-            res.Count = s.Cmd == Stmt.Select ? res.Rows.Count : r.RecordsAffected;
+            do
+            {
+                if (r.FieldCount == 0) continue;
+                schema = r.GetColumnSchema();
+                res.Rows = new List<object[]>();
+                while (r.Read()) { var row = new object[r.FieldCount]; r.GetValues(row); res.Rows.Add(row); }
+            } while (r.NextResult());
+            res.Count = schema != null && s.Cmd == Stmt.Select ? res.Rows.Count : s.Cmd != 0 ? r.RecordsAffected : -1;
         }
-        else res.Count = s.Cmd != 0 ? r.RecordsAffected : -1;
+        if (schema != null) res.Columns = Columns(schema, res.Rows, s.Names, Spelling);
         return res;
     }
 
-    static List<Column> Columns(NpgsqlDataReader r, List<object[]> rows, Dictionary<string, string> names)
+    readonly Dictionary<uint, Dictionary<int, string>> spellings = new();
+
+    // a table column's spelling in its CREATE TABLE (kept as the column's comment)
+    string Spelling(uint table, int column)
+    {
+        if (table == 0) return null;
+        if (!spellings.TryGetValue(table, out var map))
+        {
+            spellings[table] = map = new Dictionary<int, string>();
+            using var c = new NpgsqlCommand("select objsubid, description from pg_description where objoid = @t and objsubid > 0", pg);
+            c.Parameters.AddWithValue("t", NpgsqlTypes.NpgsqlDbType.Oid, table);
+            using var rd = c.ExecuteReader();
+            while (rd.Read()) map[rd.GetInt32(0)] = rd.GetString(1);
+        }
+        return map.TryGetValue(column, out var s) ? s : null;
+    }
+
+    static List<Column> Columns(IReadOnlyList<Npgsql.Schema.NpgsqlDbColumn> schema, List<object[]> rows, Dictionary<string, string> names, Func<uint, int, string> spelling)
     {
         var cols = new List<Column>();
-        var schema = r.GetColumnSchema();
-        for (int i = 0; i < r.FieldCount; i++)
+        for (int i = 0; i < schema.Count; i++)
         {
-            var name = r.GetName(i);
-            name = name == "?column?" ? "" : names.TryGetValue(name, out var n) ? n : name;
+            var name = schema[i].ColumnName;
+            name = name == "?column?" ? "" : names.TryGetValue(name, out var n) ? n
+                : spelling(schema[i].TableOID, schema[i].ColumnAttributeNumber ?? 0) is string sp && sp.ToLowerInvariant() == name ? sp : name;
             var c = new Column { Name = name };
             var t = schema[i].PostgresType?.Name ?? "";
             var dn = schema[i].DataTypeName ?? "";

@@ -468,8 +468,13 @@ class Translator
         int close = Close(t, open);
         var defs = SplitTop(Range(t, open + 1, close), k => k.IsOp(","));
         bool temp = name[^1].V.StartsWith("#");
-        return (temp ? "create temp table " : "create table ") + Name(name) + " (" + string.Join(", ", defs.Select(ColumnDef)) + ")";
+        return (temp ? "create temp table " : "create table ") + Name(name) + " (" + string.Join(", ", defs.Select(ColumnDef)) + ")" + Spellings(name, defs);
     }
+
+    // the columns' own spelling, kept as comments, names the result-set columns as SQL Server would
+    string Spellings(List<Tok> table, List<List<Tok>> defs) => string.Concat(defs
+        .Where(d => d.Count > 1 && d[0].IsName && !d[0].Is("constraint") && !d[0].Is("primary") && !d[0].Is("unique") && d[0].V != d[0].V.ToLowerInvariant())
+        .Select(d => $"; comment on column {Name(table)}.{Ident(d[0].V)} is {Lit(d[0].V)}"));
 
     string ColumnDef(List<Tok> d)
     {
@@ -539,7 +544,8 @@ class Translator
         if (t[i].Is("add"))
         {
             if (rest[0].Is("constraint") || rest[0].Is("primary")) return head + "add " + ColumnDef(rest);
-            return head + string.Join(", ", SplitTop(rest, k => k.IsOp(",")).Select(x => "add " + ColumnDef(x)));
+            var defs = SplitTop(rest, k => k.IsOp(","));
+            return head + string.Join(", ", defs.Select(x => "add " + ColumnDef(x))) + Spellings(name, defs);
         }
         if (t[i].Is("alter"))
         {
