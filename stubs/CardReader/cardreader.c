@@ -33,7 +33,7 @@ static struct card {
 static int rf_dev = -1, ic_dev = -1;
 static u8 keys[8][16][6];          /* loaded keys: [mode][sector] */
 static int selected, halted, auth_sector = -1;
-static uint32 sel_serial;
+static uint32_t sel_serial;
 static int32_t transfer_value;
 static int verified28, verified42;
 
@@ -113,13 +113,25 @@ static void save(void)
     rename(tmp, card_path());
 }
 
+/* Another card laid on the readers ends what was selected, authenticated or verified. */
+static void same_card(void)
+{
+    static char path[4096];
+    static uint32 serial;
+    if (strcmp(path, card_path()) == 0 && serial == serial_of()) return;
+    snprintf(path, sizeof path, "%s", card_path());
+    serial = serial_of();
+    selected = halted = 0; auth_sector = -1;
+    verified28 = verified42 = 0;
+}
+
 /* Reads the card file; a card not there yet is made new and written. */
 static void load(void)
 {
     static char line[8192];
     FILE *f = fopen(card_path(), "r");
     factory_card();
-    if (f == NULL) { save(); return; }
+    if (f == NULL) { save(); same_card(); return; }
     while (fgets(line, sizeof line, f)) {
         char *v = strchr(line, '='), *e;
         int n;
@@ -142,8 +154,7 @@ static void load(void)
         else if (!strcmp(line, "pad2")) snprintf(C.pad2, sizeof C.pad2, "%s", v);
     }
     fclose(f);
-    /* another card laid on the reader ends the session with the one before */
-    if (selected && serial_of() != sel_serial) { selected = 0; auth_sector = -1; }
+    same_card();
 }
 
 /* program string (UTF-8) -> card bytes; returns the count, at most max */
