@@ -30,10 +30,20 @@ class Session : IDisposable
     {
         pg = new NpgsqlConnection(PgConnectionString);
         pg.Open();
+        initialDatabase = database;
         Use(database);
     }
 
     public void Dispose() => pg.Dispose();
+
+    readonly string initialDatabase;
+
+    public void Reset()
+    {
+        Rollback();
+        Run("discard temp");
+        Use(initialDatabase);
+    }
 
     public void Use(string database)
     {

@@ -17,11 +17,14 @@ class TdsConnection
 
     (byte type, byte[] data) ReadMessage()
     {
-        var ms = new MemoryStream(); byte type = 0; var head = new byte[8];
+        var ms = new MemoryStream(); byte type = 0; var head = new byte[8]; bool first = true;
         while (true)
         {
             if (!ReadExact(head, 8)) return (0, null);
             type = head[0];
+            // a pooled connection taken again asks for a reset: its #temp tables go
+            if (first && (head[1] & 0x18) != 0) session?.Reset();
+            first = false;
             int len = (head[2] << 8) | head[3];
             var body = new byte[len - 8];
             if (!ReadExact(body, body.Length)) return (0, null);

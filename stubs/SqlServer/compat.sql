@@ -3,7 +3,7 @@
 create schema if not exists compat;
 do $$ begin
   if not exists (select 1 from pg_collation where collname = 'ci' and collnamespace = 'compat'::regnamespace) then
-    create collation compat.ci (provider = icu, locale = 'und-u-ks-level2', deterministic = false);
+    create collation compat.ci (provider = icu, locale = 'und-u-ks-level2-ka-shifted-kv-space', deterministic = false);
   end if;
   if not exists (select 1 from pg_type where typname = 'civarchar' and typnamespace = 'compat'::regnamespace) then
     create domain compat.civarchar as varchar collate compat.ci;

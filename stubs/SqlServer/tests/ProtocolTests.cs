@@ -80,6 +80,8 @@ namespace SqlServer.Tests
                 Assert.Equal(1, Db.Scalar(c, "select count(*) from #p_temp"));
                 Assert.Throws<SqlException>(() => Db.Scalar(other, "select count(*) from #p_temp"));
             }
+            using (var again = Db.Open())
+                Assert.Throws<SqlException>(() => Db.Scalar(again, "select count(*) from #p_temp"));
         }
     }
 }
