@@ -426,35 +426,35 @@ class Translator
             else if (d == 0 && t[i].Is("from") && from < 0) from = i;
             else if (d == 0 && t[i].Is("where") && where < 0) where = i;
         }
-        var sets = SplitTop(Range(t, set + 1, from >= 0 ? from : where >= 0 ? where : t.Count), k => k.IsOp(","));
-        var setSql = string.Join(", ", sets.Select(s =>
-        {
-            int eq = s.FindIndex(k => k.IsOp("="));
-            var col = s[eq - 1].V;
-            var val = Range(s, eq + 1, s.Count);
-            var v = val.Count == 1 && val[0].K == TK.Str ? Convert(val[0].V, ColumnType(col)) : Expr(val);
-            return Ident(col) + " = " + v;
-        }));
-        if (from < 0) return "update " + Name(target) + " set " + setSql + (where >= 0 ? " " + Expr(Range(t, where, t.Count)) : "");
+        var sets = SplitTop(Range(t, set + 1, from >= 0 ? from : where >= 0 ? where : t.Count), k => k.IsOp(","))
+            .Select(s => { int eq = s.FindIndex(k => k.IsOp("=")); return (col: s[eq - 1].V, val: Range(s, eq + 1, s.Count)); }).ToList();
+        string Value((string col, List<Tok> val) s) =>
+            s.val.Count == 1 && s.val[0].K == TK.Str ? Convert(s.val[0].V, ColumnType(s.col)) : Expr(s.val);
+        if (from < 0)
+            return "update " + Name(target) + " set " + string.Join(", ", sets.Select(s => Ident(s.col) + " = " + Value(s)))
+                + (where >= 0 ? " " + Expr(Range(t, where, t.Count)) : "");
         var fromToks = Range(t, from + 1, where >= 0 ? where : t.Count);
-        // find the FROM entry that is the target (by alias or by name)
+        // the FROM entry that is the target (by alias or by name)
         string tname = target[^1].V.ToLowerInvariant();
         List<Tok> real = null; string alias = null;
-        for (int i = 0; i < fromToks.Count; i++)
+        for (int i = 0; i < fromToks.Count && real == null; i++)
         {
             if (!fromToks[i].IsName || (i > 0 && fromToks[i - 1].IsOp("."))) continue;
-            int j = i; var nm = new List<Tok> { fromToks[j] };
-            while (j + 2 < fromToks.Count && fromToks[j + 1].IsOp(".")) { nm.Add(fromToks[j + 1]); nm.Add(fromToks[j + 2]); j += 2; }
-            int k = j + 1; if (k < fromToks.Count && fromToks[k].Is("as")) k++;
+            int j = NameEnd(fromToks, i);
+            var nm = Range(fromToks, i, j);
+            int k = j; if (k < fromToks.Count && fromToks[k].Is("as")) k++;
             string al = k < fromToks.Count && fromToks[k].IsName && !IsJoinWord(fromToks[k]) ? fromToks[k].V.ToLowerInvariant() : null;
-            if (al == tname || (nm[^1].V.ToLowerInvariant() == tname && (al == null || target.Count > 1 || true)))
-            {
-                if (al == tname || nm[^1].V.ToLowerInvariant() == tname) { real = nm; alias = al ?? nm[^1].V.ToLowerInvariant(); break; }
-            }
+            if (al == tname || nm[^1].V.ToLowerInvariant() == tname) { real = nm; alias = al ?? nm[^1].V.ToLowerInvariant(); }
         }
-        var w = where >= 0 ? Expr(Range(t, where + 1, t.Count)) : "true";
-        if (real == null) return "update " + Name(target) + " set " + setSql + " from " + Expr(fromToks) + " where " + w;
-        return "update " + Name(real) + " as _u set " + setSql + " from " + Expr(fromToks) + " where _u.ctid = " + Ident(alias) + ".ctid and (" + w + ")";
+        var w = where >= 0 ? " where " + Expr(Range(t, where + 1, t.Count)) : "";
+        if (real == null)
+            return "update " + Name(target) + " set " + string.Join(", ", sets.Select(s => Ident(s.col) + " = " + Value(s))) + " from " + Expr(fromToks) + w;
+        // the joined rows are worked out apart from the target, so names resolve as in T-SQL
+        var lits = sets.Select(s => s.val.Count == 1 && (s.val[0].K == TK.Str || s.val[0].K == TK.Num)).ToList();
+        var vals = string.Concat(sets.Select((s, n) => lits[n] ? "" : ", " + Value(s) + " as _v" + n));
+        var assign = string.Join(", ", sets.Select((s, n) => Ident(s.col) + " = " + (lits[n] ? Value(s) : "cast(_s._v" + n + " as " + (ColumnType(s.col) ?? "text") + ")")));
+        return "update " + Name(real) + " as _u set " + assign + " from (select " + Ident(alias) + ".ctid as _ctid" + vals
+            + " from " + Expr(fromToks) + w + ") _s where _u.ctid = _s._ctid";
     }
 
     static bool IsJoinWord(Tok k) => k.Is("join") || k.Is("left") || k.Is("right") || k.Is("inner") || k.Is("full") || k.Is("outer") || k.Is("cross") || k.Is("on") || k.Is("where") || k.Is("with");
