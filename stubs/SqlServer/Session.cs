@@ -104,6 +104,7 @@ class Session : IDisposable
             case StmtKind.Commit: Commit(); return;
             case StmtKind.Rollback: Rollback(); return;
             case StmtKind.Use: Use(s.Sql); return;
+            case StmtKind.Set: return;
             case StmtKind.Error: Console.WriteLine($"{DateTime.Now:s} {s.Sql} in: {s.Target}"); results.Add(new Result { Error = s.Sql, ErrorNumber = 102 }); return;
         }
         foreach (var db in s.Databases) EnsureSchema(db);

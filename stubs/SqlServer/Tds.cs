@@ -132,7 +132,10 @@ class TdsConnection
         int o = SkipHeaders(d);
         var sql = Encoding.Unicode.GetString(d, o, d.Length - o);
         var w = new W();
-        WriteResults(w, session.Execute(sql), false);
+        var db = session.Database;
+        var results = session.Execute(sql);
+        if (db != session.Database) w.EnvChange(1, session.Database, db);
+        WriteResults(w, results, false);
         Send(4, w.ToArray());
     }
 

@@ -13,7 +13,7 @@ record Tok(TK K, string V)
     public bool IsName => K == TK.Word || K == TK.QWord;
 }
 
-enum StmtKind { Query, If, Backup, Begin, Commit, Rollback, Use, Error }
+enum StmtKind { Query, If, Backup, Begin, Commit, Rollback, Use, Set, Error }
 
 class Stmt
 {
@@ -33,7 +33,7 @@ class Translator
     public Translator(Session session) { this.session = session; }
 
     static readonly HashSet<string> Starters = new(StringComparer.OrdinalIgnoreCase)
-        { "select", "insert", "update", "delete", "create", "alter", "drop", "truncate", "if", "backup", "begin", "commit", "rollback", "use", "exec", "execute" };
+        { "select", "insert", "update", "delete", "create", "alter", "drop", "truncate", "if", "backup", "begin", "commit", "rollback", "use", "exec", "execute", "set" };
     static readonly HashSet<string> Reserved = new(StringComparer.OrdinalIgnoreCase)
         { "all", "analyse", "analyze", "and", "any", "array", "as", "asc", "both", "case", "cast", "check", "collate", "column", "constraint", "create", "default", "desc", "distinct", "do", "else", "end", "except", "false", "fetch", "for", "foreign", "from", "grant", "group", "having", "in", "intersect", "into", "lateral", "leading", "limit", "not", "null", "offset", "on", "only", "or", "order", "primary", "references", "select", "table", "then", "to", "trailing", "true", "union", "unique", "user", "using", "when", "where", "window", "with" };
 
@@ -143,6 +143,7 @@ class Translator
             if ((k.Is("drop") || k.Is("alter")) && first.Is("alter") && i + 1 < t.Count && (t[i + 1].Is("column") || t[i + 1].Is("constraint"))) continue;
             if ((k.Is("begin") || k.Is("commit") || k.Is("rollback")) && first.Is("begin")) continue;
             if (k.Is("if") && prev.IsOp(",")) continue;
+            if (k.Is("set") && first.Is("update")) continue;
             return i;
         }
         return t.Count;
@@ -191,6 +192,7 @@ class Translator
                 case "commit": cur.Kind = StmtKind.Commit; break;
                 case "rollback": cur.Kind = StmtKind.Rollback; break;
                 case "use": cur.Kind = StmtKind.Use; cur.Sql = t[1].V; break;
+                case "set": cur.Kind = StmtKind.Set; break;
                 case "backup":
                     {
                         cur.Kind = StmtKind.Backup; cur.Sql = t[2].V.ToLowerInvariant();
