@@ -672,7 +672,7 @@ class Translator
         return type != null && (type.StartsWith("character") || type == "text");
     }
 
-    // CASE with a date branch: a '' branch is 1900-01-01, as SQL Server's type precedence makes it
+    // CASE with a date or number branch: a '' branch is 1900-01-01 or 0, as SQL Server's type precedence makes it
     List<Tok> CaseDates(List<Tok> t)
     {
         for (int i = 0; i < t.Count; i++)
@@ -694,17 +694,21 @@ class Translator
                 }
                 else if (nest == 0 && k.Is("then")) from = j + 1;
             }
-            bool date = branches.Any(b =>
+            string Kind((int a, int b) b)
             {
                 var x = Range(t, b.a, b.b);
-                if (x.Count > 0 && (x[0].Is("getdate") || x[0].Is("dateadd"))) return true;
+                if (x.Count > 0 && (x[0].Is("getdate") || x[0].Is("dateadd"))) return "timestamp";
+                if (x.Count == 1 && x[0].K == TK.Num) return "numeric";
                 var last = x.Count == 1 || (x.Count == 3 && x[1].IsOp(".")) ? x[^1] : null;
-                return last != null && last.IsName && ColumnType(last.V) is string ty && ty.StartsWith("timestamp");
-            });
-            if (!date) continue;
+                var ty = last != null && last.IsName ? ColumnType(last.V) : null;
+                return ty == null ? null : ty.StartsWith("timestamp") ? "timestamp" : ty.StartsWith("numeric") || ty is "integer" or "smallint" or "bigint" ? "numeric" : null;
+            }
+            var kinds = branches.Select(Kind).ToList();
+            var to = kinds.Contains("timestamp") ? "'1900-01-01'" : kinds.Contains("numeric") ? "0" : null;
+            if (to == null) continue;
             t = new List<Tok>(t);
             foreach (var b in branches)
-                if (b.b - b.a == 1 && t[b.a].K == TK.Str && t[b.a].V.Trim() == "") t[b.a] = new Tok(TK.Num, "'1900-01-01'");
+                if (b.b - b.a == 1 && t[b.a].K == TK.Str && t[b.a].V.Trim() == "") t[b.a] = new Tok(TK.Num, to);
         }
         return t;
     }
