@@ -293,11 +293,10 @@ namespace SendMessage
                                 string drq = dgvMessage.Rows[i].Cells["colrq"].Value.ToString();
                                 if (!string.IsNullOrEmpty(drq))
                                 {
-                                    // The date is cut to the short date form before it fills the
-                                    // template and the item detail match. convert(char(10), ...,
-                                    // 120) yields yyyy-mm-dd, so that update matches only when the
-                                    // current short date pattern gives the same text.
-                                    drq = Convert.ToDateTime(drq).ToShortDateString().ToString();                                   
+                                    // The date is cut to yyyy-MM-dd before it fills the template
+                                    // and the item detail match, the text convert(char(10), ...,
+                                    // 120) yields.
+                                    drq = Convert.ToDateTime(drq).ToString("yyyy-MM-dd");                                   
                                 }
                                 string djxs = dgvMessage.Rows[i].Cells["coljxs"].Value.ToString();
                                 string dljxf = dgvMessage.Rows[i].Cells["colljxf"].Value.ToString();
@@ -452,9 +451,8 @@ namespace SendMessage
         private void dgvMessage_CellClick(object sender, DataGridViewCellEventArgs e)
         {
             if (dgvMessage.Rows.Count == 0 || e.RowIndex < 0) return;
-            // Only clicks whose current cell is in column index 1 toggle the choice. In the
-            // designer order that index is colkhmc, the column right after colChoice.
-            if (dgvMessage.CurrentCell.ColumnIndex != 1) return;
+            // Only clicks in the choice column (index 0, colChoice) toggle the choice.
+            if (dgvMessage.CurrentCell.ColumnIndex != 0) return;
             dgvMessage.Rows[e.RowIndex].Cells["colChoice"].ReadOnly = false;
             if (dgvMessage.Rows[e.RowIndex].Cells["colChoice"].Value.ToString() == "√")
             {

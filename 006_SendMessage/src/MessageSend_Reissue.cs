@@ -199,7 +199,7 @@ namespace SendMessage
                                         string frq = dgvMessage.Rows[i].Cells["colrq"].Value.ToString().Trim();
                                         if (!string.IsNullOrEmpty(frq))
                                         {
-                                            frq = Convert.ToDateTime(frq).ToShortDateString().ToString().Trim();
+                                            frq = Convert.ToDateTime(frq).ToString("yyyy-MM-dd").Trim();
                                         }
                                         string fjxs = dgvMessage.Rows[i].Cells["coljxs"].Value.ToString().Trim();
                                         string fljxf = dgvMessage.Rows[i].Cells["colljxf"].Value.ToString().Trim();
@@ -284,7 +284,7 @@ namespace SendMessage
                                         }
                                         //此处更新短信发送记录
                                         strsql = "update tb_sendMessage SET fsendmobile = '" + QuoteSql(sjhm) + "',fsendtime = '" + SendMessage.GetSysDataTime(strConn) + "',fsendperson = '" + QuoteSql(sperson);
-                                        strsql = strsql + "',fstatus = 0,ffslx = 0 where fid='" + QuoteSql(fid) + "'";
+                                        strsql = strsql + "',fstatus = " + fstatus + ",ffslx = 0 where fid='" + QuoteSql(fid) + "'";
                                         list.Add(strsql);
                                     }
                                 }

@@ -7,6 +7,7 @@ using System.IO;
 using System.Xml;
 using System.Windows.Forms;
 using System.Data;
+using System.Configuration;
 using DBUtility;
 namespace SendMessage
 {
@@ -312,7 +313,7 @@ namespace SendMessage
             byte[] bReq = Encoding.UTF8.GetBytes(strData);
 
             //以POST形式发送请求
-            HttpWebRequest webrequest = (HttpWebRequest)WebRequest.Create("http://sms2.eachwe.com/api.php");
+            HttpWebRequest webrequest = (HttpWebRequest)WebRequest.Create(ConfigurationManager.AppSettings["SmsApiUrl"] ?? "http://sms2.eachwe.com/api.php");
             webrequest.CookieContainer = cookieContainer;
             webrequest.Method = "POST";
             webrequest.ContentType = "application/x-www-form-urlencoded";
