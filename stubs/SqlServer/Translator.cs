@@ -282,6 +282,7 @@ class Translator
     {
         // UNION parts, each with its own select list; ORDER BY stays at the end.
         var parts = SplitTop(t, k => k.Is("union"));
+        if (parts.Count > 1) parts = UnionTypes(parts);
         var sb = new StringBuilder();
         for (int p = 0; p < parts.Count; p++)
         {
@@ -292,6 +293,62 @@ class Translator
             sb.Append(parts.Count > 1 && part.Count > 1 && part[1].Is("top") ? "(" + core + ")" : core);
         }
         return sb.ToString();
+    }
+
+    // UNION: a '' item where another part has a date or number column becomes 1900-01-01 or 0,
+    // and the closing ORDER BY names the result columns without table prefixes
+    List<List<Tok>> UnionTypes(List<List<Tok>> parts)
+    {
+        var items = parts.Select(SelectItems).ToList();
+        int n = items.Min(x => x.Count);
+        for (int c = 0; c < n; c++)
+        {
+            string to = null;
+            foreach (var (p, its) in parts.Zip(items))
+            {
+                var it = Range(p, its[c].a, its[c].b);
+                var body = it.Count >= 3 && it[^2].Is("as") ? Range(it, 0, it.Count - 2) : it.Count >= 3 && it[1].IsOp("=") ? Range(it, 2, it.Count) : it;
+                var last = body.Count == 1 || (body.Count == 3 && body[1].IsOp(".")) ? body[^1] : null;
+                var ty = last != null && last.IsName ? ColumnType(last.V) : null;
+                if (ty != null && ty.StartsWith("timestamp")) to = "'1900-01-01'";
+                else if (ty != null && (ty.StartsWith("numeric") || ty is "integer" or "smallint" or "bigint")) to = "0";
+            }
+            if (to == null) continue;
+            for (int p = 0; p < parts.Count; p++)
+            {
+                var (a, b) = items[p][c];
+                for (int k = a; k < b; k++)
+                    if (parts[p][k].K == TK.Str && parts[p][k].V.Trim() == "" && (k + 1 == b || parts[p][k + 1].Is("as") || parts[p][k + 1].IsName) && (k == a || parts[p][k - 1].IsOp("=")))
+                    {
+                        parts[p] = new List<Tok>(parts[p]); parts[p][k] = new Tok(TK.Num, to);
+                    }
+            }
+        }
+        var lastPart = parts[^1];
+        int order = lastPart.FindLastIndex(k => k.Is("order"));
+        if (order > 0 && lastPart.Skip(order).Count(k => k.IsOp("(")) == 0)
+            parts[^1] = lastPart.Where((k, x) => x < order || !(k.IsOp(".") || (x + 1 < lastPart.Count && lastPart[x + 1].IsOp(".")))).ToList();
+        return parts;
+    }
+
+    // the select-list items of a SELECT (token ranges)
+    static List<(int a, int b)> SelectItems(List<Tok> t)
+    {
+        var list = new List<(int, int)>();
+        int i = t.Count > 0 && t[0].Is("all") ? 1 : 0;
+        if (i >= t.Count || !t[i].Is("select")) return list;
+        i++;
+        if (i < t.Count && t[i].Is("distinct")) i++;
+        if (i < t.Count && t[i].Is("top")) i += 2;
+        int d = 0, start = i;
+        for (; i < t.Count; i++)
+        {
+            if (t[i].IsOp("(")) d++; else if (t[i].IsOp(")")) d--;
+            else if (d == 0 && t[i].IsOp(",")) { list.Add((start, i)); start = i + 1; }
+            else if (d == 0 && (t[i].Is("from") || t[i].Is("into") || t[i].Is("where") || t[i].Is("group") || t[i].Is("order"))) break;
+        }
+        list.Add((start, i));
+        return list;
     }
 
     string SelectCore(List<Tok> t)
