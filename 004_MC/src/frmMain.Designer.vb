@@ -337,7 +337,7 @@ Partial Class frmMain
         DockPaneStripToolWindowGradient2.InactiveTabGradient = TabGradient9
         DockPaneStripSkin2.ToolWindowGradient = DockPaneStripToolWindowGradient2
         DockPanelSkin2.DockPaneStripSkin = DockPaneStripSkin2
-        Me.dpMain.Skin = DockPanelSkin2
+        Me.dpMain.Theme = New DockTheme(DockPanelSkin2)
         Me.dpMain.TabIndex = 31
         '
         'frmMain

@@ -77,10 +77,14 @@ Module modPublic
         gPara.gstrBrivoniaName = sb.InitialCatalog
     End Sub
 
-    Private Function NewCommand(ByVal sql As String) As SqlCommand
+    ''' <summary>A command on the connection, in the open transaction; values are @p0, @p1, ...</summary>
+    Private Function NewCommand(ByVal sql As String, ByVal ParamArray values() As Object) As SqlCommand
         Dim cmd As New SqlCommand(sql, mConn)
         cmd.Transaction = mTrans
         cmd.CommandTimeout = 600
+        For i As Integer = 0 To values.Length - 1
+            cmd.Parameters.AddWithValue("@p" & i.ToString, values(i))
+        Next
         Return cmd
     End Function
 
@@ -150,9 +154,9 @@ Module modPublic
     End Sub
 
     ''' <summary>Throws on failure; inside a transaction the transaction is rolled back first.</summary>
-    Public Sub subExcuteSQL(ByVal sql As String)
+    Public Sub subExcuteSQL(ByVal sql As String, ByVal ParamArray values() As Object)
         Try
-            Using cmd As SqlCommand = NewCommand(sql)
+            Using cmd As SqlCommand = NewCommand(sql, values)
                 cmd.ExecuteNonQuery()
             End Using
         Catch
@@ -204,16 +208,14 @@ Module modPublic
     Public Function F_CreatMaxDjh(ByVal kind As String) As String
         Dim strDay As String = GetDateTime().ToString("yyMMdd")
         Dim ds As New DataSet
-        Using cmd As SqlCommand = NewCommand("update tb_card_djbh set flsh=case when frq=@day then flsh+1 else 1 end,frq=@day where fdjlx=@kind")
-            cmd.Parameters.AddWithValue("@day", strDay)
-            cmd.Parameters.AddWithValue("@kind", kind.Trim)
+        Using cmd As SqlCommand = NewCommand("update tb_card_djbh set flsh=case when frq=@p0 then flsh+1 else 1 end,frq=@p0 where fdjlx=@p1", strDay, kind.Trim)
             If cmd.ExecuteNonQuery() = 0 Then
                 cmd.CommandText = "select count(*) from tb_card_djbh"
-                cmd.Parameters.AddWithValue("@qz", ChrW(65 + CInt(cmd.ExecuteScalar()) Mod 26).ToString)
-                cmd.CommandText = "insert into tb_card_djbh(fdjlx,fqz,frq,flsh) values(@kind,@qz,@day,1)"
+                cmd.Parameters.AddWithValue("@p2", ChrW(65 + CInt(cmd.ExecuteScalar()) Mod 26).ToString)
+                cmd.CommandText = "insert into tb_card_djbh(fdjlx,fqz,frq,flsh) values(@p1,@p2,@p0,1)"
                 cmd.ExecuteNonQuery()
             End If
-            cmd.CommandText = "select fqz,flsh from tb_card_djbh where fdjlx=@kind"
+            cmd.CommandText = "select fqz,flsh from tb_card_djbh where fdjlx=@p1"
             Using da As New SqlDataAdapter(cmd)
                 da.Fill(ds)
             End Using
@@ -473,11 +475,7 @@ Module modPublic
     ''' <summary>One line in sys_log: module, content and remark, by the logged-in user.</summary>
     Public Sub WriteSysLog(ByVal strModule As String, ByVal content As String, ByVal remark As String)
         Try
-            Using cmd As SqlCommand = NewCommand("insert into sys_log(fxtmc,fgnmk,ffssj,ffsnr,fczy,fbzsm) values('CLUB',@gnmk,getdate(),@fsnr,@czy,@bzsm)")
-                cmd.Parameters.AddWithValue("@gnmk", strModule)
-                cmd.Parameters.AddWithValue("@fsnr", content)
-                cmd.Parameters.AddWithValue("@czy", gPara.gstrUserName)
-                cmd.Parameters.AddWithValue("@bzsm", remark)
+            Using cmd As SqlCommand = NewCommand("insert into sys_log(fxtmc,fgnmk,ffssj,ffsnr,fczy,fbzsm) values('CLUB',@p0,getdate(),@p1,@p2,@p3)", strModule, content, gPara.gstrUserName, remark)
                 cmd.ExecuteNonQuery()
             End Using
         Catch ex As Exception
