@@ -103,6 +103,17 @@ namespace DBUtility
         /// <summary>Runs the statements in one transaction: rows affected in all, or -1 after a rollback.</summary>
         public static int ExecuteSqlTran(List<string> SQLStringList, string connString)
         {
+            return RunTran(SQLStringList, connString, "ExecuteSqlTran");
+        }
+
+        /// <summary>ExecuteSqlTran on connectionString; a failure is logged under title.</summary>
+        public static int ExecuteSqlTran(string title, List<string> SQLStringList)
+        {
+            return RunTran(SQLStringList, connectionString, title);
+        }
+
+        private static int RunTran(List<string> SQLStringList, string connString, string title)
+        {
             using (SqlConnection conn = new SqlConnection(connString))
             {
                 conn.Open();
@@ -124,21 +135,10 @@ namespace DBUtility
                 catch (Exception ex)
                 {
                     tx.Rollback();
-                    PubConstant.WriteErrorTextNew("ExecuteSqlTran", ex.Message);
+                    PubConstant.WriteErrorTextNew(title, ex.Message);
                     return -1;
                 }
             }
-        }
-
-        /// <summary>ExecuteSqlTran on connectionString; a failure is logged under title.</summary>
-        public static int ExecuteSqlTran(string title, List<string> SQLStringList)
-        {
-            int result = ExecuteSqlTran(SQLStringList, connectionString);
-            if (result == -1)
-            {
-                PubConstant.WriteErrorTextNew(title, "ExecuteSqlTran failed");
-            }
-            return result;
         }
 
         public static void RunProcedure(string storedProcName, IDataParameter[] parameters, ref int rowsAffected)
