@@ -186,14 +186,13 @@ class Session : IDisposable
                 : spelling(schema[i].TableOID, schema[i].ColumnAttributeNumber ?? 0) is string sp && sp.ToLowerInvariant() == name ? sp : name;
             var c = new Column { Name = name };
             var t = schema[i].PostgresType?.Name ?? "";
-            var dn = schema[i].DataTypeName ?? "";
             switch (t)
             {
                 case "integer": case "smallint": case "bigint": c.Type = 0x26; c.Size = 4; break;
                 case "double precision": case "real": c.Type = 0x6D; c.Size = 8; break;
                 case "boolean": c.Type = 0x68; c.Size = 1; break;
                 case "timestamp without time zone": case "timestamp with time zone": case "date":
-                    c.Type = 0x6F; c.Size = (byte)(dn.Contains("(0)") ? 4 : 8); break;
+                    c.Type = 0x6F; c.Size = (byte)(schema[i].NumericPrecision == 0 ? 4 : 8); break;
                 case "numeric":
                     c.Type = 0x6C;
                     if (schema[i].NumericPrecision is int np && np > 0) { c.Precision = (byte)np; c.Scale = (byte)(schema[i].NumericScale ?? 0); }

@@ -376,9 +376,16 @@ class W
                 {
                     if (isNull) { B(0); break; }
                     var t = v is DateTime dt ? dt : v is DateOnly d ? d.ToDateTime(TimeOnly.MinValue) : Convert.ToDateTime(v);
-                    var days = (t.Date - new DateTime(1900, 1, 1)).Days;
-                    if (c.Size == 4) { B(4); U16((ushort)days); U16((ushort)Math.Round(t.TimeOfDay.TotalMinutes)); }
-                    else { B(8); U32((uint)days); U32((uint)Math.Round(t.TimeOfDay.Ticks / 10000m * 3 / 10)); }
+                    if (c.Size == 4)
+                    {
+                        var m = t.Date.AddMinutes(Math.Round(t.TimeOfDay.TotalMinutes, MidpointRounding.AwayFromZero));
+                        B(4); U16((ushort)(m.Date - new DateTime(1900, 1, 1)).Days); U16((ushort)m.TimeOfDay.TotalMinutes);
+                    }
+                    else
+                    {
+                        B(8); U32((uint)(t.Date - new DateTime(1900, 1, 1)).Days);
+                        U32((uint)Math.Min(25919999m, Math.Round(t.TimeOfDay.Ticks / 10000m * 3 / 10)));
+                    }
                     break;
                 }
             case 0x6C:
