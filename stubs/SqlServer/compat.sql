@@ -49,7 +49,7 @@ end $$;
 create or replace function compat._cv(x text, v text) returns text language sql immutable as $$ select v $$;
 
 create or replace function compat._notlike(a text, b text) returns boolean language sql immutable as $$ select not compat._like(a, b) $$;
--- a string compared with a date is read as a date
+-- a string compared with a date is read as a date, with a number as a number
 create or replace function compat._tlt(a text, b timestamp) returns boolean language sql immutable as $$ select compat._dt(a) < b $$;
 create or replace function compat._tle(a text, b timestamp) returns boolean language sql immutable as $$ select compat._dt(a) <= b $$;
 create or replace function compat._tgt(a text, b timestamp) returns boolean language sql immutable as $$ select compat._dt(a) > b $$;
@@ -67,9 +67,15 @@ do $$ declare o text[]; begin
     create operator compat.!~~~ (leftarg = text, rightarg = text, function = compat._notlike);
   end if;
   foreach o slice 1 in array array[['<', 'lt', '>', 'gt'], ['<=', 'le', '>=', 'ge'], ['>', 'gt', '<', 'lt'], ['>=', 'ge', '<=', 'le'], ['=', 'eq', '=', 'eq'], ['<>', 'ne', '<>', 'ne']] loop
-    if not exists (select 1 from pg_operator where oprname = o[1] and oprnamespace = 'compat'::regnamespace and oprleft = 'text'::regtype) then
+    if not exists (select 1 from pg_operator where oprname = o[1] and oprnamespace = 'compat'::regnamespace and oprleft = 'text'::regtype and oprright = 'timestamp'::regtype) then
       execute format('create operator compat.%s (leftarg = text, rightarg = timestamp, function = compat._t%s)', o[1], o[2]);
       execute format('create operator compat.%s (leftarg = timestamp, rightarg = text, function = compat._tr%s)', o[3], o[4]);
+    end if;
+    if not exists (select 1 from pg_operator where oprname = o[1] and oprnamespace = 'compat'::regnamespace and oprleft = 'text'::regtype and oprright = 'numeric'::regtype) then
+      execute format('create function compat._n%s(a text, b numeric) returns boolean language sql immutable as $f$ select compat._num(a) %s b $f$', o[2], o[1]);
+      execute format('create function compat._nr%s(a numeric, b text) returns boolean language sql immutable as $f$ select a %s compat._num(b) $f$', o[4], o[3]);
+      execute format('create operator compat.%s (leftarg = text, rightarg = numeric, function = compat._n%s)', o[1], o[2]);
+      execute format('create operator compat.%s (leftarg = numeric, rightarg = text, function = compat._nr%s)', o[3], o[4]);
     end if;
   end loop;
 end $$;
