@@ -803,7 +803,7 @@ class Translator
                     var (tn, ta) = TypeOf(Range(all, asAt + 1, all.Count));
                     return CastTo(tn, ta, Expr(Range(all, 0, asAt)), "0");
                 }
-            case "object_name": case "replace": return $"compat.{f}({string.Join(", ", args.Select(Expr))})";
+            case "object_name": return $"compat.object_name({A(0)})";
             case "count": case "sum": case "max": case "min": case "avg":
                 return f + "(" + string.Join(", ", args.Select(x => x.Count == 1 && x[0].IsOp("*") ? "*" : Expr(x))) + ")";
             default:

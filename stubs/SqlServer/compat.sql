@@ -102,9 +102,6 @@ create or replace function compat.len(x numeric) returns int language sql immuta
 create or replace function compat.len(x timestamp) returns int language sql immutable as $$ select length(compat._str(x, 0)) $$;
 create or replace function compat.rtrim(x numeric) returns text language sql immutable as $$ select x::text $$;
 create or replace function compat.ltrim(x numeric) returns text language sql immutable as $$ select x::text $$;
-create or replace function compat.replace(s text, f text, r text) returns text language sql immutable as
-$$ select regexp_replace(s collate "C", regexp_replace(f collate "C", '([.*+?^${}()|\[\]\\])', '\\\1', 'g'), replace(r collate "C", '\', '\\'), 'gi') $$;
-create or replace function compat.replicate(s text, n int) returns text language sql immutable as $$ select repeat(s, n) $$;
 create or replace function compat.space(n int) returns text language sql immutable as $$ select repeat(' ', n) $$;
 create or replace function compat.charindex(needle text, hay text) returns int language sql immutable as
 $$ select strpos(lower(hay) collate "C", lower(needle) collate "C") $$;
