@@ -204,7 +204,8 @@ class Translator
         }
         catch (Exception e) when (e is not Npgsql.NpgsqlException)
         {
-            cur.Kind = StmtKind.Error; cur.Sql = e is ArgumentOutOfRangeException or IndexOutOfRangeException ? $"Incorrect syntax near '{t[^1].V}'." : e.Message; if (Environment.GetEnvironmentVariable("MC_SQL_TRACE") != null) Console.WriteLine(e);
+            cur.Kind = StmtKind.Error;
+            cur.Sql = e is ArgumentOutOfRangeException or IndexOutOfRangeException ? $"Incorrect syntax near '{t[^1].V}'." : e.Message;
             cur.Target = string.Join(" ", t.Select(x => x.V));
         }
         return cur;
@@ -231,7 +232,7 @@ class Translator
     List<(string name, string type, bool identity)> Columns(string schema, string table)
     {
         var key = schema + "." + table;
-        if (!columnCache.TryGetValue(key, out var c)) columnCache[key] = c = session.TableColumns(schema, table.StartsWith("#") ? table : table);
+        if (!columnCache.TryGetValue(key, out var c)) columnCache[key] = c = session.TableColumns(schema, table);
         return c;
     }
 
@@ -463,14 +464,12 @@ class Translator
         return "insert into " + Name(name) + colList + " " + body;
     }
 
-    (string schema, string table) SchemaTable(List<Tok> name)
+    // schema and table of a name (db.dbo.t, db..t, dbo.t, t)
+    static (string schema, string table) SchemaTable(List<Tok> name)
     {
-        var parts = new List<string>();
-        foreach (var k in name) if (k.IsName) parts.Add(k.V.ToLowerInvariant()); else if (parts.Count > 0 && name.IndexOf(k) > 0 && name[name.IndexOf(k) - 1].IsOp(".")) parts.Add("");
-        var parts2 = name.Where(k => k.IsName).Select(k => k.V.ToLowerInvariant()).ToList();
-        bool dotdot = name.Count >= 3 && name.Where((k, x) => x > 0 && k.IsOp(".") && name[x - 1].IsOp(".")).Any();
-        string schema = parts2.Count >= 3 || dotdot ? parts2[0] : null;
-        return (schema, parts2[^1]);
+        var parts = name.Where(k => k.IsName).Select(k => k.V.ToLowerInvariant()).ToList();
+        bool dotdot = name.Where((k, x) => x > 0 && k.IsOp(".") && name[x - 1].IsOp(".")).Any();
+        return (parts.Count >= 3 || dotdot ? parts[0] : null, parts[^1]);
     }
 
     // ---------- UPDATE ----------
