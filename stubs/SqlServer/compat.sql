@@ -181,6 +181,8 @@ create or replace view compat._sysdatabases as
 
 create or replace function compat._ensure_schema(s text) returns void language plpgsql as $$
 begin
+  if to_regclass(quote_ident(s) || '.sysdatabases') is not null then return; end if;
+  perform pg_advisory_xact_lock(hashtext(s));
   execute format('create schema if not exists %I', s);
   execute format('create or replace view %I.sysobjects as select id, name, xtype, type, parent_obj from compat._sysobjects where sch = %L', s, s);
   execute format('create or replace view %I.syscolumns as select id, name, colid, xusertype, xtype, length, isnullable from compat._syscolumns where sch = %L', s, s);
