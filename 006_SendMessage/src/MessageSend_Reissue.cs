@@ -267,8 +267,8 @@ namespace SendMessage
                                                 }
                                                 else
                                                 {
-                                                    strsql = "insert into tb_card_member_info(fcmpno,ftype,fpzh,fdph,ftxr,ftxrq,fsstno)";
-                                                    strsql = strsql + "values('" + QuoteSql(groupCode) + "','" + QuoteSql(fdxlx) + "','" + QuoteSql(gpzh) + "','" + QuoteSql(gdph) + "','" + QuoteSql(fsendperson) + "','" + DateTime.Parse(fadddate) + "','" + QuoteSql(fsendno) + "')";
+                                                    strsql = "insert into tb_card_member_info(fcmpno,ftype,fpzh,ftxr,ftxrq,fsstno)";
+                                                    strsql = strsql + "values('" + QuoteSql(groupCode) + "','" + QuoteSql(fdxlx) + "','" + QuoteSql(gpzh) + "','" + QuoteSql(fsendperson) + "','" + DateTime.Parse(fadddate) + "','" + QuoteSql(fsendno) + "')";
                                                     list.Add(strsql);
                                                 }
                                             }
