@@ -311,4 +311,11 @@ Partial Public Class FrmIcDepositRegister
         End If
     End Sub
 
+
+    ''' <summary>The packages this bill may give (car series, member class, business type, user, repair type) into cmbPackage.</summary>
+    Private Sub SubAddPackage(ByVal cxdl As String, ByVal clsno As Integer, ByVal ywlx As String, ByVal syry As String, ByVal xllx As String)
+        cmbPackage.Items.Clear()
+        cmbPackage.Items.AddRange(PackageList(cxdl, clsno.ToString, ywlx, syry, xllx).ToArray)
+    End Sub
+
 End Class

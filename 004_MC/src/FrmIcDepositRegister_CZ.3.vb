@@ -275,4 +275,39 @@ Partial Public Class FrmIcDepositRegister_CZ
         ' ShowDialog does not dispose the form on close, so release it here.
         frm.Dispose()
     End Sub
+
+    ''' <summary>
+    ''' The card's cash movements (deposits with what was given with them, and spending), as
+    ''' frmIChycz lists them in the same grid.
+    ''' </summary>
+    Private Sub bindDgvTcxs(ByVal cardNo As String)
+        Dim dsGrid As DataSet
+        Try
+            DropTable("#temp_card_itemdetail1")
+            DropTable("#temp_card_itemdetail2")
+
+            strSql = " select fdjh,fconsumetype,fqty,fconsumetime,fremark  into #temp_card_itemdetail1  from tb_card_itemdetail_flow  " & vbCrLf
+            strSql += " where fitemtype='现金'  and(fitemname='预充值' or fconsumetype='消费') " & vbCrLf
+            strSql &= " and fmcardno='" & cardNo.Replace("'", "''") & "' and isnull(fdjh,'')<>''  " & vbCrLf
+            strSql += " order by fconsumetype,fconsumetime " & vbCrLf
+            If Not ExecuteSQLCommand(strSql) Then Exit Sub
+
+            strSql = " select fdjh,fconsumetype,fqty,fconsumetime,fremark into #temp_card_itemdetail2 from tb_card_itemdetail_flow  " & vbCrLf
+            strSql &= " where fitemtype='现金' and fconsumetype='储值' and fitemname<>'预充值' and fmcardno='" & cardNo.Replace("'", "''") & "' and isnull(fdjh,'')<>'' " & vbCrLf
+            strSql += " order by fconsumetype,fconsumetime " & vbCrLf
+            If Not ExecuteSQLCommand(strSql) Then Exit Sub
+
+            strSql = " select  a.fdjh,a.fconsumetype,a.fqty,isnull(b.fqty,0.00) as fzsje,a.fconsumetime,a.fremark " & vbCrLf
+            strSql += " from #temp_card_itemdetail1 a left join #temp_card_itemdetail2 b on a.fdjh=b.fdjh  " & vbCrLf
+            strSql += " order by a.fconsumetype,a.fconsumetime desc" & vbCrLf
+
+            dsGrid = GetDataset(strSql)
+            If dsGrid.Tables(0).Rows.Count = 0 Then
+                Exit Sub
+            Else
+                subBindGrid(DgvTcxs, dsGrid.Tables(0))
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
 End Class

@@ -424,4 +424,11 @@ Partial Public Class FrmIcDepositRegister_CZ
         frmPrint_Dialog.ShowDialog()
         frmPrint_Dialog.Dispose()
     End Sub
+
+    ''' <summary>The packages this stored-value bill may give (car series, member class, business type, user) into cmbPackage.</summary>
+    Private Sub SubAddPackage(ByVal cxdl As String, ByVal clsno As String, ByVal ywlx As String, ByVal syry As String)
+        cmbPackage.Items.Clear()
+        cmbPackage.Items.AddRange(PackageList(cxdl, clsno, ywlx, syry, "").ToArray)
+    End Sub
+
 End Class

@@ -222,4 +222,267 @@ Partial Public Class FrmIcDepositRegister_Handle              '普通卡，钱�
 
 #End Region
 
+
+    ''' <summary>
+    ''' Loads the current package's items and adds the qualifying ones to the grid under five rules:
+    ''' per count, amount range, percentage, money step and no rule. Each call rebuilds the grid
+    ''' table from empty.
+    ''' </summary>
+    Private Sub showPackageMx()
+        ' Each array holds 22 elements, indexes 0 to 21, one per grid column.
+        Dim arrStr(21), arrStr1(21), arrStr2(21), arrStr3(21), arrStr4(21) As String
+
+        Dim dBmoney, dPrice, dCalcRate, dTmpQty, dFactDiscRate, dMinMoney, dMaxMoney, dCalcMoney, dMoney As Double
+        Dim dQty As Integer
+        Dim I, I2, I3 As Integer
+        ' A blank amount counts as zero. Text that does not parse as a number makes CDbl throw.
+        dBmoney = CDbl(IIf(TxtConsumeMoney.Text.ToString.Trim = "", "0", TxtConsumeMoney.Text.ToString.Trim))
+        strSql = " select Fpackno,Fitemno,Fitemtype,Fitemname," & vbCrLf
+        ' For voucher, points and cash types, the price column shows the stored fqty and the
+        ' quantity column shows fcalcrate. Gifts also take fcalcrate as their quantity.
+        strSql += "fprice=(case when charindex(fitemtype,'工时券|代金券|积分|现金')>0 then fqty else fprice end)," & vbCrLf
+        strSql += "Fqty=(case when charindex(fitemtype,'礼品|工时券|代金券|积分|现金')>0 then fcalcrate else fqty end)," & vbCrLf
+        strSql += "Fbmoney,Fdiscrate,Fdiscmoney,Famoney,(case when fvalidlimit='F' then '否' else '是' end) as fvalidlimit," & vbCrLf
+        ' For a rolling limit the expiry is today plus fvaliddays, formatted by style 120 to
+        ' yyyy-mm-dd. fyxq repeats the same value.
+        strSql += "Flimittype,Fvaliddays,convert(char(10),(case when fvalidlimit='F' then '' when flimittype='指定日期' then flimitdate " & vbCrLf
+        strSql += "when flimittype='可变日期' then dateadd(d,fvaliddays,getdate()) end),120) as flimitdate," & vbCrLf
+        strSql += "convert(char(10),(case when fvalidlimit='F' then '' when flimittype='指定日期' then flimitdate " & vbCrLf
+        strSql += "when flimittype='可变日期' then dateadd(d,fvaliddays,getdate()) end),120) as fyxq," & vbCrLf
+        strSql += " Fremark,Fcalctype,fxgbz,fminmoney,fmaxmoney,fcalcmoney,fsetno " & vbCrLf
+        ' Single quotes are doubled so the package and company codes stay inside their SQL
+        ' literals.
+        strSql += "from tb_card_packagesetdetail with(nolock)  where Fpackno='" & Replace(strTcbh, "'", "''") & "' and fcmpno='" & Replace(gPara.gstrSSTCODE.Trim, "'", "''") & "' " & vbCrLf
+        ' Only rows with no validity limit, a rolling limit, or a fixed date not yet past are
+        ' loaded.
+        strSql += "and (fvalidlimit='F' or (fvalidlimit='T' and (flimittype='可变日期' or (flimittype='指定日期' and convert(char(10),flimitdate,120)>=convert(char(10),getdate(),120))))) " & vbCrLf
+        dsItem = GetDataset(strSql)
+
+        strSql = " select Fpackno,Fitemno,Fitemtype,Fitemname,fprice=(case when charindex(fitemtype,'工时券|代金券|积分|现金')>0 then fcalcrate else fprice end)," & vbCrLf
+        strSql += "Fqty=(case when charindex(fitemtype,'礼品')>0 then fcalcrate else fqty end)," & vbCrLf
+        strSql += "   Fbmoney, Fdiscrate,Fdiscmoney,Famoney,(case when fvalidlimit='F' then '否' else '是' end) as fvalidlimit," & vbCrLf
+        strSql += "  Flimittype,Fvaliddays,(case when fvalidlimit='F' then '' else convert(char(10),flimitdate,120) end) as flimitdate," & vbCrLf
+        strSql += " Fremark,Fcalctype,fxgbz,fminmoney,fmaxmoney,fcalcmoney,fsetno," & vbCrLf
+        strSql += "(case when fvalidlimit='F' then '' else convert(char(10),flimitdate,120) end) as fyxq " & vbCrLf
+        ' The always-false filter returns an empty table with the grid's column layout. Its 22
+        ' columns, in order, are the slots 0 to 21 that every arrStr array fills, so a column
+        ' added here needs a matching slot in all five loops.
+        strSql += "  from tb_card_packagesetdetail with(nolock)  where 1=2 "
+        dsBindGridItem = GetDataset(strSql)
+
+        '项目消费金额计算
+        dQty = CInt(IIf(NumericUpDown1.Text.ToString.Trim = "", "0", NumericUpDown1.Text.ToString.Trim))
+        '按次
+        Dim rows() As DataRow = dsItem.Tables(0).Select("fcalctype='按次'", "fpackno")
+        ' Per-count items are listed only when the quantity is above zero. Quantity and the
+        ' bmoney, discount and net columns are scaled by it, so fqty 2 bought 3 times gives 6.
+        If dQty > 0 Then
+            For I = 0 To rows.Length - 1
+                arrStr(0) = rows(I).Item("fpackno").ToString.Trim
+                arrStr(1) = rows(I).Item("Fitemno").ToString.Trim
+                arrStr(2) = rows(I).Item("fitemtype").ToString.Trim
+                arrStr(3) = rows(I).Item("Fitemname").ToString.Trim
+                arrStr(4) = CDbl(rows(I).Item("Fprice").ToString.Trim).ToString("##0.00").Trim
+                arrStr(5) = (CDbl(rows(I).Item("Fqty") * dQty)).ToString("##0.00").Trim
+                arrStr(6) = rows(I).Item("Fbmoney") * dQty
+                arrStr(7) = rows(I).Item("Fdiscrate")
+                arrStr(8) = rows(I).Item("Fdiscmoney") * dQty
+                arrStr(9) = rows(I).Item("Famoney") * dQty
+                arrStr(10) = rows(I).Item("Fvalidlimit").ToString.Trim
+                arrStr(11) = rows(I).Item("Flimittype").ToString.Trim
+                arrStr(12) = rows(I).Item("Fvaliddays").ToString.Trim
+                arrStr(13) = rows(I).Item("Flimitdate").ToString.Trim
+                arrStr(14) = rows(I).Item("Fremark").ToString.Trim
+                arrStr(15) = rows(I).Item("fcalctype").ToString.Trim
+                arrStr(16) = rows(I).Item("fxgbz").ToString.Trim
+                arrStr(17) = rows(I).Item("fminmoney").ToString.Trim
+                arrStr(18) = rows(I).Item("fmaxmoney").ToString.Trim
+                arrStr(19) = rows(I).Item("fcalcmoney").ToString.Trim
+                arrStr(20) = rows(I).Item("fsetno").ToString.Trim
+                arrStr(21) = rows(I).Item("fyxq").ToString.Trim
+                dsBindGridItem.Tables(0).Rows.Add(arrStr)
+                subBindGrid(DgvTcxs, dsBindGridItem.Tables(0))
+            Next
+        End If
+
+        '范围
+        dTmpQty = CDbl(IIf(TxtConsumeMoney.Text.ToString.Trim = "", "0", TxtConsumeMoney.Text.ToString.Trim))
+        ' Both range ends are inclusive, so an amount equal to fminmoney or fmaxmoney qualifies.
+        Dim rows1() As DataRow = dsItem.Tables(0).Select("fcalctype='范围' and " & dTmpQty & ">=fminmoney and " & dTmpQty & "<=fmaxmoney", "fpackno")
+        For I2 = 0 To rows1.Length - 1
+            arrStr1(0) = rows1(I2).Item("fpackno").ToString.Trim
+            arrStr1(1) = rows1(I2).Item("Fitemno").ToString.Trim
+            arrStr1(2) = rows1(I2).Item("fitemtype").ToString.Trim
+            arrStr1(3) = rows1(I2).Item("Fitemname").ToString.Trim
+            arrStr1(4) = CDbl(rows1(I2).Item("Fprice").ToString.Trim).ToString("##0.00").Trim
+            arrStr1(5) = CDbl(rows1(I2).Item("Fqty")).ToString("##0.00").Trim
+            arrStr1(6) = rows1(I2).Item("Fbmoney")
+            arrStr1(7) = rows1(I2).Item("Fdiscrate")
+            arrStr1(8) = rows1(I2).Item("Fdiscmoney")
+            arrStr1(9) = rows1(I2).Item("Famoney")
+            arrStr1(10) = rows1(I2).Item("Fvalidlimit").ToString.Trim
+            arrStr1(11) = rows1(I2).Item("Flimittype").ToString.Trim
+            arrStr1(12) = rows1(I2).Item("Fvaliddays").ToString.Trim
+            arrStr1(13) = rows1(I2).Item("Flimitdate").ToString.Trim
+            arrStr1(14) = rows1(I2).Item("Fremark").ToString.Trim
+            arrStr1(15) = rows1(I2).Item("fcalctype").ToString.Trim
+            arrStr1(16) = rows1(I2).Item("fxgbz").ToString.Trim
+            arrStr1(17) = rows1(I2).Item("fminmoney").ToString.Trim
+            arrStr1(18) = rows1(I2).Item("fmaxmoney").ToString.Trim
+            arrStr1(19) = rows1(I2).Item("fcalcmoney").ToString.Trim
+            arrStr1(20) = rows1(I2).Item("fsetno").ToString.Trim
+            arrStr1(21) = rows1(I2).Item("fyxq").ToString.Trim
+            dsBindGridItem.Tables(0).Rows.Add(arrStr1)
+            subBindGrid(DgvTcxs, dsBindGridItem.Tables(0))
+        Next
+
+        '比率
+        dCalcMoney = CDbl(IIf(TxtConsumeMoney.Text.ToString.Trim = "", "0", TxtConsumeMoney.Text.ToString.Trim))
+        Dim rows2() As DataRow = dsItem.Tables(0).Select("fcalctype='比率' and " & dCalcMoney & ">=fminmoney and " & dCalcMoney & "<=fmaxmoney ", "fpackno")
+        For I3 = 0 To rows2.Length - 1
+            arrStr2(0) = rows2(I3).Item("fpackno").ToString.Trim
+            arrStr2(1) = rows2(I3).Item("Fitemno").ToString.Trim
+            arrStr2(2) = rows2(I3).Item("fitemtype").ToString.Trim
+            arrStr2(3) = rows2(I3).Item("Fitemname").ToString.Trim
+            arrStr2(4) = CDbl(rows2(I3).Item("Fprice").ToString.Trim).ToString("##0.00").Trim
+            If arrStr2(2) = "积分" Then
+                ' Points take fqty as a percentage of the amount paid, and the integer division by
+                ' 1 makes them a whole number. For example, a rate of 5 on 260 gives 13 points.
+                ' The money columns keep their stored values.
+                arrStr2(5) = ((rows2(I3).Item("Fqty").ToString.Trim()) / 100 * dCalcMoney \ 1).ToString("##0.00").Trim
+                arrStr2(6) = rows2(I3).Item("Fbmoney")
+                arrStr2(7) = rows2(I3).Item("Fdiscrate")
+                arrStr2(8) = rows2(I3).Item("Fdiscmoney")
+                arrStr2(9) = rows2(I3).Item("Famoney")
+            Else
+                ' For other types the quantity is fqty percent of the amount paid. Amount is price
+                ' times quantity, discount is amount times Fdiscrate over 100, and the net amount
+                ' is the difference. For example, price 1.00 and rate 10 on 500 give quantity 50
+                ' and amount 50. A Fdiscrate of 20 then gives discount 10 and net 40.
+                arrStr2(5) = (rows2(I3).Item("Fqty").ToString.Trim() / 100 * dCalcMoney).ToString("##0.00").Trim
+                arrStr2(6) = arrStr2(4) * arrStr2(5)
+                arrStr2(7) = rows2(I3).Item("Fdiscrate")
+                arrStr2(8) = arrStr2(6) * arrStr2(7) / 100
+                arrStr2(9) = arrStr2(6) - arrStr2(8)
+            End If
+            arrStr2(10) = rows2(I3).Item("Fvalidlimit").ToString.Trim
+            arrStr2(11) = rows2(I3).Item("Flimittype").ToString.Trim
+            arrStr2(12) = rows2(I3).Item("Fvaliddays").ToString.Trim
+            arrStr2(13) = rows2(I3).Item("Flimitdate").ToString.Trim
+            arrStr2(14) = rows2(I3).Item("Fremark").ToString.Trim
+            arrStr2(15) = rows2(I3).Item("fcalctype").ToString.Trim
+            arrStr2(16) = rows2(I3).Item("fxgbz").ToString.Trim
+            arrStr2(17) = rows2(I3).Item("fminmoney").ToString.Trim
+            arrStr2(18) = rows2(I3).Item("fmaxmoney").ToString.Trim
+            arrStr2(19) = rows2(I3).Item("fcalcmoney").ToString.Trim
+            arrStr2(20) = rows2(I3).Item("fsetno").ToString.Trim
+            arrStr2(21) = rows2(I3).Item("fyxq").ToString.Trim
+            dsBindGridItem.Tables(0).Rows.Add(arrStr2)
+            subBindGrid(DgvTcxs, dsBindGridItem.Tables(0))
+        Next
+
+        '按金额
+        dMoney = CDbl(IIf(TxtConsumeMoney.Text.ToString.Trim = "", "0", TxtConsumeMoney.Text.ToString.Trim))
+        ' An item qualifies once the amount paid reaches fcalcmoney. Its quantity is fqty times
+        ' the whole number of fcalcmoney steps in that amount. For example, 250 paid against a
+        ' step of 100 with fqty 1 gives 2.
+        Dim rows3() As DataRow = dsItem.Tables(0).Select("fcalctype='金额' and " & dMoney & ">=fcalcmoney ", "fpackno")
+        For I3 = 0 To rows3.Length - 1
+            arrStr3(0) = rows3(I3).Item("fpackno").ToString.Trim
+            arrStr3(1) = rows3(I3).Item("Fitemno").ToString.Trim
+            arrStr3(2) = rows3(I3).Item("fitemtype").ToString.Trim
+            arrStr3(3) = rows3(I3).Item("Fitemname").ToString.Trim
+            arrStr3(4) = CDbl(rows3(I3).Item("Fprice")).ToString("##0.00").Trim
+            ' Points keep their stored money columns. Other types derive amount, discount and net
+            ' in the same way as the percentage rule.
+            If arrStr3(2) = "积分" Then
+                arrStr3(5) = ((rows3(I3).Item("Fqty").ToString.Trim() * (dCalcMoney \ rows3(I3).Item("fcalcmoney").ToString.Trim())) \ 1).ToString("##0.00").Trim
+                arrStr3(6) = rows3(I3).Item("Fbmoney")
+                arrStr3(7) = rows3(I3).Item("Fdiscrate")
+                arrStr3(8) = rows3(I3).Item("Fdiscmoney")
+                arrStr3(9) = rows3(I3).Item("Famoney")
+            Else
+                arrStr3(5) = (rows3(I3).Item("Fqty").ToString.Trim() * (dCalcMoney \ rows3(I3).Item("fcalcmoney").ToString.Trim())).ToString("##0.00").Trim
+                arrStr3(6) = arrStr3(4) * arrStr3(5)
+                arrStr3(7) = rows3(I3).Item("Fdiscrate")
+                arrStr3(8) = arrStr3(6) * arrStr3(7) / 100
+                arrStr3(9) = arrStr3(6) - arrStr3(8)
+            End If
+            arrStr3(10) = rows3(I3).Item("Fvalidlimit").ToString.Trim
+            arrStr3(11) = rows3(I3).Item("Flimittype").ToString.Trim
+            arrStr3(12) = rows3(I3).Item("Fvaliddays").ToString.Trim
+            arrStr3(13) = rows3(I3).Item("Flimitdate").ToString.Trim
+            arrStr3(14) = rows3(I3).Item("Fremark").ToString.Trim
+            arrStr3(15) = rows3(I3).Item("fcalctype").ToString.Trim
+            arrStr3(16) = rows3(I3).Item("fxgbz").ToString.Trim
+            arrStr3(17) = rows3(I3).Item("fminmoney").ToString.Trim
+            arrStr3(18) = rows3(I3).Item("fmaxmoney").ToString.Trim
+            arrStr3(19) = rows3(I3).Item("fcalcmoney").ToString.Trim
+            arrStr3(20) = rows3(I3).Item("fsetno").ToString.Trim
+            arrStr3(21) = rows3(I3).Item("fyxq").ToString.Trim
+            dsBindGridItem.Tables(0).Rows.Add(arrStr3)
+            subBindGrid(DgvTcxs, dsBindGridItem.Tables(0))
+        Next
+
+        '无设置
+        Dim rowsTmp() As DataRow = dsItem.Tables(0).Select("fcalctype=''", "fpackno")
+        For I = 0 To rowsTmp.Length - 1
+            arrStr4(0) = rowsTmp(I).Item("fpackno").ToString.Trim
+            arrStr4(1) = rowsTmp(I).Item("Fitemno").ToString.Trim
+            arrStr4(2) = rowsTmp(I).Item("fitemtype").ToString.Trim
+            arrStr4(3) = rowsTmp(I).Item("Fitemname").ToString.Trim
+            arrStr4(4) = CDbl(rowsTmp(I).Item("Fprice").ToString.Trim).ToString("##0.00").Trim
+            arrStr4(5) = CDbl(rowsTmp(I).Item("Fqty")).ToString("##0.00").Trim
+            arrStr4(6) = rowsTmp(I).Item("Fbmoney")
+            arrStr4(7) = rowsTmp(I).Item("Fdiscrate")
+            arrStr4(8) = rowsTmp(I).Item("Fdiscmoney")
+            arrStr4(9) = rowsTmp(I).Item("Famoney")
+            arrStr4(10) = rowsTmp(I).Item("Fvalidlimit").ToString.Trim
+            arrStr4(11) = rowsTmp(I).Item("Flimittype").ToString.Trim
+            arrStr4(12) = rowsTmp(I).Item("Fvaliddays").ToString.Trim
+            arrStr4(13) = rowsTmp(I).Item("Flimitdate").ToString.Trim
+            arrStr4(14) = rowsTmp(I).Item("Fremark").ToString.Trim
+            arrStr4(15) = rowsTmp(I).Item("fcalctype").ToString.Trim
+            arrStr4(16) = rowsTmp(I).Item("fxgbz").ToString.Trim
+            arrStr4(17) = rowsTmp(I).Item("fminmoney").ToString.Trim
+            arrStr4(18) = rowsTmp(I).Item("fmaxmoney").ToString.Trim
+            arrStr4(19) = rowsTmp(I).Item("fcalcmoney").ToString.Trim
+            arrStr4(20) = rowsTmp(I).Item("fsetno").ToString.Trim
+            arrStr4(21) = rowsTmp(I).Item("fyxq").ToString.Trim
+            dsBindGridItem.Tables(0).Rows.Add(arrStr4)
+            subBindGrid(DgvTcxs, dsBindGridItem.Tables(0))
+        Next
+
+        ' The count covers every row added by all five rules. The totals are recalculated only
+        ' after the grid is filled.
+        LblRecordCount.Text = "记录数:" & dsBindGridItem.Tables(0).Rows.Count.ToString.Trim
+        calculate()
+        calculate2()
+    End Sub
+    ''' <summary>
+    ''' What the listed package items add to the card, by kind (price × quantity): points, cash,
+    ''' labour vouchers and cash vouchers, as the sister forms' calculate2 counts them.
+    ''' </summary>
+    Private Sub calculate()
+        Dim dblAdd(3) As Double
+        Dim arrType() As String = {"积分", "现金", "工时券", "代金券"}
+        For Each dr As DataRow In dsBindGridItem.Tables(0).Rows
+            Dim k As Integer = Array.IndexOf(arrType, dr("fitemtype").ToString.Trim)
+            If k >= 0 Then dblAdd(k) += Val(dr("fprice").ToString) * Val(dr("fqty").ToString)
+        Next
+        TxtAddJf.Text = CStr(dblAdd(0))
+        txtAddTotalJf.Text = CStr(dblAdd(0))
+        TxtAddJe.Text = CStr(dblAdd(1))
+        TxtAddGsq.Text = CStr(dblAdd(2))
+        TxtAddDjq.Text = CStr(dblAdd(3))
+    End Sub
+
+    ''' <summary>The card's balances after the package: what it holds plus what the items add.</summary>
+    Private Sub calculate2()
+        txtTotalJf2.Text = CStr(Val(txtTotalJf.Text) + Val(txtAddTotalJf.Text))
+        TxtJf2.Text = CStr(Val(TxtJf.Text) + Val(TxtAddJf.Text))
+        TxtJe2.Text = CStr(Val(TxtJe.Text) + Val(TxtAddJe.Text))
+        TxtGsq2.Text = CStr(Val(TxtGsq.Text) + Val(TxtAddGsq.Text))
+        TxtDjq2.Text = CStr(Val(TxtDjq.Text) + Val(TxtAddDjq.Text))
+    End Sub
 End Class

@@ -28,6 +28,9 @@ Partial Class FrmIcDepositRegister_Handle
         Me.ToolStrip1 = New System.Windows.Forms.ToolStrip
         Me.btnPrint_dj = New System.Windows.Forms.ToolStripButton
         Me.ToolStripSeparator7 = New System.Windows.Forms.ToolStripSeparator
+        Me.LblRecordCount = New System.Windows.Forms.Label
+        Me.TxtConsumeMoney = New System.Windows.Forms.TextBox
+        Me.NumericUpDown1 = New System.Windows.Forms.NumericUpDown
         Me.btnKnls = New System.Windows.Forms.ToolStripButton
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator
         Me.TxtGsq = New System.Windows.Forms.TextBox
@@ -1036,11 +1039,34 @@ Partial Class FrmIcDepositRegister_Handle
         Me.Colbzsm.ReadOnly = True
         Me.Colbzsm.Width = 250
         '
+        'LblRecordCount
+        '
+        Me.LblRecordCount.AutoSize = True
+        Me.LblRecordCount.Location = New System.Drawing.Point(12, 498)
+        Me.LblRecordCount.Name = "LblRecordCount"
+        Me.LblRecordCount.Size = New System.Drawing.Size(47, 12)
+        Me.LblRecordCount.Text = "记录数:"
+        '
+        'TxtConsumeMoney
+        '
+        Me.TxtConsumeMoney.Location = New System.Drawing.Point(200, 494)
+        Me.TxtConsumeMoney.Name = "TxtConsumeMoney"
+        Me.TxtConsumeMoney.Size = New System.Drawing.Size(100, 21)
+        '
+        'NumericUpDown1
+        '
+        Me.NumericUpDown1.Location = New System.Drawing.Point(320, 494)
+        Me.NumericUpDown1.Name = "NumericUpDown1"
+        Me.NumericUpDown1.Size = New System.Drawing.Size(60, 21)
+        '
         'FrmIcDepositRegister_Handle
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(886, 493)
+        Me.ClientSize = New System.Drawing.Size(886, 520)
+        Me.Controls.Add(Me.NumericUpDown1)
+        Me.Controls.Add(Me.TxtConsumeMoney)
+        Me.Controls.Add(Me.LblRecordCount)
         Me.Controls.Add(Me.ToolStrip1)
         Me.Controls.Add(Me.DgvTcxs)
         Me.Controls.Add(Me.GroupBox3)

@@ -112,6 +112,9 @@ Partial Public Class FrmIcDepositRegister_Handle
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents btnPrint_dj As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TxtConsumeMoney As System.Windows.Forms.TextBox
+    Friend WithEvents LblRecordCount As System.Windows.Forms.Label
+    Friend WithEvents NumericUpDown1 As System.Windows.Forms.NumericUpDown
 
     ''' <summary>
     ''' These class-level Dim fields are private to the form and live as long as this instance, so

@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports Excel = Microsoft.Office.Interop.Excel
 
 Partial Public Class frmIcPackageEdit
     Inherits FormBasePage
