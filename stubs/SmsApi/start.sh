@@ -3,7 +3,8 @@
 # background; does nothing when it already answers; returns once it answers.
 # Store (balances.tsv, messages.tsv): /tmp/mc-smsapi. Accounts: accounts.txt beside this file.
 cd "$(dirname "$0")"
-up() { curl -s -m 2 -d '' http://127.0.0.1:18006/api.php | grep -q '<error>'; }
+up() { timeout 3 bash -c 'exec 3<>/dev/tcp/127.0.0.1/18006 &&
+  printf "POST /api.php HTTP/1.0\r\nHost: 127.0.0.1\r\nContent-Length: 0\r\n\r\n" >&3 && grep -q "<error>" <&3' 2>/dev/null; }
 up && exit 0
 [ -f bin/Debug/SmsApi.dll ] || dotnet build SmsApi.csproj -nologo -v q -clp:ErrorsOnly >&2 || exit 1
 mkdir -p /tmp/mc-smsapi
