@@ -82,6 +82,7 @@ namespace Crs
                         MessageBox.Show("注册Crs失败,会员系统无法和Crs对接! ", "系统提示", MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
                         return false;
                     }
+                    PublicClass.DMSConnectString = GetConnectString_DMS();
                 }
             }
             return true;

@@ -76,6 +76,7 @@ namespace BRADETO
                         MessageBox.Show("注册DMS失败,会员系统无法和DMS对接! ", "系统提示", MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
                         return false;
                     }
+                    PublicClass.DMSConnectString = GetConnectString_DMS();
                 }
             }
             return true;
@@ -830,9 +831,9 @@ namespace BRADETO
                 {
                     strSql.Append("and a.clxr like '%" + strSxr.Replace("'", "''") + "%' \r\n");
                 }
-                if (strIsWjs == "T")
+                if (strIsWjs != "T")
                 {
-                    strSql.Append("and a.cwxzt =1 \r\n");
+                    strSql.Append("and a.cwxzt !=0 \r\n");
                 }
 
 
