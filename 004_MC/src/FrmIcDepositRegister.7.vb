@@ -318,4 +318,183 @@ Partial Public Class FrmIcDepositRegister
         cmbPackage.Items.AddRange(PackageList(cxdl, clsno.ToString, ywlx, syry, xllx).ToArray)
     End Sub
 
+    Private Sub cmbPackage_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPackage.SelectedIndexChanged
+        ' The chosen package's items fill the grid; they can be ticked one by one only when the
+        ' package allows it (ftckx).
+        strTcbh = cmbPackage.Text.Split("|")(0).Trim
+        btnPackageMx.Enabled = strTcbh <> ""
+        If strTcbh = "" Then
+            DgvTcxs.DataSource = Nothing
+            Exit Sub
+        End If
+        strTckx = "F"
+        For Each dr As DataRow In GetDatasetP("select * from tb_card_package with(nolock) where fpackno=@p0 and fcmpno=@p1", strTcbh, gPara.gstrSSTCODE.Trim).Tables(0).Rows
+            If dr.Table.Columns.Contains("ftckx") AndAlso dr("ftckx").ToString.Trim = "T" Then strTckx = "T"
+        Next
+        colSel.Visible = strTckx = "T"
+        showPackageMx()
+    End Sub
+
+    Private Sub DgvTcxs_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DgvTcxs.CellClick
+        ' Before the card is written, a click on an item of a package that allows choosing ticks or
+        ' unticks it; only ticked items are counted and issued.
+        If e.RowIndex < 0 Or strTckx <> "T" Or Not BtnWrite.Enabled Then Exit Sub
+        Dim drv As DataRowView = CType(DgvTcxs.Rows(e.RowIndex).DataBoundItem, DataRowView)
+        drv("fsel") = IIf(drv("fsel").ToString.Trim = "√", "", "√")
+        calculate()
+        calculate2()
+    End Sub
+
+    Private Sub TxtConsumeMoney_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtConsumeMoney.Validated
+        ' A typed amount must be a number. The packages that fit are listed again and the chosen
+        ' one is worked out on the new amount.
+        If TxtConsumeMoney.ReadOnly Then Exit Sub
+        TxtConsumeMoney.Text = QuanJiaoConvert(TxtConsumeMoney.Text.Trim)
+        If Not IsNumeric(TxtConsumeMoney.Text) Then
+            MsgBox("输入的金额不合法，请重新输入!", MsgBoxStyle.Exclamation, "系统提示")
+            TxtConsumeMoney.Text = "0.00"
+            TxtConsumeMoney.Focus()
+            Exit Sub
+        End If
+        If strClass = "" Then Exit Sub
+        CmbXllx_SelectedIndexChanged(Nothing, Nothing)
+        cmbPackage.Enabled = True
+    End Sub
+
+    Private Sub CmbXllx_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbXllx.SelectedIndexChanged
+        ' Packages can be kept to some repair types, so another repair type lists them again. A
+        ' package still listed stays chosen and is worked out again on the amount.
+        If strClass = "" Then Exit Sub
+        Dim strOld As String = cmbPackage.Text
+        SubAddPackage(strCxdl, intClass, CmbYwType.Text.Trim, "", CmbXllx.Text.Trim)
+        cmbPackage.SelectedIndex = cmbPackage.Items.IndexOf(strOld)
+    End Sub
+
+    Private Sub TxtZje_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtZje.KeyPress, TxtClf.KeyPress, TxtGsf.KeyPress, Txtxsclf.KeyPress
+        ' Repair amounts take digits, backspace and one decimal point.
+        If Char.IsDigit(e.KeyChar) Or e.KeyChar = Chr(8) Then Exit Sub
+        e.Handled = Not (e.KeyChar = "." And InStr(CType(sender, TextBox).Text, ".") = 0)
+    End Sub
+
+    Private Sub TxtZje_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TxtZje.Validating, TxtClf.Validating, TxtGsf.Validating, Txtxsclf.Validating
+        ' A repair amount typed by hand must be a number. Labour, material and sold material make
+        ' up the total, and the total is the amount the packages are worked out on.
+        Dim txt As TextBox = CType(sender, TextBox)
+        If txt.ReadOnly Then Exit Sub
+        txt.Text = QuanJiaoConvert(txt.Text.Trim)
+        If txt.Text <> "" And Not IsNumeric(txt.Text) Then
+            MsgBox("输入的金额不合法，请重新输入!", MsgBoxStyle.Exclamation, "系统提示")
+            txt.Text = ""
+            e.Cancel = True
+            Exit Sub
+        End If
+        If txt IsNot TxtZje Then TxtZje.Text = (Val(TxtGsf.Text) + Val(TxtClf.Text) + Val(Txtxsclf.Text)).ToString
+        TxtConsumeMoney.Text = TxtZje.Text
+        CmbXllx_SelectedIndexChanged(Nothing, Nothing)
+    End Sub
+
+    Private Sub TxtIckh_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TxtIckh.Validating
+        ' A typed card number must have its full length (without the prefix) to be looked up.
+        If TxtIckh.ReadOnly Or TxtIckh.Text.Trim = "" Then Exit Sub
+        TxtIckh.Text = QuanJiaoConvert(TxtIckh.Text.Trim)
+        If TxtIckh.Text.Trim.Length < PIcLen - PIcStart.Trim.Length Then
+            MsgBox("会员卡号长度必须为" & (PIcLen - PIcStart.Trim.Length).ToString & "!", MsgBoxStyle.Exclamation, "系统提示")
+            TxtIckh.Text = ""
+            TxtIckh.Focus()
+        End If
+    End Sub
+
+    Private Sub TxtRemark_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TxtRemark.Validating
+        TxtRemark.Text = QuanJiaoConvert(TxtRemark.Text)
+    End Sub
+
+    Private Sub TxtFfdj_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtFfdj.KeyDown
+        ' F2 picks an issue bill awaiting approval.
+        If TxtFfdj.ReadOnly Or e.KeyValue <> Keys.F2 Then Exit Sub
+        Dim ff As New frmLookDjh("套餐发放审核", "")
+        ff.ShowDialog()
+        If ff.ListView1.SelectedItems.Count <> 0 Then TxtFfdj.Text = ff.ListView1.SelectedItems(0).Text.Trim
+        ff.Dispose()
+        TxtFfdj_Validating(Nothing, Nothing)
+    End Sub
+
+    Private Sub TxtFfdj_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TxtFfdj.Validating
+        If TxtFfdj.ReadOnly Then Exit Sub
+        TxtFfdj.Text = QuanJiaoConvert(TxtFfdj.Text.Trim)
+        BtnCommit.Enabled = TxtFfdj.Text <> ""
+    End Sub
+
+    Private Sub BtnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnOK.Click
+        ' With strMyFlag "T" the OK button takes the place of the write button.
+        BtnWrite_Click(sender, e)
+    End Sub
+
+    Private Sub BtnCommit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCommit.Click
+        ' Shows the issue bill in TxtFfdj with its items and the balances it leads to.
+        If TxtFfdj.Text.Trim = "" Then
+            MsgBox("请输入发放单据!", MsgBoxStyle.Exclamation, "系统提示")
+            Exit Sub
+        End If
+        Dim frm As New FrmIcDepositRegisterMx(TxtFfdj.Text.Trim)
+        frm.ShowDialog()
+        frm.Dispose()
+    End Sub
+
+    Private Sub btnMx_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMx.Click
+        ' Shows what the issue rests on: the referral for 业务介绍, the vehicle's service history
+        ' otherwise.
+        Dim frm As Form
+        If CmbYwType.Text.Trim = "业务介绍" Then
+            frm = New frmIcRecm_OpertionMx(TxtDjh.Text.Trim)
+        Else
+            frm = New frmquery_servicehis(TxtPzh.Text.Trim, TxtDph.Text.Trim, "")
+        End If
+        frm.ShowDialog()
+        frm.Dispose()
+    End Sub
+
+    Private Sub btnPackageMx_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPackageMx.Click
+        ' The chosen package, read-only.
+        If strTcbh = "" Then Exit Sub
+        Dim frm As New frmIcPackageEdit(strTcbh, "T")
+        frm.ShowDialog()
+        frm.Dispose()
+    End Sub
+
+    Private Sub btnKnls_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKnls.Click
+        If TxtIckh.Text.Trim = "" Then Exit Sub
+        Dim frm As New frmIcTcls(PIcStart.Trim & TxtIckh.Text.ToString.Trim)
+        frm.ShowDialog()
+        frm.Dispose()
+    End Sub
+
+    Private Sub BtnPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnPrint.Click, btnPrint_dj.Click
+        ' 打印 prints the voucher from the form's own layout, 打印小票 the receipt-printer layout.
+        ' Both get the issued (ticked) items and the balances before, added and after.
+        Dim report As FastReport.Report = fst_tcff
+        If DgvTcxs.Rows.Count = 0 Then
+            MsgBox("没有发放明细,不能打印!", MsgBoxStyle.Information, "系统提示")
+            Exit Sub
+        End If
+        If sender Is btnPrint_dj Then
+            report = New FastReport.Report
+            report.Load(Application.StartupPath & "\fastreport\fst_tcff_xp.frx")
+        End If
+        Dim dt As DataTable = New DataView(dsBindGridItem.Tables(0), "fsel='√'", "", DataViewRowState.CurrentRows).ToTable("dt", False, "fpackno", "fitemno", "fitemtype", "fitemname", "fprice", "fqty", "fyxq", "fremark")
+        Dim cols() As String = {"strTcbh", "strXmbh", "strXmlb", "strXmmc", "intDj", "intXmsl", "strXfjzrq", "strBzsm"}
+        For i As Integer = 0 To cols.Length - 1
+            dt.Columns(i).ColumnName = cols(i)
+        Next
+        If Not System.IO.Directory.Exists("c:\fastreport") Then System.IO.Directory.CreateDirectory("c:\fastreport")
+        dt.WriteXml("c:\fastreport\fst_tcff.xml")
+        Dim names() As String = {"strTitle", "strHead", "strjsr", "strIckh", "strXsrq", "strXsdh", "strFfhj", "strBzsm", "dblKnjf", "dblGsq", "dblDjq", "dblJe", "dblKnjf1", "dblGsq1", "dblDjq1", "dblJe1", "dblKnjf2", "dblGsq2", "dblDjq2", "dblJe2"}
+        Dim values() As String = {"套餐发放凭证", gPara.gstrSSTNAME.Trim, gPara.gstrUserName.Trim, TxtIckh.Text.Trim, GetDateTime().ToString.Trim, strHyCzDjh, CmbYwType.Text.Trim, TxtRemark.Text.Trim, _
+            TxtJf.Text.Trim, TxtGsq.Text.Trim, TxtDjq.Text.Trim, TxtJe.Text.Trim, TxtAddJf.Text.Trim, TxtAddGsq.Text.Trim, TxtAddDjq.Text.Trim, TxtAddJe.Text.Trim, TxtJf2.Text.Trim, TxtGsq2.Text.Trim, TxtDjq2.Text.Trim, TxtJe2.Text.Trim}
+        For i As Integer = 0 To names.Length - 1
+            Try : report.SetParameterValue(names(i), values(i)) : Catch ex As Exception : report.SetParameterValue(names(i), "") : End Try
+        Next
+        report.Show(True)
+        If System.IO.File.Exists("c:\fastreport\fst_tcff.xml") Then IO.File.Delete("c:\fastreport\fst_tcff.xml")
+    End Sub
+
 End Class

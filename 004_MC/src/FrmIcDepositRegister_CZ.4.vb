@@ -272,7 +272,8 @@ Partial Public Class FrmIcDepositRegister_CZ
     End Sub
 
     ''' <summary>
-    ''' Sums the colyhje, colzqje and colzhje cells over all grid rows into the three total boxes.
+    ''' Sums the discount, before-discount and after-discount amounts of all grid rows into the three
+    ''' total boxes. This grid has no columns for them, so they are read from the rows it shows.
     ''' </summary>
     Private Sub calculate()
         Dim i, intZqsl As Integer
@@ -283,9 +284,9 @@ Partial Public Class FrmIcDepositRegister_CZ
         dblyhje = 0
         intZqsl = 0
         For i = 0 To DgvTcxs.Rows.Count - 1
-            dblyhje += DgvTcxs.Rows(i).Cells("colyhje").Value
-            dblZqje += DgvTcxs.Rows(i).Cells("colzqje").Value
-            dblZhzje += DgvTcxs.Rows(i).Cells("colzhje").Value
+            dblyhje += CType(DgvTcxs.Rows(i).DataBoundItem, DataRowView)("fdiscmoney")
+            dblZqje += CType(DgvTcxs.Rows(i).DataBoundItem, DataRowView)("fbmoney")
+            dblZhzje += CType(DgvTcxs.Rows(i).DataBoundItem, DataRowView)("famoney")
         Next
         TxtZhzje.Text = dblZhzje
         Txtyhje.Text = dblyhje

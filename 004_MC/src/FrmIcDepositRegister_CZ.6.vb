@@ -431,4 +431,153 @@ Partial Public Class FrmIcDepositRegister_CZ
         cmbPackage.Items.AddRange(PackageList(cxdl, clsno, ywlx, syry, "").ToArray)
     End Sub
 
+    Private Sub cmbPackage_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPackage.SelectedIndexChanged
+        ' The chosen package shows the vouchers given with the deposit; the deposit and its bonus
+        ' are then added to the cash again.
+        strTcbh = cmbPackage.Text.Split("|")(0).Trim
+        btnPackageMx.Enabled = strTcbh <> ""
+        If strTcbh = "" Then Exit Sub
+        showPackageMxForPresentCard()
+        txtZsje_Validating(Nothing, Nothing)
+    End Sub
+
+    Private Sub TxtConsumeMoney_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtConsumeMoney.Validated
+        ' A deposit must be a number. A negative one takes stored value back and may not be more
+        ' than the cash on the card. Only a positive deposit can carry a bonus.
+        If TxtConsumeMoney.ReadOnly Then Exit Sub
+        TxtConsumeMoney.Text = QuanJiaoConvert(TxtConsumeMoney.Text.Trim)
+        If Not IsNumeric(TxtConsumeMoney.Text) Then
+            MsgBox("输入的金额不合法，请重新输入!", MsgBoxStyle.Exclamation, "系统提示")
+            TxtConsumeMoney.Text = "0.00"
+            TxtConsumeMoney.Focus()
+            Exit Sub
+        End If
+        If CDbl(TxtConsumeMoney.Text) < 0 And Math.Abs(CDbl(TxtConsumeMoney.Text)) > dblMoney Then
+            MsgBox("抵扣储值金额大于卡内金额!", MsgBoxStyle.Exclamation, "系统提示")
+            TxtConsumeMoney.Text = "0.00"
+            TxtConsumeMoney.Focus()
+            Exit Sub
+        End If
+        txtZsje.ReadOnly = CDbl(TxtConsumeMoney.Text) <= 0
+        If txtZsje.ReadOnly Then txtZsje.Text = ""
+        txtZsje_Validating(Nothing, Nothing)
+        If strClass = "" Then Exit Sub
+        CmbXllx_SelectedIndexChanged(Nothing, Nothing)
+        cmbPackage.Enabled = True
+    End Sub
+
+    Private Sub txtZsje_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtZsje.KeyPress, TxtZje.KeyPress, TxtClf.KeyPress, TxtGsf.KeyPress, Txtxsclf.KeyPress
+        ' Amounts take digits, backspace and one decimal point.
+        If Char.IsDigit(e.KeyChar) Or e.KeyChar = Chr(8) Then Exit Sub
+        e.Handled = Not (e.KeyChar = "." And InStr(CType(sender, TextBox).Text, ".") = 0)
+    End Sub
+
+    Private Sub txtZsje_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtZsje.Validating
+        ' The deposit and the bonus both go into the card's cash: added = deposit + bonus, after =
+        ' cash now + added, written to the card in hundredths.
+        txtZsje.Text = QuanJiaoConvert(txtZsje.Text.Trim)
+        If txtZsje.Text <> "" And Not IsNumeric(txtZsje.Text) Then
+            MsgBox("输入的金额不合法，请重新输入!", MsgBoxStyle.Exclamation, "系统提示")
+            txtZsje.Text = ""
+            txtZsje.Focus()
+            Exit Sub
+        End If
+        Dim dblAdd As Double = Val(TxtConsumeMoney.Text.Trim) + Val(txtZsje.Text)
+        dblNowMoney = dblMoney + dblAdd
+        strWriteMoney = CStr(dblNowMoney * 100)
+        TxtAddJe.Text = CStr(dblAdd)
+        TxtJe2.Text = CStr(dblNowMoney)
+    End Sub
+
+    Private Sub CmbXllx_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbXllx.SelectedIndexChanged
+        ' The packages that fit the card are listed again; one still listed stays chosen.
+        If strClass = "" Then Exit Sub
+        Dim strOld As String = cmbPackage.Text
+        SubAddPackage(strCxdl, strClass, CmbYwType.Text.Trim, "")
+        cmbPackage.SelectedIndex = cmbPackage.Items.IndexOf(strOld)
+    End Sub
+
+    Private Sub TxtZje_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TxtZje.Validating, TxtClf.Validating, TxtGsf.Validating, Txtxsclf.Validating
+        ' A repair amount typed by hand must be a number; labour, material and sold material make
+        ' up the total.
+        Dim txt As TextBox = CType(sender, TextBox)
+        If txt.ReadOnly Then Exit Sub
+        txt.Text = QuanJiaoConvert(txt.Text.Trim)
+        If txt.Text <> "" And Not IsNumeric(txt.Text) Then
+            MsgBox("输入的金额不合法，请重新输入!", MsgBoxStyle.Exclamation, "系统提示")
+            txt.Text = ""
+            e.Cancel = True
+            Exit Sub
+        End If
+        If txt IsNot TxtZje Then TxtZje.Text = (Val(TxtGsf.Text) + Val(TxtClf.Text) + Val(Txtxsclf.Text)).ToString
+    End Sub
+
+    Private Sub TxtIckh_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TxtIckh.Validating
+        ' A typed card number must have its full length (without the prefix) to be looked up.
+        If TxtIckh.ReadOnly Or TxtIckh.Text.Trim = "" Then Exit Sub
+        TxtIckh.Text = QuanJiaoConvert(TxtIckh.Text.Trim)
+        If TxtIckh.Text.Trim.Length < PIcLen - PIcStart.Trim.Length Then
+            MsgBox("会员卡号长度必须为" & (PIcLen - PIcStart.Trim.Length).ToString & "!", MsgBoxStyle.Exclamation, "系统提示")
+            TxtIckh.Text = ""
+            TxtIckh.Focus()
+        End If
+    End Sub
+
+    Private Sub TxtRemark_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TxtRemark.Validating
+        TxtRemark.Text = QuanJiaoConvert(TxtRemark.Text)
+    End Sub
+
+    Private Sub TxtFfdj_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtFfdj.KeyDown
+        ' F2 picks an issue bill awaiting approval.
+        If TxtFfdj.ReadOnly Or e.KeyValue <> Keys.F2 Then Exit Sub
+        Dim ff As New frmLookDjh("套餐发放审核", "")
+        ff.ShowDialog()
+        If ff.ListView1.SelectedItems.Count <> 0 Then TxtFfdj.Text = ff.ListView1.SelectedItems(0).Text.Trim
+        ff.Dispose()
+        TxtFfdj_Validating(Nothing, Nothing)
+    End Sub
+
+    Private Sub TxtFfdj_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TxtFfdj.Validating
+        If TxtFfdj.ReadOnly Then Exit Sub
+        TxtFfdj.Text = QuanJiaoConvert(TxtFfdj.Text.Trim)
+        BtnCommit.Enabled = TxtFfdj.Text <> ""
+    End Sub
+
+    Private Sub BtnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnOK.Click
+        ' With strMyFlag "T" the OK button takes the place of the write button.
+        BtnWrite_Click(sender, e)
+    End Sub
+
+    Private Sub BtnCommit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCommit.Click
+        ' Shows the issue bill in TxtFfdj with its items and the balances it leads to.
+        If TxtFfdj.Text.Trim = "" Then
+            MsgBox("请输入发放单据!", MsgBoxStyle.Exclamation, "系统提示")
+            Exit Sub
+        End If
+        Dim frm As New FrmIcDepositRegisterMx(TxtFfdj.Text.Trim)
+        frm.ShowDialog()
+        frm.Dispose()
+    End Sub
+
+    Private Sub btnMx_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMx.Click
+        ' Shows what the deposit rests on: the referral for 业务介绍, the vehicle's service history
+        ' otherwise.
+        Dim frm As Form
+        If CmbYwType.Text.Trim = "业务介绍" Then
+            frm = New frmIcRecm_OpertionMx(TxtDjh.Text.Trim)
+        Else
+            frm = New frmquery_servicehis(TxtPzh.Text.Trim, TxtDph.Text.Trim, "")
+        End If
+        frm.ShowDialog()
+        frm.Dispose()
+    End Sub
+
+    Private Sub btnPackageMx_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPackageMx.Click
+        ' The chosen package, read-only.
+        If strTcbh = "" Then Exit Sub
+        Dim frm As New frmIcPackageEdit(strTcbh, "T")
+        frm.ShowDialog()
+        frm.Dispose()
+    End Sub
+
 End Class

@@ -485,4 +485,344 @@ Partial Public Class FrmIcDepositRegister_Handle              '普通卡，钱�
         TxtGsq2.Text = CStr(Val(TxtGsq.Text) + Val(TxtAddGsq.Text))
         TxtDjq2.Text = CStr(Val(TxtDjq.Text) + Val(TxtAddDjq.Text))
     End Sub
+#Region "读卡、录入与发放"
+
+    Private Sub BtnRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnRead.Click
+        If PIcType = "T" Then
+            If Not IcDevice_Prepare() Then
+                MsgBox("读取[IC卡]失败!请确认[接触式读卡器]是否正确连接到电脑!", MsgBoxStyle.Critical, "系统提示")
+                Exit Sub
+            End If
+            rd_beep(10)
+            strCardno = rd_GetDataRd4428(27, 11, Space(11), "IC卡号")
+            If strCardno = Nothing Then
+                MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                Exit Sub
+            End If
+        ElseIf PIcType = "F" Then
+            If Not dev_init() Then
+                MsgBox("读取[IC卡]失败!请确认[非接触式读卡器]是否正确连接到电脑!", MsgBoxStyle.Critical, "系统提示")
+                Exit Sub
+            End If
+            If m1_getCarNo() = "-1" Then
+                MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                Exit Sub
+            End If
+            strCardno = rf_ReadText(36)
+            If strCardno = "-1" Or strCardno.Trim.Length < 11 Then
+                MsgBox("读取[IC卡]卡号失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                Exit Sub
+            End If
+            strCardno = strCardno.Substring(0, 11).Trim
+        ElseIf PIcType = "M" Then
+            If Not IcDevice_Prepare() Then
+                MsgBox("读取[IC卡]失败!请确认[接触式读卡器]是否正确连接到电脑!", MsgBoxStyle.Critical, "系统提示")
+                Exit Sub
+            End If
+            rd_beep(10)
+            strCardno = rd_GetDataRd4442(33, 11, Space(11), "IC卡号")
+            If strCardno = Nothing Then
+                MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                Exit Sub
+            End If
+        End If
+        If Not get_cardInfo(strCardno, "ICKH") Then Exit Sub
+        ShowCardBalance()
+        rf_closeDevice()
+    End Sub
+
+    Private Sub TxtIckh_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtIckh.LostFocus
+        ' A typed card number (without the prefix) loads the card as reading it does.
+        If TxtIckh.ReadOnly Or TxtIckh.Text.Trim = "" Then Exit Sub
+        If get_cardInfo(PIcStart.Trim & TxtIckh.Text.Trim, "ICKH") Then ShowCardBalance()
+    End Sub
+
+    Private Sub TxtIckh_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TxtIckh.Validating
+        ' A typed card number must have its full length (without the prefix) to be looked up.
+        If TxtIckh.ReadOnly Or TxtIckh.Text.Trim = "" Then Exit Sub
+        TxtIckh.Text = QuanJiaoConvert(TxtIckh.Text.Trim)
+        If TxtIckh.Text.Trim.Length < PIcLen - PIcStart.Trim.Length Then
+            MsgBox("会员卡号长度必须为" & (PIcLen - PIcStart.Trim.Length).ToString & "!", MsgBoxStyle.Exclamation, "系统提示")
+            TxtIckh.Text = ""
+            TxtIckh.Focus()
+        End If
+    End Sub
+
+    Private Sub TxtPzh_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtPzh.LostFocus
+        ' A plate number loads the member card registered to it.
+        If TxtPzh.ReadOnly Or TxtPzh.Text.Trim = "" Then Exit Sub
+        If get_cardInfo(TxtPzh.Text.Trim, "PZH") Then ShowCardBalance()
+    End Sub
+
+    ''' <summary>
+    ''' Once a card is found: its balances fill the "当前余额" boxes, the card and plate are locked,
+    ''' and the item entry opens.
+    ''' </summary>
+    Private Sub ShowCardBalance()
+        Dim strIc As String = PIcStart.Trim & TxtIckh.Text.Trim
+        TxtJf.Text = CStr(GetICMoney(strIc, "积分"))
+        TxtJe.Text = CStr(GetICMoney(strIc, "现金"))
+        TxtGsq.Text = CStr(GetICMoney(strIc, "工时券"))
+        TxtDjq.Text = CStr(GetICMoney(strIc, "代金券"))
+        For Each dr As DataRow In GetDatasetP("select fTotalPoint from tb_card_member with(nolock) where fmcardno=@p0 and fcmpno=@p1", strIc, strCmpno).Tables(0).Rows
+            txtTotalJf.Text = CStr(Val(dr("fTotalPoint").ToString))
+        Next
+        calculate()
+        calculate2()
+        TxtIckh.ReadOnly = True
+        TxtPzh.ReadOnly = True
+        BtnRead.Enabled = False
+        BtnCancel.Enabled = True
+        BtnWrite.Enabled = True
+        CmbYwType.Enabled = True
+        ckbItemType.Enabled = True
+        txtXmmc.ReadOnly = False
+        txtSl.ReadOnly = False
+        dtpjzrq.Enabled = True
+        TxtRemark.ReadOnly = False
+        btnIn.Enabled = True
+        btnDel.Enabled = True
+    End Sub
+
+    Private Sub CmbYwType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbYwType.SelectedIndexChanged
+        ' Items entered from now on are issued in this business step.
+        strYwType = CmbYwType.Text.Trim
+    End Sub
+
+    Private Sub ckbItemType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ckbItemType.SelectedIndexChanged
+        ' The kind is the item's name until another one is typed.
+        txtXmmc.Text = ckbItemType.Text.Trim
+    End Sub
+
+    Private Sub txtSl_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSl.KeyPress
+        ' Quantities take digits, backspace and one decimal point.
+        If Char.IsDigit(e.KeyChar) Or e.KeyChar = Chr(8) Then Exit Sub
+        e.Handled = Not (e.KeyChar = "." And InStr(txtSl.Text, ".") = 0)
+    End Sub
+
+    Private Sub txtSl_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtSl.Validating
+        If txtSl.ReadOnly Then Exit Sub
+        txtSl.Text = QuanJiaoConvert(txtSl.Text.Trim)
+        If txtSl.Text <> "" And Not IsNumeric(txtSl.Text) Then
+            MsgBox("输入的数量不合法，请重新输入!", MsgBoxStyle.Exclamation, "系统提示")
+            txtSl.Text = ""
+            e.Cancel = True
+        End If
+    End Sub
+
+    Private Sub btnIn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnIn.Click
+        ' Adds the typed item to the list: its business step, kind, name, quantity (for points,
+        ' cash and vouchers the amount, at price 1) and the date it is valid until.
+        If CmbYwType.Text.Trim = "" Or ckbItemType.Text.Trim = "" Or txtXmmc.Text.Trim = "" Then
+            MsgBox("发放环节、项目类别和项目名称不能为空!", MsgBoxStyle.Exclamation, "系统提示")
+            Exit Sub
+        End If
+        If Val(txtSl.Text) <= 0 Then
+            MsgBox("项目数量必须大于0!", MsgBoxStyle.Exclamation, "系统提示")
+            txtSl.Focus()
+            Exit Sub
+        End If
+        If dtpjzrq.Value.Date < GetDateTime().Date Then
+            MsgBox("有效期不能早于今天!", MsgBoxStyle.Exclamation, "系统提示")
+            dtpjzrq.Focus()
+            Exit Sub
+        End If
+        Dim dt As DataTable = dsBindGridItem.Tables(0)
+        If Not dt.Columns.Contains("fopername") Then dt.Columns.Add("fopername")
+        Dim dr As DataRow = dt.NewRow
+        For Each col As DataColumn In dt.Columns
+            If col.DataType IsNot GetType(String) Then dr(col) = 0 Else dr(col) = ""
+        Next
+        dr("fitemtype") = ckbItemType.Text.Trim
+        dr("fitemname") = txtXmmc.Text.Trim
+        dr("fprice") = 1
+        dr("fqty") = Val(txtSl.Text)
+        dr("fbmoney") = Val(txtSl.Text)
+        dr("famoney") = Val(txtSl.Text)
+        dr("fvalidlimit") = "是"
+        dr("flimittype") = "指定日期"
+        dr("flimitdate") = Format(dtpjzrq.Value, "yyyy-MM-dd")
+        dr("fyxq") = Format(dtpjzrq.Value, "yyyy-MM-dd")
+        dr("fremark") = TxtRemark.Text.Trim
+        dr("fopername") = CmbYwType.Text.Trim
+        dt.Rows.Add(dr)
+        subBindGrid(DgvTcxs, dt)
+        LblRecordCount.Text = "记录数:" & dt.Rows.Count.ToString
+        calculate()
+        calculate2()
+        txtXmmc.Text = ""
+        txtSl.Text = ""
+    End Sub
+
+    Private Sub btnDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDel.Click
+        ' Takes the selected item off the list.
+        If DgvTcxs.CurrentRow Is Nothing Then Exit Sub
+        CType(DgvTcxs.CurrentRow.DataBoundItem, DataRowView).Row.Delete()
+        dsBindGridItem.Tables(0).AcceptChanges()
+        LblRecordCount.Text = "记录数:" & dsBindGridItem.Tables(0).Rows.Count.ToString
+        calculate()
+        calculate2()
+    End Sub
+
+    Private Sub DgvTcxs_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DgvTcxs.CellDoubleClick
+        ' An item double-clicked before issuing goes back into the entry boxes to be changed and
+        ' entered again.
+        If e.RowIndex < 0 Or Not btnIn.Enabled Then Exit Sub
+        Dim dr As DataRow = CType(DgvTcxs.Rows(e.RowIndex).DataBoundItem, DataRowView).Row
+        If dr.Table.Columns.Contains("fopername") Then CmbYwType.Text = dr("fopername").ToString
+        ckbItemType.Text = dr("fitemtype").ToString
+        txtXmmc.Text = dr("fitemname").ToString
+        txtSl.Text = dr("fqty").ToString
+        If IsDate(dr("fyxq")) Then dtpjzrq.Value = CDate(dr("fyxq"))
+        TxtRemark.Text = dr("fremark").ToString
+        DgvTcxs.CurrentCell = DgvTcxs.Rows(e.RowIndex).Cells(e.ColumnIndex)
+        btnDel_Click(Nothing, Nothing)
+    End Sub
+
+    Private Sub BtnWrite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnWrite.Click
+        ' Issues the listed items: one operation row, each item into the card's items and their
+        ' flow, the member's balances after the issue, then the same balances onto the card.
+        Dim strIc As String = PIcStart.Trim & TxtIckh.Text.Trim
+        Dim dtNow As Date = GetDateTime()
+        If dsBindGridItem.Tables(0).Rows.Count = 0 Then
+            MsgBox("套餐发放明细为空，不可以保存！", MsgBoxStyle.Exclamation, "系统提示")
+            Exit Sub
+        End If
+        If MsgBox("确认发放" & dsBindGridItem.Tables(0).Rows.Count.ToString & "项明细吗?", MsgBoxStyle.Question + vbYesNo + vbDefaultButton2, "系统提示") = MsgBoxResult.No Then Exit Sub
+        dblNowPoint = Val(TxtJf2.Text)
+        dblNowMoney = Val(TxtJe2.Text)
+        dblNowGsMoney = Val(TxtGsq2.Text)
+        dblNowDjMoney = Val(TxtDjq2.Text)
+        dblNowTotalPoint = Val(txtTotalJf2.Text)
+        strHyCzDjh = F_CreatMaxDjh("储值登记")
+        Try
+            subBeginTransaction()
+            strSql = "insert into Tb_card_operate(fmcardno,Foperno,Fopertype,Fdate,Fuser,fcmpno,fvaliddate,fclsno,fmoney,fknmoney,fgsmoney,fdjmoney,fpoint,fremark,fdpstType)"
+            subExcuteSQL(strSql & " values(@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,@p11,@p12,@p13,'储值')", strIc, strHyCzDjh, strYwType, dtNow, strUser, strCmpno, strValidate, intClass, dblNowMoney - Val(TxtJe.Text), dblNowMoney, dblNowGsMoney, dblNowDjMoney, dblNowPoint, TxtRemark.Text.Trim)
+            For Each dr As DataRow In dsBindGridItem.Tables(0).Rows
+                Dim values() As Object = {strHyCzDjh, strIc, dr("fitemtype"), dr("fitemname"), Val(dr("fprice").ToString), Val(dr("fqty").ToString), dr("fremark"), strCmpno, dr("fyxq"), dr("fopername"), dtNow, gPara.gstrUserName.Trim}
+                strSql = "Fdjh,Fmcardno,Fitemtype,Fitemname,Fprice,Fqty,Fbmoney,Famoney,Fremark,Fcmpno,Fvalidlimit,flimittype,Flimitdate,fopername"
+                subExcuteSQL("insert into tb_card_itemdetail(" & strSql & ") values(@p0,@p1,@p2,@p3,@p4,@p5,@p5,@p5,@p6,@p7,'T','指定日期',@p8,@p9)", values)
+                subExcuteSQL("insert into tb_card_itemdetail_flow(" & strSql & ",fconsumetime,fczy,fconsumetype) values(@p0,@p1,@p2,@p3,@p4,@p5,@p5,@p5,@p6,@p7,'T','指定日期',@p8,@p9,@p10,@p11,'储值')", values)
+            Next
+            subExcuteSQL("update tb_card_member set fpoint=@p0,fgsmoney=@p1,fdjmoney=@p2,fmoney=@p3,fTotalPoint=@p4 where fmcardno=@p5 and fcmpno=@p6", dblNowPoint, dblNowGsMoney, dblNowDjMoney, dblNowMoney, dblNowTotalPoint, strIc, strCmpno)
+            subEndTransaction()
+        Catch ex As Exception
+            MsgBox("套餐发放失败!" & ex.Message, MsgBoxStyle.Critical, "系统提示")
+            Exit Sub
+        End Try
+
+        strWritePoint = CStr(dblNowPoint * 100)
+        strWriteGSQ = CStr(dblNowGsMoney * 100)
+        strWriteDJQ = CStr(dblNowDjMoney * 100)
+        strWriteMoney = CStr(dblNowMoney * 100)
+        If PIcType = "T" Then
+            If IcDevice_Prepare() = False Then Exit Sub
+            rd_beep(10)
+            rd_swr4428("PP", 120, 8, strWritePoint, "积分")
+            rd_swr4428("PP", 128, 8, strWriteGSQ, "工时券")
+            rd_swr4428("PP", 136, 8, strWriteDJQ, "代金券")
+            rd_swr4428("PP", 144, 8, strWriteMoney, "储值金额")
+        ElseIf PIcType = "F" Then
+            If dev_init() = False Or m1_getCarNo() = "-1" Then
+                MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                Exit Sub
+            End If
+            dev_beep(10)
+            If Not (rf_WriteText(45, strWritePoint) And rf_WriteText(48, strWriteGSQ) And rf_WriteText(49, strWriteDJQ) And rf_WriteText(50, strWriteMoney)) Then
+                MsgBox("IC卡写入失败!", MsgBoxStyle.Critical, "系统提示")
+                Exit Sub
+            End If
+        ElseIf PIcType = "M" Then
+            If IcDevice_Prepare() = False Then Exit Sub
+            rd_beep(10)
+            rd_swr4442("PP", 126, 8, strWritePoint, "积分")
+            rd_swr4442("PP", 134, 8, strWriteGSQ, "工时券")
+            rd_swr4442("PP", 142, 8, strWriteDJQ, "代金券")
+            rd_swr4442("PP", 150, 8, strWriteMoney, "储值金额")
+        End If
+        MsgBox("套餐发放成功!", MsgBoxStyle.Information, "系统提示")
+
+        BtnWrite.Enabled = False
+        BtnPrint.Enabled = True
+        btnPrint_dj.Enabled = True
+        CmbYwType.Enabled = False
+        ckbItemType.Enabled = False
+        txtXmmc.ReadOnly = True
+        txtSl.ReadOnly = True
+        dtpjzrq.Enabled = False
+        TxtRemark.ReadOnly = True
+        btnIn.Enabled = False
+        btnDel.Enabled = False
+        rf_closeDevice()
+    End Sub
+
+    Private Sub BtnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCancel.Click
+        ' Clears the card and the list for the next card.
+        For Each txt As TextBox In New TextBox() {TxtIckh, TxtPzh, TxtDph, TxtCllx, TxtKhmc, TxtLxr, TxtLxdh, Txtmobile, TxtClass, txtfksm, txtXmmc, txtSl, TxtRemark, _
+                TxtJf, TxtJe, TxtGsq, TxtDjq, txtTotalJf, TxtJf2, TxtJe2, TxtGsq2, TxtDjq2, txtTotalJf2, TxtAddJf, TxtAddJe, TxtAddGsq, TxtAddDjq, txtAddTotalJf}
+            txt.Text = ""
+        Next
+        strHyCzDjh = ""
+        dsBindGridItem.Tables(0).Rows.Clear()
+        subBindGrid(DgvTcxs, dsBindGridItem.Tables(0))
+        LblRecordCount.Text = "记录数:"
+        TxtIckh.ReadOnly = False
+        TxtPzh.ReadOnly = False
+        BtnRead.Enabled = True
+        BtnCancel.Enabled = False
+        BtnWrite.Enabled = False
+        BtnPrint.Enabled = False
+        btnPrint_dj.Enabled = False
+        CmbYwType.Enabled = False
+        ckbItemType.Enabled = False
+        txtXmmc.ReadOnly = True
+        txtSl.ReadOnly = True
+        dtpjzrq.Enabled = False
+        TxtRemark.ReadOnly = True
+        btnIn.Enabled = False
+        btnDel.Enabled = False
+        BtnRead.Focus()
+    End Sub
+
+    Private Sub BtnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnExit.Click
+        Me.Close()
+    End Sub
+
+    Private Sub btnKnls_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKnls.Click
+        If TxtIckh.Text.Trim = "" Then Exit Sub
+        Dim frm As New frmIcTcls(PIcStart.Trim & TxtIckh.Text.ToString.Trim)
+        frm.ShowDialog()
+        frm.Dispose()
+    End Sub
+
+    Private Sub BtnPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnPrint.Click, btnPrint_dj.Click
+        ' 打印 prints the voucher, 打印小票 the receipt-printer layout; both get the issued items and
+        ' the balances before, added and after.
+        If DgvTcxs.Rows.Count = 0 Then
+            MsgBox("没有发放明细,不能打印!", MsgBoxStyle.Information, "系统提示")
+            Exit Sub
+        End If
+        Dim report As New FastReport.Report
+        report.Load(Application.StartupPath & IIf(sender Is btnPrint_dj, "\fastreport\fst_tcff_xp.frx", "\fastreport\fst_tcff.frx"))
+        Dim dt As DataTable = dsBindGridItem.Tables(0).DefaultView.ToTable("dt", False, "fpackno", "fitemno", "fitemtype", "fitemname", "fprice", "fqty", "fyxq", "fremark")
+        Dim cols() As String = {"strTcbh", "strXmbh", "strXmlb", "strXmmc", "intDj", "intXmsl", "strXfjzrq", "strBzsm"}
+        For i As Integer = 0 To cols.Length - 1
+            dt.Columns(i).ColumnName = cols(i)
+        Next
+        If Not System.IO.Directory.Exists("c:\fastreport") Then System.IO.Directory.CreateDirectory("c:\fastreport")
+        dt.WriteXml("c:\fastreport\fst_tcff.xml")
+        Dim names() As String = {"strTitle", "strHead", "strjsr", "strIckh", "strXsrq", "strXsdh", "strFfhj", "strBzsm", "dblKnjf", "dblGsq", "dblDjq", "dblJe", "dblKnjf1", "dblGsq1", "dblDjq1", "dblJe1", "dblKnjf2", "dblGsq2", "dblDjq2", "dblJe2"}
+        Dim values() As String = {"套餐发放凭证", gPara.gstrSSTNAME.Trim, gPara.gstrUserName.Trim, TxtIckh.Text.Trim, GetDateTime().ToString.Trim, strHyCzDjh, strYwType, TxtRemark.Text.Trim, _
+            TxtJf.Text.Trim, TxtGsq.Text.Trim, TxtDjq.Text.Trim, TxtJe.Text.Trim, TxtAddJf.Text.Trim, TxtAddGsq.Text.Trim, TxtAddDjq.Text.Trim, TxtAddJe.Text.Trim, TxtJf2.Text.Trim, TxtGsq2.Text.Trim, TxtDjq2.Text.Trim, TxtJe2.Text.Trim}
+        For i As Integer = 0 To names.Length - 1
+            Try : report.SetParameterValue(names(i), values(i)) : Catch ex As Exception : report.SetParameterValue(names(i), "") : End Try
+        Next
+        report.Show(True)
+        report.Dispose()
+        If System.IO.File.Exists("c:\fastreport\fst_tcff.xml") Then IO.File.Delete("c:\fastreport\fst_tcff.xml")
+    End Sub
+
+#End Region
+
 End Class

@@ -711,4 +711,9 @@ Partial Public Class frmCustomerCarManage_Edit
         btnOk.Enabled = True
         txtPzh.Focus()
     End Sub
+
+    Private Sub btnBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBack.Click
+        Me.Close()
+    End Sub
+
 End Class
