@@ -1,4 +1,4 @@
-''' <summary>The work orders of a plate (and chassis or customer when given) in the dealer system, newest first.</summary>
+''' <summary>The settled work orders of a plate (and chassis or customer when given) in the dealer system, newest first.</summary>
 Public Class frmquery_servicehis
     Inherits FormBasePage
 
@@ -24,10 +24,9 @@ Public Class frmquery_servicehis
         Dim strSql As String
         txtPzh.Text = strPzh
         txtDph.Text = strDph
-        strSql = "select a.fwtsh,convert(char(10),a.fxlrq,120) as fxlrq,a.fxllx,a.fywjd,a.fgls,isnull(b.fjsdjh,'') as fjsdjh," & vbCrLf
-        strSql &= "isnull(convert(char(10),b.fjsrq,120),'') as fjsrq,isnull(b.fzje,a.fzje) as fzje " & vbCrLf
+        strSql = "select a.fwtsh,convert(char(10),a.fxlrq,120) as fxlrq,a.fxllx,a.fywjd,a.fgls,a.fjsdjh," & vbCrLf
+        strSql &= "isnull(convert(char(10),a.fjsrq,120),'') as fjsrq,a.fzje " & vbCrLf
         strSql &= "from " & gPara.gstrSvwName.Trim & ".dbo.tb_jswts a with(nolock) " & vbCrLf
-        strSql &= "left join " & gPara.gstrSvwName.Trim & ".dbo.tb_jszxx b with(nolock) on a.fwtsh=b.fwtsh " & vbCrLf
         strSql &= "where a.fpzh=@p0 and (@p1='' or a.fdph=@p1) and (@p2='' or a.fkhh=@p2) order by a.fxlrq desc"
         subBindGrid(dgvWts, GetDatasetP(strSql, strPzh, strDph, strKhh).Tables(0))
     End Sub
