@@ -15,3 +15,19 @@ if object_id('tb_xllx') is null create table tb_xllx (fxllx varchar(50) not null
 GO
 if object_id('tb_zgxx') is null create table tb_zgxx (fzgdm varchar(20) not null, fxm varchar(30) null, fxb varchar(1) null, fisfwgw varchar(10) null, fxlg varchar(1) null, fbm varchar(50) null, fzw varchar(50) null)
 GO
+-- the dealer system's users (names offered at login and as operators)
+if object_id('tb_user') is null create table tb_user (fuserid varchar(8) not null default '', fname varchar(30) not null)
+GO
+-- bill numbers of 004_MC (modPublic.F_CreatMaxDjh): per kind its letter, the day (yyMMdd) and the last running number
+if object_id('tb_card_djbh') is null create table tb_card_djbh (fdjlx varchar(20) not null primary key, fqz varchar(1) not null default '', frq varchar(6) not null default '', flsh int not null default 0)
+GO
+-- the station the program runs for; CLUB序列号 is the stored serial the licence check reads (empty: not registered)
+if not exists (select * from tb_ywcs where fcsmc='维修站名称') insert into tb_ywcs (fcstype, fcsmc, fcsvalue, fsm) values ('CLUB', '维修站名称', '示范汽车服务站', '')
+GO
+if not exists (select * from tb_ywcs where fcsmc='维修站编号') insert into tb_ywcs (fcstype, fcsmc, fcsvalue, fsm) values ('CLUB', '维修站编号', '10001', '')
+GO
+if not exists (select * from tb_ywcs where fcsmc='CLUB序列号') insert into tb_ywcs (fcstype, fcsmc, fcsvalue, fsm) values ('CLUB', 'CLUB序列号', '', '')
+GO
+-- IC-card settlements of work orders (004_MC FrmIcYwjs/FrmIcFYwjs write them; the upgrade adds fclsno)
+if object_id('tb_icjsxx') is null create table tb_icjsxx (ickh varchar(30) not null default '', ickhh varchar(20) not null default '', icwts varchar(30) not null default '', icwxz varchar(20) not null default '', icjssj datetime null, icljfy decimal(18,2) not null default 0, icsjfy decimal(18,2) not null default 0, icdqjf decimal(18,2) not null default 0, icsjjf decimal(18,2) not null default 0, icfjsbz varchar(1) not null default 'F', icczy varchar(30) not null default '', fzje decimal(18,2) not null default 0, fgsf decimal(18,2) not null default 0, fclf decimal(18,2) not null default 0, fxse decimal(18,2) not null default 0, fqtf decimal(18,2) not null default 0, fyszk decimal(18,2) not null default 0, fyjsdjh varchar(20) not null default '', fjsrq datetime null, ffjsbz varchar(1) not null default 'F', fjsdjh varchar(20) not null default '', fxsdjh varchar(20) not null default '', fkhh varchar(20) not null default '', fwtsh varchar(20) not null default '', fwxjs varchar(1) not null default '')
+GO
