@@ -157,6 +157,31 @@ static void load(void)
     same_card();
 }
 
+/* How many characters (UTF-16 units) the program's string had: Mono copies that many bytes
+ * of the buffer back into the string after the call. */
+static size_t chars_of(const char *s)
+{
+    const u8 *p = (const u8 *)s;
+    size_t n = 0;
+    for (; *p; p++)
+        if ((*p & 0xC0) != 0x80) n += *p >= 0xF0 ? 2 : 1;
+    return n;
+}
+
+/* After reading a string the program passed in, its first chars_of bytes are made plain ASCII
+ * ('?' for any other character), so that copying them back cannot cut a UTF-8 sequence. */
+static void settle(char *s)
+{
+    u8 *p = (u8 *)s, *w = (u8 *)s;
+    size_t n = chars_of(s), i;
+    for (i = 0; i < n && *p; i++) {
+        if (*p < 0x80) { *w++ = *p++; continue; }
+        *w++ = '?';
+        if (*p >= 0xF0 && i + 1 < n) { *w++ = '?'; i++; }
+        do p++; while ((*p & 0xC0) == 0x80);
+    }
+}
+
 /* program string (UTF-8) -> card bytes; returns the count, at most max */
 static size_t in_bytes(const char *s, u8 *out, size_t max)
 {
@@ -171,10 +196,22 @@ static size_t in_bytes(const char *s, u8 *out, size_t max)
     return n;
 }
 
-/* card bytes -> program buffer of room bytes (what Mono copies back) */
+/* Every string the program passes in is read through take: a copy to work on, while the
+ * program's buffer is settled at once, whatever the call then answers. */
+static const char *take(char *s)
+{
+    static char held[4][8192];
+    static int next;
+    char *h = held[next++ % 4];
+    snprintf(h, sizeof held[0], "%s", s);
+    settle(s);
+    return h;
+}
+
+/* card bytes -> program buffer (what Mono copies back: as many bytes as it had characters) */
 static void out_bytes(const u8 *b, size_t n, char *buf)
 {
-    size_t room = strlen(buf), i = 0, k;
+    size_t room = chars_of(buf), i = 0, k;
     while (i < n && i < room) {
         size_t len = b[i] < 0x80 ? 1 : (b[i] & 0xE0) == 0xC0 ? 2 : (b[i] & 0xF0) == 0xE0 ? 3 : (b[i] & 0xF8) == 0xF0 ? 4 : 0;
         int ok = len > 0 && i + len <= n && i + len <= room && !(len == 2 && b[i] < 0xC2);
@@ -256,8 +293,9 @@ short rf_load_key(short icdev, short mode, short secnr, u8 *nkey)
     return 0;
 }
 
-int rf_load_key_hex(int icdev, int mode, int secnr, const char *nkey)
+int rf_load_key_hex(int icdev, int mode, int secnr, char *nkey_in)
 {
+    const char *nkey = take(nkey_in);
     u8 k[6];
     if (strlen(nkey) < 12 || unhex(nkey, k, 6) != 0) return 1;
     return rf_load_key((short)icdev, (short)mode, (short)secnr, k);
@@ -323,8 +361,9 @@ int rf_read_hex(int icdev, int Adr, char *sdata)
     return 0;
 }
 
-int rf_write_hex(int icdev, int Adr, const char *sdata)
+int rf_write_hex(int icdev, int Adr, char *sdata_in)
 {
+    const char *sdata = take(sdata_in);
     u8 b[16];
     if (strlen(sdata) < 32 || unhex(sdata, b, 16)) return 1;
     return rf_write((short)icdev, (short)Adr, b);
@@ -434,8 +473,9 @@ static int check_card(int icdev, int mode, int Adr, uint32 Snr)
     return st;
 }
 
-int rf_check_write(int icdev, int Snr, int mode, int Adr, const char *sdata)
+int rf_check_write(int icdev, int Snr, int mode, int Adr, char *sdata_in)
 {
+    const char *sdata = take(sdata_in);
     u8 b[16] = {0};
     int st = check_card(icdev, mode, Adr, (uint32)Snr);
     if (st) return st;
@@ -443,8 +483,9 @@ int rf_check_write(int icdev, int Snr, int mode, int Adr, const char *sdata)
     return rf_write((short)icdev, (short)Adr, b);
 }
 
-int rf_check_writehex(int icdev, int Snr, int mode, int Adr, const char *sdata)
+int rf_check_writehex(int icdev, int Snr, int mode, int Adr, char *sdata)
 {
+    settle(sdata);
     int st = check_card(icdev, mode, Adr, (uint32)Snr);
     return st ? st : rf_write_hex(icdev, Adr, sdata);
 }
@@ -459,8 +500,9 @@ static int hl_prepare(int icdev, int mode, int Adr)
     return authenticate(icdev, mode, mode, Adr / 4);
 }
 
-int rf_HL_write(int icdev, int mode, int Adr, int Snr, const char *sdata)
+int rf_HL_write(int icdev, int mode, int Adr, int Snr, char *sdata_in)
 {
+    const char *sdata = take(sdata_in);
     u8 b[16];
     int st = hl_prepare(icdev, mode, Adr);
     if (st) return st;
@@ -478,8 +520,9 @@ int rf_HL_read(int icdev, int mode, int Adr, int Snr, char *sdata, int ssnr)
     return 0;
 }
 
-int rf_HL_writehex(int icdev, int mode, int Adr, int Snr, const char *sdata)
+int rf_HL_writehex(int icdev, int mode, int Adr, int Snr, char *sdata)
 {
+    settle(sdata);
     int st = hl_prepare(icdev, mode, Adr);
     return st ? st : rf_write_hex(icdev, Adr, sdata);
 }
@@ -542,8 +585,9 @@ int rf_srd_eeprom(int icdev, int offset, int lenth, char *rec_buffer)
     return 0;
 }
 
-int rf_swr_eeprom(int icdev, int offset, int lenth, const char *send_buffer)
+int rf_swr_eeprom(int icdev, int offset, int lenth, char *send_in)
 {
+    const char *send_buffer = take(send_in);
     u8 b[256] = {0};
     if (!RF_OK(icdev) || offset < 0 || lenth < 0 || offset + lenth > 256) return 1;
     load();
@@ -568,8 +612,9 @@ int rf_gettimehex(int icdev, char *timebuf)
     return 0;
 }
 
-int rf_settimehex(int icdev, const char *timebuf)
+int rf_settimehex(int icdev, char *time_in)
 {
+    const char *timebuf = take(time_in);
     struct tm tm;
     memset(&tm, 0, sizeof tm);
     if (!RF_OK(icdev) || sscanf(timebuf, "%d-%d-%d %d:%d:%d", &tm.tm_year, &tm.tm_mon, &tm.tm_mday, &tm.tm_hour, &tm.tm_min, &tm.tm_sec) != 6) return 1;
@@ -665,8 +710,8 @@ static int des_hex(const char *key, const char *src, int msglen, char *dest, int
     return 0;
 }
 
-int rf_encrypt(const char *key, const char *ptrsource, int msglen, char *ptrdest) { return des_hex(key, ptrsource, msglen, ptrdest, 0); }
-int rf_decrypt(const char *key, const char *ptrsource, int msglen, char *ptrdest) { return des_hex(key, ptrsource, msglen, ptrdest, 1); }
+int rf_encrypt(char *key, char *ptrsource, int msglen, char *ptrdest) { const char *k = take(key); return des_hex(k, take(ptrsource), msglen, ptrdest, 0); }
+int rf_decrypt(char *key, char *ptrsource, int msglen, char *ptrdest) { const char *k = take(key); return des_hex(k, take(ptrsource), msglen, ptrdest, 1); }
 
 /* ------------------------------------------------------------------ contact reader */
 
@@ -698,8 +743,9 @@ int get_status(int icdev, int *status)
 int setsc_md(int icdev, int mode) { return IC_OK(icdev) && (mode == 0 || mode == 1) ? 0 : -1; }
 short dv_beep(int icdev, short time) { return IC_OK(icdev) && time >= 0 ? 0 : -1; }
 
-int asc_hex(const char *asc, u8 *hex, int le)
+int asc_hex(char *asc_in, u8 *hex, int le)
 {
+    const char *asc = take(asc_in);
     if (le < 0 || (int)strlen(asc) < 2 * le) return -1;
     return unhex(asc, hex, (size_t)le);
 }
@@ -741,9 +787,10 @@ static short swr(int icdev, int offset, int length, const char *data, u8 *mem, i
     return 0;
 }
 
-short swr_4428(int icdev, short offset, short length, const char *data) { return swr(icdev, offset, length, data, C.mem28, 1021, C.prot28, verified28); }
-short swr_4442(int icdev, short offset, short length, const char *data)
+short swr_4428(int icdev, short offset, short length, char *data) { return swr(icdev, offset, length, take(data), C.mem28, 1021, C.prot28, verified28); }
+short swr_4442(int icdev, short offset, short length, char *data_in)
 {
+    const char *data = take(data_in);
     u8 prot[32] = {0};
     memcpy(prot, C.prot42, 4);
     return swr(icdev, offset, length, data, C.mem42, 256, prot, verified42);
@@ -765,8 +812,8 @@ static short csc(int icdev, int le, const char *data, const u8 *psc, int n, int 
     return 0;
 }
 
-short csc_4428(int icdev, short le, const char *data) { return csc(icdev, le, data, C.psc28, 2, &C.err28, 8, &verified28); }
-short csc_4442(int icdev, short le, const char *data) { return csc(icdev, le, data, C.psc42, 3, &C.err42, 3, &verified42); }
+short csc_4428(int icdev, short le, char *data) { return csc(icdev, le, take(data), C.psc28, 2, &C.err28, 8, &verified28); }
+short csc_4442(int icdev, short le, char *data) { return csc(icdev, le, take(data), C.psc42, 3, &C.err42, 3, &verified42); }
 
 static short wsc(int icdev, int le, const char *data, u8 *psc, int n, int verified)
 {
@@ -780,8 +827,8 @@ static short wsc(int icdev, int le, const char *data, u8 *psc, int n, int verifi
     return 0;
 }
 
-short wsc_4428(int icdev, short le, const char *data) { return wsc(icdev, le, data, C.psc28, 2, verified28); }
-short wsc_4442(int icdev, short le, const char *data) { return wsc(icdev, le, data, C.psc42, 3, verified42); }
+short wsc_4428(int icdev, short le, char *data) { return wsc(icdev, le, take(data), C.psc28, 2, verified28); }
+short wsc_4442(int icdev, short le, char *data) { return wsc(icdev, le, take(data), C.psc42, 3, verified42); }
 
 static int rsc(int icdev, int le, char *buf, const u8 *psc, int n, int verified)
 {
@@ -799,8 +846,9 @@ int rsc_4442(int icdev, int le, char *buf) { return rsc(icdev, le, buf, C.psc42,
 
 /* sett is the pad's port number; cmd 1 reads the entry, 2 the confirming entry. The entry is
  * written into the caller's buffer without a terminator, as far as the buffer reaches. */
-int Readkey(const char *sett, char *rdata, int cmd)
+int Readkey(char *sett_in, char *rdata, int cmd)
 {
+    const char *sett = take(sett_in);
     const char *e;
     char *end;
     long port = strtol(sett, &end, 10);
