@@ -22,6 +22,7 @@ GO
 if not exists (select * from svcc04)
 insert into svcc04 (cgsh, ccxdm, ccxmc, ccp, ltybs)
 select '01', 'FV7160', '宝来1.6', 'VW', '0'
+union all select '01', 'FV7161', '宝来1.6自动', 'VW', '0'
 union all select '01', 'FV7200', 'A4L 2.0T', 'AUDI', '0'
 union all select '01', 'FV7140', '捷达1.4', 'VW', '1'
 GO
