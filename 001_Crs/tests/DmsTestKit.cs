@@ -57,10 +57,7 @@ namespace DmsTests
                     {
                         done.Add(f);
                         if (f.Name != "frmRegisterDMS" || dms.Length == 0) { f.Close(); continue; }
-                        Type(f, "txtServer", dms[0]);
-                        Type(f, "txtDatabase", dms[1]);
-                        Type(f, "txtUser", dms[2]);
-                        Type(f, "txtPassword", dms[3]);
+                        Fill(f, dms);
                         // pressed after this tick returns, so the timer goes on closing the boxes the click opens
                         f.BeginInvoke(new Action(() => ((Button)f.Controls.Find("btnRegist", true)[0]).PerformClick()));
                     }
@@ -70,9 +67,18 @@ namespace DmsTests
             }
         }
 
-        public static void Type(Form f, string name, string text)
+        // Shows the register form, types server, database, user and password and presses 注册.
+        public static void Register(Form form, string[] dms)
         {
-            f.Controls.Find(name, true)[0].Text = text;
+            form.Show();
+            Fill(form, dms);
+            Modal(() => ((Button)form.Controls.Find("btnRegist", true)[0]).PerformClick());
+        }
+
+        static void Fill(Form f, string[] dms)
+        {
+            string[] boxes = { "txtServer", "txtDatabase", "txtUser", "txtPassword" };
+            for (int i = 0; i < boxes.Length; i++) f.Controls.Find(boxes[i], true)[0].Text = dms[i];
         }
     }
 }

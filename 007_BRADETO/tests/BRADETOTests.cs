@@ -1,4 +1,3 @@
-using System.Windows.Forms;
 using DmsTests;
 using Xunit;
 
@@ -17,12 +16,7 @@ namespace BRADETO.Tests
             Club.Load(Db);
             Club.Sql(Db, "delete from tb_ywcs where fcsmc like 'SRT%'");
             var form = new frmRegisterDMS(Club.Conn(Db), Db);
-            form.Show();
-            Club.Type(form, "txtServer", Dms[0]);
-            Club.Type(form, "txtDatabase", Dms[1]);
-            Club.Type(form, "txtUser", Dms[2]);
-            Club.Type(form, "txtPassword", Dms[3]);
-            Club.Modal(() => ((Button)form.Controls.Find("btnRegist", true)[0]).PerformClick());
+            Club.Register(form, Dms);
             Assert.True(form.isSuccess);
             PublicClass.DMSConnectString = "";
         }
