@@ -1,0 +1,36 @@
+-- Made-up data for the card and member jobs of issue 13 (station 10001 of 004_MC/db/SVW.sql), in a
+-- club database the program has started on once (its tables exist): a clerk who may do member
+-- business (login 1301, password 13), two classes, the lists the card form offers, four cars of
+-- which two hold cards, a registered card range and two referral business types.
+delete from sys_user where fuserid='1301'
+delete from sys_right where fuserid='1301'
+delete from tb_user where fuserid='1301'
+insert into sys_user(fuserid,fname,fpwd) values('1301','张三','13')
+insert into sys_right(fuserid,frightcode,frightname,fright,ftype,fdetail,formname,fdisplay) select '1301',frightcode,frightname,'Y',ftype,fdetail,formname,fdisplay from sys_right where fuserid='123456'
+insert into tb_user(fuserid,fname) values('1301','张三')
+GO
+delete from tb_card_class where fcmpno='10001'
+insert into tb_card_class(fclsno,fupcore,fcmpno,fclsname,ffwgw) values(1,0,'10001','普通卡','否')
+insert into tb_card_class(fclsno,fupcore,fcmpno,fclsname,ffwgw) values(2,1000,'10001','金卡','否')
+delete from tb_card_para where fcmpno='10001' and fparatype in ('车辆性质','职业')
+insert into tb_card_para(fcmpno,fparatype,fparaname,forder) values('10001','车辆性质','私家车','1')
+insert into tb_card_para(fcmpno,fparatype,fparaname,forder) values('10001','职业','教师','1')
+delete from tb_card_process where fcmpno='10001'
+insert into tb_card_process(fprocess,fno,fcmpno) values('前台',1,'10001')
+delete from tb_zgxx where fzgdm='Z13'
+insert into tb_zgxx(fzgdm,fxm,fisfwgw) values('Z13','王顾问','是')
+delete from tb_card_operation where fcmpno='10001'
+insert into tb_card_operation(fopername,fcmpno,fno) values('新车销售','10001',1)
+insert into tb_card_operation(fopername,fcmpno,fno) values('保险续保','10001',2)
+GO
+delete from tb_cl where fpzh like '苏A1300_' or fpzh like '苏B1300_'
+insert into tb_cl(fpzh,fkhh,fkhmc,fdph,fcllx,flxr,flxdh,fmobile,fclxz,flzrq) values('苏A13001','K1301','张一','LSV13000000000001','帕萨特','张一','025-1301','13900001301','私家车','2020-05-01')
+insert into tb_cl(fpzh,fkhh,fkhmc,fdph,fcllx,flxr,flxdh,fmobile,fclxz,flzrq) values('苏A13002','K1302','李二','LSV13000000000002','途观','李二','025-1302','13900001302','私家车','2021-06-01')
+insert into tb_cl(fpzh,fkhh,fkhmc,fdph,fcllx,flxr,flxdh,fmobile,fclxz,flzrq) values('苏A13003','K1303','王三','LSV13000000000003','朗逸','王三','025-1303','13900001303','私家车','2022-07-01')
+insert into tb_cl(fpzh,fkhh,fkhmc,fdph,fcllx,flxr,flxdh,fmobile,fclxz,flzrq) values('苏A13004','K1304','赵四','LSV13000000000004','速腾','赵四','025-1304','13900001304','私家车','2023-08-01')
+delete from tb_card_member where fcmpno='10001' and fmcardno like '130000000%'
+insert into tb_card_member(fmcardno,fclsno,fissudate,fvaliddate,fstate,fpzh,fdph,fcllx,fkhmc,flxr,fmobile,fcmpno,fpoint,ftotalpoint,fmoney,fpassword) values('13000000001',1,'2024-01-10','2099-12-31','正常','苏A13001','LSV13000000000001','帕萨特','张一','张一','13900001301','10001',120,120,0,'888888')
+insert into tb_card_member(fmcardno,fclsno,fissudate,fvaliddate,fstate,fpzh,fdph,fcllx,fkhmc,flxr,fmobile,fcmpno,fpoint,ftotalpoint,fmoney,fpassword) values('13000000002',2,'2024-02-20','2099-12-31','正常','苏A13002','LSV13000000000002','途观','李二','李二','13900001302','10001',300,800,100,'123456')
+delete from tb_card_regist where fcmpno='10001'
+insert into tb_card_regist(fcmpno,fregno,fbeginno,fendno,fserial) values('10001','R13','13000000001','13000000099','MADEUP130013')
+GO
