@@ -128,6 +128,11 @@ Public Class DockTheme
         Protected Overrides Function GetTabBounds(ByVal tab As Tab) As Rectangle
             Return Rectangle.Empty
         End Function
+
+        ''' <summary>The strip lies over the whole panel: hidden while no window is hidden automatically.</summary>
+        Protected Overrides Sub OnRefreshChanges()
+            Visible = PanesTop.Count + PanesBottom.Count + PanesLeft.Count + PanesRight.Count > 0
+        End Sub
     End Class
 
     Private Class Outline
