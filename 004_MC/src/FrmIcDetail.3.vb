@@ -111,7 +111,7 @@ Partial Public Class FrmIcDetail
         Txtdjmoney.Text = GetICMoney(PIcStart.Trim & TxtIckh.Text.Trim, "代金券") '代金券
         Txtknje.Text = GetICMoney(PIcStart.Trim & TxtIckh.Text.Trim, "现金") '可用金额 
         txtTotalJf.Text = dstmp.Tables(0).Rows(0).Item("ftotalpoint").ToString.Trim '积分累计
-        dtpClby.Text = dstmp.Tables(0).Rows(0).Item("fbyrq").ToString.Trim '车辆保养日期
+        dtpClby.Value = dstmp.Tables(0).Rows(0).Item("fbyrq") '车辆保养日期
         txtCsxfPwd.Text = dstmp.Tables(0).Rows(0).Item("fpassword").ToString.Trim '初始消费密码
         CmbSeller.Text = dstmp.Tables(0).Rows(0).Item("fseller").ToString.Trim 'f推荐人     
         cmbFwgw.Text = dstmp.Tables(0).Rows(0).Item("ffwgw").ToString.Trim 'f服务顾问

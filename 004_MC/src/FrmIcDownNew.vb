@@ -6,22 +6,24 @@ Public Class FrmIcDownNew
     Inherits FormBasePage
 
     Private strCardno As String = ""
-    Private strClsno As String = ""
+    Private strClsname As String = ""
 
-    Public Sub New(ByVal cardno As String, ByVal reason As String, ByVal clsno As String)
+    ''' <summary>clsname: the card's class as the class-change list shows it (its fclsname).</summary>
+    Public Sub New(ByVal cardno As String, ByVal reason As String, ByVal clsname As String)
         InitializeComponent()
         strCardno = cardno.Trim
-        strClsno = clsno.Trim
+        strClsname = clsname.Trim
         TxtReason.Text = reason
     End Sub
 
     Private Sub FrmIcDownNew_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim dt As DataTable = GetDatasetP("select fclsno,fclsname from tb_card_class with(nolock) where fcmpno=@p0 order by fclsno", gPara.gstrSSTCODE.Trim).Tables(0)
         Dim lower As DataTable = dt.Clone
+        Dim own() As DataRow = dt.Select("fclsname='" & strClsname.Replace("'", "''") & "'")
         TxtIckh.Text = strCardno
+        TxtClass.Text = strClsname
         For Each dr As DataRow In dt.Rows
-            If dr("fclsno").ToString.Trim = strClsno Then TxtClass.Text = dr("fclsname").ToString.Trim
-            If Val(dr("fclsno").ToString) < Val(strClsno) Then lower.ImportRow(dr)
+            If own.Length > 0 AndAlso CInt(dr("fclsno")) < CInt(own(0)("fclsno")) Then lower.ImportRow(dr)
         Next
         CmbClass.DisplayMember = "fclsname"
         CmbClass.ValueMember = "fclsno"

@@ -209,8 +209,8 @@ Public Class frmIcRecm_Opertion
     ''' </summary>
     Private Sub cmdnew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdnew.Click
         strEditFlag = "NEW"
-        dtpConcDate.Text = GetDateTime()
-        DtpRegisteDate.Text = GetDateTime()
+        dtpConcDate.Value = GetDateTime()
+        DtpRegisteDate.Value = GetDateTime()
         txtRegister.Text = gPara.gstrUserName.Trim
         txtOperationId.Text = GetMaxDjh("业务介绍").Trim()
         setControlEnabled()

@@ -72,12 +72,12 @@ Public Class frmIcRecm_OpertionMx
             ' no SelectedIndexChanged.
             CmbYwType_SelectedIndexChanged(Nothing, Nothing)
             txtRegister.Text = mydataset.Tables(0).Rows(0)("fRegister").ToString.Trim
-            DtpRegisteDate.Text = mydataset.Tables(0).Rows(0)("fRegisteDate").ToString.Trim
+            DtpRegisteDate.Value = mydataset.Tables(0).Rows(0)("fRegisteDate")
             txtRecmPzh.Text = mydataset.Tables(0).Rows(0)("fRecmPzh").ToString.Trim
             txtRecmPerson.Text = mydataset.Tables(0).Rows(0)("fRecmPerson").ToString.Trim
             txtRecmCustomName.Text = mydataset.Tables(0).Rows(0)("fRecmCustomName").ToString.Trim
             txtConcId.Text = mydataset.Tables(0).Rows(0)("fConcId").ToString.Trim
-            dtpConcDate.Text = mydataset.Tables(0).Rows(0)("fConcDate").ToString.Trim
+            dtpConcDate.Value = mydataset.Tables(0).Rows(0)("fConcDate")
             txtConcPersion.Text = mydataset.Tables(0).Rows(0)("fConcPerson").ToString.Trim
             txtSalesMan.Text = mydataset.Tables(0).Rows(0)("fSalesMan").ToString.Trim
             txtConcPzh.Text = mydataset.Tables(0).Rows(0)("fConcPzh").ToString.Trim

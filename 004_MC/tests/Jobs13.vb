@@ -52,9 +52,17 @@ Public Class Jobs13
         Return frm.GetType.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(frm)
     End Function
 
+    ''' <summary>The windows of a control and all inside it (a date picker shows its text only once it has one).</summary>
+    Private Shared Sub Made(ByVal c As Control)
+        c.Handle.ToString()
+        For Each child As Control In c.Controls
+            Made(child)
+        Next
+    End Sub
+
     ''' <summary>A form made and loaded the way the menu opens it.</summary>
     Private Shared Function Opened(ByVal frm As Form) As Form
-        frm.Handle.ToString()
+        Made(frm)
         Handler(frm, frm.GetType.Name & "_Load")
         Return frm
     End Function
@@ -157,6 +165,104 @@ Public Class Jobs13
         Assert.True(Said("会员卡初始化成功!"), String.Join(vbLf, boxes))
         Assert.Equal("0", Scalar("select count(*) from tb_card_member where fmcardno='13000000001'"))
         Assert.Equal("-1", Scalar("select fhyjb from tb_cl where fpzh='苏A13001'"))
+    End Sub
+
+    <Fact>
+    Public Sub MemberDetailShowsTheCardAndItsCarsTakeAFurtherCar()
+        subExcuteSQL("update tb_card_member set fstate='挂失' where fmcardno='13000000001'")
+        Answering(DialogResult.OK, Sub() Opened(New FrmIcDetail("13000000001", "LOOK")))
+        Assert.True(Said("该卡13000000001是:[挂失]状态,请查看！"), String.Join(vbLf, boxes))
+
+        Dim frm As Form = Opened(New FrmIcDetail("13000000002", "LOOK"))
+        Assert.Equal("李二|金卡|苏A13002|800.00", String.Join("|", Ctl(frm, "TxtKhmc").Text, Ctl(frm, "TxtClass").Text, Ctl(frm, "TxtPzh").Text, Ctl(frm, "txtTotalJf").Text))
+
+        Dim cars As Form = Opened(New frmIcMember_Car("13000000002"))
+        Ctl(cars, "txtDph").Text = "LSV1300000000"
+        Answering(DialogResult.OK, Sub() Handler(cars, "BtnOk_Click"))
+        Assert.True(Said("底盘号长度必须是17位!"), String.Join(vbLf, boxes))
+        Ctl(cars, "txtDph").Text = "LSV13000000000022"
+        Ctl(cars, "txtpzh").Text = "苏A13022"
+        Ctl(cars, "cmbCllx").Text = "途观"
+        Ctl(cars, "txtlxr").Text = "李二"
+        Ctl(cars, "txtMobile").Text = "13900001322"
+        Answering(DialogResult.Yes, Sub() Handler(cars, "BtnOk_Click"))
+        Assert.Equal("苏A13022|张三", Scalar("select fpzh+'|'+fjlr from tb_card_car where fmcardno='13000000002'"))
+        Assert.Equal(1, CType(Ctl(cars, "dgvCl"), DataGridView).Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ANewCustomerCarIsSavedWithItsCustomer()
+        Dim frm As Form = Opened(New FrmInsureNewKH_Jl("苏A13009", "", ""))
+        Ctl(frm, "cmb_clxz").Text = "私家车"
+        Ctl(frm, "txtKHMC").Text = "钱九"
+        Answering(DialogResult.OK, Sub() Handler(frm, "cmdDone_Click"))
+        Assert.True(Said("底盘号不能为空!"), String.Join(vbLf, boxes))
+        Ctl(frm, "txtVIN").Text = "LSV13000000000009"
+        Ctl(frm, "dtpGcrq").Value = New Date(2024, 3, 9)
+        Ctl(frm, "txtSJHM").Text = "13900001309"
+        Answering(DialogResult.OK, Sub() Handler(frm, "cmdDone_Click"))
+        Dim khh As String = Ctl(frm, "txtKhh").Text
+        Assert.Equal("钱九|LSV13000000000009|" & khh & "|2024-03-09", Scalar("select fkhmc+'|'+fdph+'|'+fkhh+'|'+convert(char(10),flzrq,120) from tb_cl where fpzh='苏A13009'"))
+        Assert.Equal("钱九", Scalar("select fkhmc from tb_kh where fkhh='" & khh & "'"))
+    End Sub
+
+    <Fact>
+    Public Sub APlateChangeMovesTheCarAndTheCardToTheNewPlate()
+        Dim frm As Form = Opened(New frmPzhChange)
+        Ctl(frm, "TxtOldPzh").Text = "苏A13002"
+        Ctl(frm, "TxtNewPzh").Text = "苏A13001"
+        Answering(DialogResult.Yes, Sub() Handler(frm, "BtnOk_Click"))
+        Assert.True(Said("系统存在该牌照号车辆的车辆信息，不更新此牌照!"), String.Join(vbLf, boxes))
+        Ctl(frm, "TxtNewPzh").Text = "苏B13002"
+        Answering(DialogResult.Yes, Sub() Handler(frm, "BtnOk_Click"))
+        Assert.True(Said("会员牌照号更改成功!"), String.Join(vbLf, boxes))
+        Assert.Equal("苏B13002|苏B13002", Scalar("select a.fpzh+'|'+b.fpzh from tb_card_member a join tb_cl b on a.fdph=b.fdph where a.fmcardno='13000000002'"))
+    End Sub
+
+    <Fact>
+    Public Sub AClassChangeLowersTheChosenMember()
+        Dim frm As Form = Opened(New FrmIcClassChangeNew)
+        Ctl(frm, "TxtJjpzh").Text = "苏A13002"
+        Handler(frm, "BtnQueryJj_Click")
+        Dim row As DataGridViewRow = CType(Ctl(frm, "DgvDown"), DataGridView).Rows(0)
+        Assert.Equal("13000000002|金卡", row.Cells("ColJjIckh").Value.ToString.Trim & "|" & row.Cells("ColJjClsno").Value.ToString.Trim)
+
+        Dim down As Form = Opened(New FrmIcDownNew(PIcStart & row.Cells("ColJjIckh").Value.ToString.Trim, "", row.Cells("ColJjClsno").Value.ToString.Trim))
+        Ctl(down, "TxtReason").Text = "消费不足"
+        Answering(DialogResult.OK, Sub() Handler(down, "BtnOK_Click"))
+        Assert.True(Said("会员降级成功!"), String.Join(vbLf, boxes))
+        Assert.Equal("1", Scalar("select fclsno from tb_card_member where fmcardno='13000000002'"))
+        Assert.Equal("消费不足", Scalar("select freason from tb_card_operate where fmcardno='13000000002' and fopertype='降级'"))
+    End Sub
+
+    <Fact>
+    Public Sub AReferralIsRegisteredWithTheReferrersCar()
+        Dim frm As Form = Opened(New frmIcRecm_Opertion)
+        Handler(frm, "cmdnew_Click")
+        Ctl(frm, "CmbYwType").Text = "保险续保"
+        Ctl(frm, "txtConcId").Text = "BX-1301"
+        Ctl(frm, "TxtDealMoney").Text = "3000"
+        Answering(DialogResult.OK, Sub() Handler(frm, "cmdSave_Click"))
+        Assert.True(Said("介绍人为空不能为空!"), String.Join(vbLf, boxes))
+        Ctl(frm, "txtRecmPzh").Text = "苏A13001"
+        Handler(frm, "txtRecmPzh_Validated")
+        Assert.Equal("张一", Ctl(frm, "txtRecmPerson").Text)
+        Answering(DialogResult.Yes, Sub() Handler(frm, "cmdSave_Click"))
+        Assert.True(Said("业务介绍登记成功!"), String.Join(vbLf, boxes))
+        Assert.Equal("保险续保|张一|BX-1301|3000", Scalar("select foperationtype+'|'+frecmperson+'|'+fconcid+'|'+cast(cast(fdealmoney as int) as varchar) from tb_card_recm_operation where fcmpno='10001' and frecmpzh='苏A13001'"))
+    End Sub
+
+    <Fact>
+    Public Sub CardSelectionListsTheValidCardsOfAPlate()
+        Dim frm As Form = Opened(New frmSelCard)
+        Dim grid As DataGridView = Ctl(frm, "dgv_CL")
+        Assert.True(grid.Rows.Count >= 2)
+        Ctl(frm, "txtPzh").Text = "苏A13002"
+        Handler(frm, "btn_query_Click")
+        Assert.Equal(1, grid.Rows.Count)
+        grid.Rows(0).Selected = True
+        Handler(frm, "BtnOk_Click")
+        Assert.Equal("13000000002", Ctl(frm, "strCardNo"))
     End Sub
 
 End Class

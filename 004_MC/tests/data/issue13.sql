@@ -34,3 +34,11 @@ insert into tb_card_member(fmcardno,fclsno,fissudate,fvaliddate,fstate,fpzh,fdph
 delete from tb_card_regist where fcmpno='10001'
 insert into tb_card_regist(fcmpno,fregno,fbeginno,fendno,fserial) values('10001','R13','13000000001','13000000099','MADEUP130013')
 GO
+delete from tb_cllx where fcllx in ('帕萨特','途观')
+insert into tb_cllx(fcllx,fcxmc) values('帕萨特','帕萨特 1.8T')
+insert into tb_cllx(fcllx,fcxmc) values('途观','途观 2.0T')
+delete from tb_cl where fpzh in ('苏A13009','苏B13002')
+delete from tb_card_car where fcmpno='10001'
+delete from tb_card_operate where fcmpno='10001' and fmcardno like '130000000%'
+delete from tb_card_recm_operation where fcmpno='10001'
+GO
