@@ -31,3 +31,8 @@ GO
 -- IC-card settlements of work orders (004_MC FrmIcYwjs/FrmIcFYwjs write them; the upgrade adds fclsno)
 if object_id('tb_icjsxx') is null create table tb_icjsxx (ickh varchar(30) not null default '', ickhh varchar(20) not null default '', icwts varchar(30) not null default '', icwxz varchar(20) not null default '', icjssj datetime null, icljfy decimal(18,2) not null default 0, icsjfy decimal(18,2) not null default 0, icdqjf decimal(18,2) not null default 0, icsjjf decimal(18,2) not null default 0, icfjsbz varchar(1) not null default 'F', icczy varchar(30) not null default '', fzje decimal(18,2) not null default 0, fgsf decimal(18,2) not null default 0, fclf decimal(18,2) not null default 0, fxse decimal(18,2) not null default 0, fqtf decimal(18,2) not null default 0, fyszk decimal(18,2) not null default 0, fyjsdjh varchar(20) not null default '', fjsrq datetime null, ffjsbz varchar(1) not null default 'F', fjsdjh varchar(20) not null default '', fxsdjh varchar(20) not null default '', fkhh varchar(20) not null default '', fwtsh varchar(20) not null default '', fwxjs varchar(1) not null default '')
 GO
+-- columns the club writes into the dealer's car and customer records (004_MC FrmInsureNewKH_Jl: new customer car)
+if not exists (select * from syscolumns where name='fsbbz' and id=object_id('tb_cl')) alter table tb_cl add fsbbz int not null default 0
+GO
+if not exists (select * from syscolumns where name='fpydm' and id=object_id('tb_kh')) alter table tb_kh add fpydm varchar(30) not null default ''
+GO
