@@ -1,0 +1,157 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Text.RegularExpressions
+Imports System.Windows.Forms
+Imports MC
+
+''' <summary>
+''' Issue 16's query, analysis, parameter and message screens through their own code, on database
+''' mc_j16t through the SQL Server stand-in, with the made-up data of tests/data/issue16.sql
+''' (station 10001, cards 16000000001 of 周一 and 16000000002 of 吴二, clerk 张三, typed cards).
+''' </summary>
+Public Class Jobs16
+
+    ''' <summary>The title and fields of each dialog the last Answered call met, in order.</summary>
+    Private ReadOnly seen As New List(Of String)
+
+    Public Sub New()
+        OpenConnect("Persist Security Info=False;User ID=sa;Password=Club2026;Initial Catalog=mc_j16t;Server=127.0.0.1;Connection timeout=30")
+        Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
+        While Not File.Exists(Path.Combine(dir, "004_MC/tests/data/issue16.sql"))
+            dir = Path.GetDirectoryName(dir)
+        End While
+        Run(Path.Combine(dir, "004_MC/db/SVW.sql"))
+        If GetScalar("select count(*) from sysobjects where name='tb_card_member'") = 0 Then funAlterDB()
+        Run(Path.Combine(dir, "004_MC/tests/data/issue16.sql"))
+        gPara.gstrSSTCODE = "10001"
+        gPara.gstrUserName = "张三"
+        PIcStart = ""
+        PIcLen = 11
+        PIcType = "C"
+    End Sub
+
+    Private Shared Sub Run(ByVal script As String)
+        For Each batch As String In Regex.Split(File.ReadAllText(script), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase)
+            If batch.Trim <> "" Then subExcuteSQL(batch)
+        Next
+    End Sub
+
+    ''' <summary>Calls a (private) member of the form; a handler gets no sender and the given or empty arguments.</summary>
+    Private Shared Function Press(ByVal frm As Object, ByVal name As String, Optional ByVal e As EventArgs = Nothing) As Object
+        Dim m As MethodInfo = frm.GetType.GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
+        If m.GetParameters.Length = 0 Then Return m.Invoke(frm, Nothing)
+        If e Is Nothing Then e = If(m.GetParameters(1).ParameterType Is GetType(System.ComponentModel.CancelEventArgs), New System.ComponentModel.CancelEventArgs, EventArgs.Empty)
+        Return m.Invoke(frm, New Object() {Nothing, e})
+    End Function
+
+    ''' <summary>A control or field of the form by name.</summary>
+    Private Shared Function C(ByVal frm As Object, ByVal name As String) As Object
+        Dim p As PropertyInfo = frm.GetType.GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
+        If p IsNot Nothing Then Return p.GetValue(frm, Nothing)
+        Return frm.GetType.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(frm)
+    End Function
+
+    ''' <summary>The form made and loaded as the menu opens it.</summary>
+    Private Shared Function Opened(Of T As Form)(ByVal frm As T) As T
+        frm.Handle.ToString()
+        Press(frm, frm.GetType.Name & "_Load")
+        Return frm
+    End Function
+
+    ''' <summary>
+    ''' Runs the action and answers every modal window it opens: a tick list gets the given entries
+    ''' ticked and OK, a message box the given answer. Keeps each window's title and texts.
+    ''' </summary>
+    Private Function Answered(ByVal answer As DialogResult, ByVal action As Action, ByVal ParamArray ticks As String()) As String
+        seen.Clear()
+        Dim tmr As New Timer With {.Interval = 200}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
+                                     If Not f.Modal OrElse f.DialogResult <> DialogResult.None OrElse Not f.Visible Then Continue For
+                                     Dim text As String = f.Text
+                                     For Each fi As FieldInfo In f.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic)
+                                         If fi.FieldType Is GetType(String) Then text &= "|" & CStr(fi.GetValue(f))
+                                     Next
+                                     For Each box As Control In f.Controls.Find("txtBzsm", True)
+                                         text &= "|" & box.Text
+                                     Next
+                                     seen.Add(text)
+                                     If TypeOf f Is frmIcLook Then
+                                         For Each r As DataGridViewRow In CType(C(f, "dgvLook"), DataGridView).Rows
+                                             r.Cells("colSel").Value = ticks.Contains(r.Cells("colValue").Value.ToString)
+                                         Next
+                                         GetType(frmIcLook).GetMethod("BtnOK_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, New Object() {Nothing, EventArgs.Empty})
+                                     Else
+                                         f.DialogResult = answer
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        Try
+            action()
+        Finally
+            tmr.Dispose()
+        End Try
+        Return String.Join(vbLf, seen)
+    End Function
+
+    Private Shared Function Scalar(ByVal sql As String) As String
+        Return Convert.ToString(GetScalar(sql)).Trim
+    End Function
+
+    Private Shared Function Column(ByVal grid As DataGridView, ByVal col As String) As String
+        Return String.Join("|", grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) Convert.ToString(r.Cells(col).Value).Trim).ToArray)
+    End Function
+
+    <Fact>
+    Public Sub OperationLogListsTheChosenTypesOfACard()
+        Dim frm As FrmIcOperHistory = Opened(New FrmIcOperHistory)
+        Press(frm, "btnCheck_Click")
+        Assert.Equal("发卡|发卡|挂失", Column(C(frm, "dgv"), "ColYwlx"))
+        Press(frm, "btnCancel_Click")
+        C(frm, "TxtHykh").Text = "00000001"
+        Answered(DialogResult.OK, Sub() Press(frm, "BtnXz_Click"), "挂失")
+        Assert.Equal("挂失", C(frm, "TxtYwlx").Text)
+        Press(frm, "btnCheck_Click")
+        Assert.Equal("16000000001|钱包丢失|张三", Column(C(frm, "dgv"), "ColHykh") & "|" & Column(C(frm, "dgv"), "ColFsyy") & "|" & Column(C(frm, "dgv"), "ColCzy"))
+        Assert.Equal("共有 1 条记录", C(frm, "Lblsl").Text)
+    End Sub
+
+    <Fact>
+    Public Sub ReferralReportCountsEachReferrersBusiness()
+        Dim frm As New FrmIcRecm_OperationCheck
+        Opened(frm)
+        C(frm, "txtpzh").Text = "苏A16001"
+        Press(frm, "btnCheck_Click")
+        Assert.Equal("JS1601|JS1602", Column(C(frm, "dgvdj"), "coloperationid"))
+        Assert.Equal("保险续保:1|新车销售:1", String.Join("|", CType(C(frm, "dgvhz"), DataGridView).Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) Convert.ToString(r.Cells("coloperationtypehj").Value).Trim & ":" & Convert.ToString(r.Cells("colcount").Value)).OrderBy(Function(s) s).ToArray))
+        Dim grid As DataGridView = C(frm, "dgvdj")
+        grid.CurrentCell = grid.Rows(0).Cells("colbzsm")
+        Assert.Contains("|介绍同事买车", Answered(DialogResult.OK, Sub() Press(frm, "dgvdj_CellDoubleClick", New DataGridViewCellEventArgs(grid.Columns("colbzsm").Index, 0))))
+    End Sub
+
+    <Fact>
+    Public Sub PackageListShowsTheCardsItemsAndBalances()
+        Dim frm As frmIcTcls = Opened(New frmIcTcls("16000000001"))
+        Assert.Equal("洗车券|保养工时", Column(C(frm, "DgvTcxs"), "Colxmmc"))
+        Assert.Equal("|2026-12-31", Column(C(frm, "DgvTcxs"), "Colxfjzrq"))
+        Assert.Equal("300", C(frm, "txtTotalJf").Text)
+    End Sub
+
+    <Fact>
+    Public Sub ADiscountRuleIsSavedForTheTickedClassesAndRepairTypes()
+        Dim frm As frmIcDiscount = Opened(New frmIcDiscount)
+        Press(frm, "btnAdd_Click")
+        Answered(DialogResult.OK, Sub() Press(frm, "btnJb_Click"), "1", "2")
+        Assert.Equal("1|2", C(frm, "TxtSyjb").Text)
+        Answered(DialogResult.OK, Sub() Press(frm, "BtnXl_Click"), "保养")
+        Assert.Equal("保养", C(frm, "TxtXllx").Text)
+        Assert.Contains("请输入一个优惠率!", Answered(DialogResult.OK, Sub() Press(frm, "BtnOk_Click")))
+        C(frm, "TxtGs").Text = "15"
+        C(frm, "TxtWx").Text = "10"
+        Answered(DialogResult.OK, Sub() Press(frm, "BtnOk_Click"))
+        Assert.Equal("1|2|保养|0.15|0.10|0|120", Scalar("select fclsno+'|'+fxllx+'|'+cast(cast(fgsdisc as decimal(9,2)) as varchar)+'|'+cast(cast(fwxcldisc as decimal(9,2)) as varchar)+'|'+cast(fageb as varchar)+'|'+cast(fagee as varchar) from tb_card_discountrule where fcmpno='10001'"))
+        Assert.Equal("15.00", Column(C(frm, "Dgv"), "ColGs"))
+    End Sub
+
+End Class

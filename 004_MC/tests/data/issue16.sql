@@ -1,0 +1,33 @@
+-- Made-up data for the query, analysis, parameter and message jobs of issue 16 (station 10001 of
+-- 004_MC/db/SVW.sql), in a club database the program has started on once (its tables exist):
+-- two classes, two members with cards 16000000001 (苏A16001) and 16000000002 (苏A16002), their
+-- card operations, a referral of each, package items of the first card, repair types and car types.
+delete from tb_card_class where fcmpno='10001'
+insert into tb_card_class(fclsno,fupcore,fcmpno,fclsname,ffwgw) values(1,0,'10001','普通卡','否')
+insert into tb_card_class(fclsno,fupcore,fcmpno,fclsname,ffwgw) values(2,1000,'10001','金卡','否')
+delete from tb_card_member where fmcardno like '1600000000_'
+insert into tb_card_member(fmcardno,fclsno,fstate,fvaliddate,fpzh,fkhmc,fdph,fcmpno,ftotalpoint) values('16000000001',1,'正常','2099-12-31','苏A16001','周一','LSV16000000000001','10001',300)
+insert into tb_card_member(fmcardno,fclsno,fstate,fvaliddate,fpzh,fkhmc,fdph,fcmpno,ftotalpoint) values('16000000002',2,'正常','2099-12-31','苏A16002','吴二','LSV16000000000002','10001',1200)
+delete from tb_card_operate where fcmpno='10001'
+insert into tb_card_operate(fmcardno,foperno,fopertype,fdate,fuser,freason,fcmpno,fclsno,fmoney,fremark) values('16000000001','FK1601','发卡','2026-03-01 09:00','张三','','10001',1,100,'新车赠卡')
+insert into tb_card_operate(fmcardno,foperno,fopertype,fdate,fuser,freason,fcmpno,fclsno,fmoney,fremark) values('16000000002','FK1602','发卡','2026-03-02 10:00','李四','','10001',2,200,'')
+insert into tb_card_operate(fmcardno,foperno,fopertype,fdate,fuser,freason,fcmpno,fclsno,fmoney,fremark) values('16000000001','GS1601','挂失','2026-04-05 11:00','张三','钱包丢失','10001',1,0,'')
+insert into tb_card_operate(fmcardno,foperno,fopertype,fdate,fuser,freason,fcmpno,fclsno,fmoney,fremark) values('16000000001','CZ1601','会员储值','2026-04-06 11:00','张三','','10001',1,500,'')
+GO
+delete from tb_card_recm_operation where fcmpno='10001'
+insert into tb_card_recm_operation(foperationid,foperationtype,fregister,fregistedate,frecmpzh,frecmperson,fconcid,fcmpno,fbzsm) values('JS1601','新车销售','张三','2026-05-01','苏A16001','周一','HT-1601','10001','介绍同事买车')
+insert into tb_card_recm_operation(foperationid,foperationtype,fregister,fregistedate,frecmpzh,frecmperson,fconcid,fcmpno,fbzsm) values('JS1602','保险续保','张三','2026-05-02','苏A16001','周一','BX-1602','10001','')
+insert into tb_card_recm_operation(foperationid,foperationtype,fregister,fregistedate,frecmpzh,frecmperson,fconcid,fcmpno,fbzsm) values('JS1603','新车销售','李四','2026-06-01','苏A16002','吴二','HT-1603','10001','')
+delete from tb_card_itemdetail_flow where fcmpno='10001'
+insert into tb_card_itemdetail_flow(fno,fmcardno,fpackno,fitemtype,fitemname,fprice,fqty,fvalidlimit,flimitdate,fczy,fconsumetype,fconsumetime,fcmpno) values(1,'16000000001','TC1601','工时券','保养工时',100,2,'T','2026-12-31','张三','发放','2026-05-01 09:00','10001')
+insert into tb_card_itemdetail_flow(fno,fmcardno,fpackno,fitemtype,fitemname,fprice,fqty,fvalidlimit,fczy,fconsumetype,fconsumetime,fcmpno) values(2,'16000000001','TC1601','代金券','洗车券',20,5,'F','张三','发放','2026-05-01 09:00','10001')
+delete from tb_card_discountrule where fcmpno='10001'
+delete from tb_card_operatetype where fcmpno='10001'
+insert into tb_card_operatetype(fcmpno,fpxh,foperatetype) values('10001','1','发卡')
+insert into tb_card_operatetype(fcmpno,fpxh,foperatetype) values('10001','2','挂失')
+GO
+delete from tb_xllx where fxllx in ('保养','钣喷')
+insert into tb_xllx(fxllx) values('保养')
+insert into tb_xllx(fxllx) values('钣喷')
+delete from sys_user where fuserid in ('1601','1602')
+delete from sys_right where fuserid in ('1601','1602')
