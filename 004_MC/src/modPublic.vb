@@ -98,11 +98,17 @@ Module modPublic
         mTrans = Nothing
     End Sub
 
+    ''' <summary>Throws on failure; inside a transaction the transaction is rolled back first.</summary>
     Public Function GetDataset(ByVal sql As String) As DataSet
         Dim ds As New DataSet
-        Using da As New SqlDataAdapter(NewCommand(sql))
-            da.Fill(ds)
-        End Using
+        Try
+            Using da As New SqlDataAdapter(NewCommand(sql))
+                da.Fill(ds)
+            End Using
+        Catch
+            AbortTransaction()
+            Throw
+        End Try
         Return ds
     End Function
 
@@ -116,17 +122,21 @@ Module modPublic
         Try
             Return GetDataset(sql)
         Catch ex As Exception
-            AbortTransaction()
             WriteErrorTextNew("funGetDataSet", ex.Message & vbCrLf & sql)
             Return Nothing
         End Try
     End Function
 
-    ''' <summary>First column of the first row; Nothing when there is no row.</summary>
+    ''' <summary>First column of the first row; Nothing when there is no row. Fails as GetDataset does.</summary>
     Public Function GetScalar(ByVal sql As String) As Object
-        Using cmd As SqlCommand = NewCommand(sql)
-            Return cmd.ExecuteScalar()
-        End Using
+        Try
+            Using cmd As SqlCommand = NewCommand(sql)
+                Return cmd.ExecuteScalar()
+            End Using
+        Catch
+            AbortTransaction()
+            Throw
+        End Try
     End Function
 
     ''' <summary>1 when the statement ran, -1 when it failed.</summary>
