@@ -42,3 +42,13 @@ delete from tb_card_car where fcmpno='10001'
 delete from tb_card_operate where fcmpno='10001' and fmcardno like '130000000%'
 delete from tb_card_recm_operation where fcmpno='10001'
 GO
+delete from tb_kh where fkhh like 'K130_'
+insert into tb_kh(fkhh,fkhmc,fdh,flxr,fpydm) values('K1301','张一','025-1301','张一','ZY')
+insert into tb_kh(fkhh,fkhmc,fdh,flxr,fpydm) values('K1302','李二','025-1302','李二','LE')
+insert into tb_kh(fkhh,fkhmc,fdh,flxr,fpydm) values('K1303','王三','025-1303','王三','WS')
+insert into tb_kh(fkhh,fkhmc,fdh,flxr,fpydm) values('K1304','赵四','025-1304','赵四','ZS')
+GO
+-- the station's plates start with 苏: the plate boxes are filled with it
+delete from tb_ywcs where fcsmc='缺省牌照号'
+insert into tb_ywcs(fcstype,fcsmc,fcsvalue,fsm) values('CLUB','缺省牌照号','苏','')
+GO
