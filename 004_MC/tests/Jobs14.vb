@@ -1,0 +1,114 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Text.RegularExpressions
+Imports System.Windows.Forms
+Imports MC
+
+''' <summary>
+''' Issue 14's package, stored-value, collection and points jobs through the forms' own code, on
+''' database mc_j14t through the SQL Server stand-in, with the made-up data of tests/data/issue14.sql
+''' (station 10001, clerk 郑十四, cards 14000000001 and 14000000002, typed cards, no prefix).
+''' </summary>
+Public Class Jobs14
+
+    ''' <summary>The title and texts of each window the last Answered call met, in order.</summary>
+    Private ReadOnly seen As New List(Of String)
+
+    Public Sub New()
+        OpenConnect("Persist Security Info=False;User ID=sa;Password=Club2026;Initial Catalog=mc_j14t;Server=127.0.0.1;Connection timeout=30")
+        Run("004_MC/db/SVW.sql")
+        If GetScalar("select count(*) from sysobjects where name='tb_card_member'") = 0 Then funAlterDB()
+        Run("004_MC/tests/data/issue14.sql")
+        gPara.gstrSSTCODE = "10001"
+        gPara.gstrUserName = "郑十四"
+        PIcStart = ""
+        PIcLen = 11
+        PIcType = "C"
+    End Sub
+
+    Private Shared Sub Run(ByVal file As String)
+        Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
+        While Not IO.File.Exists(Path.Combine(dir, file))
+            dir = Path.GetDirectoryName(dir)
+        End While
+        For Each batch As String In Regex.Split(IO.File.ReadAllText(Path.Combine(dir, file)), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase)
+            If batch.Trim <> "" Then subExcuteSQL(batch)
+        Next
+    End Sub
+
+    ''' <summary>Calls a (private) member of the form; a handler gets no sender and the given or empty arguments.</summary>
+    Private Shared Function Press(ByVal frm As Object, ByVal name As String, Optional ByVal e As EventArgs = Nothing) As Object
+        Dim m As MethodInfo = frm.GetType.GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
+        If m.GetParameters.Length = 0 Then Return m.Invoke(frm, Nothing)
+        If e Is Nothing Then e = If(m.GetParameters(1).ParameterType Is GetType(System.ComponentModel.CancelEventArgs), New System.ComponentModel.CancelEventArgs, EventArgs.Empty)
+        Return m.Invoke(frm, New Object() {Nothing, e})
+    End Function
+
+    ''' <summary>A control or field of the form by name.</summary>
+    Private Shared Function C(ByVal frm As Object, ByVal name As String) As Object
+        Dim p As PropertyInfo = frm.GetType.GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
+        If p IsNot Nothing Then Return p.GetValue(frm, Nothing)
+        Return frm.GetType.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(frm)
+    End Function
+
+    ''' <summary>The form made and loaded as the menu opens it.</summary>
+    Private Shared Function Opened(Of T As Form)(ByVal frm As T) As T
+        frm.Handle.ToString()
+        Press(frm, frm.GetType.Name & "_Load")
+        Return frm
+    End Function
+
+    ''' <summary>
+    ''' Runs the action and answers every modal window it opens with the answer; a window of the
+    ''' program's own is given to fill first. Keeps each window's title and texts.
+    ''' </summary>
+    Private Function Answered(ByVal answer As DialogResult, ByVal action As Action, Optional ByVal fill As Action(Of Form) = Nothing) As String
+        seen.Clear()
+        Dim tmr As New Timer With {.Interval = 200}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
+                                     If Not f.Modal OrElse f.DialogResult <> DialogResult.None OrElse Not f.Visible Then Continue For
+                                     Dim text As String = f.Text
+                                     For Each fi As FieldInfo In f.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic)
+                                         If fi.FieldType Is GetType(String) Then text &= "|" & CStr(fi.GetValue(f))
+                                     Next
+                                     seen.Add(text)
+                                     If fill IsNot Nothing AndAlso f.GetType.Assembly Is GetType(FormBasePage).Assembly Then
+                                         fill(f)
+                                     Else
+                                         f.DialogResult = answer
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        Try
+            action()
+        Finally
+            tmr.Dispose()
+        End Try
+        Return String.Join(vbLf, seen)
+    End Function
+
+    Private Shared Function Scalar(ByVal sql As String) As String
+        Return Convert.ToString(GetScalar(sql)).Trim
+    End Function
+
+    <Fact>
+    Public Sub AStoredValueWithABonusGoesToTheCardsCash()
+        Dim frm As frmIChycz = Opened(New frmIChycz)
+        C(frm, "TxtIckh").Text = "14000000001"
+        Press(frm, "TxtIckh_Validating")
+        Assert.Equal("200", C(frm, "TxtJe").Text)
+        C(frm, "TxtConsumeMoney").Text = "500"
+        Press(frm, "TxtConsumeMoney_Validating")
+        C(frm, "txtZsje").Text = "50"
+        Dim said As String = Answered(DialogResult.OK, Sub() Press(frm, "BtnWrite_Click"))
+        Assert.Contains("储值金额：[500元] 赠送金额：[50元] 合计：[550元]", said)
+        Assert.Contains("储值成功!", said)
+        Assert.Equal("750", Scalar("select cast(fmoney as int) from tb_card_member where fmcardno='14000000001'"))
+        Assert.Equal(750.0, GetICMoney("14000000001", "现金"))
+        Assert.Equal("会员储值|550|500", Scalar("select fopertype+'|'+cast(cast(fmoney as int) as varchar)+'|'+cast(cast(fconsumemoney as int) as varchar) from tb_card_operate where fmcardno='14000000001'"))
+        Assert.Equal(1, CType(C(frm, "DgvTcxs"), DataGridView).Rows.Count)
+    End Sub
+
+End Class
