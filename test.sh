@@ -5,10 +5,14 @@ set -u
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
 dotnet build Enterprise.sln -nologo -v q -clp:ErrorsOnly || { echo "0 passed, 1 failed"; exit 1; }
+mkdir -p .run
 bash stubs/start.sh || { echo "0 passed, 1 failed"; exit 1; }
 if [ -z "${DISPLAY:-}" ]; then
-  Xvfb :97 -screen 0 1280x1024x24 >/dev/null 2>&1 &
-  XVFB=$!; export DISPLAY=:97; sleep 1
+  # an Xvfb of its own, on the first free display number
+  exec 3>.run/display; Xvfb -displayfd 3 -screen 0 1280x1024x24 >/dev/null 2>&1 &
+  XVFB=$!; exec 3>&-
+  for i in $(seq 50); do [ -s .run/display ] && break; sleep 0.1; done
+  export DISPLAY=:$(cat .run/display)
 fi
 packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
 runner="$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
@@ -16,7 +20,7 @@ mkdir -p .run/results; rm -f .run/results/*.xml
 status=0
 for dll in $(find . -path '*/tests/bin/*' -name '*.Tests.dll' -not -path '*/obj/*' | sort); do
   echo "== $dll"
-  mono "$runner" "$dll" -noshadow -xml ".run/results/$(basename "$dll" .dll).xml" || status=1
+  timeout 900 mono "$runner" "$dll" -noshadow -xml ".run/results/$(basename "$dll" .dll).xml" || status=1
 done
 [ -n "${XVFB:-}" ] && kill $XVFB 2>/dev/null
 python3 - <<'PY'
