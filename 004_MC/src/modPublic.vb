@@ -213,15 +213,22 @@ Module modPublic
     ''' <summary>
     ''' Next number of a kind of bill: the server date yyMMdd, the kind's letter and a 4-digit
     ''' running number that starts again each day (e.g. 200108E0001). Each kind has its row in
-    ''' tb_card_djbh; a new kind gets the next letter with its first number.
+    ''' tb_card_djbh; a new kind gets the first letter no kind has (A, E and P are seeded for
+    ''' 储值登记, 会员兑换 and 礼品批号, which FrmIcMemberczdjCheck tells apart by that letter).
     ''' </summary>
     Public Function F_CreatMaxDjh(ByVal kind As String) As String
         Dim strDay As String = GetDateTime().ToString("yyMMdd")
         Dim ds As New DataSet
         Using cmd As SqlCommand = NewCommand("update tb_card_djbh set flsh=case when frq=@p0 then flsh+1 else 1 end,frq=@p0 where fdjlx=@p1", strDay, kind.Trim)
             If cmd.ExecuteNonQuery() = 0 Then
-                cmd.CommandText = "select count(*) from tb_card_djbh"
-                cmd.Parameters.AddWithValue("@p2", ChrW(65 + CInt(cmd.ExecuteScalar()) Mod 26).ToString)
+                cmd.CommandText = "select fqz from tb_card_djbh"
+                Dim used As String = ""
+                Using r As SqlDataReader = cmd.ExecuteReader()
+                    While r.Read()
+                        used &= r(0).ToString
+                    End While
+                End Using
+                cmd.Parameters.AddWithValue("@p2", "ABCDEFGHIJKLMNOPQRSTUVWXYZ".First(Function(c) Not used.Contains(c)).ToString)
                 cmd.CommandText = "insert into tb_card_djbh(fdjlx,fqz,frq,flsh) values(@p1,@p2,@p0,1)"
                 cmd.ExecuteNonQuery()
             End If
