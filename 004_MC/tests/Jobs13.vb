@@ -145,10 +145,15 @@ Public Class Jobs13
         Answering(DialogResult.OK, Sub() Handler(jg, "TxtJgIckh_Validating"))
         Assert.Equal("苏A13001", Ctl(jg, "TxtJgPzh").Text)
         Ctl(jg, "TxtJgRemark").Text = "卡已找回"
+        Ctl(jg, "CmbJgSxf").Text = "是"
+        Ctl(jg, "TxtJgSxf").Text = "0"
+        Answering(DialogResult.OK, Sub() Handler(jg, "BtnJg_Click"))
+        Assert.True(Said("收费金额要大于0!"), String.Join(vbLf, boxes))
+        Ctl(jg, "TxtJgSxf").Text = "20"
         Answering(DialogResult.Yes, Sub() Handler(jg, "BtnJg_Click"))
         Assert.True(Said("解挂成功!"), String.Join(vbLf, boxes))
         Assert.Equal("正常", Scalar("select fstate from tb_card_member where fmcardno='13000000001'"))
-        Assert.Equal("1", Scalar("select count(*) from tb_card_operate where fmcardno='13000000001' and fopertype='解挂'"))
+        Assert.Equal("20.00", Scalar("select fsxf from tb_card_operate where fmcardno='13000000001' and fopertype='解挂'"))
     End Sub
 
     <Fact>
@@ -165,6 +170,17 @@ Public Class Jobs13
         Assert.True(Said("会员卡初始化成功!"), String.Join(vbLf, boxes))
         Assert.Equal("0", Scalar("select count(*) from tb_card_member where fmcardno='13000000001'"))
         Assert.Equal("-1", Scalar("select fhyjb from tb_cl where fpzh='苏A13001'"))
+    End Sub
+
+    <Fact>
+    Public Sub ACardHoldingCashIsNotInitialisedWithoutItsPassword()
+        Dim frm As Form = Opened(New frmIcCsh)
+        Ctl(frm, "TxtIckh").Text = "13000000002"
+        Handler(frm, "TxtIckh_Validating")
+        Answering(DialogResult.Yes, Sub() Handler(frm, "BtnCsh_Click"))
+        Assert.True(Said("该IC卡中有现金储值,金额为【100】元,是否继续?"), String.Join(vbLf, boxes))
+        Assert.True(Said("该IC卡中有现金储值,储值消费密码未输入!"), String.Join(vbLf, boxes))
+        Assert.Equal("1", Scalar("select count(*) from tb_card_member where fmcardno='13000000002'"))
     End Sub
 
     <Fact>

@@ -12,9 +12,11 @@ GO
 delete from tb_card_class where fcmpno='10001'
 insert into tb_card_class(fclsno,fupcore,fcmpno,fclsname,ffwgw) values(1,0,'10001','普通卡','否')
 insert into tb_card_class(fclsno,fupcore,fcmpno,fclsname,ffwgw) values(2,1000,'10001','金卡','否')
-delete from tb_card_para where fcmpno='10001' and fparatype in ('车辆性质','职业')
+delete from tb_card_para where fcmpno='10001' and fparatype in ('车辆性质','职业','兴趣爱好')
 insert into tb_card_para(fcmpno,fparatype,fparaname,forder) values('10001','车辆性质','私家车','1')
 insert into tb_card_para(fcmpno,fparatype,fparaname,forder) values('10001','职业','教师','1')
+insert into tb_card_para(fcmpno,fparatype,fparaname,forder) values('10001','兴趣爱好','摄影','1')
+insert into tb_card_para(fcmpno,fparatype,fparaname,forder) values('10001','兴趣爱好','旅游','2')
 delete from tb_card_process where fcmpno='10001'
 insert into tb_card_process(fprocess,fno,fcmpno) values('前台',1,'10001')
 delete from tb_zgxx where fzgdm='Z13'
@@ -51,4 +53,11 @@ GO
 -- the station's plates start with 苏: the plate boxes are filled with it
 delete from tb_ywcs where fcsmc='缺省牌照号'
 insert into tb_ywcs(fcstype,fcsmc,fcsvalue,fsm) values('CLUB','缺省牌照号','苏','')
+GO
+-- the 100 stored on card 13000000002 came from a deposit bill
+insert into tb_card_operate(fmcardno,foperno,fopertype,fdate,fuser,fcmpno,fclsno,fdpsttype,fconsumemoney,fremark) values('13000000002','240220D0001','会员储值','2024-02-20','张三','10001',2,'储值',100,'首次储值')
+GO
+-- a settled repair order of 苏A13003 for its service history
+delete from tb_jswts where fjsdjh='JS1303'
+insert into tb_jswts(fjsdjh,fwtsh,fkhh,fkhmc,fpzh,fywjd,fxlrq,fjsrq,fxllx,fgls,fdph,fzje) values('JS1303','WT1303','K1303','王三','苏A13003','已结算','2025-11-02','2025-11-03','保养',15000,'LSV13000000000003',680)
 GO
