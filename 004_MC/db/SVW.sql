@@ -96,3 +96,8 @@ if not exists (select * from syscolumns where name='fsbbz' and id=object_id('tb_
 GO
 if not exists (select * from syscolumns where name='fpydm' and id=object_id('tb_kh')) alter table tb_kh add fpydm varchar(30) not null default ''
 GO
+-- columns a card settlement and its undo write into the dealer's settled orders (004_MC FrmIcYwjs, FrmIcYwjs_WK, FrmIcFYwjs, FrmIcFYwjs_WK)
+if not exists (select * from syscolumns where name='fxsdjh' and id=object_id('tb_jswts')) alter table tb_jswts add fxsdjh varchar(20) not null default '', ficjsbz varchar(1) not null default 'F', fremark varchar(500) not null default '', fcarddjq decimal(18,2) not null default 0, fcardgsq decimal(18,2) not null default 0, fcardje decimal(18,2) not null default 0, fcardjf decimal(18,2) not null default 0
+GO
+if not exists (select * from syscolumns where name='fxsdjh' and id=object_id('tb_jszxx')) alter table tb_jszxx add fxsdjh varchar(20) not null default '', fjsyh varchar(30) not null default '', fse decimal(18,2) not null default 0, fjsfs varchar(20) not null default '', fjsdm varchar(20) not null default '', fkpje decimal(18,2) not null default 0, fzxxsje decimal(18,2) not null default 0, fcarddjq decimal(18,2) not null default 0, fcardgsq decimal(18,2) not null default 0, fcardje decimal(18,2) not null default 0, fcardjf decimal(18,2) not null default 0, fyzxcost decimal(18,2) not null default 0, fyxlcost decimal(18,2) not null default 0
+GO

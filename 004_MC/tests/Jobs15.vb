@@ -1,0 +1,127 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Text.RegularExpressions
+Imports System.Windows.Forms
+Imports MC
+
+''' <summary>
+''' Issue 15's settlement, undo and slip jobs through the forms' own code, on database mc_j15t
+''' through the SQL Server stand-in, with the made-up data of tests/data/issue15.sql (station 10001,
+''' clerk 钱十五, cards 15000000001 and 15000000002, typed cards, no prefix).
+''' </summary>
+Public Class Jobs15
+
+    Private ReadOnly seen As New List(Of String)
+
+    Public Sub New()
+        OpenConnect("Persist Security Info=False;User ID=sa;Password=Club2026;Initial Catalog=mc_j15t;Server=127.0.0.1;Connection timeout=30")
+        Run("004_MC/db/SVW.sql")
+        If GetScalar("select count(*) from sysobjects where name='tb_card_member'") = 0 Then funAlterDB()
+        Run("004_MC/tests/data/issue15.sql")
+        subExcuteSQL("delete from tb_icjsxx where ickh like '1500000000_'")
+        subExcuteSQL("delete from tb_jswts where fpzh in ('沪A12345','苏A15002')")
+        subExcuteSQL("delete from tb_jszxx where fpzh in ('沪A12345','苏A15002')")
+        gPara.gstrSSTCODE = "10001"
+        gPara.gstrUserName = "钱十五"
+        gPara.gstrUserID = "J15"
+        PIcStart = ""
+        PIcLen = 11
+        PIcType = "C"
+        Pstr_Icream = "F"
+        Pstr_Print_XP = "F"
+    End Sub
+
+    Private Shared Sub Run(ByVal file As String)
+        Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
+        While Not IO.File.Exists(Path.Combine(dir, file))
+            dir = Path.GetDirectoryName(dir)
+        End While
+        For Each batch As String In Regex.Split(IO.File.ReadAllText(Path.Combine(dir, file)), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase)
+            If batch.Trim <> "" Then subExcuteSQL(batch)
+        Next
+    End Sub
+
+    ''' <summary>Calls a (private) member of the form; a handler gets no sender and empty arguments.</summary>
+    Private Shared Function Press(ByVal frm As Object, ByVal name As String) As Object
+        Dim m As MethodInfo = frm.GetType.GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
+        If m.GetParameters.Length = 0 Then Return m.Invoke(frm, Nothing)
+        Dim e As EventArgs = If(m.GetParameters(1).ParameterType Is GetType(System.ComponentModel.CancelEventArgs), New System.ComponentModel.CancelEventArgs, EventArgs.Empty)
+        Return m.Invoke(frm, New Object() {Nothing, e})
+    End Function
+
+    ''' <summary>A control or field of the form by name.</summary>
+    Private Shared Function C(ByVal frm As Object, ByVal name As String) As Object
+        Dim p As PropertyInfo = frm.GetType.GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
+        If p IsNot Nothing Then Return p.GetValue(frm, Nothing)
+        Return frm.GetType.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(frm)
+    End Function
+
+    ''' <summary>Types the text into the box and leaves it (its Validating handler runs).</summary>
+    Private Shared Sub Type(ByVal frm As Object, ByVal box As String, ByVal text As String)
+        C(frm, box).Text = text
+        Press(frm, box & "_Validating")
+    End Sub
+
+    ''' <summary>Runs the action and answers every modal window it opens; keeps each window's title and texts.</summary>
+    Private Function Answered(ByVal answer As DialogResult, ByVal action As Action) As String
+        seen.Clear()
+        Dim tmr As New Timer With {.Interval = 200}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
+                                     If Not f.Modal OrElse f.DialogResult <> DialogResult.None OrElse Not f.Visible Then Continue For
+                                     Dim text As String = f.Text
+                                     For Each fi As FieldInfo In f.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic)
+                                         If fi.FieldType Is GetType(String) Then text &= "|" & CStr(fi.GetValue(f))
+                                     Next
+                                     seen.Add(text)
+                                     f.DialogResult = answer
+                                 Next
+                             End Sub
+        tmr.Start()
+        Try
+            action()
+        Finally
+            tmr.Dispose()
+        End Try
+        Return String.Join(vbLf, seen)
+    End Function
+
+    Private Shared Function Scalar(ByVal sql As String) As String
+        Return Convert.ToString(GetScalar(sql)).Trim
+    End Function
+
+    ''' <summary>FrmIcYwjs opened from the menu, card 15000000001 typed, order W2026001 (首保) with labour 80 and parts 120.</summary>
+    Private Function CardOrder() As FrmIcYwjs
+        Dim frm As New FrmIcYwjs
+        frm.Handle.ToString()
+        Press(frm, "FrmIcYwjs_Load")
+        Type(frm, "TxtXkIckh", "15000000001")
+        Type(frm, "txtWtsh", "W2026001")
+        C(frm, "cmbxllx").Text = "首保"
+        Type(frm, "tx_gshj", "80")
+        Type(frm, "tx_xlclhj", "120")
+        Return frm
+    End Function
+
+    ''' <summary>Puts the amount into the card item row of the given type, as typed into the grid.</summary>
+    Private Shared Sub Spend(ByVal frm As FrmIcYwjs, ByVal itemType As String, ByVal amount As Double)
+        Dim dgv As DataGridView = C(frm, "DgvCardPack")
+        For Each r As DataGridViewRow In dgv.Rows
+            If r.Cells("ColXmlb").Value.ToString.Trim = itemType Then r.Cells("Colbcsysl").Value = amount
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ACardSettlementTakesTheClassDiscountTheVoucherAndAddsPoints()
+        Dim frm As FrmIcYwjs = CardOrder()
+        Assert.Equal("2|金卡", C(frm, "TxtXkClass").Text)
+        Assert.Equal("0.1|0.05", CDbl(C(frm, "txtGsyhl").Text) & "|" & CDbl(C(frm, "txtPjyhl").Text))
+        Spend(frm, "工时券", 50)
+        Assert.Equal("77.00|114.00|141.00", C(frm, "ED_GSF").Text & "|" & C(frm, "ED_XLPJJE").Text & "|" & C(frm, "Ed_bcyszk").Text)
+        Dim said As String = Answered(DialogResult.Yes, Sub() Press(frm, "BtnJS_Click"))
+        Assert.Contains("当前会员结算成功!", said)
+        Assert.Equal("1014|50|50|300", Scalar("select cast(cast(fpoint as int) as varchar)+'|'+cast(cast(fgsmoney as int) as varchar)+'|'+cast(cast(fdjmoney as int) as varchar)+'|'+cast(cast(fmoney as int) as varchar) from tb_card_member where fmcardno='15000000001'"))
+        Assert.Equal("W2026001|141.00|14", Scalar("select icwts+'|'+cast(icsjfy as varchar)+'|'+cast(cast(icsjjf as int) as varchar) from tb_icjsxx where ickh='15000000001'"))
+        Assert.Equal("50", Scalar("select cast(fqty as int) from tb_card_itemdetail where fmcardno='15000000001' and fitemtype='工时券'"))
+    End Sub
+End Class

@@ -1,0 +1,44 @@
+-- Made-up data for the settlement jobs of issue 15 (station 10001 of 004_MC/db/SVW.sql), in a club
+-- database the program has started on once (its tables exist): clerk 钱十五 (login J15, password
+-- 15), classes 普通卡 (1) and 金卡 (2), cars 沪A12345 (the Crs DMS stand-in's car with orders
+-- W2026001 and W2026002) and 苏A15002, cards 15000000001 (金卡: 100 labour voucher, 50 voucher,
+-- 300 cash, 1000 points) and 15000000002 (普通卡, empty), discount rules by class and repair type,
+-- a points rule (10% of the total) and voucher/points caps for 金卡.
+delete from sys_user where fuserid='J15'
+delete from sys_right where fuserid='J15'
+insert into sys_user(fuserid,fname,fpwd) values('J15','钱十五','15')
+insert into sys_right(fuserid,frightcode,frightname,fright,ftype,fdetail,formname,fdisplay) select 'J15',frightcode,frightname,'Y',ftype,fdetail,formname,fdisplay from sys_right where len(fuserid)>=6
+delete from tb_card_class where fcmpno='10001'
+insert into tb_card_class(fclsno,fupcore,fcmpno,fclsname,ffwgw) values(1,0,'10001','普通卡','否')
+insert into tb_card_class(fclsno,fupcore,fcmpno,fclsname,ffwgw) values(2,100000,'10001','金卡','否')
+GO
+if not exists (select * from tb_xllx where fxllx='首保') insert into tb_xllx(fxllx) values('首保')
+if not exists (select * from tb_xllx where fxllx='一般维修') insert into tb_xllx(fxllx) values('一般维修')
+if not exists (select * from tb_crmcxdl where fcxdl='轿车') insert into tb_crmcxdl(fpp,fcxdl) values('日产','轿车')
+if not exists (select * from tb_cllx where fcllx='轩逸1.6XL') insert into tb_cllx(fcllx,fcxmc,fcrmcxdl) values('轩逸1.6XL','轩逸','轿车')
+delete from tb_cl where fpzh in ('沪A12345','苏A15002')
+insert into tb_cl(fpzh,fkhh,fkhmc,fdph,fcllx,flxr,flxdh,fmobile,fclxz,flzrq) values('沪A12345','K1501','张伟','LGBH12E01AY100001','轩逸1.6XL','张伟','021-55501234','13800001111','私家车','2024-03-20')
+insert into tb_cl(fpzh,fkhh,fkhmc,fdph,fcllx,flxr,flxdh,fmobile,fclxz,flzrq) values('苏A15002','K1502','孙十五','LSV15000000000002','轩逸1.6XL','孙十五','025-1502','13900001502','私家车','2025-01-10')
+GO
+delete from tb_card_member where fmcardno like '1500000000_'
+insert into tb_card_member(fmcardno,fclsno,fstate,fvaliddate,fpzh,fkhmc,fcllx,fcmpno,ftotalpoint,fpoint,fgsmoney,fdjmoney,fmoney,fpassword) values('15000000001',2,'正常','2099-12-31','沪A12345','张伟','轩逸1.6XL','10001',1000,1000,100,50,300,'1515')
+insert into tb_card_member(fmcardno,fclsno,fstate,fvaliddate,fpzh,fkhmc,fcllx,fcmpno,ftotalpoint) values('15000000002',1,'正常','2099-12-31','苏A15002','孙十五','轩逸1.6XL','10001',0)
+delete from tb_card_itemdetail where fmcardno like '1500000000_'
+delete from tb_card_itemdetail_flow where fmcardno like '1500000000_'
+delete from tb_card_operate where fmcardno like '1500000000_'
+delete from tb_card_discountMx where fmcardno like '1500000000_'
+insert into tb_card_itemdetail(fdjh,fmcardno,fpackno,fpackname,fitemno,fitemtype,fitemname,fprice,fqty,fvalidlimit,fcmpno) values('TC1501','15000000001','P15','保养套餐','GS15','工时券','保养工时',1,100,'F','10001')
+insert into tb_card_itemdetail(fdjh,fmcardno,fpackno,fpackname,fitemno,fitemtype,fitemname,fprice,fqty,fvalidlimit,fcmpno) values('TC1501','15000000001','P15','保养套餐','DJ15','代金券','维修代金券',1,50,'F','10001')
+insert into tb_card_itemdetail(fdjh,fmcardno,fpackno,fpackname,fitemno,fitemtype,fitemname,fprice,fqty,fvalidlimit,fcmpno) values('CZ1501','15000000001','XTCZ0001','现金储值','XJ000001','现金','预充值',1,300,'F','10001')
+insert into tb_card_itemdetail(fdjh,fmcardno,fpackno,fpackname,fitemno,fitemtype,fitemname,fprice,fqty,fvalidlimit,fcmpno) values('JF1501','15000000001','','','JF000001','积分','积分',1,1000,'F','10001')
+GO
+delete from tb_card_discountrule where fcmpno='10001'
+insert into tb_card_discountrule(fruleno,fclsno,fxllx,fcllx,fgsdisc,fwxcldisc,fxscldisc,fcmpno) values('R1501','2','','',0.1,0.05,0,'10001')
+insert into tb_card_discountrule(fruleno,fclsno,fxllx,fcllx,fgsdisc,fwxcldisc,fxscldisc,fcmpno) values('R1502','1','首保','轿车',0.2,0,0,'10001')
+delete from tb_card_discrule where fcmpno='10001'
+insert into tb_card_discrule(fruleno,frulemc,fopername,fstoredtype,fclsno,fjsgs,fyhtj,fjfsl,fminmoney,fmaxmoney,fyxts,fcmpno) values('J1501','结算积分','维修保养','积分','','总金额','按比率',10,0,0,365,'10001')
+delete from Tb_card_GsqXf where fcmpno='10001'
+delete from Tb_card_DjqXf where fcmpno='10001'
+delete from Tb_card_JFXf where fcmpno='10001'
+insert into Tb_card_DjqXf(fcmpno,fgzmc,fhyjb,fbl) values('10001','金卡代金券','2',10)
+insert into Tb_card_JFXf(fcmpno,fgzmc,fhyjb,fgssy,fdhdj,fbl,fcllx,fclxz) values('10001','金卡积分','2','T',0.1,50,'','')
