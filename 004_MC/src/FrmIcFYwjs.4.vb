@@ -183,6 +183,7 @@ Partial Public Class FrmIcFYwjs
                     strSql &= " group by fmcardno,fcmpno " & vbCrLf
                     strSql &= ") as b on a.fcmpno=b.fcmpno and a.fmcardno=b.fmcardno " & vbCrLf
                     strSql &= " where a.fmcardno='" & strCardNo.Replace("'", "''") & "' and a.fcmpno='" & gPara.gstrSSTCODE.Trim & "' "
+                    subExcuteSQL(strSql)
 
                 End If
                 If tmpGsq > 0 Then

@@ -124,4 +124,26 @@ Public Class Jobs15
         Assert.Equal("W2026001|141.00|14", Scalar("select icwts+'|'+cast(icsjfy as varchar)+'|'+cast(cast(icsjjf as int) as varchar) from tb_icjsxx where ickh='15000000001'"))
         Assert.Equal("50", Scalar("select cast(fqty as int) from tb_card_itemdetail where fmcardno='15000000001' and fitemtype='工时券'"))
     End Sub
+
+    <Fact>
+    Public Sub UndoingASettlementGivesBackTheVoucherAndThePointsSpentAndTakesBackThePointsEarned()
+        Dim pay As FrmIcYwjs = CardOrder()
+        Spend(pay, "工时券", 50)
+        Spend(pay, "积分", 100)
+        Assert.Equal("131.00", C(pay, "Ed_bcyszk").Text)
+        Assert.Contains("当前会员结算成功!", Answered(DialogResult.Yes, Sub() Press(pay, "BtnJS_Click")))
+        Assert.Equal("913|50", Scalar("select cast(cast(fpoint as int) as varchar)+'|'+cast(cast(fgsmoney as int) as varchar) from tb_card_member where fmcardno='15000000001'"))
+        Dim frm As New FrmIcFYwjs
+        frm.Handle.ToString()
+        Press(frm, "FrmIcFYwjs_Load")
+        Type(frm, "txtWtsh", "W2026001")
+        Assert.Equal("15000000001|50|10", C(frm, "TxtXkIckh").Text & "|" & C(frm, "txt_cardGsq").Text & "|" & C(frm, "txt_CardJf").Text)
+        Assert.Contains("请填写撤销结算说明!", Answered(DialogResult.OK, Sub() Press(frm, "BtnJS_Click")))
+        C(frm, "txtRemark").Text = "客户取消"
+        Assert.Contains("卡已经负撤销结算了!", Answered(DialogResult.Yes, Sub() Press(frm, "BtnJS_Click")))
+        Assert.Equal("1000|100|1000", Scalar("select cast(cast(fpoint as int) as varchar)+'|'+cast(cast(fgsmoney as int) as varchar)+'|'+cast(cast(ftotalpoint as int) as varchar) from tb_card_member where fmcardno='15000000001'"))
+        Assert.Equal(100.0, GetICMoney("15000000001", "工时券"))
+        Assert.Equal(1000.0, GetICMoney("15000000001", "积分"))
+        Assert.Equal("T", Scalar("select ffjsbz from tb_jswts where fwtsh='W2026001'"))
+    End Sub
 End Class
