@@ -146,4 +146,26 @@ Public Class Jobs15
         Assert.Equal(1000.0, GetICMoney("15000000001", "积分"))
         Assert.Equal("T", Scalar("select ffjsbz from tb_jswts where fwtsh='W2026001'"))
     End Sub
+
+    <Fact>
+    Public Sub ASettlementWithoutCardTakesTheRuleOfItsClassRepairTypeAndCarType()
+        Dim frm As New FrmIcYwjs_WK
+        frm.Handle.ToString()
+        Press(frm, "FrmIcYwjs_WK_Load")
+        Type(frm, "TxtXkIckh", "15000000002")
+        Assert.Equal("苏A15002|1|普通卡", C(frm, "txtXkpzh").Text & "|" & C(frm, "TxtXkClass").Text)
+        Type(frm, "txtWtsh", "W1502")
+        C(frm, "cmbxllx").Text = "首保"
+        Type(frm, "tx_gshj", "100")
+        Type(frm, "tx_xlclhj", "50")
+        Assert.Equal("80.00|50.00|130.00", C(frm, "ED_GSF").Text & "|" & C(frm, "ED_XLPJJE").Text & "|" & C(frm, "Ed_bcyszk").Text)
+        Assert.Contains("当前会员结算成功!", Answered(DialogResult.Yes, Sub() Press(frm, "BtnJS_Click")))
+        Assert.Equal("13|130.00", Scalar("select cast(cast(fpoint as int) as varchar)+'|'+cast(fljfy as varchar) from tb_card_member where fmcardno='15000000002'"))
+        Assert.Equal("W1502|100.00|50.00", Scalar("select b.fwtsh+'|'+cast(b.fzxcost as varchar)+'|'+cast(b.fxlcost as varchar) from tb_jswts a join tb_jszxx b on a.fjsdjh=b.fjsdjh where a.fpzh='苏A15002'"))
+        Dim again As New FrmIcYwjs_WK
+        again.Handle.ToString()
+        Press(again, "FrmIcYwjs_WK_Load")
+        Type(again, "TxtXkIckh", "15000000002")
+        Assert.Contains("委托工单【W1502】已做过结算!", Answered(DialogResult.OK, Sub() Type(again, "txtWtsh", "W1502")))
+    End Sub
 End Class
