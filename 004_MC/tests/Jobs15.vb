@@ -62,8 +62,8 @@ Public Class Jobs15
         Press(frm, box & "_Validating")
     End Sub
 
-    ''' <summary>Runs the action and answers every modal window it opens; keeps each window's title and texts.</summary>
-    Private Function Answered(ByVal answer As DialogResult, ByVal action As Action) As String
+    ''' <summary>Runs the action and answers every modal window it opens (the order look-up is given to fill); keeps each window's title and texts.</summary>
+    Private Function Answered(ByVal answer As DialogResult, ByVal action As Action, Optional ByVal fill As Action(Of Form) = Nothing) As String
         seen.Clear()
         Dim tmr As New Timer With {.Interval = 200}
         AddHandler tmr.Tick, Sub()
@@ -74,7 +74,7 @@ Public Class Jobs15
                                          If fi.FieldType Is GetType(String) Then text &= "|" & CStr(fi.GetValue(f))
                                      Next
                                      seen.Add(text)
-                                     f.DialogResult = answer
+                                     If fill IsNot Nothing AndAlso TypeOf f Is frmLookWts_PZH Then fill(f) Else f.DialogResult = answer
                                  Next
                              End Sub
         tmr.Start()
@@ -147,8 +147,8 @@ Public Class Jobs15
         Assert.Equal("T", Scalar("select ffjsbz from tb_jswts where fwtsh='W2026001'"))
     End Sub
 
-    <Fact>
-    Public Sub ASettlementWithoutCardTakesTheRuleOfItsClassRepairTypeAndCarType()
+    ''' <summary>FrmIcYwjs_WK opened, card 15000000002 typed, order W1502 (首保) with labour 100 and parts 50, settled.</summary>
+    Private Function SettledWithoutCard() As FrmIcYwjs_WK
         Dim frm As New FrmIcYwjs_WK
         frm.Handle.ToString()
         Press(frm, "FrmIcYwjs_WK_Load")
@@ -160,6 +160,12 @@ Public Class Jobs15
         Type(frm, "tx_xlclhj", "50")
         Assert.Equal("80.00|50.00|130.00", C(frm, "ED_GSF").Text & "|" & C(frm, "ED_XLPJJE").Text & "|" & C(frm, "Ed_bcyszk").Text)
         Assert.Contains("当前会员结算成功!", Answered(DialogResult.Yes, Sub() Press(frm, "BtnJS_Click")))
+        Return frm
+    End Function
+
+    <Fact>
+    Public Sub ASettlementWithoutCardTakesTheRuleOfItsClassRepairTypeAndCarType()
+        SettledWithoutCard()
         Assert.Equal("13|130.00", Scalar("select cast(cast(fpoint as int) as varchar)+'|'+cast(fljfy as varchar) from tb_card_member where fmcardno='15000000002'"))
         Assert.Equal("W1502|100.00|50.00", Scalar("select b.fwtsh+'|'+cast(b.fzxcost as varchar)+'|'+cast(b.fxlcost as varchar) from tb_jswts a join tb_jszxx b on a.fjsdjh=b.fjsdjh where a.fpzh='苏A15002'"))
         Dim again As New FrmIcYwjs_WK
@@ -167,5 +173,28 @@ Public Class Jobs15
         Press(again, "FrmIcYwjs_WK_Load")
         Type(again, "TxtXkIckh", "15000000002")
         Assert.Contains("委托工单【W1502】已做过结算!", Answered(DialogResult.OK, Sub() Type(again, "txtWtsh", "W1502")))
+    End Sub
+
+    <Fact>
+    Public Sub UndoingASettlementWithoutCardPicksTheOrderByPlateAndTakesItsPointsBack()
+        SettledWithoutCard()
+        Dim frm As New FrmIcFYwjs_WK
+        frm.Handle.ToString()
+        Press(frm, "FrmIcFYwjs_WK_Load")
+        Answered(DialogResult.OK, Sub() Press(frm, "BtnRead_Click"), AddressOf PickByPlate)
+        Assert.Equal("W1502|15000000002|130.00", C(frm, "txtWtsh").Text & "|" & C(frm, "TxtXkIckh").Text & "|" & C(frm, "Ed_bcyszk").Text)
+        C(frm, "txtRemark").Text = "重复结算"
+        Assert.Contains("卡已经负撤销结算了!", Answered(DialogResult.Yes, Sub() Press(frm, "BtnJS_Click")))
+        Assert.Equal("0|0.00", Scalar("select cast(cast(fpoint as int) as varchar)+'|'+cast(fljfy as varchar) from tb_card_member where fmcardno='15000000002'"))
+        Assert.Equal("T|-130.00", Scalar("select max(ffjsbz)+'|'+cast(min(fzje) as varchar) from tb_jszxx where fwtsh='W1502'"))
+    End Sub
+
+    ''' <summary>In the order look-up frmLookWts_PZH: types plate 苏A15002, queries and takes the first order.</summary>
+    Private Shared Sub PickByPlate(ByVal f As Form)
+        C(f, "txt_pzh").Text = "苏A15002"
+        Press(f, "btn_query_Click")
+        Dim grd As DataGridView = C(f, "grd_lookwts")
+        grd.Rows(0).Selected = True
+        Press(f, "cmd_sure_Click")
     End Sub
 End Class
