@@ -81,6 +81,7 @@ namespace VALRABEX
                 resStream = response.GetResponseStream();
                 sr = new StreamReader(resStream, encode);
                 string StrResult = sr.ReadToEnd();
+                response.Close();
 
                 return StrResult;
             }

@@ -1960,7 +1960,7 @@ namespace VALRABEX
                 //Cookie
                 movieRequest.CookieContainer = this.cookieContainer;
                 //POST的数据包
-                string param = this.GetPostData(filename).Replace("\r\n", "&");
+                string param = this.GetPostData(filename).Replace(Environment.NewLine, "&");
                 if (param.EndsWith("&"))
                 {
                     param = param.TrimEnd('&');
@@ -1982,7 +1982,7 @@ namespace VALRABEX
                 reader = movieResponse.GetResponseStream();
                 stream = new StreamReader(reader, encode);
                 string aa = stream.ReadToEnd();
-                File.WriteAllText(Application.StartupPath + @"\log\" + filename, aa, Encoding.GetEncoding("utf-8"));
+                File.WriteAllText(Application.StartupPath + @"\Log\" + filename, aa, Encoding.GetEncoding("utf-8"));
 
                 stream.Dispose();
                 return true;

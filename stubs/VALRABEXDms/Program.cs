@@ -137,7 +137,7 @@ static class Program
                 return Text(text, "TT_RO_BALNACED_ACCOUNTS", Orders().Where(r => r.Get("balance_no") != "" && Like(p, "VIN", r)
                     && Like(p, "LICENSE", r) && Like(p, "RO_NO", r) && Between(r.Get("balance_time"), p, "BEGINBALANCE_TIME", "BALANCE_TIME")));
             case "Report_RepairQuery":
-                return Text(text, "TT_BALANCE_ACCOUNTS", Orders().Where(r => Between(r.Get("start_time"), p, "BEGIN_TIME", "END_TIME")));
+                return Text(text, "TT_BALANCE_ACCOUNTS", Orders().Where(r => r.Get("balance_no") != "" && Between(r.Get("start_time"), p, "BEGIN_TIME", "END_TIME")));
             case "Report_FeeQuery":
                 return Text(text, "TT_PRODUCTIVE_VALUE", Orders().Where(r => r.Get("balance_no") != "" && Between(r.Get("balance_time"), p, "FOR_BALANCE_TIME_BEGIN", "FOR_BALANCE_TIME_END")));
             case "Report_RepairItemQuery":
