@@ -197,4 +197,43 @@ Public Class Jobs15
         grd.Rows(0).Selected = True
         Press(f, "cmd_sure_Click")
     End Sub
+
+    ''' <summary>What the report stand-in writes to reports.txt while the action runs.</summary>
+    Private Shared Function Printed(ByVal action As Action) As String
+        Dim file As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "reports.txt")
+        Dim before As Integer = If(IO.File.Exists(file), IO.File.ReadAllText(file).Length, 0)
+        action()
+        Return IO.File.ReadAllText(file).Substring(before)
+    End Function
+
+    <Fact>
+    Public Sub TheSlipIsPrintedAfterTheSettlementAndAgainFromTheSlipScreen()
+        Pstr_Print_XP = "T"
+        Dim pay As FrmIcYwjs = CardOrder()
+        Spend(pay, "代金券", 20)
+        Dim slip As String = Printed(Sub() Answered(DialogResult.Yes, Sub() Press(pay, "BtnJS_Click")))
+        Assert.Contains("fst_ywjs_pj.frx", slip)
+        Assert.Matches("strhykh\W+15000000001", slip)
+        Assert.Matches("strcp\W+沪A12345", slip)
+        Assert.Matches("strzj_ss\W+166.00", slip)
+        Dim frm As New frmIcJsdbdy
+        frm.Handle.ToString()
+        Press(frm, "frmIcJsdbdy_Load")
+        Type(frm, "txtWtsh", "W2026001")
+        Assert.Equal("15000000001|20|166.00", C(frm, "TxtXkIckh").Text & "|" & C(frm, "txt_cardDjq").Text & "|" & C(frm, "Ed_bcyszk").Text)
+        Dim bill As String = Printed(Sub() Press(frm, "BtnPrint_Click"))
+        Assert.Contains("fst_ywjs.frx", bill)
+        Assert.Matches("strJsddh\W+" & C(frm, "txtJsdjh").Text, bill)
+        Dim again As String = Printed(Sub() Press(frm, "btnPrint_dj_Click"))
+        Assert.Contains("fst_ywjs_pj.frx", again)
+        Assert.Matches("strzj_ss\W+166.00", again)
+    End Sub
+
+    <Fact>
+    Public Sub AVoucherAboveTheClassLimitIsRefused()
+        Dim frm As FrmIcYwjs = CardOrder()
+        Spend(frm, "代金券", 30)
+        Assert.Contains("本次使用抵扣代金券额度【30】不能超过额度【20】,请核对!", Answered(DialogResult.Yes, Sub() Press(frm, "BtnJS_Click")))
+        Assert.Equal("0", Scalar("select count(*) from tb_icjsxx where ickh='15000000001'"))
+    End Sub
 End Class
