@@ -339,8 +339,8 @@ Partial Public Class FrmIcDepositRegister
         ' Before the card is written, a click on an item of a package that allows choosing ticks or
         ' unticks it; only ticked items are counted and issued.
         If e.RowIndex < 0 Or strTckx <> "T" Or Not BtnWrite.Enabled Then Exit Sub
-        Dim drv As DataRowView = CType(DgvTcxs.Rows(e.RowIndex).DataBoundItem, DataRowView)
-        drv("fsel") = IIf(drv("fsel").ToString.Trim = "√", "", "√")
+        Dim dr As DataRow = CType(DgvTcxs.Rows(e.RowIndex).DataBoundItem, DataRowView).Row
+        dr("fsel") = IIf(dr("fsel").ToString.Trim = "√", "", "√")
         calculate()
         calculate2()
     End Sub
@@ -394,14 +394,18 @@ Partial Public Class FrmIcDepositRegister
     End Sub
 
     Private Sub TxtIckh_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TxtIckh.Validating
-        ' A typed card number must have its full length (without the prefix) to be looked up.
-        If TxtIckh.ReadOnly Or TxtIckh.Text.Trim = "" Then Exit Sub
+        ' Cards typed in (card type "C", no reader): leaving the full number (without the prefix)
+        ' loads the card as reading it does for the other card types.
+        If PIcType <> "C" Or TxtIckh.ReadOnly Or TxtIckh.Text.Trim = "" Then Exit Sub
         TxtIckh.Text = QuanJiaoConvert(TxtIckh.Text.Trim)
         If TxtIckh.Text.Trim.Length < PIcLen - PIcStart.Trim.Length Then
             MsgBox("会员卡号长度必须为" & (PIcLen - PIcStart.Trim.Length).ToString & "!", MsgBoxStyle.Exclamation, "系统提示")
             TxtIckh.Text = ""
             TxtIckh.Focus()
+            Exit Sub
         End If
+        strCardno = PIcStart.Trim & TxtIckh.Text.Trim
+        BtnRead_Click(Nothing, Nothing)
     End Sub
 
     Private Sub TxtRemark_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TxtRemark.Validating

@@ -513,14 +513,18 @@ Partial Public Class FrmIcDepositRegister_CZ
     End Sub
 
     Private Sub TxtIckh_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TxtIckh.Validating
-        ' A typed card number must have its full length (without the prefix) to be looked up.
-        If TxtIckh.ReadOnly Or TxtIckh.Text.Trim = "" Then Exit Sub
+        ' Cards typed in (card type "C", no reader): leaving the full number (without the prefix)
+        ' loads the card as reading it does for the other card types.
+        If PIcType <> "C" Or TxtIckh.ReadOnly Or TxtIckh.Text.Trim = "" Then Exit Sub
         TxtIckh.Text = QuanJiaoConvert(TxtIckh.Text.Trim)
         If TxtIckh.Text.Trim.Length < PIcLen - PIcStart.Trim.Length Then
             MsgBox("会员卡号长度必须为" & (PIcLen - PIcStart.Trim.Length).ToString & "!", MsgBoxStyle.Exclamation, "系统提示")
             TxtIckh.Text = ""
             TxtIckh.Focus()
+            Exit Sub
         End If
+        strCardno = PIcStart.Trim & TxtIckh.Text.Trim
+        BtnRead_Click(Nothing, Nothing)
     End Sub
 
     Private Sub TxtRemark_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TxtRemark.Validating

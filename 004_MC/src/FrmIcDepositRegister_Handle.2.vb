@@ -796,6 +796,14 @@ Partial Public Class FrmIcDepositRegister_Handle              '普通卡，钱�
         frm.Dispose()
     End Sub
 
+    Private Sub btnLsmx_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLsmx.Click
+        ' The member's record with its history, read-only.
+        If TxtIckh.Text.Trim = "" Then Exit Sub
+        Dim frm As New FrmIcDetail(PIcStart.Trim & TxtIckh.Text.Trim, "LOOK")
+        frm.ShowDialog()
+        frm.Dispose()
+    End Sub
+
     Private Sub BtnPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnPrint.Click, btnPrint_dj.Click
         ' 打印 prints the voucher, 打印小票 the receipt-printer layout; both get the issued items and
         ' the balances before, added and after.
