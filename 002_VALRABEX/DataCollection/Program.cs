@@ -15,7 +15,10 @@ namespace VALRABEX
             PublicClass.ConnectString = ConfigurationManager.ConnectionStrings["SVW"].ConnectionString;
             PublicClass.strDBName = new SqlConnectionStringBuilder(PublicClass.ConnectString).InitialCatalog;
             Application.EnableVisualStyles();
-            Application.Run(new frmDataCollection());
+            // It goes to the tray (off the taskbar) as it loads; starting it off the taskbar spares Mono
+            // a re-creation of the window while it is being shown, which never returns without a
+            // window manager.
+            Application.Run(new frmDataCollection { ShowInTaskbar = false });
         }
     }
 }
