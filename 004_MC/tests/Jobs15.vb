@@ -14,7 +14,12 @@ Public Class Jobs15
     Private ReadOnly seen As New List(Of String)
 
     Public Sub New()
-        OpenConnect("Persist Security Info=False;User ID=sa;Password=Club2026;Initial Catalog=mc_j15t;Server=127.0.0.1;Connection timeout=30")
+        Const conn As String = "Persist Security Info=False;User ID=sa;Password=Club2026;Initial Catalog=mc_j15t;Server=127.0.0.1;Connection timeout=30"
+        OpenConnect(conn)
+        ' as the login sets them for the DMS connectors
+        DBUtility.DbHelperSQL.connectionString = conn
+        Crs.CrsCls.strConn = conn
+        Crs.CrsCls.str_SvwName = "mc_j15t"
         Run("004_MC/db/SVW.sql")
         If GetScalar("select count(*) from sysobjects where name='tb_card_member'") = 0 Then funAlterDB()
         Run("004_MC/tests/data/issue15.sql")
@@ -74,7 +79,7 @@ Public Class Jobs15
                                          If fi.FieldType Is GetType(String) Then text &= "|" & CStr(fi.GetValue(f))
                                      Next
                                      seen.Add(text)
-                                     If fill IsNot Nothing AndAlso TypeOf f Is frmLookWts_PZH Then fill(f) Else f.DialogResult = answer
+                                     If fill IsNot Nothing AndAlso f.Name.StartsWith("frmLookWts") Then fill(f) Else f.DialogResult = answer
                                  Next
                              End Sub
         tmr.Start()
@@ -90,16 +95,19 @@ Public Class Jobs15
         Return Convert.ToString(GetScalar(sql)).Trim
     End Function
 
-    ''' <summary>FrmIcYwjs opened from the menu, card 15000000001 typed, order W2026001 (首保) with labour 80 and parts 120.</summary>
+    ''' <summary>
+    ''' FrmIcYwjs opened from the menu, card 15000000001 typed and its order W2026001 (首保, labour 80,
+    ''' parts 120) picked in the Crs DMS look-up that the settings select.
+    ''' </summary>
     Private Function CardOrder() As FrmIcYwjs
         Dim frm As New FrmIcYwjs
         frm.Handle.ToString()
         Press(frm, "FrmIcYwjs_Load")
         Type(frm, "TxtXkIckh", "15000000001")
-        Type(frm, "txtWtsh", "W2026001")
-        C(frm, "cmbxllx").Text = "首保"
-        Type(frm, "tx_gshj", "80")
-        Type(frm, "tx_xlclhj", "120")
+        Pstr_Icream = "T"
+        Pstr_Icream_Name = "Crs"
+        Answered(DialogResult.OK, Sub() Press(frm, "btnWts_Click"), AddressOf PickFirst)
+        Assert.Equal("W2026001|首保|80.00|120.00", C(frm, "txtWtsh").Text & "|" & C(frm, "cmbxllx").Text & "|" & C(frm, "tx_gshj").Text & "|" & C(frm, "tx_xlclhj").Text)
         Return frm
     End Function
 
@@ -235,5 +243,11 @@ Public Class Jobs15
         Spend(frm, "代金券", 30)
         Assert.Contains("本次使用抵扣代金券额度【30】不能超过额度【20】,请核对!", Answered(DialogResult.Yes, Sub() Press(frm, "BtnJS_Click")))
         Assert.Equal("0", Scalar("select count(*) from tb_icjsxx where ickh='15000000001'"))
+    End Sub
+
+    ''' <summary>In the Crs order look-up: takes the first order listed (the newest settled one).</summary>
+    Private Shared Sub PickFirst(ByVal f As Form)
+        CType(C(f, "grd_lookwts"), DataGridView).Rows(0).Selected = True
+        Press(f, "cmd_sure_Click")
     End Sub
 End Class

@@ -3,7 +3,7 @@
 -- 15), classes 普通卡 (1) and 金卡 (2), cars 沪A12345 (the Crs DMS stand-in's car with orders
 -- W2026001 and W2026002) and 苏A15002, cards 15000000001 (金卡: 100 labour voucher, 50 voucher,
 -- 300 cash, 1000 points) and 15000000002 (普通卡, empty), discount rules by class and repair type,
--- a points rule (10% of the total) and voucher/points caps for 金卡.
+-- a points rule (10% of the total), voucher/points caps for 金卡 and the Crs DMS registration.
 delete from sys_user where fuserid='J15'
 delete from sys_right where fuserid='J15'
 insert into sys_user(fuserid,fname,fpwd) values('J15','钱十五','15')
@@ -42,3 +42,10 @@ delete from Tb_card_DjqXf where fcmpno='10001'
 delete from Tb_card_JFXf where fcmpno='10001'
 insert into Tb_card_DjqXf(fcmpno,fgzmc,fhyjb,fbl) values('10001','金卡代金券','2',10)
 insert into Tb_card_JFXf(fcmpno,fgzmc,fhyjb,fgssy,fdhdj,fbl,fcllx,fclxz) values('10001','金卡积分','2','T',0.1,50,'','')
+GO
+-- the station's Crs DMS registration (the Crs DMS stand-in's database CrsDMS)
+delete from tb_ywcs where fcsmc in ('Crs用户名','Crs密码','Crs服务器地址','Crs数据库名称')
+insert into tb_ywcs(fcstype,fcsmc,fcsvalue,fsm) values('CLUB','Crs用户名','dms','')
+insert into tb_ywcs(fcstype,fcsmc,fcsvalue,fsm) values('CLUB','Crs密码','Dms2026','')
+insert into tb_ywcs(fcstype,fcsmc,fcsvalue,fsm) values('CLUB','Crs服务器地址','127.0.0.1','')
+insert into tb_ywcs(fcstype,fcsmc,fcsvalue,fsm) values('CLUB','Crs数据库名称','CrsDMS','')
