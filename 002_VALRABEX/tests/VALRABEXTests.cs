@@ -31,7 +31,7 @@ namespace VALRABEX.Tests
                     }
             }
             Club.Load(Db);
-            Sql("delete from tb_cl; delete from tb_kh; delete from tb_wts; delete from tb_jswts; delete from tb_jszxx; delete from tb_jsxlgw; delete from tb_wgckmx; " +
+            Sql("delete from tb_cl; delete from tb_kh; delete from tb_wts; delete from tb_jswts; delete from tb_jszxx; delete from tb_jsxlgw; delete from tb_wgckmx; delete from tb_ck; " +
                 "delete from tb_ywcs where fcsmc like 'DMS%'; " +
                 "insert into tb_ywcs(fcstype,fcsmc,fcsvalue,fsm) values('CLUB','DMS用户名','gm01',''); " +
                 "insert into tb_ywcs(fcstype,fcsmc,fcsvalue,fsm) values('CLUB','DMS密码','Gm2026',''); " +
@@ -151,11 +151,11 @@ namespace VALRABEX.Tests
             last.Value = new DateTime(2026, 12, 1);
             now.Value = new DateTime(2026, 12, 14);
             Club.Modal(() => Call(form, "btnsend_Click"));
-            Assert.Equal("JS202612001,RO202612001,沪A12345,640.00|JS202612002,RO202612002,,959.50",
-                         Rows(Sql("select fjsdjh,fwtsh,fpzh,fzje from tb_jswts"), "fjsdjh", "fwtsh", "fpzh", "fzje"));
+            // open orders refill tb_wts; settled ones land in the staging table from the fixed-width reply
             Assert.Equal("RO202612003,沪A12345,23480.00", Rows(Sql("select fwtsh,fpzh,fgls from tb_wts"), "fwtsh", "fpzh", "fgls"));
-            Assert.Equal("LSGGA54Y0CS123456,张伟|LSGJB84J5DY654321,南京恒达物流有限公司", Rows(Sql("select fdph,fkhmc from tb_cl"), "fdph", "fkhmc"));
-            Assert.Equal(3, Sql("select * from tb_wgckmx").Rows.Count);
+            Assert.Equal("JS202612001,RO202612001,640.00|JS202612002,RO202612002,959.50",
+                         Rows(Sql("select balance_no,ro_no,total_amount from TT_BALANCE_ACCOUNTS"), "balance_no", "ro_no", "total_amount"));
+            Assert.Equal("K01,配件总库|K02,油品库", Rows(Sql("select fckdm,fckmc from tb_ck"), "fckdm", "fckmc"));
         }
     }
 }

@@ -5,7 +5,8 @@
 // fixed-width text on /text: an 8-digit record count, then per record "\0TABLE\0" and the fields
 // padded to the byte widths that the [TABLE] section of DataDefine.dat gives.
 // loginASC checks user, password and station against users.tsv and opens a session (cookie); every
-// other action needs one. Answers come from the tab-separated tables in data/ (its own store).
+// other action needs one. Vehicles asked for by STARTTIMESTART/STARTTIMEEND are those created or
+// brought in for repair in that time. Answers come from the tab-separated tables in data/ (its own store).
 using System;
 using System.Collections.Generic;
 using System.Globalization;
@@ -132,7 +133,8 @@ static class Program
             case "Booking_Type_Query": return Xml(text, ("TM_BOOKING_TYPE", T("booking_types")));
             case "Report_VehicleAndOwnerInfo":
                 return Text(text, "TT_VEHICLE_OWNER", T("vehicles").Where(r => Like(p, "LICENSE", r) && Like(p, "VIN", r)
-                    && Between(r.Get("create_date"), p, "STARTTIMESTART", "STARTTIMEEND")));
+                    && (Between(r.Get("create_date"), p, "STARTTIMESTART", "STARTTIMEEND")
+                        || T("repair_orders").Any(o => o.Get("vin") == r.Get("vin") && Between(o.Get("start_time"), p, "STARTTIMESTART", "STARTTIMEEND")))));
             case "Report_BalanceQuery":
                 return Text(text, "TT_RO_BALNACED_ACCOUNTS", Orders().Where(r => r.Get("balance_no") != "" && Like(p, "VIN", r)
                     && Like(p, "LICENSE", r) && Like(p, "RO_NO", r) && Between(r.Get("balance_time"), p, "BEGINBALANCE_TIME", "BALANCE_TIME")));
