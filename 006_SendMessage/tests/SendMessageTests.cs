@@ -78,7 +78,7 @@ if object_id('tb_cl') is null create table tb_cl (fpzh varchar(20) not null defa
 
         // Shows the form on a thread of its own, calls one of its handlers and returns the texts
         // of the message boxes it showed, each answered OK.
-        static List<string> Click(Func<Form> make, string handler, object args = null)
+        static List<string> Click(Func<Form> make, string handler, object args = null, Action<Form> after = null)
         {
             List<string> shown = new List<string>();
             Exception failure = null;
@@ -102,6 +102,7 @@ if object_id('tb_cl') is null create table tb_cl (fpzh varchar(20) not null defa
                 Application.DoEvents();
                 form.GetType().GetMethod(handler, BindingFlags.NonPublic | BindingFlags.Instance).Invoke(form, new object[] { null, args ?? EventArgs.Empty });
                 timer.Stop();
+                if (after != null) after(form);
                 form.Dispose();
                 }
                 catch (Exception ex) { failure = ex; }
@@ -113,11 +114,12 @@ if object_id('tb_cl') is null create table tb_cl (fpzh varchar(20) not null defa
         }
 
         [Fact]
-        public void BalanceIsTheAccountsRemainder()
+        public void BalanceQueryShowsTheAccountsRemainder()
         {
-            string msg = "";
-            Assert.True(SendMessage.GetBalance(ref msg) > 0);
-            Assert.Equal("", msg);
+            string shown = null;
+            Assert.Empty(Click(() => new DXYE(), "btnQuery_Click", null, f => shown = f.Controls["txtDxye"].Text));
+            Assert.True(int.Parse(shown) > 0);
+            Assert.Equal(Balance().ToString(), shown);
         }
 
         [Fact]
