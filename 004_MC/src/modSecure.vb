@@ -213,7 +213,7 @@ Module modSecure
         ' display "F".
         If funAdd("C8055", "维修系统注册", , , "MiteFen.frmRegisterDB2", "F") < 0 Then Return -1
 
-        If funAdd("C8060", "维修系统注册", , , "GM.frmRegisterDMS", "F") < 0 Then Return -1
+        If funAdd("C8060", "维修系统注册", , , "VALRABEX.frmRegisterDMS", "F") < 0 Then Return -1
 
         If funAdd("C8065", "维修系统注册", , , "BRADETO.frmRegisterDMS", "F") < 0 Then Return -1
         If funAdd("C8070", "Crs系统注册", , , "Crs.frmRegisterDMS", "F") < 0 Then Return -1
