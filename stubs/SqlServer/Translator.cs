@@ -138,6 +138,7 @@ class Translator
             if (k.Is("select"))
             {
                 if (first.Is("insert") && !body) { body = true; continue; }
+                if (first.Is("create") && prev.Is("as")) continue;
                 if (prev.Is("union") || prev.Is("all") || prev.Is("except") || prev.Is("intersect")) continue;
             }
             if ((k.Is("drop") || k.Is("alter")) && first.Is("alter") && i + 1 < t.Count && (t[i + 1].Is("column") || t[i + 1].Is("constraint"))) continue;
@@ -256,6 +257,11 @@ class Translator
         return Lit(literal);
     }
 
+    // an expression as SQL Server converts it into a date or number column
+    static string ToType(string e, string pgType) =>
+        pgType == null ? e : pgType.StartsWith("timestamp") || pgType == "date" ? $"compat._dt({e})"
+        : pgType is "integer" or "smallint" or "bigint" || pgType.StartsWith("numeric") || pgType.StartsWith("double") ? $"compat._num({e})" : e;
+
     static string Lit(string s) => "'" + s.Replace("'", "''") + "'";
 
     // ---------- SELECT ----------
@@ -346,7 +352,7 @@ class Translator
         {
             if (t[i].IsOp("(")) d++; else if (t[i].IsOp(")")) d--;
             else if (d == 0 && t[i].IsOp(",")) { list.Add((start, i)); start = i + 1; }
-            else if (d == 0 && (t[i].Is("from") || t[i].Is("into") || t[i].Is("where") || t[i].Is("group") || t[i].Is("order"))) break;
+            else if (d == 0 && (t[i].Is("from") || t[i].Is("into") || t[i].Is("where") || t[i].Is("group") || t[i].Is("order") || t[i].Is("union"))) break;
         }
         list.Add((start, i));
         return list;
@@ -460,6 +466,11 @@ class Translator
                 else fixedQ.Add(x);
             }
             body = Query(fixedQ);
+            // the select items are converted to the target columns' types, as SQL Server does
+            var items = SelectItems(fixedQ);
+            if (items.Count == types.Count && items.All(x => !fixedQ[x.b - 1].IsOp("*")) && types.Any(x => ToType("", x) != ""))
+                body = "select " + string.Join(", ", types.Select((x, c) => ToType("_q.c" + c, x))) + " from (" + body + ") _q("
+                    + string.Join(", ", types.Select((x, c) => "c" + c)) + ")";
         }
         return "insert into " + Name(name) + colList + " " + body;
     }
@@ -487,7 +498,7 @@ class Translator
         var sets = SplitTop(Range(t, set + 1, from >= 0 ? from : where >= 0 ? where : t.Count), k => k.IsOp(","))
             .Select(s => { int eq = s.FindIndex(k => k.IsOp("=")); return (col: s[eq - 1].V, val: Range(s, eq + 1, s.Count)); }).ToList();
         string Value((string col, List<Tok> val) s) =>
-            s.val.Count == 1 && s.val[0].K == TK.Str ? Convert(s.val[0].V, ColumnType(s.col)) : Expr(s.val);
+            s.val.Count == 1 && s.val[0].K == TK.Str ? Convert(s.val[0].V, ColumnType(s.col)) : ToType(Expr(s.val), ColumnType(s.col));
         if (from < 0)
             return "update " + Name(target) + " set " + string.Join(", ", sets.Select(s => Ident(s.col) + " = " + Value(s)))
                 + (where >= 0 ? " " + Expr(Range(t, where, t.Count)) : "");
@@ -520,6 +531,7 @@ class Translator
     // ---------- DDL ----------
     string Create(List<Tok> t)
     {
+        if (t[1].Is("view")) return "create view " + Name(Range(t, 2, NameEnd(t, 2))) + " as " + Query(Range(t, t.FindIndex(k => k.Is("as")) + 1, t.Count));
         if (!t[1].Is("table")) throw new Exception($"CREATE {t[1].V} is not supported.");
         int open = t.FindIndex(k => k.IsOp("("));
         var name = Range(t, 2, open);
@@ -785,7 +797,7 @@ class Translator
         switch (f)
         {
             case "isnull":
-                return args[1].Count == 1 && args[1][0].K == TK.Str ? $"coalesce({A(0)}, compat._cv({A(0)}, {Lit(args[1][0].V)}))" : $"coalesce({A(0)}, {A(1)})";
+                return args[1].Count == 1 && args[1][0].K is TK.Str or TK.Num ? $"coalesce({A(0)}, compat._cv({A(0)}, {Lit(args[1][0].V)}))" : $"coalesce({A(0)}, {A(1)})";
             case "getdate": return "compat.getdate()";
             case "dateadd": return $"compat._dateadd({Part(0)}, {A(1)}, compat._dt({A(2)}))";
             case "datediff": return $"compat._datediff({Part(0)}, compat._dt({A(1)}), compat._dt({A(2)}))";

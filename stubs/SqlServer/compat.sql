@@ -29,13 +29,13 @@ create or replace function compat.getdate() returns timestamp(3) language sql vo
 create or replace function compat._dt(x text) returns timestamp language plpgsql immutable as $$
 begin
   if x is null then return null; end if;
-  if btrim(x) = '' then return '1900-01-01'; end if;
-  return replace(replace(x, '上午', 'AM'), '下午', 'PM')::timestamp;
+  if btrim(x collate "C") = '' then return '1900-01-01'; end if;
+  return replace(replace(x collate "C", '上午', 'AM'), '下午', 'PM')::timestamp;
 end $$;
 create or replace function compat._dt(x timestamp) returns timestamp language sql immutable as $$ select x $$;
 create or replace function compat._dt(x numeric) returns timestamp language sql immutable as $$ select '1900-01-01'::timestamp + x * interval '1 day' $$;
 create or replace function compat._num(x text) returns numeric language sql immutable as
-$$ select case when btrim(x) = '' then 0 else btrim(x)::numeric end $$;
+$$ select case when btrim(x collate "C") = '' then 0 else btrim(x collate "C")::numeric end $$;
 create or replace function compat._num(x numeric) returns numeric language sql immutable as $$ select x $$;
 create or replace function compat._num(x double precision) returns numeric language sql immutable as $$ select x::numeric $$;
 create or replace function compat._cv(x anyelement, v text) returns anyelement language plpgsql immutable as $$
@@ -176,7 +176,7 @@ create or replace view compat._syscolumns as
         when 'float8'::regtype then 'float' when 'int2'::regtype then 'smallint' when 'int8'::regtype then 'bigint' else 'varbinary' end
    where a.attnum > 0 and not a.attisdropped;
 create or replace view compat._sysdatabases as
-  select nspname::compat.civarchar as name, oid::int as dbid, ('/tmp/mc-pgdata/' || nspname || '.mdf')::varchar(260) as filename
+  select nspname::compat.civarchar as name, oid::int as dbid, ('\tmp\mc-pgdata\' || nspname || '.mdf')::varchar(260) as filename
     from pg_namespace where nspname not in ('pg_catalog', 'information_schema', 'compat', 'public') and nspname not like 'pg_%';
 
 create or replace function compat._ensure_schema(s text) returns void language plpgsql as $$

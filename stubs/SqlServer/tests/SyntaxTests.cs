@@ -13,6 +13,7 @@ namespace SqlServer.Tests
         {
             using (var c = Db.Open())
             {
+                Db.Exec(c, "if object_id('s_card_v') is not null drop view s_card_v");
                 Db.Exec(c, "if exists(select * from sysobjects where name='s_card') drop table s_card");
                 Db.Exec(c, "CREATE TABLE [dbo].[S_Card] ([fid] [int] IDENTITY (1, 1) NOT NULL, [Fcode] [varchar] (8) NOT NULL DEFAULT (''), " +
                     "[fdate] [smalldatetime] NOT NULL DEFAULT (''), fmoney numeric(18,2) not null default(0), CONSTRAINT pk_s_card PRIMARY KEY clustered (fid) ON [PRIMARY] )");
@@ -27,6 +28,8 @@ namespace SqlServer.Tests
                 Assert.Equal(new DateTime(1900, 1, 1), row["fdate"]);
                 Assert.Equal(12.50m, row["fmoney"]);
                 Assert.Equal("x", row["fnew"]);
+                Db.Exec(c, "create view s_card_v as select fcode, fmoney from s_card");
+                Assert.Equal(12.50m, Db.Scalar(c, "select fmoney from s_card_v where fcode='A'"));
             }
         }
 
@@ -51,6 +54,27 @@ namespace SqlServer.Tests
         }
 
         [Fact]
+        public void InsertSelectAndUpdateConvertToTheColumnTypes()
+        {
+            using (var c = Db.Open())
+            {
+                Db.Exec(c, "if object_id('s_dms') is not null drop table s_dms");
+                Db.Exec(c, "if object_id('s_club') is not null drop table s_club");
+                Db.Exec(c, "create table s_dms(fdate varchar(20), fmoney varchar(20)) create table s_club(fdate datetime, fmoney numeric(18,2), fnote varchar(10))");
+                Db.Exec(c, "insert into s_dms values('2024-03-20 08:30', null) insert into s_dms values('', '12.50')");
+                Assert.Equal(2, Db.Exec(c, "insert into s_club(fdate, fmoney, fnote) select fdate, isnull(fmoney, 0), fmoney from s_dms"));
+                Db.Exec(c, "insert into s_club(fdate, fmoney) select '2023-05-18', '1.5' union all select '2023-05-19', '2'");
+                Db.Exec(c, "update s_club set fdate=convert(char(10),fdate,120) where fmoney=0");
+                var t = Db.Query(c, "select fdate, fmoney from s_club order by fdate").Tables[0];
+                Assert.Equal(new DateTime(1900, 1, 1), t.Rows[0]["fdate"]);
+                Assert.Equal(12.50m, t.Rows[0]["fmoney"]);
+                Assert.Equal(new DateTime(2023, 5, 19), t.Rows[2]["fdate"]);
+                Assert.Equal(new DateTime(2024, 3, 20), t.Rows[3]["fdate"]);
+                Assert.Equal(0m, t.Rows[3]["fmoney"]);
+            }
+        }
+
+        [Fact]
         public void UpdateFromJoinAndSelectInto()
         {
             using (var c = Db.Open())
@@ -70,13 +94,17 @@ namespace SqlServer.Tests
         [Fact]
         public void BackupWritesADump()
         {
-            var file = Path.Combine(Path.GetTempPath(), "sqlserver_test.bak");
-            File.Delete(file);
+            string file;
             using (var c = Db.Open())
             {
+                // frmDBBack: the backup goes beside the data file, a Windows path
+                var mdf = (string)Db.Scalar(c, "select convert(char(100),filename) from master.dbo.sysdatabases where name='sqlserver_test'");
+                file = mdf.Substring(0, mdf.LastIndexOf('\\')) + "\\sqlserver_test.bak";
+                File.Delete(file.Replace('\\', '/'));
                 Db.Exec(c, "if object_id('s_backup') is null create table s_backup(fname varchar(10))");
                 Db.Exec(c, "backup database sqlserver_test to disk='" + file + "' with init");
             }
+            file = file.Replace('\\', '/');
             Assert.Contains("s_backup", File.ReadAllText(file));
         }
     }
