@@ -304,7 +304,7 @@ Public Class FrmIcMemberTcth
         End If
     End Sub
 
-    Private Sub DgvCardPack_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DgvCardPack_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DgvCardPack.CellDoubleClick
         If Me.DgvCardPack.Rows.Count = 0 Then Exit Sub
         If Me.DgvCardPack.SelectedRows.Count = 0 Then Exit Sub
 

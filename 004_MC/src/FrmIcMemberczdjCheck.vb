@@ -8,10 +8,10 @@ Public Class FrmIcMemberczdjCheck
         End If
     End Sub
     Private Sub InitValue()
-        dptrkrqc.Text = GetDateTime().ToString()
-        dtprkrqd.Text = GetDateTime().ToString()
-        dtpYxqB.Text = GetDateTime().ToString()
-        dtpYxqE.Text = GetDateTime().ToString()
+        dptrkrqc.Value = GetDateTime()
+        dtprkrqd.Value = GetDateTime()
+        dtpYxqB.Value = GetDateTime()
+        dtpYxqE.Value = GetDateTime()
     End Sub
 
     ''' <summary>

@@ -264,7 +264,8 @@ Public Class frmIChycz
 
         subEndTransaction()
 
-        '1.卡改写
+        '1.卡改写 (the cash after this deposit, in cents as the other card writes keep it)
+        strWriteMoney = CStr(CDbl(TxtJe2.Text) * 100)
         If PIcType = "T" Then
             '接触式IC卡
             If Not IcDevice_Prepare() Then Exit Sub

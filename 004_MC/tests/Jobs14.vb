@@ -89,6 +89,11 @@ Public Class Jobs14
         Return String.Join(vbLf, seen)
     End Function
 
+    ''' <summary>Calls a handler as Press does, answering OK to what it asks; returns what was asked.</summary>
+    Private Function Pressed(ByVal frm As Object, ByVal name As String, Optional ByVal e As EventArgs = Nothing) As String
+        Return Answered(DialogResult.OK, Sub() Press(frm, name, e))
+    End Function
+
     Private Shared Function Scalar(ByVal sql As String) As String
         Return Convert.ToString(GetScalar(sql)).Trim
     End Function
@@ -107,8 +112,109 @@ Public Class Jobs14
         Assert.Contains("储值成功!", said)
         Assert.Equal("750", Scalar("select cast(fmoney as int) from tb_card_member where fmcardno='14000000001'"))
         Assert.Equal(750.0, GetICMoney("14000000001", "现金"))
-        Assert.Equal("会员储值|550|500", Scalar("select fopertype+'|'+cast(cast(fmoney as int) as varchar)+'|'+cast(cast(fconsumemoney as int) as varchar) from tb_card_operate where fmcardno='14000000001'"))
+        Assert.Equal("会员储值|550|500", Scalar("select fopertype+'|'+cast(cast(fmoney as int) as varchar)+'|'+cast(cast(fconsumemoney as int) as varchar) from tb_card_operate where fmcardno='14000000001' and foperno<>'CZ1401'"))
         Assert.Equal(1, CType(C(frm, "DgvTcxs"), DataGridView).Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub TakingBackMoreThanTheCardHoldsOrWithoutARemarkIsRefused()
+        Dim frm As frmIChycz = Opened(New frmIChycz)
+        C(frm, "TxtIckh").Text = "14000000001"
+        Press(frm, "TxtIckh_Validating")
+        C(frm, "TxtConsumeMoney").Text = "-50"
+        Assert.Contains("备注说明不能为空!", Answered(DialogResult.OK, Sub() Press(frm, "BtnWrite_Click")))
+        C(frm, "TxtConsumeMoney").Text = "-300"
+        C(frm, "TxtRemark").Text = "退款"
+        Assert.Contains("抵扣储值金额大于卡内金额!", Answered(DialogResult.OK, Sub() Press(frm, "BtnWrite_Click")))
+        Assert.Equal("1", Scalar("select count(*) from tb_card_operate where fmcardno='14000000001'"))
+    End Sub
+
+    <Fact>
+    Public Sub APackageIsIssuedToTheCardsItemsAndBalances()
+        Dim frm As FrmIcDepositRegister = Opened(New FrmIcDepositRegister)
+        C(frm, "TxtIckh").Text = "14000000001"
+        Press(frm, "TxtIckh_Validating")
+        C(frm, "CmbYwType").Text = "维修保养"
+        C(frm, "TxtConsumeMoney").Text = "500"
+        Press(frm, "TxtConsumeMoney_Validated")
+        C(frm, "cmbPackage").SelectedIndex = 0
+        Assert.Equal("100|30", C(frm, "TxtAddGsq").Text & "|" & C(frm, "TxtAddDjq").Text)
+        Dim said As String = Answered(DialogResult.Yes, Sub() Press(frm, "BtnWrite_Click"))
+        Assert.Contains("【保养工时】发放数量:2", said)
+        Assert.Contains("套餐发放成功!", said)
+        Assert.Equal("100|30", Scalar("select cast(cast(fgsmoney as int) as varchar)+'|'+cast(cast(fdjmoney as int) as varchar) from tb_card_member where fmcardno='14000000001'"))
+        Assert.Equal(100.0, GetICMoney("14000000001", "工时券"))
+        Assert.Equal(30.0, GetICMoney("14000000001", "代金券"))
+        Assert.Equal("2", Scalar("select count(*) from tb_card_itemdetail_flow where fmcardno='14000000001' and fconsumetype='储值' and fopername='维修保养'"))
+    End Sub
+
+    <Fact>
+    Public Sub AReturnedDepositLeavesTheCardAndItsBalance()
+        Dim frm As FrmIcMemberTcth = Opened(New FrmIcMemberTcth)
+        C(frm, "TxtHykh").Text = "14000000001"
+        C(frm, "chkFfrq").Checked = False
+        Assert.Equal("", Pressed(frm, "BtnSelect_Click"))
+        Dim grid As DataGridView = C(frm, "DgvCardPack")
+        Assert.Equal("CZ1401|200.00", grid.Rows(0).Cells("colDjh").Value.ToString.Trim & "|" & grid.Rows(0).Cells("colJe").Value.ToString)
+        Assert.Contains("请选择要退回的套餐", Answered(DialogResult.Yes, Sub() Press(frm, "btnTh_Click")))
+        grid.CurrentCell = grid.Rows(0).Cells(1)
+        Press(frm, "DgvCardPack_CellClick", New DataGridViewCellEventArgs(1, 0))
+        Dim said As String = Answered(DialogResult.Yes, Sub() Press(frm, "btnTh_Click"))
+        Assert.Contains("储值金额：[200.00]", said)
+        Assert.Contains("套餐退回成功!", said)
+        Assert.Equal("0", Scalar("select cast(fmoney as int) from tb_card_member where fmcardno='14000000001'"))
+        Assert.Equal(0.0, GetICMoney("14000000001", "现金"))
+        Assert.Equal("0", Scalar("select count(*) from tb_card_operate where foperno='CZ1401'"))
+    End Sub
+
+    <Fact>
+    Public Sub AGiftIsCollectedFromTheCardsPackageButNotMoreThanItHolds()
+        Dim frm As FrmIcMemberTclq = New FrmIcMemberTclq
+        frm.Handle.ToString()
+        Press(frm, "FrmIcMemberExchangeRegister_Load")
+        C(frm, "TxtIckh").Text = "14000000001"
+        Assert.Equal("", Pressed(frm, "TxtIckh_Validating"))
+        Dim grid As DataGridView = C(frm, "DgvLp")
+        Assert.Equal("机油滤芯|2.00", grid.Rows(0).Cells("ColXmmc1").Value.ToString & "|" & grid.Rows(0).Cells("ColXmsl1").Value.ToString)
+        grid.Rows(0).Cells("ColDhsl1").Value = "3"
+        Assert.Contains("领取数量不能超过该套餐总数!", Answered(DialogResult.OK, Sub() Press(frm, "DgvLp_CellValidated", New DataGridViewCellEventArgs(1, 0))))
+        Assert.Equal("0.00", grid.Rows(0).Cells("ColDhsl1").Value)
+        grid.Rows(0).Cells("ColDhsl1").Value = "1"
+        Dim said As String = Answered(DialogResult.Yes, Sub() Press(frm, "BtnOk2_Click"))
+        Assert.Contains("套餐领取成功!", said)
+        Assert.Equal("1", Scalar("select cast(fqty as int) from tb_card_itemdetail where fdjh='TC1401'"))
+        Assert.Equal("机油滤芯|1", Scalar("select b.fitemname+'|'+cast(cast(b.fqty as int) as varchar) from tb_card_gift a join tb_card_giftdetail b on a.fgiftno=b.fgiftno where a.fmcardno='14000000001'"))
+        Assert.Equal("-1", Scalar("select cast(fqty as int) from tb_card_itemdetail_flow where fmcardno='14000000001' and fconsumetype='套餐项目领取'"))
+    End Sub
+
+    <Fact>
+    Public Sub PointsAreExchangedForVouchersByTheRuleButNotMoreThanTheCardHas()
+        Dim frm As FrmIcMemberJlkf = Opened(New FrmIcMemberJlkf)
+        C(frm, "TxtIckh").Text = "14000000001"
+        Assert.Equal("", Pressed(frm, "TxtIckh_Validating"))
+        Assert.Equal("300.00", C(frm, "TxtJf1").Text)
+        C(frm, "TxtdhJf").Text = "400"
+        Press(frm, "TxtdhJf_Validating")
+        Assert.Contains("本次兑换积分大于卡内可兑换积分!", Answered(DialogResult.Yes, Sub() Press(frm, "btnDh_Click")))
+        C(frm, "TxtdhJf").Text = "100"
+        Press(frm, "TxtdhJf_Validating")
+        Assert.Equal("10.00|200.00", C(frm, "txtJl").Text & "|" & C(frm, "TxtJf2").Text)
+        Assert.Contains("项目兑换成功!", Answered(DialogResult.Yes, Sub() Press(frm, "btnDh_Click")))
+        Assert.Equal("200|10", Scalar("select cast(cast(fpoint as int) as varchar)+'|'+cast(cast(fdjmoney as int) as varchar) from tb_card_member where fmcardno='14000000001'"))
+        Assert.Equal(200.0, GetICMoney("14000000001", "积分"))
+        Assert.Equal(10.0, GetICMoney("14000000001", "代金券"))
+    End Sub
+
+    <Fact>
+    Public Sub StoredValueBillsAreListedAndShowTheirItems()
+        Dim frm As FrmIcMemberczdjCheck = Opened(New FrmIcMemberczdjCheck)
+        C(frm, "txtXsdh").Text = "14000000001"
+        Assert.Equal("", Pressed(frm, "btnCheck_Click"))
+        Dim grid As DataGridView = C(frm, "dgvdj")
+        Assert.Equal("CZ1401|储值|周十四", grid.Rows(0).Cells("coldjh").Value.ToString.Trim & "|" & grid.Rows(0).Cells("colczlb").Value.ToString.Trim & "|" & grid.Rows(0).Cells("colkhmc").Value.ToString.Trim)
+        Dim detail As New FrmLookDepositeDetail("CZ1401", "开卡储值", "会员储值")
+        Opened(detail)
+        Assert.Equal("200.00", C(detail, "TxtJe").Text)
     End Sub
 
 End Class
