@@ -149,6 +149,23 @@ Public Class Jobs14
     End Sub
 
     <Fact>
+    Public Sub AStoredValuePackageAddsTheDepositAndBonusToTheCash()
+        Dim frm As FrmIcDepositRegister_CZ = Opened(New FrmIcDepositRegister_CZ)
+        C(frm, "TxtIckh").Text = "14000000002"
+        Assert.Equal("", Pressed(frm, "TxtIckh_Validating"))
+        C(frm, "CmbYwType").Text = "会员储值"
+        C(frm, "TxtConsumeMoney").Text = "300"
+        Press(frm, "TxtConsumeMoney_Validated")
+        C(frm, "txtZsje").Text = "30"
+        Press(frm, "txtZsje_Validating")
+        Assert.Equal("330", C(frm, "TxtJe2").Text)
+        Answered(DialogResult.Yes, Sub() Press(frm, "BtnWrite_Click"))
+        Assert.Equal("330", Scalar("select cast(fmoney as int) from tb_card_member where fmcardno='14000000002'"))
+        Assert.Equal(330.0, GetICMoney("14000000002", "现金"))
+        Assert.Equal("储值|330|300", Scalar("select fdpsttype+'|'+cast(cast(fmoney as int) as varchar)+'|'+cast(cast(fconsumemoney as int) as varchar) from tb_card_operate where fmcardno='14000000002'"))
+    End Sub
+
+    <Fact>
     Public Sub AReturnedDepositLeavesTheCardAndItsBalance()
         Dim frm As FrmIcMemberTcth = Opened(New FrmIcMemberTcth)
         C(frm, "TxtHykh").Text = "14000000001"
@@ -203,6 +220,17 @@ Public Class Jobs14
         Assert.Equal("200|10", Scalar("select cast(cast(fpoint as int) as varchar)+'|'+cast(cast(fdjmoney as int) as varchar) from tb_card_member where fmcardno='14000000001'"))
         Assert.Equal(200.0, GetICMoney("14000000001", "积分"))
         Assert.Equal(10.0, GetICMoney("14000000001", "代金券"))
+    End Sub
+
+    <Fact>
+    Public Sub TheExchangeListOffersTheClassesItemsStillValidAndReturnsTheChoice()
+        Dim frm As FrmLookExchangItem = Opened(New FrmLookExchangItem("郑十四", "", 1, ""))
+        Dim grid As DataGridView = C(frm, "dgvExchangeItem")
+        Assert.Equal("洗车一次|冬季检测", String.Join("|", grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("ColExchangeItem").Value.ToString.Trim).ToArray))
+        Assert.Equal("2030-12-31", grid.Rows(1).Cells("ColLimitDate").Value.ToString.Trim)
+        grid.CurrentCell = grid.Rows(1).Cells("ColExchangeItem")
+        Press(frm, "BtnOK_Click")
+        Assert.Equal("冬季检测|积分", PWTSH)
     End Sub
 
     <Fact>
