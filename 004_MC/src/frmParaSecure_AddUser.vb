@@ -19,14 +19,11 @@ Public Class frmParaSecure_AddUser
             Exit Sub
         End If
 
-        subBindGrid(grdUser, myDs.Tables(0))
-
-        ' Column names are looked up without regard to case, so "colxm" finds the designer's
-        ' colXm.
         grdUser.Columns("colgh").DataPropertyName = "fzgdm"
-        grdUser.Columns("colxm").DataPropertyName = "fxm"
-        grdUser.Columns("colbm").DataPropertyName = "fbm"
-        grdUser.Columns("colzw").DataPropertyName = "fzw"
+        grdUser.Columns("colXm").DataPropertyName = "fxm"
+        grdUser.Columns("colBm").DataPropertyName = "fbm"
+        grdUser.Columns("colZw").DataPropertyName = "fzw"
+        subBindGrid(grdUser, myDs.Tables(0))
         Me.Refresh()
     End Sub
 
@@ -51,7 +48,7 @@ Public Class frmParaSecure_AddUser
 
         Dim strSQL As String, strGh As String, strxm As String
         strGh = grdUser.CurrentRow.Cells("colgh").Value.ToString().Trim
-        strxm = grdUser.CurrentRow.Cells("colxm").Value.ToString().Trim
+        strxm = grdUser.CurrentRow.Cells("colXm").Value.ToString().Trim
 
         ' Doubling apostrophes keeps a value inside its quoted literal, for example O'Brien is
         ' sent as O''Brien.

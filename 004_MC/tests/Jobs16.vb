@@ -63,7 +63,13 @@ Public Class Jobs16
     ''' ticked and OK, a message box the given answer. Keeps each window's title and texts.
     ''' </summary>
     Private Function Answered(ByVal answer As DialogResult, ByVal action As Action, ByVal ParamArray ticks As String()) As String
+        Return Answered(answer, action, Nothing, ticks)
+    End Function
+
+    ''' <summary>As above; a window of the program's own (not a message box) is given to fill first.</summary>
+    Private Function Answered(ByVal answer As DialogResult, ByVal action As Action, ByVal fill As Action(Of Form), ByVal ParamArray ticks As String()) As String
         seen.Clear()
+        Dim done As New HashSet(Of Form)
         Dim tmr As New Timer With {.Interval = 200}
         AddHandler tmr.Tick, Sub()
                                  For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
@@ -76,7 +82,19 @@ Public Class Jobs16
                                          text &= "|" & box.Text
                                      Next
                                      seen.Add(text)
-                                     If TypeOf f Is frmIcLook Then
+                                     If done.Contains(f) Then Continue For
+                                     done.Add(f)
+                                     If fill IsNot Nothing AndAlso f.GetType.Assembly Is GetType(FormBasePage).Assembly Then
+                                         f.BeginInvoke(Sub()
+                                                           Try
+                                                               fill(f)
+                                                           Catch ex As Exception
+                                                               seen.Add(ex.ToString)
+                                                           Finally
+                                                               If f.Visible Then f.DialogResult = answer
+                                                           End Try
+                                                       End Sub)
+                                     ElseIf TypeOf f Is frmIcLook Then
                                          For Each r As DataGridViewRow In CType(C(f, "dgvLook"), DataGridView).Rows
                                              r.Cells("colSel").Value = ticks.Contains(r.Cells("colValue").Value.ToString)
                                          Next
@@ -152,6 +170,50 @@ Public Class Jobs16
         Answered(DialogResult.OK, Sub() Press(frm, "BtnOk_Click"))
         Assert.Equal("1|2|保养|0.15|0.10|0|120", Scalar("select fclsno+'|'+fxllx+'|'+cast(cast(fgsdisc as decimal(9,2)) as varchar)+'|'+cast(cast(fwxcldisc as decimal(9,2)) as varchar)+'|'+cast(fageb as varchar)+'|'+cast(fagee as varchar) from tb_card_discountrule where fcmpno='10001'"))
         Assert.Equal("15.00", Column(C(frm, "Dgv"), "ColGs"))
+    End Sub
+
+    <Fact>
+    Public Sub SystemSettingsAreSavedToTheStationParameters()
+        Dim frm As frmParaSet = Opened(New frmParaSet)
+        Assert.Equal("F", Scalar("select fcsvalue from tb_ywcs where fcsmc='累计积分升级'"))
+        C(frm, "chkIcream").Checked = True
+        C(frm, "cmbIcream").Text = ""
+        Assert.Contains("请选择对接的维修系统类型", Answered(DialogResult.OK, Sub() Press(frm, "cmdDone_Click")))
+        C(frm, "chkIcream").Checked = False
+        C(frm, "chkLjjf").Checked = True
+        C(frm, "numFkyxq").Value = 3
+        Assert.Contains("提醒权限保存成功！", Answered(DialogResult.OK, Sub() Press(frm, "cmdDone_Click")))
+        Assert.Equal("T|3", Scalar("select a.fcsvalue+'|'+b.fcsvalue from tb_ywcs a, tb_ywcs b where a.fcsmc='累计积分升级' and b.fcsmc='默认发卡有效期'"))
+        Assert.Equal(3, PInt_ValidYear)
+    End Sub
+
+    <Fact>
+    Public Sub AnOperatorIsAddedGivenAPasswordAndARight()
+        Dim frm As frmParaSecure = Opened(New frmParaSecure)
+        Dim typed As Action(Of Form) = Sub(f)
+                                           C(f, "txtgh").Text = "1601"
+                                           C(f, "txtXm").Text = "王六"
+                                           Press(f, "cmdOk_Click")
+                                       End Sub
+        Answered(DialogResult.OK, Sub() Press(frm, "BtnUser_Click"), typed)
+        Assert.Contains("对应工号已存在!", Answered(DialogResult.OK, Sub() Press(frm, "BtnUser_Click"), typed))
+        Assert.Equal("王六|N", Scalar("select a.fname+'|'+max(b.fright) from sys_user a join sys_right b on a.fuserid=b.fuserid where a.fuserid='1601' group by a.fname"))
+        Answered(DialogResult.OK, Sub() Press(frm, "cmdAdd_Click"), Sub(f)
+                                                                     Dim staff As DataGridView = C(f, "grdUser")
+                                                                     staff.CurrentCell = staff.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("colgh").Value.ToString.Trim = "Z16").Cells(0)
+                                                                     Press(f, "cmdOk_Click")
+                                                                 End Sub)
+        Assert.Equal("王顾问", Scalar("select fname from sys_user where fuserid='Z16'"))
+
+        Dim grid As DataGridView = C(frm, "grdUser")
+        grid.CurrentCell = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("colgh").Value.ToString.Trim = "1601").Cells("colxm")
+        Press(frm, "grdUser_CellMouseDoubleClick", New DataGridViewCellMouseEventArgs(1, grid.CurrentRow.Index, 0, 0, New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)))
+        C(frm, "txtPass").Text = "ab16"
+        C(frm, "txtOkPass").Text = "ab16"
+        Dim node As TreeNode = CType(C(frm, "tvwSecure"), TreeView).Nodes(0)
+        Press(frm, "tvwSecure_NodeMouseClick", New TreeNodeMouseClickEventArgs(node, MouseButtons.Right, 1, 0, 0))
+        Press(frm, "cmdOk_Click")
+        Assert.Equal("AB16|Y", Scalar("select a.fpwd+'|'+b.fright from sys_user a join sys_right b on a.fuserid=b.fuserid where a.fuserid='1601' and b.frightcode='" & node.Name & "'"))
     End Sub
 
 End Class

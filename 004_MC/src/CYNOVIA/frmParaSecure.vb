@@ -33,10 +33,10 @@ Public Class frmParaSecure
             Exit Sub
         End If
 
-        Call subBindGrid(grdUser, ds.Tables(0))
         grdUser.Columns("colgh").DataPropertyName = "fuserid"
-        grdUser.Columns("colxm").DataPropertyName = "fname"
+        grdUser.Columns("colXm").DataPropertyName = "fname"
         grdUser.Columns("colpass").DataPropertyName = "fpwd"
+        Call subBindGrid(grdUser, ds.Tables(0))
     End Sub
 
     Private Sub grdUser_CellMouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles grdUser.CellMouseDoubleClick
@@ -47,7 +47,7 @@ Public Class frmParaSecure
 
         gridRow = grdUser.CurrentRow
         txtgh.Text = gridRow.Cells("colgh").Value.ToString.Trim()
-        txtXm.Text = gridRow.Cells("colxm").Value.ToString.Trim()
+        txtXm.Text = gridRow.Cells("colXm").Value.ToString.Trim()
         txtPass.Text = gridRow.Cells("colpass").Value.ToString.Trim()
         txtOkPass.Text = gridRow.Cells("colpass").Value.ToString.Trim()
         gridRow = Nothing

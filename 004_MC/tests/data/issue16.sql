@@ -31,3 +31,8 @@ insert into tb_xllx(fxllx) values('保养')
 insert into tb_xllx(fxllx) values('钣喷')
 delete from sys_user where fuserid in ('1601','1602')
 delete from sys_right where fuserid in ('1601','1602')
+delete from sys_user where fuserid='Z16'
+delete from sys_right where fuserid='Z16'
+delete from tb_zgxx where fzgdm='Z16'
+insert into tb_zgxx(fzgdm,fxm,fbm,fzw,fisfwgw) values('Z16','王顾问','售后','顾问','是')
+delete from tb_ywcs where fcsmc in ('累计积分升级','默认发卡有效期')
