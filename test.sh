@@ -20,7 +20,7 @@ mkdir -p .run/results; rm -f .run/results/*.xml
 status=0
 for dll in $(find . -path '*/tests/bin/*' -name '*.Tests.dll' -not -path '*/obj/*' | sort); do
   echo "== $dll"
-  timeout 900 mono "$runner" "$dll" -noshadow -xml ".run/results/$(basename "$dll" .dll).xml" || status=1
+  timeout 900 mono "$runner" "$dll" -noshadow -parallel none -xml ".run/results/$(basename "$dll" .dll).xml" || status=1
 done
 [ -n "${XVFB:-}" ] && kill $XVFB 2>/dev/null
 python3 - <<'PY'
