@@ -51,10 +51,10 @@ Public Class Jobs16
         Return frm.GetType.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(frm)
     End Function
 
-    ''' <summary>The form made and loaded as the menu opens it.</summary>
+    ''' <summary>The form shown as the menu opens it (a date picker gives its text only when shown).</summary>
     Private Shared Function Opened(Of T As Form)(ByVal frm As T) As T
-        frm.Handle.ToString()
-        Press(frm, frm.GetType.Name & "_Load")
+        frm.Show()
+        Application.DoEvents()
         Return frm
     End Function
 
@@ -214,6 +214,34 @@ Public Class Jobs16
         Press(frm, "tvwSecure_NodeMouseClick", New TreeNodeMouseClickEventArgs(node, MouseButtons.Right, 1, 0, 0))
         Press(frm, "cmdOk_Click")
         Assert.Equal("AB16|Y", Scalar("select a.fpwd+'|'+b.fright from sys_user a join sys_right b on a.fuserid=b.fuserid where a.fuserid='1601' and b.frightcode='" & node.Name & "'"))
+    End Sub
+
+    ''' <summary>The period column and the total of each row of the summary grid.</summary>
+    Private Shared Function Periods(ByVal frm As Form) As String
+        Return String.Join("|", CType(C(frm, "dgvztc"), DataGridView).Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) r.Cells("Colfxzq").Value.ToString & ":" & CDbl(r.Cells("Coltc").Value)).ToArray)
+    End Function
+
+    <Fact>
+    Public Sub ServiceValueAnalysisSumsTheMembersSettledOrdersByMonthAndClass()
+        gPara.gstrUserID = "1601"
+        Dim frm As frmIcMemberHygxFX = Opened(New frmIcMemberHygxFX)
+        Press(frm, "btnCheck_Click")
+        Assert.Equal("202605:500|202606:800|合计:1300", Periods(frm))
+        Dim pie As ZedGraph.GraphPane = CType(C(frm, "ZGC_HyjbGCT"), ZedGraph.ZedGraphControl).GraphPane
+        Assert.Equal("普通卡:500|金卡:800", String.Join("|", pie.CurveList.Cast(Of ZedGraph.PieItem).Select(Function(p) p.Label.Text & ":" & p.Value).ToArray))
+        Assert.Equal("JS16051|JS16061", Column(C(frm, "dgvdj"), "colJsdjh"))
+        C(frm, "dptrkrqB").Value = New Date(2026, 7, 1)
+        Assert.Contains("没有发现记录!", Answered(DialogResult.OK, Sub() Press(frm, "btnCheck_Click")))
+    End Sub
+
+    <Fact>
+    Public Sub ReferralAnalysisCountsTheReferralsByMonthAndType()
+        gPara.gstrUserID = "1601"
+        Dim frm As frmIcMemberYwjsFX = Opened(New frmIcMemberYwjsFX)
+        Press(frm, "btnCheck_Click")
+        Assert.Equal("202605:2|202606:1|合计:3", Periods(frm))
+        Dim pie As ZedGraph.GraphPane = CType(C(frm, "ZGC_HyjbGCT"), ZedGraph.ZedGraphControl).GraphPane
+        Assert.Equal("保险续保:1|新车销售:2", String.Join("|", pie.CurveList.Cast(Of ZedGraph.PieItem).Select(Function(p) p.Label.Text & ":" & p.Value).OrderBy(Function(s) s).ToArray))
     End Sub
 
 End Class

@@ -36,3 +36,8 @@ delete from sys_right where fuserid='Z16'
 delete from tb_zgxx where fzgdm='Z16'
 insert into tb_zgxx(fzgdm,fxm,fbm,fzw,fisfwgw) values('Z16','王顾问','售后','顾问','是')
 delete from tb_ywcs where fcsmc in ('累计积分升级','默认发卡有效期')
+GO
+delete from tb_jswts where fjsdjh like 'JS16%'
+insert into tb_jswts(fjsdjh,fwtsh,fpzh,fywjd,fxllx,fxlrq,fjsrq,fzje,ffjsbz) values('JS16051','WT16051','苏A16001','前台','保养','2026-05-10','2026-05-10 10:00',500,'F')
+insert into tb_jswts(fjsdjh,fwtsh,fpzh,fywjd,fxllx,fxlrq,fjsrq,fzje,ffjsbz) values('JS16061','WT16061','苏A16002','前台','钣喷','2026-06-20','2026-06-20 15:00',800,'F')
+insert into tb_jswts(fjsdjh,fwtsh,fpzh,fywjd,fxllx,fxlrq,fjsrq,fzje,ffjsbz) values('JS16062','WT16062','苏A16002','前台','保养','2026-06-21','2026-06-21 15:00',900,'T')
