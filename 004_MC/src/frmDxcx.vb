@@ -7,7 +7,7 @@ Public Class frmDxcx
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         btnCheck.Enabled = True
         btnCancel.Enabled = False
-        dtpEnd.Text = DateTime.Now.ToString()
+        dtpEnd.Value = DateTime.Now
         dgvMessage.DataSource = Nothing
     End Sub
 

@@ -244,4 +244,67 @@ Public Class Jobs16
         Assert.Equal("保险续保:1|新车销售:2", String.Join("|", pie.CurveList.Cast(Of ZedGraph.PieItem).Select(Function(p) p.Label.Text & ":" & p.Value).OrderBy(Function(s) s).ToArray))
     End Sub
 
+    <Fact>
+    Public Sub AnSmsAccountIsKeptWithItsPasswordEncrypted()
+        Dim frm As frmParaDxzh = Opened(New frmParaDxzh)
+        Press(frm, "cmdAddNew_Click")
+        C(frm, "txtPara").Text = "sms1601"
+        C(frm, "txtBzsm").Text = "pw16"
+        C(frm, "txtPwd").Text = "pw61"
+        Assert.Contains("两次密码不一致!", Answered(DialogResult.OK, Sub() Press(frm, "cmdDone_Click")))
+        C(frm, "txtPwd").Text = "pw16"
+        Answered(DialogResult.OK, Sub() Press(frm, "cmdDone_Click"))
+        Assert.Equal("01|" & DBUtility.DESEncrypt.Encrypt("pw16"), Scalar("select forder+'|'+fremark from tb_card_para where fcmpno='10001' and fparatype='短信' and fparaname='sms1601'"))
+        Assert.Equal("sms1601", Column(C(frm, "DataGridView1"), "colPara"))
+    End Sub
+
+    <Fact>
+    Public Sub ATemplateTakesAFieldAndTheNewDefaultReplacesTheOld()
+        gPara.gstrUserName = "张三"
+        Dim frm As frmParaDxmb = Opened(New frmParaDxmb)
+        C(frm, "cboType").SelectedItem = "生日祝福"
+        C(frm, "txtSubject").Text = "生日"
+        C(frm, "txtContent").Text = "祝"
+        C(frm, "cboKbzd").SelectedIndex = 0
+        Assert.Equal("祝[khmc]", C(frm, "txtContent").Text)
+        C(frm, "cbStatus").Checked = True
+        Assert.Contains("保存成功!", Answered(DialogResult.OK, Sub() Press(frm, "btnAdd_Click")))
+        C(frm, "txtSubject").Text = ""
+        Assert.Contains("短信主题不能为空!", Answered(DialogResult.OK, Sub() Press(frm, "btnAdd_Click")))
+        C(frm, "txtSubject").Text = "生日二"
+        C(frm, "txtContent").Text = "[khmc]生日快乐"
+        Answered(DialogResult.OK, Sub() Press(frm, "btnAdd_Click"))
+        Assert.Equal("生日:F:祝[khmc]|生日二:T:[khmc]生日快乐", String.Join("|", GetDataset("select fsubject+':'+fstatus+':'+fcontent as f from sys_info_model where ftype='生日祝福' order by fsubject").Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray))
+        Assert.Equal(2, CType(C(frm, "dgvmb"), DataGridView).Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub SendingStepsAreSavedWithTheirWayAndDays()
+        Dim frm As frmDxfshj = Opened(New frmDxfshj)
+        C(frm, "cbJfdq").Checked = True
+        C(frm, "cboJfdq").Text = "自动"
+        C(frm, "nudJfdqB").Value = 9
+        C(frm, "nudJfdqE").Value = 18
+        Assert.Contains("短信发送环节设置成功！", Answered(DialogResult.OK, Sub() Press(frm, "cmdDone_Click")))
+        Assert.Equal("T:2:9:18", Scalar("select fcsvalue from tb_ywcs where fcsmc='积分到期'"))
+    End Sub
+
+    <Fact>
+    Public Sub SentMessagesAreListedAndTheFailedOnesOfferedForResending()
+        Dim frm As frmDxcx = Opened(New frmDxcx)
+        C(frm, "dtpBegin").Value = New Date(2026, 12, 1)
+        Press(frm, "btnCheck_Click")
+        Assert.Equal("成功|失败", Column(C(frm, "dgvMessage"), "colStatus"))
+        Press(frm, "btnCancel_Click")
+        C(frm, "dtpEnd").Value = New Date(2026, 11, 30)
+        Assert.Contains("开始日期不能大于结束日期!", Answered(DialogResult.OK, Sub() Press(frm, "btnCheck_Click")))
+
+        Dim again As frmSmsReissue = Opened(New frmSmsReissue)
+        C(again, "dtpBegin").Value = New Date(2026, 12, 1)
+        Press(again, "btnCheck_Click")
+        Assert.Equal("16000000002|吴二生日快乐", Column(C(again, "dgvMessage"), "colHykh") & "|" & Column(C(again, "dgvMessage"), "colContent"))
+        SendMessage.SendMessage.sn = ""
+        Assert.Contains("未开通短信权限，请和软件供应商联系！", Answered(DialogResult.Yes, Sub() Press(again, "btnDxfs_Click")))
+    End Sub
+
 End Class

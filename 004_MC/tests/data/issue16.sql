@@ -41,3 +41,11 @@ delete from tb_jswts where fjsdjh like 'JS16%'
 insert into tb_jswts(fjsdjh,fwtsh,fpzh,fywjd,fxllx,fxlrq,fjsrq,fzje,ffjsbz) values('JS16051','WT16051','苏A16001','前台','保养','2026-05-10','2026-05-10 10:00',500,'F')
 insert into tb_jswts(fjsdjh,fwtsh,fpzh,fywjd,fxllx,fxlrq,fjsrq,fzje,ffjsbz) values('JS16061','WT16061','苏A16002','前台','钣喷','2026-06-20','2026-06-20 15:00',800,'F')
 insert into tb_jswts(fjsdjh,fwtsh,fpzh,fywjd,fxllx,fxlrq,fjsrq,fzje,ffjsbz) values('JS16062','WT16062','苏A16002','前台','保养','2026-06-21','2026-06-21 15:00',900,'T')
+GO
+delete from tb_card_para where fcmpno='10001' and fparatype in ('短信','短信类别','生日祝福')
+insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder) values('10001','短信类别','生日祝福','','1')
+insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder) values('10001','生日祝福','客户名称','[khmc]','1')
+delete from sys_info_model where ftype='生日祝福'
+delete from tb_sendmessage where fmcardno like '1600000000_'
+insert into tb_sendmessage(fcmpno,ftype,fsubject,fcontent,fsendmobile,fkhmc,fpzh,fmobile,fsendtime,fsendperson,fdxph,fstatus,fmcardno) values('10001','生日祝福','生日','周一生日快乐','13900001601','周一','苏A16001','13900001601','2026-12-01 09:00','张三','P1601',0,'16000000001')
+insert into tb_sendmessage(fcmpno,ftype,fsubject,fcontent,fsendmobile,fkhmc,fpzh,fmobile,fsendtime,fsendperson,fdxph,fstatus,fmcardno) values('10001','生日祝福','生日','吴二生日快乐','1390000','吴二','苏A16002','1390000','2026-12-02 09:00','张三','P1602',1,'16000000002')
