@@ -55,7 +55,9 @@ Public Class FrmIcMemberTcth_MX
 
 
     Private Sub BtnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnExit.Click
-        Me.Dispose()
+        ' Shown as a dialog, the caller disposes it once ShowDialog returns (on Mono a dialog
+        ' disposed inside its own ShowDialog leaves the program's windows disabled).
+        If Not Modal Then Me.Dispose()
         Me.Close()
     End Sub
 End Class
