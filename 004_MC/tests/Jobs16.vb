@@ -307,4 +307,43 @@ Public Class Jobs16
         Assert.Contains("未开通短信权限，请和软件供应商联系！", Answered(DialogResult.Yes, Sub() Press(again, "btnDxfs_Click")))
     End Sub
 
+    <Fact>
+    Public Sub StaffJobsAndHobbiesAreListedOneNameOnce()
+        Dim frm As frmParaKfzy = Opened(New frmParaKfzy)
+        Dim jobs As String() = {"教师", "医生", "教师"}
+        For i As Integer = 0 To 2
+            Dim job As String = jobs(i)
+            Press(frm, "cmdAddNew_Click")
+            C(frm, "txtPara").Text = job
+            Assert.Equal("0" & (i + 1), C(frm, "txtXh").Text)
+            Dim said As String = Answered(DialogResult.OK, Sub() Press(frm, "cmdDone_Click"))
+            If said <> "" Then Assert.Contains("职业名称 【教师】 已经存在!", said) : Press(frm, "cmdCancel_Click")
+        Next
+        Assert.Equal("教师|医生", Column(C(frm, "DataGridView1"), "colPara"))
+        Dim hobby As frmParaXqah = Opened(New frmParaXqah)
+        Press(hobby, "cmdAddNew_Click")
+        C(hobby, "txtPara").Text = "钓鱼"
+        Answered(DialogResult.OK, Sub() Press(hobby, "cmdDone_Click"))
+        Assert.Equal("01:钓鱼", Scalar("select forder+':'+fparaname from tb_card_para where fcmpno='10001' and fparatype='兴趣爱好'"))
+    End Sub
+
+    <Fact>
+    Public Sub ARepairTypeIsAddedAndRenamed()
+        DBUtility.DbHelperSQL.connectionString = ConnectStringSVW
+        Dim frm As frmParaXLLX = Opened(New frmParaXLLX)
+        Press(frm, "cmdAddNew_Click")
+        C(frm, "txtPara").Text = "保养"
+        Assert.Contains("修理类型 【保养】 已经存在!", Answered(DialogResult.OK, Sub() Press(frm, "cmdDone_Click")))
+        C(frm, "txtPara").Text = "首保"
+        Answered(DialogResult.OK, Sub() Press(frm, "cmdDone_Click"))
+        Assert.Equal("1", Scalar("select count(*) from tb_xllx where fxllx='首保'"))
+        Dim grid As DataGridView = C(frm, "DataGridView1")
+        grid.CurrentCell = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("colPara").Value.ToString.Trim = "首保").Cells("colPara")
+        Answered(DialogResult.Yes, Sub() Press(frm, "DataGridView1_CellClick", New DataGridViewCellEventArgs(grid.CurrentCell.ColumnIndex, grid.CurrentCell.RowIndex)))
+        Press(frm, "cmdModify_Click")
+        C(frm, "txtPara").Text = "首次保养"
+        Answered(DialogResult.OK, Sub() Press(frm, "cmdDone_Click"))
+        Assert.Equal("0|1", Scalar("select cast(sum(case when fxllx='首保' then 1 else 0 end) as varchar)+'|'+cast(sum(case when fxllx='首次保养' then 1 else 0 end) as varchar) from tb_xllx"))
+    End Sub
+
 End Class

@@ -49,3 +49,5 @@ delete from sys_info_model where ftype='生日祝福'
 delete from tb_sendmessage where fmcardno like '1600000000_'
 insert into tb_sendmessage(fcmpno,ftype,fsubject,fcontent,fsendmobile,fkhmc,fpzh,fmobile,fsendtime,fsendperson,fdxph,fstatus,fmcardno) values('10001','生日祝福','生日','周一生日快乐','13900001601','周一','苏A16001','13900001601','2026-12-01 09:00','张三','P1601',0,'16000000001')
 insert into tb_sendmessage(fcmpno,ftype,fsubject,fcontent,fsendmobile,fkhmc,fpzh,fmobile,fsendtime,fsendperson,fdxph,fstatus,fmcardno) values('10001','生日祝福','生日','吴二生日快乐','1390000','吴二','苏A16002','1390000','2026-12-02 09:00','张三','P1602',1,'16000000002')
+delete from tb_card_para where fcmpno='10001' and fparatype in ('职业','兴趣爱好')
+delete from tb_xllx where fxllx in ('首保','首次保养')
