@@ -12,6 +12,7 @@ Imports MC
 Public Class Jobs16
 
     ''' <summary>The title and fields of each dialog the last Answered call met, in order.</summary>
+    Private saveAs As String = ""
     Private ReadOnly seen As New List(Of String)
 
     Public Sub New()
@@ -94,6 +95,9 @@ Public Class Jobs16
                                                                If f.Visible Then f.DialogResult = answer
                                                            End Try
                                                        End Sub)
+                                     ElseIf f.GetType.FullName.EndsWith("CommonDialog+DialogForm") Then
+                                         If saveAs <> "" Then f.Controls.OfType(Of ComboBox).Where(Function(x) x.GetType Is GetType(ComboBox)).Last.Text = saveAs
+                                         f.Controls.OfType(Of Button).First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
                                      ElseIf TypeOf f Is frmIcLook Then
                                          For Each r As DataGridViewRow In CType(C(f, "dgvLook"), DataGridView).Rows
                                              r.Cells("colSel").Value = ticks.Contains(r.Cells("colValue").Value.ToString)
@@ -133,6 +137,10 @@ Public Class Jobs16
         Press(frm, "btnCheck_Click")
         Assert.Equal("16000000001|钱包丢失|张三", Column(C(frm, "dgv"), "ColHykh") & "|" & Column(C(frm, "dgv"), "ColFsyy") & "|" & Column(C(frm, "dgv"), "ColCzy"))
         Assert.Equal("共有 1 条记录", C(frm, "Lblsl").Text)
+        saveAs = Path.Combine(Path.GetTempPath, "j16-log.xls")
+        File.Delete(saveAs)
+        Assert.Contains("导出完成!", Answered(DialogResult.OK, Sub() Press(frm, "btnPrint_Click")))
+        Assert.Contains(vbTab & "挂失" & vbTab, File.ReadAllText(saveAs, Text.Encoding.GetEncoding("gb2312")))
     End Sub
 
     <Fact>
@@ -344,6 +352,26 @@ Public Class Jobs16
         C(frm, "txtPara").Text = "首次保养"
         Answered(DialogResult.OK, Sub() Press(frm, "cmdDone_Click"))
         Assert.Equal("0|1", Scalar("select cast(sum(case when fxllx='首保' then 1 else 0 end) as varchar)+'|'+cast(sum(case when fxllx='首次保养' then 1 else 0 end) as varchar) from tb_xllx"))
+    End Sub
+
+    <Fact>
+    Public Sub CarTypesAreAddedByHandAndImportedFromAWorkbook()
+        Dim frm As frmParaCllx = Opened(New frmParaCllx)
+        C(frm, "cmbPp").Text = "大众"
+        C(frm, "cmbCxdl").Text = "朗逸"
+        C(frm, "TextBox1").Text = "速腾1.4T"
+        Answered(DialogResult.OK, Sub() Press(frm, "Button4_Click"))
+        Assert.Equal("朗逸||速腾1.4T", Scalar("select fcrmcxdl+'|'+fcxmc+'|'+fcllx from tb_cllx where fcllx='速腾1.4T'"))
+        Assert.Contains("车型不能为空值!", Answered(DialogResult.OK, Sub() Press(frm, "Button4_Click")))
+        C(frm, "TextBox1").Text = "速腾1.4T"
+        Assert.Contains("车型已经存在!", Answered(DialogResult.OK, Sub() Press(frm, "Button4_Click")))
+
+        Dim book As String = Path.Combine(Path.GetDirectoryName(GetType(Jobs16).Assembly.Location), "..", "..", "data", "issue16-cllx.xlsx")
+        CType(C(frm, "dlgOpen"), OpenFileDialog).FileName = Path.GetFullPath(book)
+        Assert.Contains("导入成功!", Answered(DialogResult.OK, Sub() Press(frm, "btnImport_Click")))
+        Assert.Equal("明锐|明锐 1.4T 自动", Scalar("select fcrmcxdl+'|'+fcxmc from tb_cllx where fcllx='明锐1.4T'"))
+        Assert.Equal("斯柯达", Scalar("select fpp from tb_crmcxdl where fcxdl='明锐'"))
+        Assert.Equal("1", Scalar("select count(*) from tb_carpp where fpp='斯柯达'"))
     End Sub
 
 End Class

@@ -51,3 +51,8 @@ insert into tb_sendmessage(fcmpno,ftype,fsubject,fcontent,fsendmobile,fkhmc,fpzh
 insert into tb_sendmessage(fcmpno,ftype,fsubject,fcontent,fsendmobile,fkhmc,fpzh,fmobile,fsendtime,fsendperson,fdxph,fstatus,fmcardno) values('10001','生日祝福','生日','吴二生日快乐','1390000','吴二','苏A16002','1390000','2026-12-02 09:00','张三','P1602',1,'16000000002')
 delete from tb_card_para where fcmpno='10001' and fparatype in ('职业','兴趣爱好')
 delete from tb_xllx where fxllx in ('首保','首次保养')
+delete from tb_cllx where fcllx in ('朗逸1.6','明锐1.4T','速腾1.4T')
+delete from tb_carpp where fpp in ('大众','斯柯达')
+delete from tb_crmcxdl where fcxdl in ('朗逸','明锐')
+insert into tb_carpp(fpxh,fpp) values('1','大众')
+insert into tb_crmcxdl(fcxdl,fpp) values('朗逸','大众')
