@@ -328,8 +328,10 @@ Partial Public Class FrmIcDepositRegister
             Exit Sub
         End If
         strTckx = "F"
-        For Each dr As DataRow In GetDatasetP("select * from tb_card_package with(nolock) where fpackno=@p0 and fcmpno=@p1", strTcbh, gPara.gstrSSTCODE.Trim).Tables(0).Rows
-            If dr.Table.Columns.Contains("ftckx") AndAlso dr("ftckx").ToString.Trim = "T" Then strTckx = "T"
+        For Each dr As DataRow In GetDataset("select * from tb_card_package with(nolock)").Tables(0).Rows
+            If dr("fpackno").ToString.Trim = strTcbh And dr("fcmpno").ToString.Trim = gPara.gstrSSTCODE.Trim And dr.Table.Columns.Contains("ftckx") Then
+                If dr("ftckx").ToString.Trim = "T" Then strTckx = "T"
+            End If
         Next
         colSel.Visible = strTckx = "T"
         showPackageMx()
@@ -474,7 +476,7 @@ Partial Public Class FrmIcDepositRegister
 
     Private Sub BtnPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnPrint.Click, btnPrint_dj.Click
         ' 打印 prints the voucher from the form's own layout, 打印小票 the receipt-printer layout.
-        ' Both get the issued (ticked) items and the balances before, added and after.
+        ' Both get the bill, the card and its balances before, added and after.
         Dim report As FastReport.Report = fst_tcff
         If DgvTcxs.Rows.Count = 0 Then
             MsgBox("没有发放明细,不能打印!", MsgBoxStyle.Information, "系统提示")
@@ -484,13 +486,6 @@ Partial Public Class FrmIcDepositRegister
             report = New FastReport.Report
             report.Load(Application.StartupPath & "\fastreport\fst_tcff_xp.frx")
         End If
-        Dim dt As DataTable = New DataView(dsBindGridItem.Tables(0), "fsel='√'", "", DataViewRowState.CurrentRows).ToTable("dt", False, "fpackno", "fitemno", "fitemtype", "fitemname", "fprice", "fqty", "fyxq", "fremark")
-        Dim cols() As String = {"strTcbh", "strXmbh", "strXmlb", "strXmmc", "intDj", "intXmsl", "strXfjzrq", "strBzsm"}
-        For i As Integer = 0 To cols.Length - 1
-            dt.Columns(i).ColumnName = cols(i)
-        Next
-        If Not System.IO.Directory.Exists("c:\fastreport") Then System.IO.Directory.CreateDirectory("c:\fastreport")
-        dt.WriteXml("c:\fastreport\fst_tcff.xml")
         Dim names() As String = {"strTitle", "strHead", "strjsr", "strIckh", "strXsrq", "strXsdh", "strFfhj", "strBzsm", "dblKnjf", "dblGsq", "dblDjq", "dblJe", "dblKnjf1", "dblGsq1", "dblDjq1", "dblJe1", "dblKnjf2", "dblGsq2", "dblDjq2", "dblJe2"}
         Dim values() As String = {"套餐发放凭证", gPara.gstrSSTNAME.Trim, gPara.gstrUserName.Trim, TxtIckh.Text.Trim, GetDateTime().ToString.Trim, strHyCzDjh, CmbYwType.Text.Trim, TxtRemark.Text.Trim, _
             TxtJf.Text.Trim, TxtGsq.Text.Trim, TxtDjq.Text.Trim, TxtJe.Text.Trim, TxtAddJf.Text.Trim, TxtAddGsq.Text.Trim, TxtAddDjq.Text.Trim, TxtAddJe.Text.Trim, TxtJf2.Text.Trim, TxtGsq2.Text.Trim, TxtDjq2.Text.Trim, TxtJe2.Text.Trim}
@@ -498,7 +493,6 @@ Partial Public Class FrmIcDepositRegister
             Try : report.SetParameterValue(names(i), values(i)) : Catch ex As Exception : report.SetParameterValue(names(i), "") : End Try
         Next
         report.Show(True)
-        If System.IO.File.Exists("c:\fastreport\fst_tcff.xml") Then IO.File.Delete("c:\fastreport\fst_tcff.xml")
     End Sub
 
 End Class

@@ -805,21 +805,14 @@ Partial Public Class FrmIcDepositRegister_Handle              '普通卡，钱�
     End Sub
 
     Private Sub BtnPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnPrint.Click, btnPrint_dj.Click
-        ' 打印 prints the voucher, 打印小票 the receipt-printer layout; both get the issued items and
-        ' the balances before, added and after.
+        ' 打印 prints the voucher, 打印小票 the receipt-printer layout; both get the bill, the card and
+        ' its balances before, added and after.
         If DgvTcxs.Rows.Count = 0 Then
             MsgBox("没有发放明细,不能打印!", MsgBoxStyle.Information, "系统提示")
             Exit Sub
         End If
         Dim report As New FastReport.Report
         report.Load(Application.StartupPath & IIf(sender Is btnPrint_dj, "\fastreport\fst_tcff_xp.frx", "\fastreport\fst_tcff.frx"))
-        Dim dt As DataTable = dsBindGridItem.Tables(0).DefaultView.ToTable("dt", False, "fpackno", "fitemno", "fitemtype", "fitemname", "fprice", "fqty", "fyxq", "fremark")
-        Dim cols() As String = {"strTcbh", "strXmbh", "strXmlb", "strXmmc", "intDj", "intXmsl", "strXfjzrq", "strBzsm"}
-        For i As Integer = 0 To cols.Length - 1
-            dt.Columns(i).ColumnName = cols(i)
-        Next
-        If Not System.IO.Directory.Exists("c:\fastreport") Then System.IO.Directory.CreateDirectory("c:\fastreport")
-        dt.WriteXml("c:\fastreport\fst_tcff.xml")
         Dim names() As String = {"strTitle", "strHead", "strjsr", "strIckh", "strXsrq", "strXsdh", "strFfhj", "strBzsm", "dblKnjf", "dblGsq", "dblDjq", "dblJe", "dblKnjf1", "dblGsq1", "dblDjq1", "dblJe1", "dblKnjf2", "dblGsq2", "dblDjq2", "dblJe2"}
         Dim values() As String = {"套餐发放凭证", gPara.gstrSSTNAME.Trim, gPara.gstrUserName.Trim, TxtIckh.Text.Trim, GetDateTime().ToString.Trim, strHyCzDjh, strYwType, TxtRemark.Text.Trim, _
             TxtJf.Text.Trim, TxtGsq.Text.Trim, TxtDjq.Text.Trim, TxtJe.Text.Trim, TxtAddJf.Text.Trim, TxtAddGsq.Text.Trim, TxtAddDjq.Text.Trim, TxtAddJe.Text.Trim, TxtJf2.Text.Trim, TxtGsq2.Text.Trim, TxtDjq2.Text.Trim, TxtJe2.Text.Trim}
@@ -828,7 +821,6 @@ Partial Public Class FrmIcDepositRegister_Handle              '普通卡，钱�
         Next
         report.Show(True)
         report.Dispose()
-        If System.IO.File.Exists("c:\fastreport\fst_tcff.xml") Then IO.File.Delete("c:\fastreport\fst_tcff.xml")
     End Sub
 
 #End Region
