@@ -329,25 +329,28 @@ Partial Public Class FrmIcDepositRegister_CZ
     Private Sub BtnPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnPrint.Click
         Dim ds As New List(Of cls_cardPackageMx)
         Dim model As cls_cardPackageMx
-        If DgvTcxs.RowCount = 0 Then
+        ' The grid shows either the card's deposits or the package items; only the items are printed,
+        ' read from the rows the grid shows (its columns are those of the deposit list).
+        If DgvTcxs.RowCount = 0 OrElse Not CType(DgvTcxs.DataSource, DataTable).Columns.Contains("fpackno") Then
             Exit Sub
         End If
         ' Report rows follow the grid's row order.
         For i As Integer = 0 To DgvTcxs.Rows.Count - 1
+            Dim dr As DataRowView = DgvTcxs.Rows(i).DataBoundItem
             model = New cls_cardPackageMx
-            model.strBzsm = DgvTcxs.Rows(i).Cells("colbzsm").Value.ToString.Trim
-            model.strTcbh = DgvTcxs.Rows(i).Cells("coltcbh").Value.ToString.Trim
-            model.strXfjzrq = DgvTcxs.Rows(i).Cells("colxfjzrq").Value.ToString.Trim
-            model.strYxqxz = DgvTcxs.Rows(i).Cells("colyxqxz").Value.ToString.Trim
-            model.strXmbh = DgvTcxs.Rows(i).Cells("colxmbh").Value.ToString.Trim
-            model.strXmmc = DgvTcxs.Rows(i).Cells("colxmmc").Value.ToString.Trim
-            model.strXmlb = DgvTcxs.Rows(i).Cells("colxmlb").Value.ToString.Trim
-            model.intDj = DgvTcxs.Rows(i).Cells("coldj").Value
-            model.intXmsl = DgvTcxs.Rows(i).Cells("colxmsl").Value
-            model.intYhbl = DgvTcxs.Rows(i).Cells("colyhbl").Value
-            model.intYhje = DgvTcxs.Rows(i).Cells("colyhje").Value
-            model.intZhje = DgvTcxs.Rows(i).Cells("colzhje").Value
-            model.intZqje = DgvTcxs.Rows(i).Cells("colzqje").Value
+            model.strBzsm = dr("fremark").ToString.Trim
+            model.strTcbh = dr("fpackno").ToString.Trim
+            model.strXfjzrq = dr("flimitdate").ToString.Trim
+            model.strYxqxz = dr("fvalidlimit").ToString.Trim
+            model.strXmbh = dr("fitemno").ToString.Trim
+            model.strXmmc = dr("fitemname").ToString.Trim
+            model.strXmlb = dr("fitemtype").ToString.Trim
+            model.intDj = dr("fprice")
+            model.intXmsl = dr("fqty")
+            model.intYhbl = dr("fdiscrate")
+            model.intYhje = dr("fdiscmoney")
+            model.intZhje = dr("famoney")
+            model.intZqje = dr("fbmoney")
             ds.Add(model)
         Next
 
