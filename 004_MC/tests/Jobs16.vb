@@ -374,4 +374,59 @@ Public Class Jobs16
         Assert.Equal("1", Scalar("select count(*) from tb_carpp where fpp='斯柯达'"))
     End Sub
 
+    <Fact>
+    Public Sub APointRuleByRatioIsSavedForTheTickedClass()
+        Dim frm As frmIcDiscrule = Opened(New frmIcDiscrule)
+        Press(frm, "btnAdd_Click")
+        C(frm, "txtMc").Text = "保养积分"
+        C(frm, "cmbjsgs").Text = "工时费+材料费"
+        Answered(DialogResult.OK, Sub() Press(frm, "btnHyjb_Click"), "2")
+        Assert.Contains("【比率】不能为0!", Answered(DialogResult.OK, Sub() Press(frm, "BtnOk_Click")))
+        C(frm, "txtcyjf").Text = "1.5"
+        Answered(DialogResult.OK, Sub() Press(frm, "BtnOk_Click"))
+        Assert.Equal("保养积分|按比率|1.50|工时费+材料费|2|365", Scalar("select frulemc+'|'+fyhtj+'|'+cast(cast(fjfsl as decimal(9,2)) as varchar)+'|'+fjsgs+'|'+fclsno+'|'+cast(fyxts as varchar) from tb_card_discrule where fcmpno='10001'"))
+        Assert.Equal(1, CType(C(frm, "Dgv"), DataGridView).Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub APointExchangeRangeIsSavedAndAnOverlapAsked()
+        Dim frm As frmIcjfkfsz = Opened(New frmIcjfkfsz)
+        Press(frm, "btnAdd_Click")
+        C(frm, "txtjfB").Text = "100"
+        C(frm, "txtjfE").Text = "499"
+        C(frm, "TxtPrice").Text = "0.1"
+        Answered(DialogResult.OK, Sub() Press(frm, "BtnSel_Click"), "1", "2")
+        Answered(DialogResult.OK, Sub() Press(frm, "BtnOk_Click"))
+        Assert.Equal("100|499|代金券|0.10|365|1|2", Scalar("select cast(cast(fjf_b as int) as varchar)+'|'+cast(cast(fjf_e as int) as varchar)+'|'+fdhfs+'|'+cast(cast(fdj as decimal(9,2)) as varchar)+'|'+cast(fday as varchar)+'|'+fhyjb from tb_card_jfdhfs where fcmpno='10001'"))
+        Press(frm, "btnAdd_Click")
+        C(frm, "txtjfB").Text = "300"
+        C(frm, "txtjfE").Text = "200"
+        C(frm, "TxtPrice").Text = "0.2"
+        Assert.Contains("截止积分不能小于起始积分!", Answered(DialogResult.OK, Sub() Press(frm, "BtnOk_Click")))
+        C(frm, "txtjfE").Text = "800"
+        Assert.Contains("起始积分已存在,是否继续定义?", Answered(DialogResult.No, Sub() Press(frm, "BtnOk_Click")))
+        Assert.Equal("1", Scalar("select count(*) from tb_card_jfdhfs where fcmpno='10001'"))
+    End Sub
+
+    <Fact>
+    Public Sub ConsumptionRulesOfPointsAndCouponsAreSavedForTheTickedClasses()
+        Dim jf As frmParaJfxfgz = Opened(New frmParaJfxfgz)
+        Press(jf, "BtnAdd_Click")
+        C(jf, "TxtItem").Text = "积分抵现"
+        C(jf, "txtBl").Text = "50"
+        C(jf, "TxtPrice").Text = "0.01"
+        Assert.Contains("适用会员级别不能为空!", Answered(DialogResult.OK, Sub() Press(jf, "BtnOk_Click")))
+        Answered(DialogResult.OK, Sub() Press(jf, "BtnSel_Click"), "2")
+        Answered(DialogResult.OK, Sub() Press(jf, "BtnOk_Click"))
+        Assert.Equal("0.01|50.00|T|2", Scalar("select cast(cast(fdhdj as decimal(9,2)) as varchar)+'|'+cast(cast(fbl as decimal(9,2)) as varchar)+'|'+fgssy+'|'+fhyjb from tb_card_jfxf where fcmpno='10001' and fgzmc='积分抵现'"))
+        For Each frm As Form In New Form() {Opened(New frmParaGsqxfgz), Opened(New frmParaDjqxfgz)}
+            Press(frm, "BtnAdd_Click")
+            C(frm, "TxtItem").Text = "券抵扣"
+            C(frm, "txtBl").Text = "30"
+            Answered(DialogResult.OK, Sub() Press(frm, "BtnSel_Click"), "1")
+            Answered(DialogResult.OK, Sub() Press(frm, "BtnOk_Click"))
+        Next
+        Assert.Equal("30.00|1|30.00|1", Scalar("select cast(cast(a.fbl as decimal(9,2)) as varchar)+'|'+a.fhyjb+'|'+cast(cast(b.fbl as decimal(9,2)) as varchar)+'|'+b.fhyjb from tb_card_gsqxf a, tb_card_djqxf b where a.fcmpno='10001' and b.fcmpno='10001'"))
+    End Sub
+
 End Class

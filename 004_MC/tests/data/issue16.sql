@@ -56,3 +56,8 @@ delete from tb_carpp where fpp in ('大众','斯柯达')
 delete from tb_crmcxdl where fcxdl in ('朗逸','明锐')
 insert into tb_carpp(fpxh,fpp) values('1','大众')
 insert into tb_crmcxdl(fcxdl,fpp) values('朗逸','大众')
+delete from tb_card_discrule where fcmpno='10001'
+delete from tb_card_jfdhfs where fcmpno='10001'
+delete from tb_card_jfxf where fcmpno='10001'
+delete from tb_card_gsqxf where fcmpno='10001'
+delete from tb_card_djqxf where fcmpno='10001'
