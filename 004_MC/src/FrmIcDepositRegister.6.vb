@@ -109,7 +109,7 @@ Partial Public Class FrmIcDepositRegister
         strSql = strSql & "fmoney,fknmoney,fgsmoney,fdjmoney,fpoint,fconsumeMoney,ftjcs,fremark,fdpstType)"
         strSql = strSql & " values('" & PIcStart.Trim & TxtIckh.Text.ToString.Trim & "','" & strHyCzDjh & "','" & CmbYwType.Text.ToString.Trim & "','" & Strdj_rq & "',"
         strSql = strSql & "  '" & strUser & "','" & gPara.gstrSSTCODE.Trim & "','" & strValidate.ToString.Trim & "'," & intClass & ",'" & TxtDjh.Text.ToString.Trim.Replace("'", "''") & "',"
-        strSql = strSql & "  " & dblNowMoney - dblMoney & "," & dblNowMoney & "," & dblNowGsMoney & "," & dblNowDjMoney & ","
+        strSql = strSql & "  " & dblNowMoney - Me.dblMoney & "," & dblNowMoney & "," & dblNowGsMoney & "," & dblNowDjMoney & ","
         strSql = strSql & " " & dblNowPoint & "," & TxtConsumeMoney.Text.Trim() & "," & NumericUpDown1.Text.ToString.Trim() & ",'" & TxtRemark.Text.Trim().Replace("'", "''") & "','储值')" & vbCrLf
 
         funExcuteSQL(strSql)
