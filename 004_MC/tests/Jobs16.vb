@@ -429,4 +429,16 @@ Public Class Jobs16
         Assert.Equal("30.00|1|30.00|1", Scalar("select cast(cast(a.fbl as decimal(9,2)) as varchar)+'|'+a.fhyjb+'|'+cast(cast(b.fbl as decimal(9,2)) as varchar)+'|'+b.fhyjb from tb_card_gsqxf a, tb_card_djqxf b where a.fcmpno='10001' and b.fcmpno='10001'"))
     End Sub
 
+    <Fact>
+    Public Sub GiftItemsAreNumberedByTheirKindAndNamedOnce()
+        For Each gift As String In New String() {"雨伞", "车模", "雨伞"}
+            Dim frm As frmIcItemEdit = Opened(New frmIcItemEdit(""))
+            C(frm, "txtItemName").Text = gift
+            Dim said As String = Answered(DialogResult.OK, Sub() Press(frm, "BtnOk_Click"))
+            If gift = "车模" Then Assert.Equal("LP000002", C(frm, "txtItemNo").Text)
+            If said <> "" Then Assert.Contains("系统已存在此项目代码，请重新输入!", said)
+        Next
+        Assert.Equal("LP000001:雨伞:YS|LP000002:车模:CM", String.Join("|", GetDataset("select fitemno+':'+fitemname+':'+fitempydm from tb_card_item where fcmpno='10001' and fitemtype='礼品' order by fitemno").Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray))
+    End Sub
+
 End Class
