@@ -580,7 +580,8 @@ Public Class FrmIcMemberTclq
         End If
     End Sub
 
-    Private Sub DgvLp_CellValidated(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DgvLp.CellValidated
+    ' Also on CellEndEdit: Mono raises CellValidated before it stores the typed value.
+    Private Sub DgvLp_CellValidated(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DgvLp.CellValidated, DgvLp.CellEndEdit
         If e.ColumnIndex < 0 Then Exit Sub
         If e.RowIndex < 0 Then Exit Sub
         ' Columns are addressed by position: 1 is ColDhsl1 and 2 is ColXmsl1. Reordering the
