@@ -249,7 +249,7 @@ Public Class frmIcPackageEdit_New
             lblValiddaysB.Visible = False
             lblValiddaysE.Visible = False
             nudValiddays.Value = 0
-            dtpLimitdate.Text = GetDateTime.AddYears(1).ToString.Trim
+            dtpLimitdate.Value = GetDateTime.AddYears(1)
         End If
     End Sub
 

@@ -441,4 +441,31 @@ Public Class Jobs16
         Assert.Equal("LP000001:雨伞:YS|LP000002:车模:CM", String.Join("|", GetDataset("select fitemno+':'+fitemname+':'+fitempydm from tb_card_item where fcmpno='10001' and fitemtype='礼品' order by fitemno").Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray))
     End Sub
 
+    <Fact>
+    Public Sub AJoiningPackageOfTwoItemsIsSavedForAClassOnce()
+        Dim frm As frmIcPackageEdit_New = Opened(New frmIcPackageEdit_New("N"))
+        C(frm, "CmbClassNo").SelectedIndex = C(frm, "CmbClassNo").FindStringExact("金卡")
+        C(frm, "cmbItemType").Text = "工时券"
+        Assert.Equal("工时券", C(frm, "txtItemName").Text)
+        C(frm, "txtQty").Text = "2"
+        Press(frm, "btnIn_Click")
+        C(frm, "cmbItemType").Text = "礼品"
+        C(frm, "txtItemName").Text = "雨伞"
+        C(frm, "cmbLimittype").Text = "指定日期"
+        C(frm, "txtQty").Text = "0"
+        Assert.Contains("项目数量不能小于等于0！", Answered(DialogResult.OK, Sub() Press(frm, "btnIn_Click")))
+        C(frm, "txtQty").Text = "1"
+        Press(frm, "btnIn_Click")
+        Assert.Contains("保存成功!", Answered(DialogResult.OK, Sub() Press(frm, "BtnOk_Click")))
+        Dim limit As String = GetDateTime.AddYears(1).ToString("yyyy-MM-dd")
+        Assert.Equal("工时券:2:可变日期:365|礼品:1:指定日期:" & limit, String.Join("|", GetDataset("select b.fitemtype+':'+cast(cast(b.fqty as int) as varchar)+':'+b.flimittype+':'+case when b.flimittype='可变日期' then cast(b.fvaliddays as varchar) else convert(char(10),b.flimitdate,120) end from tb_card_package_new a join tb_card_packagedetail_new b on a.fpackno=b.fpackno where a.fclsno='2' order by b.fitemtype").Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray))
+
+        Dim again As frmIcPackageEdit_New = Opened(New frmIcPackageEdit_New("N"))
+        C(again, "CmbClassNo").SelectedIndex = C(again, "CmbClassNo").FindStringExact("金卡")
+        C(again, "cmbItemType").Text = "工时券"
+        C(again, "txtQty").Text = "1"
+        Press(again, "btnIn_Click")
+        Assert.Contains("已存在会员级别为[金卡]的入会套餐,不能重复定义!", Answered(DialogResult.OK, Sub() Press(again, "BtnOk_Click")))
+    End Sub
+
 End Class

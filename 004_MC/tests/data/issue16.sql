@@ -65,3 +65,5 @@ delete from tb_card_item where fcmpno='10001'
 delete from tb_card_itemtype where fcmpno='10001'
 insert into tb_card_itemtype(fitemtype,fcmpno,fpxh) values('礼品','10001','1')
 insert into tb_card_itemtype(fitemtype,fcmpno,fpxh) values('工时券','10001','2')
+delete from tb_card_packagedetail_new where fpackno in (select fpackno from tb_card_package_new where fclsno in ('1','2'))
+delete from tb_card_package_new where fclsno in ('1','2')
