@@ -20,12 +20,14 @@ Public Class Jobs15
         DBUtility.DbHelperSQL.connectionString = conn
         Crs.CrsCls.strConn = conn
         Crs.CrsCls.str_SvwName = "mc_j15t"
+        BRADETO.BRADETOCls.strConn = conn
+        BRADETO.BRADETOCls.str_SvwName = "mc_j15t"
         Run("004_MC/db/SVW.sql")
         If GetScalar("select count(*) from sysobjects where name='tb_card_member'") = 0 Then funAlterDB()
         Run("004_MC/tests/data/issue15.sql")
         subExcuteSQL("delete from tb_icjsxx where ickh like '1500000000_'")
-        subExcuteSQL("delete from tb_jswts where fpzh in ('沪A12345','苏A15002')")
-        subExcuteSQL("delete from tb_jszxx where fpzh in ('沪A12345','苏A15002')")
+        subExcuteSQL("delete from tb_jswts where fpzh in ('沪A12345','吉A88888')")
+        subExcuteSQL("delete from tb_jszxx where fpzh in ('沪A12345','吉A88888')")
         gPara.gstrSSTCODE = "10001"
         gPara.gstrUserName = "钱十五"
         gPara.gstrUserID = "J15"
@@ -155,18 +157,21 @@ Public Class Jobs15
         Assert.Equal("T", Scalar("select ffjsbz from tb_jswts where fwtsh='W2026001'"))
     End Sub
 
-    ''' <summary>FrmIcYwjs_WK opened, card 15000000002 typed, order W1502 (首保) with labour 100 and parts 50, settled.</summary>
+    ''' <summary>
+    ''' FrmIcYwjs_WK opened, card 15000000002 typed, its order B26030001 (保养, labour 150, parts 260)
+    ''' picked in the BRADETO DMS look-up that the settings select, and settled.
+    ''' </summary>
     Private Function SettledWithoutCard() As FrmIcYwjs_WK
         Dim frm As New FrmIcYwjs_WK
         frm.Handle.ToString()
         Press(frm, "FrmIcYwjs_WK_Load")
         Type(frm, "TxtXkIckh", "15000000002")
-        Assert.Equal("苏A15002|1|普通卡", C(frm, "txtXkpzh").Text & "|" & C(frm, "TxtXkClass").Text)
-        Type(frm, "txtWtsh", "W1502")
-        C(frm, "cmbxllx").Text = "首保"
-        Type(frm, "tx_gshj", "100")
-        Type(frm, "tx_xlclhj", "50")
-        Assert.Equal("80.00|50.00|130.00", C(frm, "ED_GSF").Text & "|" & C(frm, "ED_XLPJJE").Text & "|" & C(frm, "Ed_bcyszk").Text)
+        Assert.Equal("吉A88888|1|普通卡", C(frm, "txtXkpzh").Text & "|" & C(frm, "TxtXkClass").Text)
+        Pstr_Icream = "T"
+        Pstr_Icream_Name = "一汽大众"
+        Answered(DialogResult.OK, Sub() Press(frm, "btnWts_Click"), AddressOf PickFirst)
+        Assert.Equal("B26030001|保养|150.00|260.00", C(frm, "txtWtsh").Text & "|" & C(frm, "cmbxllx").Text & "|" & C(frm, "tx_gshj").Text & "|" & C(frm, "tx_xlclhj").Text)
+        Assert.Equal("120.00|260.00|380.00", C(frm, "ED_GSF").Text & "|" & C(frm, "ED_XLPJJE").Text & "|" & C(frm, "Ed_bcyszk").Text)
         Assert.Contains("当前会员结算成功!", Answered(DialogResult.Yes, Sub() Press(frm, "BtnJS_Click")))
         Return frm
     End Function
@@ -174,13 +179,13 @@ Public Class Jobs15
     <Fact>
     Public Sub ASettlementWithoutCardTakesTheRuleOfItsClassRepairTypeAndCarType()
         SettledWithoutCard()
-        Assert.Equal("13|130.00", Scalar("select cast(cast(fpoint as int) as varchar)+'|'+cast(fljfy as varchar) from tb_card_member where fmcardno='15000000002'"))
-        Assert.Equal("W1502|100.00|50.00", Scalar("select b.fwtsh+'|'+cast(b.fzxcost as varchar)+'|'+cast(b.fxlcost as varchar) from tb_jswts a join tb_jszxx b on a.fjsdjh=b.fjsdjh where a.fpzh='苏A15002'"))
+        Assert.Equal("38|380.00", Scalar("select cast(cast(fpoint as int) as varchar)+'|'+cast(fljfy as varchar) from tb_card_member where fmcardno='15000000002'"))
+        Assert.Equal("B26030001|150.00|260.00", Scalar("select b.fwtsh+'|'+cast(b.fzxcost as varchar)+'|'+cast(b.fxlcost as varchar) from tb_jswts a join tb_jszxx b on a.fjsdjh=b.fjsdjh where a.fpzh='吉A88888'"))
         Dim again As New FrmIcYwjs_WK
         again.Handle.ToString()
         Press(again, "FrmIcYwjs_WK_Load")
         Type(again, "TxtXkIckh", "15000000002")
-        Assert.Contains("委托工单【W1502】已做过结算!", Answered(DialogResult.OK, Sub() Type(again, "txtWtsh", "W1502")))
+        Assert.Contains("委托工单【B26030001】已做过结算!", Answered(DialogResult.OK, Sub() Type(again, "txtWtsh", "B26030001")))
     End Sub
 
     <Fact>
@@ -190,16 +195,16 @@ Public Class Jobs15
         frm.Handle.ToString()
         Press(frm, "FrmIcFYwjs_WK_Load")
         Answered(DialogResult.OK, Sub() Press(frm, "BtnRead_Click"), AddressOf PickByPlate)
-        Assert.Equal("W1502|15000000002|130.00", C(frm, "txtWtsh").Text & "|" & C(frm, "TxtXkIckh").Text & "|" & C(frm, "Ed_bcyszk").Text)
+        Assert.Equal("B26030001|15000000002|380.00", C(frm, "txtWtsh").Text & "|" & C(frm, "TxtXkIckh").Text & "|" & C(frm, "Ed_bcyszk").Text)
         C(frm, "txtRemark").Text = "重复结算"
         Assert.Contains("卡已经负撤销结算了!", Answered(DialogResult.Yes, Sub() Press(frm, "BtnJS_Click")))
         Assert.Equal("0|0.00", Scalar("select cast(cast(fpoint as int) as varchar)+'|'+cast(fljfy as varchar) from tb_card_member where fmcardno='15000000002'"))
-        Assert.Equal("T|-130.00", Scalar("select max(ffjsbz)+'|'+cast(min(fzje) as varchar) from tb_jszxx where fwtsh='W1502'"))
+        Assert.Equal("T|-380.00", Scalar("select max(ffjsbz)+'|'+cast(min(fzje) as varchar) from tb_jszxx where fwtsh='B26030001'"))
     End Sub
 
-    ''' <summary>In the order look-up frmLookWts_PZH: types plate 苏A15002, queries and takes the first order.</summary>
+    ''' <summary>In the order look-up frmLookWts_PZH: types plate 吉A88888, queries and takes the first order.</summary>
     Private Shared Sub PickByPlate(ByVal f As Form)
-        C(f, "txt_pzh").Text = "苏A15002"
+        C(f, "txt_pzh").Text = "吉A88888"
         Press(f, "btn_query_Click")
         Dim grd As DataGridView = C(f, "grd_lookwts")
         grd.Rows(0).Selected = True
@@ -245,7 +250,7 @@ Public Class Jobs15
         Assert.Equal("0", Scalar("select count(*) from tb_icjsxx where ickh='15000000001'"))
     End Sub
 
-    ''' <summary>In the Crs order look-up: takes the first order listed (the newest settled one).</summary>
+    ''' <summary>In a DMS order look-up: takes the first order listed (the newest settled one).</summary>
     Private Shared Sub PickFirst(ByVal f As Form)
         CType(C(f, "grd_lookwts"), DataGridView).Rows(0).Selected = True
         Press(f, "cmd_sure_Click")

@@ -1,9 +1,10 @@
 -- Made-up data for the settlement jobs of issue 15 (station 10001 of 004_MC/db/SVW.sql), in a club
 -- database the program has started on once (its tables exist): clerk 钱十五 (login J15, password
--- 15), classes 普通卡 (1) and 金卡 (2), cars 沪A12345 (the Crs DMS stand-in's car with orders
--- W2026001 and W2026002) and 苏A15002, cards 15000000001 (金卡: 100 labour voucher, 50 voucher,
--- 300 cash, 1000 points) and 15000000002 (普通卡, empty), discount rules by class and repair type,
--- a points rule (10% of the total), voucher/points caps for 金卡 and the Crs DMS registration.
+-- 15), classes 普通卡 (1) and 金卡 (2), cars 沪A12345 (the Crs DMS stand-in's car, orders W2026001
+-- and W2026002) and 吉A88888 (the BRADETO DMS stand-in's car, order B26030001), cards 15000000001
+-- (金卡: 100 labour voucher, 50 voucher, 300 cash, 1000 points) and 15000000002 (普通卡, empty),
+-- discount rules by class, repair type and car type, a points rule (10% of the total), voucher and
+-- points caps for 金卡, and the station's Crs and BRADETO DMS registrations.
 delete from sys_user where fuserid='J15'
 delete from sys_right where fuserid='J15'
 insert into sys_user(fuserid,fname,fpwd) values('J15','钱十五','15')
@@ -13,16 +14,17 @@ insert into tb_card_class(fclsno,fupcore,fcmpno,fclsname,ffwgw) values(1,0,'1000
 insert into tb_card_class(fclsno,fupcore,fcmpno,fclsname,ffwgw) values(2,100000,'10001','金卡','否')
 GO
 if not exists (select * from tb_xllx where fxllx='首保') insert into tb_xllx(fxllx) values('首保')
-if not exists (select * from tb_xllx where fxllx='一般维修') insert into tb_xllx(fxllx) values('一般维修')
+if not exists (select * from tb_xllx where fxllx='保养') insert into tb_xllx(fxllx) values('保养')
 if not exists (select * from tb_crmcxdl where fcxdl='轿车') insert into tb_crmcxdl(fpp,fcxdl) values('日产','轿车')
 if not exists (select * from tb_cllx where fcllx='轩逸1.6XL') insert into tb_cllx(fcllx,fcxmc,fcrmcxdl) values('轩逸1.6XL','轩逸','轿车')
-delete from tb_cl where fpzh in ('沪A12345','苏A15002')
+if not exists (select * from tb_cllx where fcllx='宝来') insert into tb_cllx(fcllx,fcxmc,fcrmcxdl) values('宝来','宝来','轿车')
+delete from tb_cl where fpzh in ('沪A12345','吉A88888')
 insert into tb_cl(fpzh,fkhh,fkhmc,fdph,fcllx,flxr,flxdh,fmobile,fclxz,flzrq) values('沪A12345','K1501','张伟','LGBH12E01AY100001','轩逸1.6XL','张伟','021-55501234','13800001111','私家车','2024-03-20')
-insert into tb_cl(fpzh,fkhh,fkhmc,fdph,fcllx,flxr,flxdh,fmobile,fclxz,flzrq) values('苏A15002','K1502','孙十五','LSV15000000000002','轩逸1.6XL','孙十五','025-1502','13900001502','私家车','2025-01-10')
+insert into tb_cl(fpzh,fkhh,fkhmc,fdph,fcllx,flxr,flxdh,fmobile,fclxz,flzrq) values('吉A88888','K1502','刘洋','LFV2A21K5D3000001','宝来','刘洋','0431-8880001','13611110001','私家车','2023-05-20')
 GO
 delete from tb_card_member where fmcardno like '1500000000_'
 insert into tb_card_member(fmcardno,fclsno,fstate,fvaliddate,fpzh,fkhmc,fcllx,fcmpno,ftotalpoint,fpoint,fgsmoney,fdjmoney,fmoney,fpassword) values('15000000001',2,'正常','2099-12-31','沪A12345','张伟','轩逸1.6XL','10001',1000,1000,100,50,300,'1515')
-insert into tb_card_member(fmcardno,fclsno,fstate,fvaliddate,fpzh,fkhmc,fcllx,fcmpno,ftotalpoint) values('15000000002',1,'正常','2099-12-31','苏A15002','孙十五','轩逸1.6XL','10001',0)
+insert into tb_card_member(fmcardno,fclsno,fstate,fvaliddate,fpzh,fkhmc,fcllx,fcmpno,ftotalpoint) values('15000000002',1,'正常','2099-12-31','吉A88888','刘洋','宝来','10001',0)
 delete from tb_card_itemdetail where fmcardno like '1500000000_'
 delete from tb_card_itemdetail_flow where fmcardno like '1500000000_'
 delete from tb_card_operate where fmcardno like '1500000000_'
@@ -34,7 +36,7 @@ insert into tb_card_itemdetail(fdjh,fmcardno,fpackno,fpackname,fitemno,fitemtype
 GO
 delete from tb_card_discountrule where fcmpno='10001'
 insert into tb_card_discountrule(fruleno,fclsno,fxllx,fcllx,fgsdisc,fwxcldisc,fxscldisc,fcmpno) values('R1501','2','','',0.1,0.05,0,'10001')
-insert into tb_card_discountrule(fruleno,fclsno,fxllx,fcllx,fgsdisc,fwxcldisc,fxscldisc,fcmpno) values('R1502','1','首保','轿车',0.2,0,0,'10001')
+insert into tb_card_discountrule(fruleno,fclsno,fxllx,fcllx,fgsdisc,fwxcldisc,fxscldisc,fcmpno) values('R1502','1','保养','轿车',0.2,0,0,'10001')
 delete from tb_card_discrule where fcmpno='10001'
 insert into tb_card_discrule(fruleno,frulemc,fopername,fstoredtype,fclsno,fjsgs,fyhtj,fjfsl,fminmoney,fmaxmoney,fyxts,fcmpno) values('J1501','结算积分','维修保养','积分','','总金额','按比率',10,0,0,365,'10001')
 delete from Tb_card_GsqXf where fcmpno='10001'
@@ -43,9 +45,13 @@ delete from Tb_card_JFXf where fcmpno='10001'
 insert into Tb_card_DjqXf(fcmpno,fgzmc,fhyjb,fbl) values('10001','金卡代金券','2',10)
 insert into Tb_card_JFXf(fcmpno,fgzmc,fhyjb,fgssy,fdhdj,fbl,fcllx,fclxz) values('10001','金卡积分','2','T',0.1,50,'','')
 GO
--- the station's Crs DMS registration (the Crs DMS stand-in's database CrsDMS)
-delete from tb_ywcs where fcsmc in ('Crs用户名','Crs密码','Crs服务器地址','Crs数据库名称')
+-- the station's Crs and BRADETO DMS registrations (the stand-ins' databases CrsDMS and BradetoDMS)
+delete from tb_ywcs where fcsmc in ('Crs用户名','Crs密码','Crs服务器地址','Crs数据库名称','SRT用户名','SRT密码','SRT服务器地址','SRT数据库名称')
 insert into tb_ywcs(fcstype,fcsmc,fcsvalue,fsm) values('CLUB','Crs用户名','dms','')
 insert into tb_ywcs(fcstype,fcsmc,fcsvalue,fsm) values('CLUB','Crs密码','Dms2026','')
 insert into tb_ywcs(fcstype,fcsmc,fcsvalue,fsm) values('CLUB','Crs服务器地址','127.0.0.1','')
 insert into tb_ywcs(fcstype,fcsmc,fcsvalue,fsm) values('CLUB','Crs数据库名称','CrsDMS','')
+insert into tb_ywcs(fcstype,fcsmc,fcsvalue,fsm) values('CLUB','SRT用户名','dms','')
+insert into tb_ywcs(fcstype,fcsmc,fcsvalue,fsm) values('CLUB','SRT密码','Dms2026','')
+insert into tb_ywcs(fcstype,fcsmc,fcsvalue,fsm) values('CLUB','SRT服务器地址','127.0.0.1','')
+insert into tb_ywcs(fcstype,fcsmc,fcsvalue,fsm) values('CLUB','SRT数据库名称','BradetoDMS','')
