@@ -70,6 +70,7 @@ Partial Public Class frmIcPackageEdit
         colYxq.DataPropertyName = "fyxq"
         colCyjflj.DataPropertyName = "fIsTotalPoint"
         Me.DGViewQuery.AutoGenerateColumns = False
+        subBindGrid(Me.DGViewQuery, mdtPackage)
         '初始化单头
         InitValue()
 

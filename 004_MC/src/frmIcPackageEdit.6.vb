@@ -359,7 +359,7 @@ Partial Public Class frmIcPackageEdit
         If Me.cmbxzfs.Text.Trim = "可变日期" Then
             NumericUpDown1.ReadOnly = False
             dtpjzrq.Enabled = False
-            dtpjzrq.Text = modPublic.GetDateTime
+            dtpjzrq.Value = modPublic.GetDateTime
             Label8.Visible = False
             dtpjzrq.Visible = False
             Label7.Visible = True
@@ -371,7 +371,7 @@ Partial Public Class frmIcPackageEdit
         If Me.cmbxzfs.Text.Trim = "指定日期" Then
             NumericUpDown1.ReadOnly = True
             NumericUpDown1.Value = 0
-            dtpjzrq.Text = modPublic.GetDateTime.AddYears(1).ToString.Trim
+            dtpjzrq.Value = modPublic.GetDateTime.AddYears(1)
             dtpjzrq.Enabled = True
             Label8.Visible = True
             dtpjzrq.Visible = True

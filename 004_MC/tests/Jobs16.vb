@@ -468,4 +468,26 @@ Public Class Jobs16
         Assert.Contains("已存在会员级别为[金卡]的入会套餐,不能重复定义!", Answered(DialogResult.OK, Sub() Press(again, "BtnOk_Click")))
     End Sub
 
+    <Fact>
+    Public Sub APackageTakesAnItemChosenFromTheListAndIsSaved()
+        Dim frm As frmIcPackageEdit = Opened(New frmIcPackageEdit(""))
+        C(frm, "txttcmc").Text = "保养套餐"
+        C(frm, "txtxmbh").Text = "GSQ"
+        Answered(DialogResult.OK, Sub() Press(frm, "txtxmbh_Validating"), Sub(f)
+                                                                           Dim items As DataGridView = C(f, "grd_lookwts")
+                                                                           items.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("colitemno").Value.ToString.Trim = "GSQ00002").Selected = True
+                                                                           Press(f, "cmd_sure_Click")
+                                                                       End Sub)
+        Assert.Equal("GSQ00002|保养工时", C(frm, "txtxmbh").Text & "|" & C(frm, "txtxmmc").Text)
+        C(frm, "txtdj").Text = "100"
+        C(frm, "txtsl").Text = "3"
+        C(frm, "txtdcsl").Text = "0"
+        Assert.Contains("固定值每次不能为0!", Answered(DialogResult.Yes, Sub() Press(frm, "btnZhIn_Click")))
+        C(frm, "txtdcsl").Text = "1"
+        Dim limit As String = GetDateTime.AddYears(1).ToString("yyyy-MM-dd")
+        Assert.Contains("[保养工时]在【" & limit & "】前有效,是否录入?", Answered(DialogResult.Yes, Sub() Press(frm, "btnZhIn_Click")))
+        Assert.Contains("保存套餐信息成功!", Answered(DialogResult.OK, Sub() Press(frm, "BtnOk_Click")))
+        Assert.Equal("保养套餐|GSQ00002|3|300.00|按次|" & limit, Scalar("select a.fpackname+'|'+b.fitemno+'|'+cast(cast(b.fqty as int) as varchar)+'|'+cast(cast(b.fbmoney as decimal(9,2)) as varchar)+'|'+b.fcalctype+'|'+convert(char(10),b.flimitdate,120) from tb_card_package a join tb_card_packagedetail b on a.fpackno=b.fpackno where a.fcmpno='10001'"))
+    End Sub
+
 End Class

@@ -67,3 +67,8 @@ insert into tb_card_itemtype(fitemtype,fcmpno,fpxh) values('礼品','10001','1')
 insert into tb_card_itemtype(fitemtype,fcmpno,fpxh) values('工时券','10001','2')
 delete from tb_card_packagedetail_new where fpackno in (select fpackno from tb_card_package_new where fclsno in ('1','2'))
 delete from tb_card_package_new where fclsno in ('1','2')
+insert into tb_card_item(fitemno,fitemname,fitemtype,fcmpno,fitempydm) values('GSQ00001','工时券','工时券','10001','GSQ')
+insert into tb_card_item(fitemno,fitemname,fitemtype,fcmpno,fitempydm) values('GSQ00002','保养工时','工时券','10001','BYGS')
+delete from tb_card_packagedetail where fcmpno='10001'
+delete from tb_card_packagesetdetail where fcmpno='10001'
+delete from tb_card_package where fcmpno='10001'
