@@ -255,4 +255,15 @@ Public Class Jobs15
         CType(C(f, "grd_lookwts"), DataGridView).Rows(0).Selected = True
         Press(f, "cmd_sure_Click")
     End Sub
+
+    <Fact>
+    Public Sub ARepairTypeNoRuleOfTheClassCoversGetsNoDiscount()
+        Dim frm As New FrmIcYwjs_WK
+        frm.Handle.ToString()
+        Press(frm, "FrmIcYwjs_WK_Load")
+        Type(frm, "TxtXkIckh", "15000000002")
+        Type(frm, "tx_gshj", "150")
+        Assert.Contains("没有找到该卡的优惠规则!", Answered(DialogResult.OK, Sub() C(frm, "cmbxllx").Text = "首保"))
+        Assert.Equal("0.00|150.00", C(frm, "txtGsyhl").Text & "|" & C(frm, "ED_GSF").Text)
+    End Sub
 End Class
