@@ -14,13 +14,14 @@ static class Program
     {
         Encoding.RegisterProvider(CodePagesEncodingProvider.Instance);
         var dir = AppContext.BaseDirectory;
+        // the running stand-in (start.sh, run by load.sh first) has set up compat already
+        if (args.Length == 3 && args[0] == "--load") return Load(args[1], args[2]);
         using (var pg = new NpgsqlConnection(Session.PgConnectionString))
         {
             pg.Open();
             using var c = new NpgsqlCommand("select pg_advisory_lock(1433)", pg); c.ExecuteNonQuery();
             c.CommandText = File.ReadAllText(Path.Combine(dir, "..", "..", "compat.sql")); c.ExecuteNonQuery();
         }
-        if (args.Length == 3 && args[0] == "--load") return Load(args[1], args[2]);
 
         var logins = File.ReadAllLines(Path.Combine(dir, "..", "..", "logins.txt"))
             .Select(l => l.Trim().Split(' ', 2)).Where(p => p.Length == 2)
