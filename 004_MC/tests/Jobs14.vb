@@ -193,8 +193,10 @@ Public Class Jobs14
         Assert.Equal("", Pressed(frm, "TxtIckh_Validating"))
         Dim grid As DataGridView = C(frm, "DgvLp")
         Assert.Equal("机油滤芯|2.00", grid.Rows(0).Cells("ColXmmc1").Value.ToString & "|" & grid.Rows(0).Cells("ColXmsl1").Value.ToString)
-        grid.Rows(0).Cells("ColDhsl1").Value = "3"
-        Assert.Contains("领取数量不能超过该套餐总数!", Answered(DialogResult.OK, Sub() Press(frm, "DgvLp_CellValidated", New DataGridViewCellEventArgs(1, 0))))
+        grid.CurrentCell = grid.Rows(0).Cells("ColDhsl1")
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = "3"
+        Assert.Contains("领取数量不能超过该套餐总数!", Answered(DialogResult.OK, Sub() grid.EndEdit()))
         Assert.Equal("0.00", grid.Rows(0).Cells("ColDhsl1").Value)
         grid.Rows(0).Cells("ColDhsl1").Value = "1"
         Dim said As String = Answered(DialogResult.Yes, Sub() Press(frm, "BtnOk2_Click"))
