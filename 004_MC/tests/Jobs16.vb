@@ -490,4 +490,23 @@ Public Class Jobs16
         Assert.Equal("保养套餐|GSQ00002|3|300.00|按次|" & limit, Scalar("select a.fpackname+'|'+b.fitemno+'|'+cast(cast(b.fqty as int) as varchar)+'|'+cast(cast(b.fbmoney as decimal(9,2)) as varchar)+'|'+b.fcalctype+'|'+convert(char(10),b.flimitdate,120) from tb_card_package a join tb_card_packagedetail b on a.fpackno=b.fpackno where a.fcmpno='10001'"))
     End Sub
 
+    <Fact>
+    Public Sub TheReminderListCountsExpiringPackagesAndOpensTheirDetail()
+        gPara.gstrUserID = "123456"
+        Dim tree As New frmTree
+        tree.Show()
+        tree.BindListView()
+        Dim list As ListView = C(tree, "ListView1")
+        Dim item As ListViewItem = list.Items.Cast(Of ListViewItem).First(Function(i) i.Text.StartsWith("套餐到期提醒"))
+        Assert.Equal("套餐到期提醒  【2】", item.Text)
+        item.Selected = True
+        Dim detail As String = ""
+        Answered(DialogResult.OK, Sub() Press(tree, "ListView1_DoubleClick"), Sub(f)
+                                                                                   detail = Column(C(f, "dgvGsq"), "colmcardno1") & "/" & Column(C(f, "dgvDjq"), "colmcardno2") & "/" & Column(C(f, "dgvJf"), "colmcardno3")
+                                                                                   C(f, "cmbSbzt").Text = "已提醒"
+                                                                                   detail &= "/" & Column(C(f, "dgvJf"), "colmcardno3") & ":" & Column(C(f, "dgvJf"), "ColXmsl3")
+                                                                               End Sub)
+        Assert.Equal("16000000001///16000000002:300.00", detail)
+    End Sub
+
 End Class

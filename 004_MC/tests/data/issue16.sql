@@ -72,3 +72,10 @@ insert into tb_card_item(fitemno,fitemname,fitemtype,fcmpno,fitempydm) values('G
 delete from tb_card_packagedetail where fcmpno='10001'
 delete from tb_card_packagesetdetail where fcmpno='10001'
 delete from tb_card_package where fcmpno='10001'
+GO
+delete from tb_ywcs where fcsmc='套餐到期提醒'
+insert into tb_ywcs(fcstype,fcsmc,fcsvalue,fsm) values('CLUB','套餐到期提醒','T:30','张三|')
+delete from tb_card_itemdetail where fmcardno like '1600000000_'
+insert into tb_card_itemdetail(fno,fmcardno,fitemno,fitemtype,fitemname,fprice,fqty,fvalidlimit,flimitdate,ftxzt,fcmpno) values(1,'16000000001','GSQ00001','工时券','工时券',1,200,'T',dateadd(day,10,getdate()),'F','10001')
+insert into tb_card_itemdetail(fno,fmcardno,fitemno,fitemtype,fitemname,fprice,fqty,fvalidlimit,flimitdate,ftxzt,fcmpno) values(2,'16000000002','DJQ00001','代金券','代金券',1,50,'T',dateadd(day,60,getdate()),'F','10001')
+insert into tb_card_itemdetail(fno,fmcardno,fitemno,fitemtype,fitemname,fprice,fqty,fvalidlimit,flimitdate,ftxzt,fcmpno) values(3,'16000000002','JF000001','积分','积分',1,300,'T',dateadd(day,5,getdate()),'T','10001')
