@@ -509,4 +509,18 @@ Public Class Jobs16
         Assert.Equal("16000000001///16000000002:300.00", detail)
     End Sub
 
+    <Fact>
+    Public Sub BillLookUpsListTheOpenRepairOrdersAndReferralsNotYetUsed()
+        Dim frm As frmLookDjh = Opened(New frmLookDjh("委托书号", "苏A16002"))
+        Dim list As ListView = C(frm, "ListView1")
+        Assert.Equal("WT16061|苏A16002|前台", String.Join("|", list.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & "|" & i.SubItems(1).Text & "|" & i.SubItems(3).Text).ToArray))
+        list.Items(0).Selected = True
+        Press(frm, "btn_ok_Click")
+        Assert.Equal("WT16061", list.SelectedItems(0).Text)
+
+        subExcuteSQL("insert into tb_card_operate(fmcardno,foperno,fopertype,fdjh,fcmpno) values('16000000001','YW1601','新车销售','JS1601','10001')")
+        Dim referrals As frmLookDjh = Opened(New frmLookDjh("业务介绍-介绍单号", "新车销售"))
+        Assert.Equal("JS1602|JS1603", String.Join("|", CType(C(referrals, "ListView1"), ListView).Items.Cast(Of ListViewItem).Select(Function(i) i.Text).OrderBy(Function(s) s).ToArray))
+    End Sub
+
 End Class

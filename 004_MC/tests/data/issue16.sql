@@ -79,3 +79,6 @@ delete from tb_card_itemdetail where fmcardno like '1600000000_'
 insert into tb_card_itemdetail(fno,fmcardno,fitemno,fitemtype,fitemname,fprice,fqty,fvalidlimit,flimitdate,ftxzt,fcmpno) values(1,'16000000001','GSQ00001','工时券','工时券',1,200,'T',dateadd(day,10,getdate()),'F','10001')
 insert into tb_card_itemdetail(fno,fmcardno,fitemno,fitemtype,fitemname,fprice,fqty,fvalidlimit,flimitdate,ftxzt,fcmpno) values(2,'16000000002','DJQ00001','代金券','代金券',1,50,'T',dateadd(day,60,getdate()),'F','10001')
 insert into tb_card_itemdetail(fno,fmcardno,fitemno,fitemtype,fitemname,fprice,fqty,fvalidlimit,flimitdate,ftxzt,fcmpno) values(3,'16000000002','JF000001','积分','积分',1,300,'T',dateadd(day,5,getdate()),'T','10001')
+delete from tb_jszxx where fjsdjh like 'JS16%'
+insert into tb_jszxx(fjsdjh,fwtsh,fpzh,fjsrq,fzje,ffjsbz) values('JS16061','WT16061','苏A16002','2026-06-20 15:00',800,'F')
+insert into tb_jszxx(fjsdjh,fwtsh,fpzh,fjsrq,fzje,ffjsbz) values('JS16062','WT16062','苏A16002','2026-06-21 15:00',900,'T')
