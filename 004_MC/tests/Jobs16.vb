@@ -523,4 +523,17 @@ Public Class Jobs16
         Assert.Equal("JS1602|JS1603", String.Join("|", CType(C(referrals, "ListView1"), ListView).Items.Cast(Of ListViewItem).Select(Function(i) i.Text).OrderBy(Function(s) s).ToArray))
     End Sub
 
+    <Fact>
+    Public Sub TheDailyWorkMenuKeepsTheChosenScreensOfTheUser()
+        gPara.gstrUserID = "1602"
+        Dim frm As frmDayWorkMenu = Opened(New frmDayWorkMenu)
+        Dim left As ListBox = C(frm, "LBLeft")
+        Assert.Equal("客户介绍情况|业务操作日志", String.Join("|", left.Items.Cast(Of Object).Select(Function(o) o.ToString).ToArray))
+        left.SelectedItem = "业务操作日志"
+        Press(frm, "btnLeft_Click")
+        Assert.Contains("请选择菜单!", Answered(DialogResult.OK, Sub() Press(frm, "btnRight_Click")))
+        Assert.Contains("工作台保存成功!", Answered(DialogResult.OK, Sub() Press(frm, "btn_ok_Click")))
+        Assert.Equal("C4085|业务操作日志|MC.FrmIcOperHistory", Scalar("select frightcode+'|'+frightname+'|'+formname from sys_daywork where fuserid='1602'"))
+    End Sub
+
 End Class

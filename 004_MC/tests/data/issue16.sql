@@ -82,3 +82,7 @@ insert into tb_card_itemdetail(fno,fmcardno,fitemno,fitemtype,fitemname,fprice,f
 delete from tb_jszxx where fjsdjh like 'JS16%'
 insert into tb_jszxx(fjsdjh,fwtsh,fpzh,fjsrq,fzje,ffjsbz) values('JS16061','WT16061','苏A16002','2026-06-20 15:00',800,'F')
 insert into tb_jszxx(fjsdjh,fwtsh,fpzh,fjsrq,fzje,ffjsbz) values('JS16062','WT16062','苏A16002','2026-06-21 15:00',900,'T')
+GO
+delete from sys_right where fuserid='1602'
+delete from sys_daywork where fuserid='1602'
+insert into sys_right(fuserid,frightcode,frightname,fright,ftype,fdetail,formname,fdisplay) select '1602',frightcode,frightname,case when frightcode in ('C4080','C4085') then 'Y' else 'N' end,ftype,fdetail,formname,fdisplay from sys_right where fuserid='123456'
