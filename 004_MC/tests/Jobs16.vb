@@ -12,8 +12,10 @@ Imports MC
 Public Class Jobs16
 
     ''' <summary>The title and fields of each dialog the last Answered call met, in order.</summary>
-    Private saveAs As String = ""
     Private ReadOnly seen As New List(Of String)
+
+    ''' <summary>The file name a save dialog is given.</summary>
+    Private saveAs As String = ""
 
     Public Sub New()
         OpenConnect("Persist Security Info=False;User ID=sa;Password=Club2026;Initial Catalog=mc_j16t;Server=127.0.0.1;Connection timeout=30")
@@ -74,7 +76,8 @@ Public Class Jobs16
         Dim tmr As New Timer With {.Interval = 200}
         AddHandler tmr.Tick, Sub()
                                  For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
-                                     If Not f.Modal OrElse f.DialogResult <> DialogResult.None OrElse Not f.Visible Then Continue For
+                                     If Not f.Modal OrElse f.DialogResult <> DialogResult.None OrElse Not f.Visible OrElse done.Contains(f) Then Continue For
+                                     done.Add(f)
                                      Dim text As String = f.Text
                                      For Each fi As FieldInfo In f.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic)
                                          If fi.FieldType Is GetType(String) Then text &= "|" & CStr(fi.GetValue(f))
@@ -83,8 +86,6 @@ Public Class Jobs16
                                          text &= "|" & box.Text
                                      Next
                                      seen.Add(text)
-                                     If done.Contains(f) Then Continue For
-                                     done.Add(f)
                                      If fill IsNot Nothing AndAlso f.GetType.Assembly Is GetType(FormBasePage).Assembly Then
                                          f.BeginInvoke(Sub()
                                                            Try
