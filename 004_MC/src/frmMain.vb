@@ -37,6 +37,8 @@ Public Class frmMain
         tsUser.Text = "登录用户:" & gPara.gstrUserName
         tsLoginTime.Text = "登录日期:" & DateTime.Now.ToString()
 
+        ' The dock panel fills what the tool and status strips leave, so it must lay out after them.
+        dpMain.BringToFront()
         '树窗体
         fTree = New frmTree(dpMain)
         fTree.AllowDrop = False
