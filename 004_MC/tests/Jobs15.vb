@@ -10,6 +10,7 @@ Imports MC
 ''' clerk 钱十五, cards 15000000001 and 15000000002, typed cards, no prefix).
 ''' </summary>
 Public Class Jobs15
+    Implements IDisposable
 
     Private ReadOnly seen As New List(Of String)
 
@@ -35,6 +36,13 @@ Public Class Jobs15
         PIcLen = 11
         PIcType = "C"
         Pstr_Icream = "F"
+        Pstr_Print_XP = "F"
+    End Sub
+
+    ''' <summary>The DMS and slip settings go back to the program's defaults for the next test class.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Pstr_Icream = "F"
+        Pstr_Icream_Name = ""
         Pstr_Print_XP = "F"
     End Sub
 
