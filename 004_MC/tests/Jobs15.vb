@@ -23,12 +23,14 @@ Public Class Jobs15
         Crs.CrsCls.str_SvwName = "mc_j15t"
         BRADETO.BRADETOCls.strConn = conn
         BRADETO.BRADETOCls.str_SvwName = "mc_j15t"
+        MiteFen.MiteFen.strConn = conn
+        MiteFen.MiteFen.str_SvwName = "mc_j15t"
         Run("004_MC/db/SVW.sql")
         If GetScalar("select count(*) from sysobjects where name='tb_card_member'") = 0 Then funAlterDB()
         Run("004_MC/tests/data/issue15.sql")
         subExcuteSQL("delete from tb_icjsxx where ickh like '1500000000_'")
-        subExcuteSQL("delete from tb_jswts where fpzh in ('沪A12345','吉A88888')")
-        subExcuteSQL("delete from tb_jszxx where fpzh in ('沪A12345','吉A88888')")
+        subExcuteSQL("delete from tb_jswts where fpzh in ('沪A12345','吉A88888','浙A12345')")
+        subExcuteSQL("delete from tb_jszxx where fpzh in ('沪A12345','吉A88888','浙A12345')")
         gPara.gstrSSTCODE = "10001"
         gPara.gstrUserName = "钱十五"
         gPara.gstrUserID = "J15"
@@ -273,5 +275,22 @@ Public Class Jobs15
         Type(frm, "tx_gshj", "150")
         Assert.Contains("没有找到该卡的优惠规则!", Answered(DialogResult.OK, Sub() C(frm, "cmbxllx").Text = "首保"))
         Assert.Equal("0.00|150.00", C(frm, "txtGsyhl").Text & "|" & C(frm, "ED_GSF").Text)
+    End Sub
+
+    <Fact>
+    Public Sub WithTheDb2DmsTheDiscountGoesOnlyToTheOrdersLinesThatTakePart()
+        Pstr_Icream = "T"
+        Pstr_Icream_Name = "ICREAM"
+        Dim frm As New FrmIcYwjs
+        frm.Handle.ToString()
+        Press(frm, "FrmIcYwjs_Load")
+        Type(frm, "TxtXkIckh", "15000000003")
+        Answered(DialogResult.OK, Sub() Press(frm, "btnWts_Click"), AddressOf PickFirst)
+        Assert.Equal("RO2026120001|定期保养|300.00|420.00|270.00|399.00", C(frm, "txtWtsh").Text & "|" & C(frm, "cmbxllx").Text & "|" & C(frm, "tx_gshj").Text & "|" & C(frm, "tx_xlclhj").Text & "|" & C(frm, "ED_GSF").Text & "|" & C(frm, "ED_XLPJJE").Text)
+        ' the wheel alignment line (120) is clicked out of the discount
+        frm.GetType.GetMethod("dgvXlgw_CellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, New Object() {Nothing, New DataGridViewCellEventArgs(0, 1)})
+        Assert.Equal("维修项目(参与折扣:180.00)|282.00|681.00", C(frm, "tpWxxm").Text & "|" & C(frm, "ED_GSF").Text & "|" & C(frm, "Ed_bcyszk").Text)
+        Assert.Contains("当前会员结算成功!", Answered(DialogResult.Yes, Sub() Press(frm, "BtnJS_Click")))
+        Assert.Equal("681.00|180.00|420.00", Scalar("select cast(fzje as varchar)+'|'+cast(fcyzk_gsf as varchar)+'|'+cast(fcyzk_clf as varchar) from tb_jszxx where fwtsh='RO2026120001'"))
     End Sub
 End Class
