@@ -347,7 +347,7 @@ Partial Public Class FrmIcDetail
         ' This only matches when the picker's display format produces exactly this text. In that
         ' case the insurance date is copied into the empty date.
         If dtpJqzz.Text.Trim = "1900-01-01" Then
-            dtpJqzz.Text = dtpBxxb.Text.Trim
+            dtpJqzz.Value = dtpBxxb.Value
         End If
     End Sub
     Private Sub btnXqah_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnXqah.Click

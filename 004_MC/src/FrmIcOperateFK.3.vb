@@ -419,17 +419,17 @@ Partial Public Class FrmIcOperateFK
             cmbClxz.Text = dt_Cl.Rows(0).Item("fclyt").ToString.Trim
         End If
 
-        dtpBxdq.Text = dt_Cl.Rows(0).Item("fbxdqsj").ToString.Trim
+        dtpBxdq.Value = dt_Cl.Rows(0).Item("fbxdqsj")
 
         ' Only local mode fills this picker from fjqzzrq. In every dealer mode it takes fbxdqsj,
         ' the same value as dtpBxdq.
         If Pstr_Icream = "" Or Pstr_Icream = "F" Then
-            dtpJqzz.Text = dt_Cl.Rows(0).Item("fjqzzrq").ToString.Trim
+            dtpJqzz.Value = dt_Cl.Rows(0).Item("fjqzzrq")
         Else
-            dtpJqzz.Text = dt_Cl.Rows(0).Item("fbxdqsj").ToString.Trim
+            dtpJqzz.Value = dt_Cl.Rows(0).Item("fbxdqsj")
         End If
 
-        dtpNjrq.Text = dt_Cl.Rows(0).Item("fgcrq").ToString.Trim
+        dtpNjrq.Value = dt_Cl.Rows(0).Item("fgcrq")
 
 
         ' The card date always starts at dtToday, not at any date stored for the vehicle.

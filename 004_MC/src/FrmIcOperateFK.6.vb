@@ -180,9 +180,9 @@ Partial Public Class FrmIcOperateFK
         Me.CmbFkhj.Text = Nothing
         Me.cmbFwgw.Text = ""
         ' These three placeholders are the text that dtpBxdq_Validating looks for.
-        Me.dtpNjrq.Text = "1900-01-01"
-        Me.dtpJqzz.Text = "1900-01-01"
-        Me.dtpBxdq.Text = "1900-01-01"
+        Me.dtpNjrq.Value = #1/1/1900#
+        Me.dtpJqzz.Value = #1/1/1900#
+        Me.dtpBxdq.Value = #1/1/1900#
         Me.BtnFkCancel.Enabled = False
         ' The card's validity date is today plus PInt_ValidYear years. With 2, it is the same day
         ' two years on.
@@ -370,7 +370,7 @@ Partial Public Class FrmIcOperateFK
         ' "1900-01-01" marks an unset date, as assigned by BtnFkCancel. The test compares display
         ' text, so it depends on the picker showing dates in that exact format.
         If Me.dtpJqzz.Text.Trim = "1900-01-01" Then
-            Me.dtpJqzz.Text = Me.dtpBxdq.Text.Trim
+            Me.dtpJqzz.Value = Me.dtpBxdq.Value
         End If
     End Sub
 

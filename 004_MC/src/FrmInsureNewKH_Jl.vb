@@ -77,7 +77,7 @@ Public Class FrmInsureNewKH_Jl
             txtLxdz.Text = ds.Tables(0).Rows(0).Item("flxdz").ToString.Trim
             txtVIN.Text = ds.Tables(0).Rows(0).Item("fdph").ToString.Trim
             ' An empty flzrq makes Convert.ToDateTime throw a FormatException.
-            dtpGcrq.Text = Convert.ToDateTime(ds.Tables(0).Rows(0).Item("flzrq").ToString.Trim)
+            dtpGcrq.Value = Convert.ToDateTime(ds.Tables(0).Rows(0).Item("flzrq").ToString.Trim)
             ' Any value other than "1", including empty, leaves the box unchecked.
             chkbzxs.Checked = IIf(ds.Tables(0).Rows(0).Item("fbzxsbz").ToString.Trim = "1", True, False)
             chkSb.Checked = IIf(ds.Tables(0).Rows(0).Item("fsbbz").ToString.Trim = "1", True, False)

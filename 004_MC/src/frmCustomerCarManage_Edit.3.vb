@@ -398,8 +398,8 @@ Partial Public Class frmCustomerCarManage_Edit
         Me.cmbClyt.Text = Nothing
         ' Dates are reset to 1900-01-01, which DateTimePicker accepts because it is after its
         ' default minimum date.
-        Me.dtpGcrq.Text = "1900-01-01"
-        Me.dtpSprq.Text = "1900-01-01"
+        Me.dtpGcrq.Value = #1/1/1900#
+        Me.dtpSprq.Value = #1/1/1900#
         Me.cmbYs.Text = Nothing
         Me.txtGls.Text = "0.00"
         Me.txtHbgls.Text = "0.00"
@@ -499,8 +499,8 @@ Partial Public Class frmCustomerCarManage_Edit
         Me.TxtFDJH.Text = MytableCL.Rows(0).Item("ffdjh").ToString.Trim
         Me.cmb_clxz.Text = MytableCL.Rows(0).Item("fclxz").ToString.Trim
         Me.cmbClyt.Text = MytableCL.Rows(0).Item("fclyt").ToString.Trim
-        Me.dtpGcrq.Text = MytableCL.Rows(0).Item("flzrq").ToString.Trim
-        Me.dtpSprq.Text = MytableCL.Rows(0).Item("fgcrq").ToString.Trim
+        Me.dtpGcrq.Value = MytableCL.Rows(0).Item("flzrq")
+        Me.dtpSprq.Value = MytableCL.Rows(0).Item("fgcrq")
         Me.cmbYs.Text = MytableCL.Rows(0).Item("fys").ToString.Trim
         Me.txtGls.Text = MytableCL.Rows(0).Item("fgls").ToString.Trim
         Me.txtHbgls.Text = MytableCL.Rows(0).Item("fhbgl").ToString.Trim

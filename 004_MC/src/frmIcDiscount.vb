@@ -370,11 +370,11 @@ Public Class frmIcDiscount
         ChkValidDate.Checked = IIf(Dgv.SelectedRows(0).Cells("Colisvalid").Value.ToString.Trim = "T", True, False)
 
         If ChkValidDate.Checked = True Then
-            dtpBegin.Text = Dgv.SelectedRows(0).Cells("Colvalidbegin").Value.ToString.Trim
-            dtpEnd.Text = Dgv.SelectedRows(0).Cells("Colvalidend").Value.ToString.Trim
+            dtpBegin.Value = Dgv.SelectedRows(0).Cells("Colvalidbegin").Value
+            dtpEnd.Value = Dgv.SelectedRows(0).Cells("Colvalidend").Value
         Else
-            dtpBegin.Text = "1900-01-01"
-            dtpEnd.Text = "1900-01-01"
+            dtpBegin.Value = #1/1/1900#
+            dtpEnd.Value = #1/1/1900#
         End If
         txtAgeB.Text = Dgv.SelectedRows(0).Cells("colAgeB").Value.ToString.Trim
         txtAgeE.Text = Dgv.SelectedRows(0).Cells("colAgeE").Value.ToString.Trim
@@ -558,16 +558,16 @@ Public Class frmIcDiscount
             ' In edit mode the dates loaded from the selected rule are kept. Otherwise, checking
             ' the box starts both dates at the current date from GetDateTime.
             If MFlag <> "Edit" Then
-                dtpBegin.Text = Format(GetDateTime(), "yyyy-MM-dd").ToString
-                dtpEnd.Text = Format(GetDateTime(), "yyyy-MM-dd").ToString
+                dtpBegin.Value = GetDateTime().Date
+                dtpEnd.Value = GetDateTime().Date
             End If
         Else
             dtpEnd.Enabled = False
             dtpBegin.Enabled = False
             ' 1900-01-01 is the value both pickers hold whenever no validity period applies.
             ' Dgv_CellClick uses the same value.
-            dtpBegin.Text = "1900-01-01"
-            dtpEnd.Text = "1900-01-01"
+            dtpBegin.Value = #1/1/1900#
+            dtpEnd.Value = #1/1/1900#
         End If
     End Sub
 

@@ -209,7 +209,7 @@ Public Class frmIcMember_Car
         Me.txtFdjh.Text = ""
         Me.txtlxr.Text = ""
         ' After a save the picker is reset to 1900-01-01 and the vehicle type to no selection.
-        Me.dtplzrq.Text = "1900-01-01"
+        Me.dtplzrq.Value = #1/1/1900#
         Me.cmbCllx.Text = Nothing
         ' Resetting strPortName returns the combined mode to its default system for the next
         ' lookup.
@@ -562,7 +562,7 @@ Public Class frmIcMember_Car
         txtMobile.Text = dgrArr.Rows(0)("fmobile").ToString.Trim
         ' The queries convert flzrq with style 120, which gives yyyy-mm-dd text. That matches the
         ' picker's CustomFormat, so the assignment parses it.
-        dtplzrq.Text = dgrArr.Rows(0)("flzrq").ToString.Trim
+        dtplzrq.Value = dgrArr.Rows(0)("flzrq")
     End Sub
     Private Sub txtlxr_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtlxr.Validating
         Me.txtlxr.Text = QuanJiaoConvert(Me.txtlxr.Text)

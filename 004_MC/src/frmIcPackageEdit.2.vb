@@ -127,7 +127,7 @@ Partial Public Class frmIcPackageEdit
             If .Tables(0).Rows.Count > 0 Then
                 txttcmc.Text = .Tables(0).Rows(0).Item("fpackname").ToString.Trim
                 cmbzdr.Text = .Tables(0).Rows(0).Item("fuser").ToString.Trim
-                dtpzdrq.Text = .Tables(0).Rows(0).Item("fdate").ToString.Trim
+                dtpzdrq.Value = .Tables(0).Rows(0).Item("fdate")
                 ' Only "T" turns the package validity limit on. Any other value, including NULL,
                 ' disables the date pickers.
                 If .Tables(0).Rows(0).Item("fisvalid").ToString.Trim = "T" Then
@@ -144,8 +144,8 @@ Partial Public Class frmIcPackageEdit
                 Else
                     Me.chkTcsel.Checked = False
                 End If
-                dtpB.Text = .Tables(0).Rows(0).Item("fvalidbegin").ToString.Trim
-                dtpE.Text = .Tables(0).Rows(0).Item("fvalidend").ToString.Trim
+                dtpB.Value = .Tables(0).Rows(0).Item("fvalidbegin")
+                dtpE.Value = .Tables(0).Rows(0).Item("fvalidend")
                 txtRemark.Text = .Tables(0).Rows(0).Item("fremark").ToString.Trim
                 txtsyry.Text = .Tables(0).Rows(0).Item("foperater").ToString.Trim
                 txthyjb.Text = .Tables(0).Rows(0).Item("fclsno").ToString.Trim
@@ -437,7 +437,7 @@ Partial Public Class frmIcPackageEdit
             If txtxmlb.Text.Trim = "现金" Then
                 cmbxzfs.Text = "指定日期"
                 cmbxzfs.Enabled = False
-                dtpjzrq.Text = "2050-12-31"
+                dtpjzrq.Value = #12/31/2050#
                 dtpjzrq.Enabled = False
             End If
         End If

@@ -297,7 +297,7 @@ Partial Public Class frmIcPackageEdit
         cmbxzfs.Text = DGViewQuery.SelectedRows(0).Cells("collimittype").Value.ToString.Trim
         ' Option Strict Off lets the cell text be converted to the Decimal the control expects.
         NumericUpDown1.Value = DGViewQuery.SelectedRows(0).Cells("colvaliddays").Value.ToString.Trim
-        dtpjzrq.Text = DGViewQuery.SelectedRows(0).Cells("collimitdate").Value.ToString.Trim
+        dtpjzrq.Value = DGViewQuery.SelectedRows(0).Cells("collimitdate").Value
         txtxmsyyw.Text = DGViewQuery.SelectedRows(0).Cells("colopername").Value.ToString.Trim
 
         txtxllx.Text = DGViewQuery.SelectedRows(0).Cells("colxllx").Value.ToString.Trim
@@ -344,7 +344,7 @@ Partial Public Class frmIcPackageEdit
         If txtxmlb.Text.Trim = "现金" Then
             cmbxzfs.Text = "指定日期"
             cmbxzfs.Enabled = False
-            dtpjzrq.Text = "2050-12-31"
+            dtpjzrq.Value = #12/31/2050#
             dtpjzrq.Enabled = False
         End If
 
@@ -412,8 +412,8 @@ Partial Public Class frmIcPackageEdit
         Else
             dtpB.Enabled = False
             dtpE.Enabled = False
-            dtpB.Text = modPublic.GetDateTime
-            dtpE.Text = modPublic.GetDateTime
+            dtpB.Value = modPublic.GetDateTime
+            dtpE.Value = modPublic.GetDateTime
         End If
     End Sub
 

@@ -229,7 +229,7 @@ Public Class frmIcPackageEdit_New
         txtQty.Text = dgvPackagedetail_New.SelectedRows(0).Cells("colQty").Value.ToString.Trim                    '数量
         TxtRemark_Mx.Text = dgvPackagedetail_New.SelectedRows(0).Cells("colRemark").Value.ToString.Trim              '备注说明
         cmbLimittype.Text = dgvPackagedetail_New.SelectedRows(0).Cells("colLimittype").Value.ToString.Trim     '有效期类型
-        dtpLimitdate.Text = dgvPackagedetail_New.SelectedRows(0).Cells("colLimitdate").Value.ToString.Trim     '有效期
+        dtpLimitdate.Value = dgvPackagedetail_New.SelectedRows(0).Cells("colLimitdate").Value     '有效期
         nudValiddays.Value = dgvPackagedetail_New.SelectedRows(0).Cells("colValiddays").Value.ToString.Trim     '有效期天数
         btnDel.Enabled = True
     End Sub
@@ -242,7 +242,7 @@ Public Class frmIcPackageEdit_New
             lblValiddaysB.Visible = True
             lblValiddaysE.Visible = True
             nudValiddays.Value = 365
-            dtpLimitdate.Text = "1900-01-01"
+            dtpLimitdate.Value = #1/1/1900#
         ElseIf cmbLimittype.Text.Trim = "指定日期" Then
             dtpLimitdate.Visible = True
             nudValiddays.Visible = False
