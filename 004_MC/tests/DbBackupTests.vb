@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Reflection
 Imports MC
 
 ''' <summary>
@@ -10,16 +9,15 @@ Public Class DbBackupTests
 
     <Fact>
     Public Sub BackupWritesBothNamedFiles()
-        OpenConnect("Persist Security Info=False;User ID=sa;Password=Club2026;Initial Catalog=h_test;Server=127.0.0.1;Connection timeout=30")
+        SetUp("h_test", upgrade:=False)
         subExcuteSQL("if object_id('tb_backup_probe') is null create table tb_backup_probe(fid int)")
         Dim main As String = Path.Combine(Path.GetTempPath(), "h_test-" & Guid.NewGuid().ToString("N") & ".bak")
         Dim club As String = main.Replace(".bak", "-club.bak")
-        Using f As New frmDBBack
-            f.Show()
-            Member(f, "txtAddress").Text = "[" & main & "]"
-            Member(f, "txtAddressHuiyuan").Text = "[" & club & "]"
-            Member(f, "cmd_sure").PerformClick()
-            Assert.Equal("备份成功", Member(f, "txtContent").Text)
+        Using f As frmDBBack = Opened(New frmDBBack)
+            C(f, "txtAddress").Text = "[" & main & "]"
+            C(f, "txtAddressHuiyuan").Text = "[" & club & "]"
+            Answered(Windows.Forms.DialogResult.OK, Sub() C(f, "cmd_sure").PerformClick())
+            Assert.Equal("备份成功", C(f, "txtContent").Text)
         End Using
         Assert.Contains("tb_backup_probe", File.ReadAllText(main))
         Assert.Contains("tb_backup_probe", File.ReadAllText(club))
@@ -27,7 +25,4 @@ Public Class DbBackupTests
         File.Delete(club)
     End Sub
 
-    Private Shared Function Member(ByVal form As Object, ByVal name As String) As Object
-        Return form.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(form, Nothing)
-    End Function
 End Class

@@ -1,6 +1,3 @@
-Imports System.IO
-Imports System.Reflection
-Imports System.Text.RegularExpressions
 Imports System.Windows.Forms
 Imports MC
 
@@ -11,92 +8,10 @@ Imports MC
 ''' </summary>
 Public Class Jobs14
 
-    ''' <summary>The title and texts of each window the last Answered call met, in order.</summary>
-    Private ReadOnly seen As New List(Of String)
-
     Public Sub New()
-        OpenConnect("Persist Security Info=False;User ID=sa;Password=Club2026;Initial Catalog=mc_j14t;Server=127.0.0.1;Connection timeout=30")
-        Run("004_MC/db/SVW.sql")
-        If GetScalar("select count(*) from sysobjects where name='tb_card_member'") = 0 Then funAlterDB()
-        Run("004_MC/tests/data/issue14.sql")
-        gPara.gstrSSTCODE = "10001"
+        SetUp("mc_j14t", "issue14.sql")
         gPara.gstrUserName = "郑十四"
-        PIcStart = ""
-        PIcLen = 11
-        PIcType = "C"
     End Sub
-
-    Private Shared Sub Run(ByVal file As String)
-        Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
-        While Not IO.File.Exists(Path.Combine(dir, file))
-            dir = Path.GetDirectoryName(dir)
-        End While
-        For Each batch As String In Regex.Split(IO.File.ReadAllText(Path.Combine(dir, file)), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase)
-            If batch.Trim <> "" Then subExcuteSQL(batch)
-        Next
-    End Sub
-
-    ''' <summary>Calls a (private) member of the form; a handler gets no sender and the given or empty arguments.</summary>
-    Private Shared Function Press(ByVal frm As Object, ByVal name As String, Optional ByVal e As EventArgs = Nothing) As Object
-        Dim m As MethodInfo = frm.GetType.GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
-        If m.GetParameters.Length = 0 Then Return m.Invoke(frm, Nothing)
-        If e Is Nothing Then e = If(m.GetParameters(1).ParameterType Is GetType(System.ComponentModel.CancelEventArgs), New System.ComponentModel.CancelEventArgs, EventArgs.Empty)
-        Return m.Invoke(frm, New Object() {Nothing, e})
-    End Function
-
-    ''' <summary>A control or field of the form by name.</summary>
-    Private Shared Function C(ByVal frm As Object, ByVal name As String) As Object
-        Dim p As PropertyInfo = frm.GetType.GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
-        If p IsNot Nothing Then Return p.GetValue(frm, Nothing)
-        Return frm.GetType.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(frm)
-    End Function
-
-    ''' <summary>The form made and loaded as the menu opens it.</summary>
-    Private Shared Function Opened(Of T As Form)(ByVal frm As T) As T
-        frm.Handle.ToString()
-        Press(frm, frm.GetType.Name & "_Load")
-        Return frm
-    End Function
-
-    ''' <summary>
-    ''' Runs the action and answers every modal window it opens with the answer; a window of the
-    ''' program's own is given to fill first. Keeps each window's title and texts.
-    ''' </summary>
-    Private Function Answered(ByVal answer As DialogResult, ByVal action As Action, Optional ByVal fill As Action(Of Form) = Nothing) As String
-        seen.Clear()
-        Dim tmr As New Timer With {.Interval = 200}
-        AddHandler tmr.Tick, Sub()
-                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
-                                     If Not f.Modal OrElse f.DialogResult <> DialogResult.None OrElse Not f.Visible Then Continue For
-                                     Dim text As String = f.Text
-                                     For Each fi As FieldInfo In f.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic)
-                                         If fi.FieldType Is GetType(String) Then text &= "|" & CStr(fi.GetValue(f))
-                                     Next
-                                     seen.Add(text)
-                                     If fill IsNot Nothing AndAlso f.GetType.Assembly Is GetType(FormBasePage).Assembly Then
-                                         fill(f)
-                                     Else
-                                         f.DialogResult = answer
-                                     End If
-                                 Next
-                             End Sub
-        tmr.Start()
-        Try
-            action()
-        Finally
-            tmr.Dispose()
-        End Try
-        Return String.Join(vbLf, seen)
-    End Function
-
-    ''' <summary>Calls a handler as Press does, answering OK to what it asks; returns what was asked.</summary>
-    Private Function Pressed(ByVal frm As Object, ByVal name As String, Optional ByVal e As EventArgs = Nothing) As String
-        Return Answered(DialogResult.OK, Sub() Press(frm, name, e))
-    End Function
-
-    Private Shared Function Scalar(ByVal sql As String) As String
-        Return Convert.ToString(GetScalar(sql)).Trim
-    End Function
 
     <Fact>
     Public Sub AStoredValueWithABonusGoesToTheCardsCash()
@@ -186,9 +101,7 @@ Public Class Jobs14
 
     <Fact>
     Public Sub AGiftIsCollectedFromTheCardsPackageButNotMoreThanItHolds()
-        Dim frm As FrmIcMemberTclq = New FrmIcMemberTclq
-        frm.Handle.ToString()
-        Press(frm, "FrmIcMemberExchangeRegister_Load")
+        Dim frm As FrmIcMemberTclq = Opened(New FrmIcMemberTclq)
         C(frm, "TxtIckh").Text = "14000000001"
         Assert.Equal("", Pressed(frm, "TxtIckh_Validating"))
         Dim grid As DataGridView = C(frm, "DgvLp")

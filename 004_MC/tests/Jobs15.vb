@@ -1,6 +1,4 @@
 Imports System.IO
-Imports System.Reflection
-Imports System.Text.RegularExpressions
 Imports System.Windows.Forms
 Imports MC
 
@@ -10,68 +8,15 @@ Imports MC
 ''' clerk 钱十五, cards 15000000001 and 15000000002, typed cards, no prefix).
 ''' </summary>
 Public Class Jobs15
-    Implements IDisposable
-
-    Private ReadOnly seen As New List(Of String)
 
     Public Sub New()
-        Const conn As String = "Persist Security Info=False;User ID=sa;Password=Club2026;Initial Catalog=mc_j15t;Server=127.0.0.1;Connection timeout=30"
-        OpenConnect(conn)
-        ' as the login sets them for the DMS connectors
-        DBUtility.DbHelperSQL.connectionString = conn
-        Crs.CrsCls.strConn = conn
-        Crs.CrsCls.str_SvwName = "mc_j15t"
-        BRADETO.BRADETOCls.strConn = conn
-        BRADETO.BRADETOCls.str_SvwName = "mc_j15t"
-        MiteFen.MiteFen.strConn = conn
-        MiteFen.MiteFen.str_SvwName = "mc_j15t"
-        Run("004_MC/db/SVW.sql")
-        If GetScalar("select count(*) from sysobjects where name='tb_card_member'") = 0 Then funAlterDB()
-        Run("004_MC/tests/data/issue15.sql")
+        SetUp("mc_j15t", "issue15.sql")
         subExcuteSQL("delete from tb_icjsxx where ickh like '1500000000_'")
         subExcuteSQL("delete from tb_jswts where fpzh in ('沪A12345','吉A88888','浙A12345')")
         subExcuteSQL("delete from tb_jszxx where fpzh in ('沪A12345','吉A88888','浙A12345')")
-        gPara.gstrSSTCODE = "10001"
         gPara.gstrUserName = "钱十五"
         gPara.gstrUserID = "J15"
-        PIcStart = ""
-        PIcLen = 11
-        PIcType = "C"
-        Pstr_Icream = "F"
-        Pstr_Print_XP = "F"
     End Sub
-
-    ''' <summary>The DMS and slip settings go back to the program's defaults for the next test class.</summary>
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Pstr_Icream = "F"
-        Pstr_Icream_Name = ""
-        Pstr_Print_XP = "F"
-    End Sub
-
-    Private Shared Sub Run(ByVal file As String)
-        Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
-        While Not IO.File.Exists(Path.Combine(dir, file))
-            dir = Path.GetDirectoryName(dir)
-        End While
-        For Each batch As String In Regex.Split(IO.File.ReadAllText(Path.Combine(dir, file)), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase)
-            If batch.Trim <> "" Then subExcuteSQL(batch)
-        Next
-    End Sub
-
-    ''' <summary>Calls a (private) member of the form; a handler gets no sender and empty arguments.</summary>
-    Private Shared Function Press(ByVal frm As Object, ByVal name As String) As Object
-        Dim m As MethodInfo = frm.GetType.GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
-        If m.GetParameters.Length = 0 Then Return m.Invoke(frm, Nothing)
-        Dim e As EventArgs = If(m.GetParameters(1).ParameterType Is GetType(System.ComponentModel.CancelEventArgs), New System.ComponentModel.CancelEventArgs, EventArgs.Empty)
-        Return m.Invoke(frm, New Object() {Nothing, e})
-    End Function
-
-    ''' <summary>A control or field of the form by name.</summary>
-    Private Shared Function C(ByVal frm As Object, ByVal name As String) As Object
-        Dim p As PropertyInfo = frm.GetType.GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
-        If p IsNot Nothing Then Return p.GetValue(frm, Nothing)
-        Return frm.GetType.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(frm)
-    End Function
 
     ''' <summary>Types the text into the box and leaves it (its Validating handler runs).</summary>
     Private Shared Sub Type(ByVal frm As Object, ByVal box As String, ByVal text As String)
@@ -79,42 +24,12 @@ Public Class Jobs15
         Press(frm, box & "_Validating")
     End Sub
 
-    ''' <summary>Runs the action and answers every modal window it opens (the order look-up is given to fill); keeps each window's title and texts.</summary>
-    Private Function Answered(ByVal answer As DialogResult, ByVal action As Action, Optional ByVal fill As Action(Of Form) = Nothing) As String
-        seen.Clear()
-        Dim tmr As New Timer With {.Interval = 200}
-        AddHandler tmr.Tick, Sub()
-                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
-                                     If Not f.Modal OrElse f.DialogResult <> DialogResult.None OrElse Not f.Visible Then Continue For
-                                     Dim text As String = f.Text
-                                     For Each fi As FieldInfo In f.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic)
-                                         If fi.FieldType Is GetType(String) Then text &= "|" & CStr(fi.GetValue(f))
-                                     Next
-                                     seen.Add(text)
-                                     If fill IsNot Nothing AndAlso f.Name.StartsWith("frmLookWts") Then fill(f) Else f.DialogResult = answer
-                                 Next
-                             End Sub
-        tmr.Start()
-        Try
-            action()
-        Finally
-            tmr.Dispose()
-        End Try
-        Return String.Join(vbLf, seen)
-    End Function
-
-    Private Shared Function Scalar(ByVal sql As String) As String
-        Return Convert.ToString(GetScalar(sql)).Trim
-    End Function
-
     ''' <summary>
     ''' FrmIcYwjs opened from the menu, card 15000000001 typed and its order W2026001 (首保, labour 80,
     ''' parts 120) picked in the Crs DMS look-up that the settings select.
     ''' </summary>
     Private Function CardOrder() As FrmIcYwjs
-        Dim frm As New FrmIcYwjs
-        frm.Handle.ToString()
-        Press(frm, "FrmIcYwjs_Load")
+        Dim frm As FrmIcYwjs = Opened(New FrmIcYwjs)
         Type(frm, "TxtXkIckh", "15000000001")
         Pstr_Icream = "T"
         Pstr_Icream_Name = "Crs"
@@ -153,9 +68,7 @@ Public Class Jobs15
         Assert.Equal("131.00", C(pay, "Ed_bcyszk").Text)
         Assert.Contains("当前会员结算成功!", Answered(DialogResult.Yes, Sub() Press(pay, "BtnJS_Click")))
         Assert.Equal("913|50", Scalar("select cast(cast(fpoint as int) as varchar)+'|'+cast(cast(fgsmoney as int) as varchar) from tb_card_member where fmcardno='15000000001'"))
-        Dim frm As New FrmIcFYwjs
-        frm.Handle.ToString()
-        Press(frm, "FrmIcFYwjs_Load")
+        Dim frm As FrmIcFYwjs = Opened(New FrmIcFYwjs)
         Type(frm, "txtWtsh", "W2026001")
         Assert.Equal("15000000001|50|10", C(frm, "TxtXkIckh").Text & "|" & C(frm, "txt_cardGsq").Text & "|" & C(frm, "txt_CardJf").Text)
         Assert.Contains("请填写撤销结算说明!", Answered(DialogResult.OK, Sub() Press(frm, "BtnJS_Click")))
@@ -172,9 +85,7 @@ Public Class Jobs15
     ''' picked in the BRADETO DMS look-up that the settings select, and settled.
     ''' </summary>
     Private Function SettledWithoutCard() As FrmIcYwjs_WK
-        Dim frm As New FrmIcYwjs_WK
-        frm.Handle.ToString()
-        Press(frm, "FrmIcYwjs_WK_Load")
+        Dim frm As FrmIcYwjs_WK = Opened(New FrmIcYwjs_WK)
         Type(frm, "TxtXkIckh", "15000000002")
         Assert.Equal("吉A88888|1|普通卡", C(frm, "txtXkpzh").Text & "|" & C(frm, "TxtXkClass").Text)
         Pstr_Icream = "T"
@@ -191,9 +102,7 @@ Public Class Jobs15
         SettledWithoutCard()
         Assert.Equal("38|380.00", Scalar("select cast(cast(fpoint as int) as varchar)+'|'+cast(fljfy as varchar) from tb_card_member where fmcardno='15000000002'"))
         Assert.Equal("B26030001|150.00|260.00", Scalar("select b.fwtsh+'|'+cast(b.fzxcost as varchar)+'|'+cast(b.fxlcost as varchar) from tb_jswts a join tb_jszxx b on a.fjsdjh=b.fjsdjh where a.fpzh='吉A88888'"))
-        Dim again As New FrmIcYwjs_WK
-        again.Handle.ToString()
-        Press(again, "FrmIcYwjs_WK_Load")
+        Dim again As FrmIcYwjs_WK = Opened(New FrmIcYwjs_WK)
         Type(again, "TxtXkIckh", "15000000002")
         Assert.Contains("委托工单【B26030001】已做过结算!", Answered(DialogResult.OK, Sub() Type(again, "txtWtsh", "B26030001")))
     End Sub
@@ -201,9 +110,7 @@ Public Class Jobs15
     <Fact>
     Public Sub UndoingASettlementWithoutCardPicksTheOrderByPlateAndTakesItsPointsBack()
         SettledWithoutCard()
-        Dim frm As New FrmIcFYwjs_WK
-        frm.Handle.ToString()
-        Press(frm, "FrmIcFYwjs_WK_Load")
+        Dim frm As FrmIcFYwjs_WK = Opened(New FrmIcFYwjs_WK)
         Answered(DialogResult.OK, Sub() Press(frm, "BtnRead_Click"), AddressOf PickByPlate)
         Assert.Equal("B26030001|15000000002|380.00", C(frm, "txtWtsh").Text & "|" & C(frm, "TxtXkIckh").Text & "|" & C(frm, "Ed_bcyszk").Text)
         C(frm, "txtRemark").Text = "重复结算"
@@ -239,9 +146,7 @@ Public Class Jobs15
         Assert.Matches("strhykh\W+15000000001", slip)
         Assert.Matches("strcp\W+沪A12345", slip)
         Assert.Matches("strzj_ss\W+166.00", slip)
-        Dim frm As New frmIcJsdbdy
-        frm.Handle.ToString()
-        Press(frm, "frmIcJsdbdy_Load")
+        Dim frm As frmIcJsdbdy = Opened(New frmIcJsdbdy)
         Type(frm, "txtWtsh", "W2026001")
         Assert.Equal("15000000001|20|166.00", C(frm, "TxtXkIckh").Text & "|" & C(frm, "txt_cardDjq").Text & "|" & C(frm, "Ed_bcyszk").Text)
         Dim bill As String = Printed(Sub() Press(frm, "BtnPrint_Click"))
@@ -268,9 +173,7 @@ Public Class Jobs15
 
     <Fact>
     Public Sub ARepairTypeNoRuleOfTheClassCoversGetsNoDiscount()
-        Dim frm As New FrmIcYwjs_WK
-        frm.Handle.ToString()
-        Press(frm, "FrmIcYwjs_WK_Load")
+        Dim frm As FrmIcYwjs_WK = Opened(New FrmIcYwjs_WK)
         Type(frm, "TxtXkIckh", "15000000002")
         Type(frm, "tx_gshj", "150")
         Assert.Contains("没有找到该卡的优惠规则!", Answered(DialogResult.OK, Sub() C(frm, "cmbxllx").Text = "首保"))
@@ -281,14 +184,12 @@ Public Class Jobs15
     Public Sub WithTheDb2DmsTheDiscountGoesOnlyToTheOrdersLinesThatTakePart()
         Pstr_Icream = "T"
         Pstr_Icream_Name = "ICREAM"
-        Dim frm As New FrmIcYwjs
-        frm.Handle.ToString()
-        Press(frm, "FrmIcYwjs_Load")
+        Dim frm As FrmIcYwjs = Opened(New FrmIcYwjs)
         Type(frm, "TxtXkIckh", "15000000003")
         Answered(DialogResult.OK, Sub() Press(frm, "btnWts_Click"), AddressOf PickFirst)
         Assert.Equal("RO2026120001|定期保养|300.00|420.00|270.00|399.00", C(frm, "txtWtsh").Text & "|" & C(frm, "cmbxllx").Text & "|" & C(frm, "tx_gshj").Text & "|" & C(frm, "tx_xlclhj").Text & "|" & C(frm, "ED_GSF").Text & "|" & C(frm, "ED_XLPJJE").Text)
         ' the wheel alignment line (120) is clicked out of the discount
-        frm.GetType.GetMethod("dgvXlgw_CellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, New Object() {Nothing, New DataGridViewCellEventArgs(0, 1)})
+        Press(frm, "dgvXlgw_CellClick", New DataGridViewCellEventArgs(0, 1))
         Assert.Equal("维修项目(参与折扣:180.00)|282.00|681.00", C(frm, "tpWxxm").Text & "|" & C(frm, "ED_GSF").Text & "|" & C(frm, "Ed_bcyszk").Text)
         Assert.Contains("当前会员结算成功!", Answered(DialogResult.Yes, Sub() Press(frm, "BtnJS_Click")))
         Assert.Equal("681.00|180.00|420.00", Scalar("select cast(fzje as varchar)+'|'+cast(fcyzk_gsf as varchar)+'|'+cast(fcyzk_clf as varchar) from tb_jszxx where fwtsh='RO2026120001'"))

@@ -1,6 +1,4 @@
 Imports System.IO
-Imports System.Reflection
-Imports System.Text.RegularExpressions
 Imports System.Windows.Forms
 Imports MC
 
@@ -11,116 +9,10 @@ Imports MC
 ''' </summary>
 Public Class Jobs16
 
-    ''' <summary>The title and fields of each dialog the last Answered call met, in order.</summary>
-    Private ReadOnly seen As New List(Of String)
-
-    ''' <summary>The file name a save dialog is given.</summary>
-    Private saveAs As String = ""
-
     Public Sub New()
-        OpenConnect("Persist Security Info=False;User ID=sa;Password=Club2026;Initial Catalog=mc_j16t;Server=127.0.0.1;Connection timeout=30")
-        Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
-        While Not File.Exists(Path.Combine(dir, "004_MC/tests/data/issue16.sql"))
-            dir = Path.GetDirectoryName(dir)
-        End While
-        Run(Path.Combine(dir, "004_MC/db/SVW.sql"))
-        If GetScalar("select count(*) from sysobjects where name='tb_card_member'") = 0 Then funAlterDB()
-        Run(Path.Combine(dir, "004_MC/tests/data/issue16.sql"))
-        gPara.gstrSSTCODE = "10001"
+        SetUp("mc_j16t", "issue16.sql")
         gPara.gstrUserName = "张三"
-        PIcStart = ""
-        PIcLen = 11
-        PIcType = "C"
     End Sub
-
-    Private Shared Sub Run(ByVal script As String)
-        For Each batch As String In Regex.Split(File.ReadAllText(script), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase)
-            If batch.Trim <> "" Then subExcuteSQL(batch)
-        Next
-    End Sub
-
-    ''' <summary>Calls a (private) member of the form; a handler gets no sender and the given or empty arguments.</summary>
-    Private Shared Function Press(ByVal frm As Object, ByVal name As String, Optional ByVal e As EventArgs = Nothing) As Object
-        Dim m As MethodInfo = frm.GetType.GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
-        If m.GetParameters.Length = 0 Then Return m.Invoke(frm, Nothing)
-        If e Is Nothing Then e = If(m.GetParameters(1).ParameterType Is GetType(System.ComponentModel.CancelEventArgs), New System.ComponentModel.CancelEventArgs, EventArgs.Empty)
-        Return m.Invoke(frm, New Object() {Nothing, e})
-    End Function
-
-    ''' <summary>A control or field of the form by name.</summary>
-    Private Shared Function C(ByVal frm As Object, ByVal name As String) As Object
-        Dim p As PropertyInfo = frm.GetType.GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
-        If p IsNot Nothing Then Return p.GetValue(frm, Nothing)
-        Return frm.GetType.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(frm)
-    End Function
-
-    ''' <summary>The form shown as the menu opens it (a date picker gives its text only when shown).</summary>
-    Private Shared Function Opened(Of T As Form)(ByVal frm As T) As T
-        frm.Show()
-        Application.DoEvents()
-        Return frm
-    End Function
-
-    ''' <summary>
-    ''' Runs the action and answers every modal window it opens: a tick list gets the given entries
-    ''' ticked and OK, a message box the given answer. Keeps each window's title and texts.
-    ''' </summary>
-    Private Function Answered(ByVal answer As DialogResult, ByVal action As Action, ByVal ParamArray ticks As String()) As String
-        Return Answered(answer, action, Nothing, ticks)
-    End Function
-
-    ''' <summary>As above; a window of the program's own (not a message box) is given to fill first.</summary>
-    Private Function Answered(ByVal answer As DialogResult, ByVal action As Action, ByVal fill As Action(Of Form), ByVal ParamArray ticks As String()) As String
-        seen.Clear()
-        Dim done As New HashSet(Of Form)
-        Dim tmr As New Timer With {.Interval = 200}
-        AddHandler tmr.Tick, Sub()
-                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
-                                     If Not f.Modal OrElse f.DialogResult <> DialogResult.None OrElse Not f.Visible OrElse done.Contains(f) Then Continue For
-                                     done.Add(f)
-                                     Dim text As String = f.Text
-                                     For Each fi As FieldInfo In f.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic)
-                                         If fi.FieldType Is GetType(String) Then text &= "|" & CStr(fi.GetValue(f))
-                                     Next
-                                     For Each box As Control In f.Controls.Find("txtBzsm", True)
-                                         text &= "|" & box.Text
-                                     Next
-                                     seen.Add(text)
-                                     If fill IsNot Nothing AndAlso f.GetType.Assembly Is GetType(FormBasePage).Assembly Then
-                                         f.BeginInvoke(Sub()
-                                                           Try
-                                                               fill(f)
-                                                           Catch ex As Exception
-                                                               seen.Add(ex.ToString)
-                                                           Finally
-                                                               If f.Visible Then f.DialogResult = answer
-                                                           End Try
-                                                       End Sub)
-                                     ElseIf f.GetType.FullName.EndsWith("CommonDialog+DialogForm") Then
-                                         If saveAs <> "" Then f.Controls.OfType(Of ComboBox).Where(Function(x) x.GetType Is GetType(ComboBox)).Last.Text = saveAs
-                                         f.Controls.OfType(Of Button).First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
-                                     ElseIf TypeOf f Is frmIcLook Then
-                                         For Each r As DataGridViewRow In CType(C(f, "dgvLook"), DataGridView).Rows
-                                             r.Cells("colSel").Value = ticks.Contains(r.Cells("colValue").Value.ToString)
-                                         Next
-                                         GetType(frmIcLook).GetMethod("BtnOK_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, New Object() {Nothing, EventArgs.Empty})
-                                     Else
-                                         f.DialogResult = answer
-                                     End If
-                                 Next
-                             End Sub
-        tmr.Start()
-        Try
-            action()
-        Finally
-            tmr.Dispose()
-        End Try
-        Return String.Join(vbLf, seen)
-    End Function
-
-    Private Shared Function Scalar(ByVal sql As String) As String
-        Return Convert.ToString(GetScalar(sql)).Trim
-    End Function
 
     Private Shared Function Column(ByVal grid As DataGridView, ByVal col As String) As String
         Return String.Join("|", grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) Convert.ToString(r.Cells(col).Value).Trim).ToArray)
@@ -338,7 +230,6 @@ Public Class Jobs16
 
     <Fact>
     Public Sub ARepairTypeIsAddedAndRenamed()
-        DBUtility.DbHelperSQL.connectionString = ConnectStringSVW
         Dim frm As frmParaXLLX = Opened(New frmParaXLLX)
         Press(frm, "cmdAddNew_Click")
         C(frm, "txtPara").Text = "保养"

@@ -7,7 +7,7 @@ Imports MC
 Public Class LookupTests
 
     Public Sub New()
-        OpenConnect("Persist Security Info=False;User ID=sa;Password=Club2026;Initial Catalog=mc_testg;Server=127.0.0.1;Connection timeout=30")
+        SetUp("mc_testg", upgrade:=False)
         DropTable("tb_card_package")
         subExcuteSQL("create table tb_card_package (fpackno varchar(11) not null, fpackname varchar(100) not null, fisvalid varchar(1) not null, fvalidbegin datetime not null, " & _
                      "fvalidend datetime not null, foperater varchar(500) not null, fclsno varchar(30) not null, fcllx varchar(2000) not null, fxllx varchar(500) not null, fopername varchar(200) not null, fcmpno varchar(8) not null)")

@@ -1,10 +1,5 @@
-Imports System.IO
-Imports System.Text.RegularExpressions
-Imports System.Threading
+Imports System.Windows.Forms
 Imports MC
-
-' The program keeps one connection in modPublic: the tests take turns.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
 ''' modPublic and the start-up on database mc_test through the SQL Server stand-in (started by
@@ -15,31 +10,7 @@ Public Class ModPublicTests
     Private Const Db As String = "mc_test"
 
     Public Sub New()
-        OpenConnect("Persist Security Info=False;User ID=sa;Password=Club2026;Initial Catalog=" & Db & ";Server=127.0.0.1;Connection timeout=30")
-        Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
-        While Not File.Exists(Path.Combine(dir, "004_MC/db/SVW.sql"))
-            dir = Path.GetDirectoryName(dir)
-        End While
-        For Each batch As String In Regex.Split(File.ReadAllText(Path.Combine(dir, "004_MC/db/SVW.sql")), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase)
-            If batch.Trim <> "" Then subExcuteSQL(batch)
-        Next
-    End Sub
-
-    ''' <summary>Runs the action, failing when it has not ended in time (a message box would wait forever).</summary>
-    Private Shared Sub RunWithin(ByVal seconds As Integer, ByVal action As Action)
-        Dim err As Exception = Nothing
-        Dim t As New Thread(Sub()
-                                Try
-                                    action()
-                                Catch ex As Exception
-                                    err = ex
-                                End Try
-                            End Sub)
-        t.IsBackground = True
-        t.SetApartmentState(ApartmentState.STA)
-        t.Start()
-        Assert.True(t.Join(seconds * 1000), "did not end within " & seconds & " s (a message box is waiting)")
-        If err IsNot Nothing Then Throw err
+        SetUp(Db, upgrade:=False)
     End Sub
 
     <Fact>
@@ -47,7 +18,7 @@ Public Class ModPublicTests
         subExcuteSQL("delete from tb_ywcs where fcsmc in ('工时券一次使用','IC卡类型')")
         subExcuteSQL("insert into tb_ywcs(fcstype,fcsmc,fcsvalue,fsm) values('CLUB','工时券一次使用','T','')")
 
-        RunWithin(300, AddressOf initApplication)
+        Assert.DoesNotContain("数据库升级失败!", Answered(DialogResult.OK, AddressOf initApplication))
 
         Assert.Equal(Db, gPara.gstrSvwName)
         Assert.Equal("123456", GetScalar("select max(fuserid) from sys_right where len(fuserid)>=6").ToString.Trim)
