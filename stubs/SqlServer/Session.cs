@@ -124,7 +124,9 @@ class Session : IDisposable
         {
             Console.WriteLine($"{DateTime.Now:s} {e.MessageText} in: {s.Sql}");
             if (InTransaction) Run("rollback to savepoint s");
-            results.Add(new Result { Error = e.MessageText + (e.Detail != null ? " " + e.Detail : ""), ErrorNumber = ErrorNumber(e.SqlState) });
+            results.Add(e.ConstraintName?.StartsWith("smalldatetime_") == true
+                ? new Result { Error = "The conversion of a varchar data type to a smalldatetime data type resulted in an out-of-range value.", ErrorNumber = 242 }
+                : new Result { Error = e.MessageText + (e.Detail != null ? " " + e.Detail : ""), ErrorNumber = ErrorNumber(e.SqlState) });
         }
         catch (Exception e) when (e is not IOException)
         {

@@ -578,6 +578,8 @@ class Translator
             else if (k.Is("with") && i + 1 < d.Count && d[i + 1].Is("values")) i++;
             else sb.Append(' ').Append(k.V.ToLowerInvariant());
         }
+        // smalldatetime holds 1900-01-01 through 2079-06-06 23:59 only
+        if (tname == "smalldatetime") sb.Append($" constraint {Ident("smalldatetime_" + d[0].V)} check ({Ident(d[0].V)} between '1900-01-01' and '2079-06-06 23:59')");
         return sb.ToString();
     }
 
@@ -621,7 +623,7 @@ class Translator
         {
             int c = rest[0].Is("column") ? 1 : 0;
             var col = Ident(rest[c].V);
-            var def = ColumnDef(Range(rest, c, rest.Count));
+            var def = ColumnDef(Range(rest, c, rest.Count)).Split(" constraint ")[0];
             var type = def.Substring(col.Length + 1);
             bool notNull = type.Contains(" not null");
             bool isNull = !notNull && type.EndsWith(" null");

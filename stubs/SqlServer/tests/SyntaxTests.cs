@@ -19,6 +19,8 @@ namespace SqlServer.Tests
                     "[fdate] [smalldatetime] NOT NULL DEFAULT (''), fmoney numeric(18,2) not null default(0), CONSTRAINT pk_s_card PRIMARY KEY clustered (fid) ON [PRIMARY] )");
                 Assert.Equal(1, Db.Scalar(c, "select count(*) from dbo.sysobjects where id = object_id(N'[dbo].[s_card]') and OBJECTPROPERTY(id, N'IsUserTable') = 1"));
                 Db.Exec(c, "insert into s_card values('A', '', '12.50')");
+                var e = Assert.Throws<System.Data.SqlClient.SqlException>(() => Db.Exec(c, "insert into s_card(fcode, fdate) values('B', '2099-12-31')"));
+                Assert.Equal(242, e.Number);
                 Db.Exec(c, "alter table S_card add fnew varchar(20) not null default('x') with values");
                 Db.Exec(c, "alter table s_card alter column fcode varchar(200) not null");
                 Assert.Equal(200, Convert.ToInt32(Db.Scalar(c, "select length from syscolumns where name='FCODE' and object_name(id)='S_Card'")));
