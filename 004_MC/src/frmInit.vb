@@ -270,6 +270,7 @@ a:
         rwUser.WriteLine(loginuser)
         rwUser.Close()
 
+        LoadDxzh() '读取短信帐号
         CheckDxye() '检查短信余额
 
         SetPointZero() '初始化计算小数点位数
@@ -320,6 +321,19 @@ a:
     Private Sub txtPass_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPass.KeyDown
         If e.KeyValue = Keys.Enter Then
             btnLogin_Click(Nothing, Nothing)
+        End If
+    End Sub
+
+    ''' <summary>The station's SMS account, kept by frmParaDxzh in tb_card_para (fparatype 短信), for SendMessage.</summary>
+    Private Sub LoadDxzh()
+        Dim ds As New DataSet
+        Using da As New SqlClient.SqlDataAdapter("select fparaname,fremark from tb_card_para where fcmpno=@p0 and fparatype='短信' order by forder", ConnectStringSVW)
+            da.SelectCommand.Parameters.AddWithValue("@p0", gPara.gstrSSTCODE)
+            da.Fill(ds)
+        End Using
+        If ds.Tables(0).Rows.Count > 0 Then
+            SendMessage.SendMessage.sn = ds.Tables(0).Rows(0)("fparaname").ToString.Trim
+            SendMessage.SendMessage.password = ds.Tables(0).Rows(0)("fremark").ToString.Trim
         End If
     End Sub
 
