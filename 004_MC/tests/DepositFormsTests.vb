@@ -18,7 +18,7 @@ Public Class DepositFormsTests
             subExcuteSQL("delete from " & t & " where fcmpno='I001'")
         Next
         subExcuteSQL("insert into tb_card_class(fclsno,fclsname,fcmpno) values(1,'金卡','I001')")
-        subExcuteSQL("insert into tb_card_member(fmcardno,fclsno,fstate,fvaliddate,fpzh,fcmpno) values(@p0,1,'正常','2099-12-31','苏A12345','I001')", Card)
+        subExcuteSQL("insert into tb_card_member(fmcardno,fclsno,fstate,fvaliddate,fpzh,fcmpno) values(@p0,1,'正常','2078-12-31','苏A12345','I001')", Card)
         subExcuteSQL("insert into tb_card_itemdetail(fmcardno,fitemtype,fitemname,fprice,fqty,fvalidlimit,fcmpno) values(@p0,'现金','预充值',1,200,'F','I001')", Card)
         For Each op As String In New String() {"维修保养", "会员储值", "回馈活动"}
             subExcuteSQL("insert into tb_card_operation(fopername,fcmpno,fIsNeedDjh,fDataSource,fsuitablePerson) values(@p0,'I001','否','手工录入','王五')", op)

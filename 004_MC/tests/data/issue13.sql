@@ -31,8 +31,8 @@ insert into tb_cl(fpzh,fkhh,fkhmc,fdph,fcllx,flxr,flxdh,fmobile,fclxz,flzrq) val
 insert into tb_cl(fpzh,fkhh,fkhmc,fdph,fcllx,flxr,flxdh,fmobile,fclxz,flzrq) values('苏A13003','K1303','王三','LSV13000000000003','朗逸','王三','025-1303','13900001303','私家车','2022-07-01')
 insert into tb_cl(fpzh,fkhh,fkhmc,fdph,fcllx,flxr,flxdh,fmobile,fclxz,flzrq) values('苏A13004','K1304','赵四','LSV13000000000004','速腾','赵四','025-1304','13900001304','私家车','2023-08-01')
 delete from tb_card_member where fcmpno='10001' and fmcardno like '130000000%'
-insert into tb_card_member(fmcardno,fclsno,fissudate,fvaliddate,fstate,fpzh,fdph,fcllx,fkhmc,flxr,fmobile,fcmpno,fpoint,ftotalpoint,fmoney,fpassword) values('13000000001',1,'2024-01-10','2099-12-31','正常','苏A13001','LSV13000000000001','帕萨特','张一','张一','13900001301','10001',120,120,0,'888888')
-insert into tb_card_member(fmcardno,fclsno,fissudate,fvaliddate,fstate,fpzh,fdph,fcllx,fkhmc,flxr,fmobile,fcmpno,fpoint,ftotalpoint,fmoney,fpassword) values('13000000002',2,'2024-02-20','2099-12-31','正常','苏A13002','LSV13000000000002','途观','李二','李二','13900001302','10001',300,800,100,'123456')
+insert into tb_card_member(fmcardno,fclsno,fissudate,fvaliddate,fstate,fpzh,fdph,fcllx,fkhmc,flxr,fmobile,fcmpno,fpoint,ftotalpoint,fmoney,fpassword) values('13000000001',1,'2024-01-10','2078-12-31','正常','苏A13001','LSV13000000000001','帕萨特','张一','张一','13900001301','10001',120,120,0,'888888')
+insert into tb_card_member(fmcardno,fclsno,fissudate,fvaliddate,fstate,fpzh,fdph,fcllx,fkhmc,flxr,fmobile,fcmpno,fpoint,ftotalpoint,fmoney,fpassword) values('13000000002',2,'2024-02-20','2078-12-31','正常','苏A13002','LSV13000000000002','途观','李二','李二','13900001302','10001',300,800,100,'123456')
 delete from tb_card_regist where fcmpno='10001'
 insert into tb_card_regist(fcmpno,fregno,fbeginno,fendno,fserial) values('10001','R13','13000000001','13000000099','MADEUP130013')
 GO

@@ -26,9 +26,9 @@ insert into tb_cl(fpzh,fkhh,fkhmc,fdph,fcllx,flxr,flxdh,fmobile,fclxz,flzrq) val
 insert into tb_cl(fpzh,fkhh,fkhmc,fdph,fcllx,flxr,flxdh,fmobile,fclxz,flzrq) values('浙A12345','K1503','张三','LSVAB2180E2100001','宝来','张三','0571-88001234','13800000101','私家车','2023-06-01')
 GO
 delete from tb_card_member where fmcardno like '1500000000_'
-insert into tb_card_member(fmcardno,fclsno,fstate,fvaliddate,fpzh,fkhmc,fcllx,fcmpno,ftotalpoint,fpoint,fgsmoney,fdjmoney,fmoney,fpassword) values('15000000001',2,'正常','2099-12-31','沪A12345','张伟','轩逸1.6XL','10001',1000,1000,100,50,300,'1515')
-insert into tb_card_member(fmcardno,fclsno,fstate,fvaliddate,fpzh,fkhmc,fcllx,fcmpno,ftotalpoint) values('15000000002',1,'正常','2099-12-31','吉A88888','刘洋','宝来','10001',0)
-insert into tb_card_member(fmcardno,fclsno,fstate,fvaliddate,fpzh,fkhmc,fcllx,fcmpno,ftotalpoint) values('15000000003',2,'正常','2099-12-31','浙A12345','张三','宝来','10001',0)
+insert into tb_card_member(fmcardno,fclsno,fstate,fvaliddate,fpzh,fkhmc,fcllx,fcmpno,ftotalpoint,fpoint,fgsmoney,fdjmoney,fmoney,fpassword) values('15000000001',2,'正常','2078-12-31','沪A12345','张伟','轩逸1.6XL','10001',1000,1000,100,50,300,'1515')
+insert into tb_card_member(fmcardno,fclsno,fstate,fvaliddate,fpzh,fkhmc,fcllx,fcmpno,ftotalpoint) values('15000000002',1,'正常','2078-12-31','吉A88888','刘洋','宝来','10001',0)
+insert into tb_card_member(fmcardno,fclsno,fstate,fvaliddate,fpzh,fkhmc,fcllx,fcmpno,ftotalpoint) values('15000000003',2,'正常','2078-12-31','浙A12345','张三','宝来','10001',0)
 delete from tb_card_itemdetail where fmcardno like '1500000000_'
 delete from tb_card_itemdetail_flow where fmcardno like '1500000000_'
 delete from tb_card_operate where fmcardno like '1500000000_'

@@ -6,8 +6,8 @@ delete from tb_card_class where fcmpno='10001'
 insert into tb_card_class(fclsno,fupcore,fcmpno,fclsname,ffwgw) values(1,0,'10001','普通卡','否')
 insert into tb_card_class(fclsno,fupcore,fcmpno,fclsname,ffwgw) values(2,1000,'10001','金卡','否')
 delete from tb_card_member where fmcardno like '1600000000_'
-insert into tb_card_member(fmcardno,fclsno,fstate,fvaliddate,fpzh,fkhmc,fdph,fcmpno,ftotalpoint) values('16000000001',1,'正常','2099-12-31','苏A16001','周一','LSV16000000000001','10001',300)
-insert into tb_card_member(fmcardno,fclsno,fstate,fvaliddate,fpzh,fkhmc,fdph,fcmpno,ftotalpoint) values('16000000002',2,'正常','2099-12-31','苏A16002','吴二','LSV16000000000002','10001',1200)
+insert into tb_card_member(fmcardno,fclsno,fstate,fvaliddate,fpzh,fkhmc,fdph,fcmpno,ftotalpoint) values('16000000001',1,'正常','2078-12-31','苏A16001','周一','LSV16000000000001','10001',300)
+insert into tb_card_member(fmcardno,fclsno,fstate,fvaliddate,fpzh,fkhmc,fdph,fcmpno,ftotalpoint) values('16000000002',2,'正常','2078-12-31','苏A16002','吴二','LSV16000000000002','10001',1200)
 delete from tb_card_operate where fcmpno='10001'
 insert into tb_card_operate(fmcardno,foperno,fopertype,fdate,fuser,freason,fcmpno,fclsno,fmoney,fremark) values('16000000001','FK1601','发卡','2026-03-01 09:00','张三','','10001',1,100,'新车赠卡')
 insert into tb_card_operate(fmcardno,foperno,fopertype,fdate,fuser,freason,fcmpno,fclsno,fmoney,fremark) values('16000000002','FK1602','发卡','2026-03-02 10:00','李四','','10001',2,200,'')
