@@ -34,7 +34,7 @@ namespace VALRABEX.Tests
             Sql("delete from tb_cl; delete from tb_kh; delete from tb_wts; delete from tb_jswts; delete from tb_jszxx; delete from tb_jsxlgw; delete from tb_wgckmx; delete from tb_ck; " +
                 "delete from tb_ywcs where fcsmc like 'DMS%'; " +
                 "insert into tb_ywcs(fcstype,fcsmc,fcsvalue,fsm) values('CLUB','DMS用户名','gm01',''); " +
-                "insert into tb_ywcs(fcstype,fcsmc,fcsvalue,fsm) values('CLUB','DMS密码','Gm2026',''); " +
+                "insert into tb_ywcs(fcstype,fcsmc,fcsvalue,fsm) values('CLUB','DMS密码','GM2026',''); " +
                 "insert into tb_ywcs(fcstype,fcsmc,fcsvalue,fsm) values('CLUB','DMS站编号','10001','')");
             PublicClass.ConnectString = Club.Conn(Db);
             PublicClass.strDBName = Db;
@@ -60,10 +60,10 @@ namespace VALRABEX.Tests
             form.Show();
             Find(form, "txtSSTNO").Text = "10001";
             Find(form, "TxtUsername").Text = "gm01";
-            Find(form, "TxtPassword").Text = "Gm2026";
+            Find(form, "TxtPassword").Text = "GM2026";
             Club.Modal(() => ((ToolStripButton)((ToolStrip)Find(form, "toolStrip1")).Items["btnRegist"]).PerformClick());
             Assert.Equal("", PublicClass.LoginSuccess());
-            Assert.Equal("DMS密码,Gm2026|DMS用户名,gm01|DMS站编号,10001|对接DMS系统,上海通用",
+            Assert.Equal("DMS密码,GM2026|DMS用户名,gm01|DMS站编号,10001|对接DMS系统,上海通用",
                          Rows(Sql("select fcsmc,fcsvalue from tb_ywcs where fcsmc like 'DMS%' or fcsmc='对接DMS系统'"), "fcsmc", "fcsvalue"));
         }
 
