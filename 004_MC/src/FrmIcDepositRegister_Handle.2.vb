@@ -564,7 +564,7 @@ Partial Public Class FrmIcDepositRegister_Handle              '普通卡，钱�
         TxtJe.Text = CStr(GetICMoney(strIc, "现金"))
         TxtGsq.Text = CStr(GetICMoney(strIc, "工时券"))
         TxtDjq.Text = CStr(GetICMoney(strIc, "代金券"))
-        For Each dr As DataRow In GetDatasetP("select fTotalPoint from tb_card_member with(nolock) where fmcardno=@p0 and fcmpno=@p1", strIc, strCmpno).Tables(0).Rows
+        For Each dr As DataRow In GetDataset("select fTotalPoint from tb_card_member with(nolock) where fmcardno=@p0 and fcmpno=@p1", strIc, strCmpno).Tables(0).Rows
             txtTotalJf.Text = CStr(Val(dr("fTotalPoint").ToString))
         Next
         calculate()

@@ -17,7 +17,7 @@ Public Class FrmIcDownNew
     End Sub
 
     Private Sub FrmIcDownNew_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim dt As DataTable = GetDatasetP("select fclsno,fclsname from tb_card_class with(nolock) where fcmpno=@p0 order by fclsno", gPara.gstrSSTCODE.Trim).Tables(0)
+        Dim dt As DataTable = GetDataset("select fclsno,fclsname from tb_card_class with(nolock) where fcmpno=@p0 order by fclsno", gPara.gstrSSTCODE.Trim).Tables(0)
         Dim lower As DataTable = dt.Clone
         Dim own() As DataRow = dt.Select("fclsname='" & strClsname.Replace("'", "''") & "'")
         TxtIckh.Text = strCardno

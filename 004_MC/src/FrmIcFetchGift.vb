@@ -19,7 +19,7 @@ Public Class FrmIcFetchGift
     End Sub
 
     Private Sub FrmIcFetchGift_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        subBindGrid(dgvMx, GetDatasetP("select fpackname,fitemtype,fitemname,fprice,fqty,fczy from tb_card_itemdetail_flow with(nolock) where fcmpno=@p0 and fdjh=@p1 order by fno", gPara.gstrSSTCODE.Trim, strDjh).Tables(0))
+        subBindGrid(dgvMx, GetDataset("select fpackname,fitemtype,fitemname,fprice,fqty,fczy from tb_card_itemdetail_flow with(nolock) where fcmpno=@p0 and fdjh=@p1 order by fno", gPara.gstrSSTCODE.Trim, strDjh).Tables(0))
     End Sub
 
     Private Sub BtnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnExit.Click

@@ -24,7 +24,7 @@ Public Class FrmIcGiftMx
         strSql &= "case when fvalidlimit='T' then convert(char(10),flimitdate,120) else '' end as fyxq " & vbCrLf
         strSql &= "from tb_card_itemdetail with(nolock) where fcmpno=@p0 and fmcardno=@p1 and fqty>0 " & vbCrLf
         strSql &= "order by fitemtype,flimitdate"
-        subBindGrid(dgvMx, GetDatasetP(strSql, gPara.gstrSSTCODE.Trim, strCardno).Tables(0))
+        subBindGrid(dgvMx, GetDataset(strSql, gPara.gstrSSTCODE.Trim, strCardno).Tables(0))
     End Sub
 
     Private Sub BtnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnExit.Click

@@ -21,7 +21,7 @@ Public Class FrmLookExchangeDetail
         Dim strSql As String
         strSql = "select fitem,ftype,fprice,fvalue,fpzh,convert(char(10),flimitdate,120) as fyxq,convert(char(10),fexchangedate,120) as frq " & vbCrLf
         strSql &= "from tb_card_exchangedetail with(nolock) where fcmpno=@p0 and fconsumedjh=@p1 order by fid"
-        Dim dt As DataTable = GetDatasetP(strSql, gPara.gstrSSTCODE.Trim, strDjh).Tables(0)
+        Dim dt As DataTable = GetDataset(strSql, gPara.gstrSSTCODE.Trim, strDjh).Tables(0)
         If dt.Rows.Count > 0 Then TxtRq.Text = dt.Rows(0)("frq").ToString
         subBindGrid(dgvMx, dt)
     End Sub

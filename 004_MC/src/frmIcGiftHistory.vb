@@ -24,7 +24,7 @@ Public Class frmIcGiftHistory
         strSql = "select convert(char(16),fconsumetime,120) as frq,fdjh,fconsumetype,fpackname,fitemtype,fitemname,fqty,fczy " & vbCrLf
         strSql &= "from tb_card_itemdetail_flow with(nolock) where fcmpno=@p0 and fmcardno=@p1 " & vbCrLf
         strSql &= "order by fconsumetime desc,fno desc"
-        subBindGrid(dgvLs, GetDatasetP(strSql, gPara.gstrSSTCODE.Trim, strCardno).Tables(0))
+        subBindGrid(dgvLs, GetDataset(strSql, gPara.gstrSSTCODE.Trim, strCardno).Tables(0))
     End Sub
 
     Private Sub BtnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnExit.Click

@@ -59,7 +59,7 @@ Public Class frmIcLook
     End Function
 
     Private Sub frmIcLook_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim ds As DataSet = GetDatasetP(LookSql(), gPara.gstrSSTCODE.Trim, ParaType())
+        Dim ds As DataSet = GetDataset(LookSql(), gPara.gstrSSTCODE.Trim, ParaType())
         Dim sel() As String = mSel.Replace("'", "").Split(New Char() {"|"c, ","c})
         dgvLook.Rows.Clear()
         For Each dr As DataRow In ds.Tables(0).Rows

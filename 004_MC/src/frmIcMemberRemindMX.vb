@@ -55,7 +55,7 @@ Public Class frmIcMemberRemindMX
         strSql &= "where a.fcmpno=@p0 and a.fstate='正常' " & mWhere & vbCrLf & "order by a.fmcardno"
         values.Add(gPara.gstrSSTCODE.Trim)
         values.AddRange(mValues)
-        subBindGrid(dgvMx, GetDatasetP(strSql, values.ToArray).Tables(0))
+        subBindGrid(dgvMx, GetDataset(strSql, values.ToArray).Tables(0))
     End Sub
 
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click

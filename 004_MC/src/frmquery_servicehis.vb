@@ -28,7 +28,7 @@ Public Class frmquery_servicehis
         strSql &= "isnull(convert(char(10),a.fjsrq,120),'') as fjsrq,a.fzje " & vbCrLf
         strSql &= "from " & gPara.gstrSvwName.Trim & ".dbo.tb_jswts a with(nolock) " & vbCrLf
         strSql &= "where a.fpzh=@p0 and (@p1='' or a.fdph=@p1) and (@p2='' or a.fkhh=@p2) order by a.fxlrq desc"
-        subBindGrid(dgvWts, GetDatasetP(strSql, strPzh, strDph, strKhh).Tables(0))
+        subBindGrid(dgvWts, GetDataset(strSql, strPzh, strDph, strKhh).Tables(0))
     End Sub
 
     Private Sub BtnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnExit.Click

@@ -1,21 +1,8 @@
-Imports System.Data.SqlClient
-
 ''' <summary>
-''' Queries of the look-up and detail screens that take their values as parameters @p0, @p1, ...
-''' They read on a connection of their own to the program's database, so they see committed rows only.
+''' Helpers of the look-up and detail screens (their queries take values as parameters @p0, @p1, ...
+''' through modPublic.GetDataset).
 ''' </summary>
 Module modLookup
-
-    Public Function GetDatasetP(ByVal sql As String, ByVal ParamArray values() As Object) As DataSet
-        Dim ds As New DataSet
-        Using conn As New SqlConnection(ConnectStringSVW), da As New SqlDataAdapter(sql, conn)
-            For i As Integer = 0 To values.Length - 1
-                da.SelectCommand.Parameters.AddWithValue("@p" & i.ToString, values(i))
-            Next
-            da.Fill(ds)
-        End Using
-        Return ds
-    End Function
 
     ''' <summary>The card number as the grids show it: without the station's prefix PIcStart.</summary>
     Public Function CardNoSql(ByVal column As String) As String
@@ -36,7 +23,7 @@ Module modLookup
         strSql &= "and (fcllx='' or charindex('|'+@p1+'|','|'+fcllx+'|')>0) and (fclsno='' or charindex('|'+@p2+'|','|'+fclsno+'|')>0) " & vbCrLf
         strSql &= "and (fopername='' or charindex('|'+@p3+'|','|'+fopername+'|')>0) and (foperater='' or charindex('|'+@p4+'|','|'+foperater+'|')>0) " & vbCrLf
         strSql &= "and (@p5='' or fxllx='' or charindex('|'+@p5+'|','|'+fxllx+'|')>0) order by fpackno"
-        For Each dr As DataRow In GetDatasetP(strSql, gPara.gstrSSTCODE.Trim, cxdl.Trim, clsno.Trim, ywlx.Trim, syry.Trim, xllx.Trim).Tables(0).Rows
+        For Each dr As DataRow In GetDataset(strSql, gPara.gstrSSTCODE.Trim, cxdl.Trim, clsno.Trim, ywlx.Trim, syry.Trim, xllx.Trim).Tables(0).Rows
             lst.Add(dr("fpackno").ToString.Trim & "|" & dr("fpackname").ToString.Trim)
         Next
         Return lst

@@ -99,10 +99,10 @@ Module modPublic
     End Sub
 
     ''' <summary>Throws on failure; inside a transaction the transaction is rolled back first.</summary>
-    Public Function GetDataset(ByVal sql As String) As DataSet
+    Public Function GetDataset(ByVal sql As String, ByVal ParamArray values() As Object) As DataSet
         Dim ds As New DataSet
         Try
-            Using da As New SqlDataAdapter(NewCommand(sql))
+            Using da As New SqlDataAdapter(NewCommand(sql, values))
                 da.Fill(ds)
             End Using
         Catch
