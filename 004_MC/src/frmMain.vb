@@ -49,7 +49,7 @@ Public Class frmMain
         ' wide panel gives about 0.2. It must be set before the tree is shown.
         dpMain.DockLeftPortion = Convert.ToDouble(fTree.Width) / Convert.ToDouble(dpMain.Width)
         fTree.Show(dpMain, WeifenLuo.WinFormsUI.Docking.DockState.DockLeft)
-        fTree.OpenForm("MC.frmDayWork", "我的工作台")
+        fTree.OpenForm("MC.frmDayWorkMenu", "我的工作台")
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
@@ -117,7 +117,7 @@ Public Class frmMain
     End Sub
 
     Private Sub btnWork_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWork.Click
-        fTree.OpenForm("MC.frmDayWork", "我的工作台")
+        fTree.OpenForm("MC.frmDayWorkMenu", "我的工作台")
     End Sub
 
     Private Sub btnRegSn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRegSn.Click
