@@ -25,5 +25,21 @@ namespace DBUtility
                 return ret.ToString();
             }
         }
+
+        /// <summary>The text that Encrypt turned into the given hex.</summary>
+        public static string Decrypt(string Text)
+        {
+            using (DESCryptoServiceProvider des = new DESCryptoServiceProvider())
+            {
+                des.Key = Encoding.ASCII.GetBytes(sKey);
+                des.IV = des.Key;
+                byte[] input = new byte[Text.Length / 2];
+                for (int i = 0; i < input.Length; i++)
+                {
+                    input[i] = Convert.ToByte(Text.Substring(i * 2, 2), 16);
+                }
+                return Encoding.UTF8.GetString(des.CreateDecryptor().TransformFinalBlock(input, 0, input.Length));
+            }
+        }
     }
 }

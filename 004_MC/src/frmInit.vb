@@ -334,6 +334,11 @@ a:
         If ds.Tables(0).Rows.Count > 0 Then
             SendMessage.SendMessage.sn = ds.Tables(0).Rows(0)("fparaname").ToString.Trim
             SendMessage.SendMessage.password = ds.Tables(0).Rows(0)("fremark").ToString.Trim
+            ' 短信帐号维护 keeps a new account's password encrypted (新建) and a changed one as typed (修改).
+            Try
+                SendMessage.SendMessage.password = DBUtility.DESEncrypt.Decrypt(SendMessage.SendMessage.password)
+            Catch ex As Exception
+            End Try
         End If
     End Sub
 

@@ -157,6 +157,8 @@ Public Class Jobs16
         Answered(DialogResult.OK, Sub() Press(frm, "cmdDone_Click"))
         Assert.Equal("01|" & DBUtility.DESEncrypt.Encrypt("pw16"), Scalar("select forder+'|'+fremark from tb_card_para where fcmpno='10001' and fparatype='短信' and fparaname='sms1601'"))
         Assert.Equal("sms1601", Column(C(frm, "DataGridView1"), "colPara"))
+        Press(New frmInit, "LoadDxzh")
+        Assert.Equal("pw16", SendMessage.SendMessage.password)
     End Sub
 
     <Fact>

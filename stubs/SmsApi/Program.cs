@@ -16,7 +16,8 @@ class Account { public string Password; public long Balance; public DateTime? Ex
 static class Program
 {
     static readonly object gate = new object();
-    static readonly Dictionary<string, Account> accounts = new Dictionary<string, Account>();
+    // User names match whatever their case (the club's account screen upper-cases what is typed).
+    static readonly Dictionary<string, Account> accounts = new Dictionary<string, Account>(StringComparer.OrdinalIgnoreCase);
     static string store;
     static long lastId;
 
