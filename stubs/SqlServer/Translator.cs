@@ -299,6 +299,10 @@ class Translator
             var core = SelectCore(part);
             sb.Append(parts.Count > 1 && part.Count > 1 && part[1].Is("top") ? "(" + core + ")" : core);
         }
+        // UNION without ALL and without ORDER BY: the rows sorted, as SQL Server's distinct sort returns them
+        var cols = SelectItems(parts[0]);
+        if (parts.Count > 1 && cols.Count > 0 && parts.Skip(1).All(p => p.Count > 0 && !p[0].Is("all")) && SplitTop(parts[^1], k => k.Is("order")).Count == 1 && cols.All(c => !parts[0][c.b - 1].IsOp("*")))
+            sb.Append(" order by ").Append(string.Join(", ", Enumerable.Range(1, cols.Count)));
         return sb.ToString();
     }
 

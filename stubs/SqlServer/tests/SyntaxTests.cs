@@ -1,6 +1,7 @@
 using System;
 using System.Data;
 using System.IO;
+using System.Linq;
 using Xunit;
 
 namespace SqlServer.Tests
@@ -73,6 +74,21 @@ namespace SqlServer.Tests
                 Assert.Equal(new DateTime(2023, 5, 19), t.Rows[2]["fdate"]);
                 Assert.Equal(new DateTime(2024, 3, 20), t.Rows[3]["fdate"]);
                 Assert.Equal(0m, t.Rows[3]["fmoney"]);
+            }
+        }
+
+        [Fact]
+        public void UnionReturnsItsRowsSorted()
+        {
+            using (var c = Db.Open())
+            {
+                // frmIcPackageEdit_New's class list: the blank row first, as SQL Server's distinct sort gives it
+                Db.Exec(c, "if object_id('s_class') is not null drop table s_class");
+                Db.Exec(c, "create table s_class(fclsno int, fclsname varchar(20))");
+                Db.Exec(c, "insert into s_class values(1, '普通卡') insert into s_class values(2, '金卡')");
+                var t = Db.Query(c, "select top 1 '' as Fclsno,'' as Fclsname from s_class a union select a.Fclsno,a.Fclsname from s_class a").Tables[0];
+                Assert.Equal("0|1|2", string.Join("|", t.Rows.Cast<DataRow>().Select(r => r["fclsno"].ToString())));
+                Assert.Equal("2", Db.Query(c, "select fclsno from s_class union select 0 order by fclsno desc").Tables[0].Rows[0][0].ToString());
             }
         }
 
