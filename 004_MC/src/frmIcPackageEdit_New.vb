@@ -61,7 +61,7 @@ Public Class frmIcPackageEdit_New
                 Exit Sub
             End If
             ''根据编号获取默认会员等级类别
-            CmbClassNo.SelectedValue = dsPackInfo.Tables(0).Rows(0)("Fclsno").ToString.Trim
+            CmbClassNo.SelectedValue = CInt(dsPackInfo.Tables(0).Rows(0)("Fclsno").ToString.Trim)   ' the list holds the class numbers as numbers
             strClsNo_Old = CmbClassNo.SelectedValue
             chkEnabled.Checked = IIf(dsPackInfo.Tables(0).Rows(0)("Fenabled").ToString.Trim = "T", True, False)
             txtRemark.Text = dsPackInfo.Tables(0).Rows(0)("Fremark").ToString.Trim

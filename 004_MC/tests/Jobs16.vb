@@ -361,6 +361,18 @@ Public Class Jobs16
     End Sub
 
     <Fact>
+    Public Sub AJoiningPackageOpensForEditingWithItsClassAndItems()
+        subExcuteSQL("insert into tb_card_package_new(fpackno,fclsno,fcreatedusername,fcreatetime,fremark,fenabled) values('RH1601','2','张三',getdate(),'','T')")
+        subExcuteSQL("insert into tb_card_packagedetail_new(fpackno,fitemtype,fitemname,fqty,flimittype,flimitdate,fvaliddays,fremark) values('RH1601','工时券','工时券',2,'可变日期','1900-01-01',365,'')")
+        Dim frm As frmIcPackageEdit_New = Opened(New frmIcPackageEdit_New("U", "RH1601"))
+        Assert.Equal("金卡", C(frm, "CmbClassNo").Text)
+        Assert.Equal("工时券", Column(C(frm, "dgvPackagedetail_New"), "colItemName"))
+        C(frm, "txtRemark").Text = "改"
+        Assert.Contains("保存成功!", Answered(DialogResult.OK, Sub() Press(frm, "BtnOk_Click")))
+        Assert.Equal("2|改", Scalar("select fclsno+'|'+fremark from tb_card_package_new where fpackno='RH1601'"))
+    End Sub
+
+    <Fact>
     Public Sub APackageTakesAnItemChosenFromTheListAndIsSaved()
         Dim frm As frmIcPackageEdit = Opened(New frmIcPackageEdit(""))
         C(frm, "txttcmc").Text = "保养套餐"
