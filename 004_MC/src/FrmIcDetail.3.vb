@@ -217,7 +217,8 @@ Partial Public Class FrmIcDetail
     End Sub
 
     Private Sub BtnExit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnExit.Click
-        Me.Dispose()
+        ' Shown as a dialog, Close ends it (Mono leaves the opener disabled if it is disposed first).
+        If Not Modal Then Me.Dispose()
         Me.Close()
     End Sub
 
