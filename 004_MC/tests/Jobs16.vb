@@ -336,6 +336,20 @@ Public Class Jobs16
     End Sub
 
     <Fact>
+    Public Sub TheGiftMenuListsTheGiftsAndEditsTheChosenOne()
+        subExcuteSQL("insert into tb_card_item(fitemno,fitemname,fitemtype,fcmpno,fitempydm) values('LP000001','雨伞','礼品','10001','YS')")
+        Dim frm As frmIcItem = Opened(CType(FormFactory.CreateNewForm("MC.frmIcItem"), frmIcItem))
+        Dim grid As DataGridView = C(frm, "DataGridView1")
+        Assert.Equal("LP000001:雨伞", Column(grid, "colItemNo") & ":" & Column(grid, "colItemName"))
+        grid.CurrentCell = grid.Rows(0).Cells(0)
+        Answered(DialogResult.OK, Sub() Press(frm, "cmdModify_Click"), Sub(f)
+                                                                          C(f, "txtRemark").Text = "蓝色"
+                                                                          Press(f, "BtnOk_Click")
+                                                                      End Sub)
+        Assert.Equal("蓝色", Column(grid, "colRemark"))
+    End Sub
+
+    <Fact>
     Public Sub AJoiningPackageOfTwoItemsIsSavedForAClassOnce()
         Dim frm As frmIcPackageEdit_New = Opened(New frmIcPackageEdit_New("N"))
         C(frm, "CmbClassNo").SelectedIndex = C(frm, "CmbClassNo").FindStringExact("金卡")
@@ -375,6 +389,18 @@ Public Class Jobs16
     End Sub
 
     <Fact>
+    Public Sub TheJoiningPackageMenuListsEachWithItsClassAndOpensTheChosenOne()
+        subExcuteSQL("insert into tb_card_package_new(fpackno,fclsno,fcreatedusername,fcreatetime,fremark,fenabled) values('RH1602','2','张三',getdate(),'','T')")
+        Dim frm As frmIcPackage_New = Opened(CType(FormFactory.CreateNewForm("MC.frmIcPackage_New"), frmIcPackage_New))
+        Dim grid As DataGridView = C(frm, "DataGridView1")
+        Assert.Equal("RH1602:金卡", Column(grid, "colPackNo") & ":" & Column(grid, "colClsName"))
+        grid.CurrentCell = grid.Rows(0).Cells(0)
+        Dim shown As String = ""
+        Answered(DialogResult.OK, Sub() Press(frm, "cmdModify_Click"), Sub(f) shown = C(f, "CmbClassNo").Text)
+        Assert.Equal("金卡", shown)
+    End Sub
+
+    <Fact>
     Public Sub APackageTakesAnItemChosenFromTheListAndIsSaved()
         Dim frm As frmIcPackageEdit = Opened(New frmIcPackageEdit(""))
         C(frm, "txttcmc").Text = "保养套餐"
@@ -394,6 +420,24 @@ Public Class Jobs16
         Assert.Contains("[保养工时]在【" & limit & "】前有效,是否录入?", Answered(DialogResult.Yes, Sub() Press(frm, "btnZhIn_Click")))
         Assert.Contains("保存套餐信息成功!", Answered(DialogResult.OK, Sub() Press(frm, "BtnOk_Click")))
         Assert.Equal("保养套餐|GSQ00002|3|300.00|按次|" & limit, Scalar("select a.fpackname+'|'+b.fitemno+'|'+cast(cast(b.fqty as int) as varchar)+'|'+cast(cast(b.fbmoney as decimal(9,2)) as varchar)+'|'+b.fcalctype+'|'+convert(char(10),b.flimitdate,120) from tb_card_package a join tb_card_packagedetail b on a.fpackno=b.fpackno where a.fcmpno='10001'"))
+    End Sub
+
+    <Fact>
+    Public Sub ThePackageMenuListsThePackagesOpensTheChosenOneAndDeletesIt()
+        subExcuteSQL("insert into tb_card_package(fpackno,fpackname,fuser,fcmpno) values('TC1601','保养套餐','张三','10001')")
+        subExcuteSQL("insert into tb_card_packagedetail(fpackno,fpackname,fitemno,fitemtype,fitemname,fcmpno) values('TC1601','保养套餐','GSQ00001','工时券','工时券','10001')")
+        subExcuteSQL("insert into tb_card_package(fpackno,fpackname,fuser,fcmpno) values('TC1602','洗车套餐','张三','10001')")
+        Dim frm As frmIcPackage = Opened(CType(FormFactory.CreateNewForm("MC.frmIcPackage"), frmIcPackage))
+        Dim grid As DataGridView = C(frm, "DataGridView1")
+        Assert.Equal("TC1601|TC1602", Column(grid, "colPackNo"))
+        grid.CurrentCell = grid.Rows(0).Cells(0)
+        Dim shown As String = ""
+        Answered(DialogResult.OK, Sub() Press(frm, "cmdModify_Click"), Sub(f) shown = C(f, "txttcmc").Text & "|" & Column(C(f, "DGViewQuery"), "colitemno"))
+        Assert.Equal("保养套餐|GSQ00001", shown)
+        grid.CurrentCell = grid.Rows(0).Cells(0)
+        Assert.Contains("确实要删除【保养套餐】?", Answered(DialogResult.Yes, Sub() Press(frm, "cmdDelete_Click")))
+        Assert.Equal("TC1602", Column(grid, "colPackNo"))
+        Assert.Equal("0", Scalar("select count(*) from tb_card_packagedetail where fpackno='TC1601'"))
     End Sub
 
     <Fact>
