@@ -362,6 +362,9 @@ Module modPublic
         zg.GraphPane.CurveList.Clear()
         zg.GraphPane.GraphObjList.Clear()
         zg.GraphPane.Title.Text = ""
+        zg.GraphPane.XAxis.Title.Text = ""
+        zg.GraphPane.YAxis.Title.Text = ""
+        zg.GraphPane.XAxis.Type = AxisType.Linear
         zg.AxisChange()
         zg.Invalidate()
     End Sub

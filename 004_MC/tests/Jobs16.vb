@@ -133,6 +133,7 @@ Public Class Jobs16
         Assert.Equal("JS16051|JS16061", Column(C(frm, "dgvdj"), "colJsdjh"))
         C(frm, "dptrkrqB").Value = New Date(2026, 7, 1)
         Assert.Contains("没有发现记录!", Answered(DialogResult.OK, Sub() Press(frm, "btnCheck_Click")))
+        Assert.Equal("", CType(C(frm, "ZGCQST"), ZedGraph.ZedGraphControl).GraphPane.XAxis.Title.Text)
     End Sub
 
     <Fact>
