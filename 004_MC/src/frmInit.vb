@@ -326,11 +326,7 @@ a:
 
     ''' <summary>The station's SMS account, kept by frmParaDxzh in tb_card_para (fparatype 短信), for SendMessage.</summary>
     Private Sub LoadDxzh()
-        Dim ds As New DataSet
-        Using da As New SqlClient.SqlDataAdapter("select fparaname,fremark from tb_card_para where fcmpno=@p0 and fparatype='短信' order by forder", ConnectStringSVW)
-            da.SelectCommand.Parameters.AddWithValue("@p0", gPara.gstrSSTCODE)
-            da.Fill(ds)
-        End Using
+        Dim ds As DataSet = GetDataset("select fparaname,fremark from tb_card_para where fcmpno=@p0 and fparatype='短信' order by forder", gPara.gstrSSTCODE)
         If ds.Tables(0).Rows.Count > 0 Then
             SendMessage.SendMessage.sn = ds.Tables(0).Rows(0)("fparaname").ToString.Trim
             SendMessage.SendMessage.password = ds.Tables(0).Rows(0)("fremark").ToString.Trim
