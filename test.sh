@@ -20,7 +20,14 @@ mkdir -p .run/results; rm -f .run/results/*.xml
 status=0
 for dll in $(find . -path '*/tests/bin/*' -name '*.Tests.dll' -not -path '*/obj/*' | sort); do
   echo "== $dll"
-  timeout 900 mono "$runner" "$dll" -noshadow -parallel none -xml ".run/results/$(basename "$dll" .dll).xml" || status=1
+  # Mono now and then hangs unloading the tests' AppDomain after they finished (its timer thread
+  # aborted mid-sort); such a run is stopped by the timeout and made once more.
+  for try in 1 2; do
+    timeout 600 mono "$runner" "$dll" -noshadow -parallel none -xml ".run/results/$(basename "$dll" .dll).xml"
+    rc=$?; [ $rc -ne 124 ] && break
+    echo "(the runner did not end; running $dll again)"
+  done
+  [ $rc -eq 0 ] || status=1
 done
 [ -n "${XVFB:-}" ] && kill $XVFB 2>/dev/null
 python3 - <<'PY'
