@@ -496,7 +496,7 @@ Public Class frmIcMember_Car
                     End If
                 End If
             End If
-        ElseIf Pstr_Icream = "T" And strPortName = "Crs" Or Pstr_Icream = "T" And Pstr_Icream_Name = "Icream + Crs" And strPortName = "Crs" Then
+        ElseIf Pstr_Icream = "T" And Pstr_Icream_Name = "Crs" Or Pstr_Icream = "T" And Pstr_Icream_Name = "Icream + Crs" And strPortName = "Crs" Then
             strSql = "select a.fpzh,a.fdph,a.fcllx,convert(char(10),flzrq,120) as flzrq,a.fkhmc,a.flxr,a.flxdz,a.flxdh,a.fmobile,a.fsfzh," & vbCrLf
             strSql += "convert(char(10),a.fbxdqsj,120)as fbxdqsj,convert(char(10),a.fjqzzrq,120)as fjqzzrq,convert(char(10),a.fgcrq,120)as fgcrq,b.fcxmc,a.fclxz,a.fclyt,a.ffdjh,a.fkhh," & vbCrLf
             strSql += "a.femail,a.fyb,a.fjlrq,a.fclyt,fpydm='' " & vbCrLf

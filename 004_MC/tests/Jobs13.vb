@@ -34,6 +34,26 @@ Public Class Jobs13
         Assert.Equal("0", Scalar("select count(*) from tb_card_member where fpzh='苏A13003'"))
     End Sub
 
+    ''' <summary>
+    ''' In the Crs DMS mode a plate that is not in tb_cl is read from the Crs DMS stand-in (CrsDMS),
+    ''' in card issue and in a member's cars.
+    ''' </summary>
+    <Fact>
+    Public Sub InTheCrsModeCardIssueAndMemberCarsFillThePlateFromTheCrsDms()
+        subExcuteSQL("delete from tb_ywcs where fcsmc like 'Crs%'; insert into tb_ywcs(fcstype,fcsmc,fcsvalue,fsm) select 'CLUB','Crs用户名','dms','' union all " & _
+                     "select 'CLUB','Crs密码','Dms2026','' union all select 'CLUB','Crs服务器地址','127.0.0.1','' union all select 'CLUB','Crs数据库名称','CrsDMS',''")
+        Pstr_Icream = "T"
+        Pstr_Icream_Name = "Crs"
+        Dim frm As Form = Opened(New FrmIcOperateFK)
+        C(frm, "TxtFkPzh").Text = "沪A12345"
+        Press(frm, "TxtfkPzh_Validated")
+        Assert.Equal("张伟|LGBH12E01AY100001|轩逸1.6XL|13800001111", C(frm, "TxtFkKhmc").Text & "|" & C(frm, "TxtFkDph").Text & "|" & C(frm, "TxtFkCllx").Text & "|" & C(frm, "TxtFkmobile").Text)
+        Dim cars As Form = Opened(New frmIcMember_Car("13000000002"))
+        C(cars, "txtpzh").Text = "沪A12345"
+        Press(cars, "txtpzh_Validating")
+        Assert.Equal("LGBH12E01AY100001|张伟|13800001111", C(cars, "txtDph").Text & "|" & C(cars, "txtlxr").Text & "|" & C(cars, "txtMobile").Text)
+    End Sub
+
     <Fact>
     Public Sub ACardReportedLostIsRefusedUntilUnlocked()
         Dim gs As Form = Opened(New FrmIcOperateGS)
