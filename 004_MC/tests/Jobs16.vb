@@ -390,6 +390,31 @@ Public Class Jobs16
     End Sub
 
     <Fact>
+    Public Sub ASavedAndANewlyAddedPackageLineOpenInTheEditorWithTheirDates()
+        subExcuteSQL("insert into tb_card_package_new(fpackno,fclsno,fcreatedusername,fcreatetime,fremark,fenabled) values('RH1603','2','张三',getdate(),'','T')")
+        subExcuteSQL("insert into tb_card_packagedetail_new(fpackno,fitemtype,fitemname,fqty,flimittype,flimitdate,fvaliddays,fremark) values('RH1603','礼品','雨伞',1,'指定日期','2030-05-01',0,'')")
+        Dim frm As frmIcPackageEdit_New = Opened(New frmIcPackageEdit_New("U", "RH1603"))
+        Press(C(frm, "dtpLimitdate"), "DestroyHandle")   ' kept hidden by 可变日期, on screen it has no window yet: Mono's picker then has no text
+        For Each limit As String In {"可变日期", "指定日期"}
+            C(frm, "cmbItemType").Text = "工时券"
+            C(frm, "cmbLimittype").Text = limit
+            If limit = "指定日期" Then C(frm, "dtpLimitdate").Handle.ToString()   ' shown by 指定日期, it gets its window
+            C(frm, "dtpLimitdate").Value = #6/2/2031#
+            C(frm, "txtQty").Text = "2"
+            Press(frm, "btnIn_Click")
+        Next
+        Dim grid As DataGridView = C(frm, "dgvPackagedetail_New")
+        Dim shown As String = ""
+        For i As Integer = 0 To 2
+            grid.ClearSelection()
+            grid.Rows(i).Selected = True
+            Press(frm, "dgvPackagedetail_New_CellDoubleClick", New DataGridViewCellEventArgs(0, i))
+            shown &= C(frm, "cmbLimittype").Text & ":" & CDate(C(frm, "dtpLimitdate").Value).ToString("yyyy-MM-dd") & "|"
+        Next
+        Assert.Equal("指定日期:2030-05-01|可变日期:" & Now.ToString("yyyy-MM-dd") & "|指定日期:2031-06-02|", shown)
+    End Sub
+
+    <Fact>
     Public Sub TheJoiningPackageMenuListsEachWithItsClassAndOpensTheChosenOne()
         subExcuteSQL("insert into tb_card_package_new(fpackno,fclsno,fcreatedusername,fcreatetime,fremark,fenabled) values('RH1602','2','张三',getdate(),'','T')")
         Dim frm As frmIcPackage_New = Opened(CType(FormFactory.CreateNewForm("MC.frmIcPackage_New"), frmIcPackage_New))
