@@ -328,10 +328,8 @@ Partial Public Class FrmIcDepositRegister
             Exit Sub
         End If
         strTckx = "F"
-        For Each dr As DataRow In GetDataset("select * from tb_card_package with(nolock)").Tables(0).Rows
-            If dr("fpackno").ToString.Trim = strTcbh And dr("fcmpno").ToString.Trim = gPara.gstrSSTCODE.Trim And dr.Table.Columns.Contains("ftckx") Then
-                If dr("ftckx").ToString.Trim = "T" Then strTckx = "T"
-            End If
+        For Each dr As DataRow In GetDataset("select * from tb_card_package with(nolock) where fpackno=@p0 and fcmpno=@p1", strTcbh, gPara.gstrSSTCODE.Trim).Tables(0).Rows
+            If dr.Table.Columns.Contains("ftckx") AndAlso dr("ftckx").ToString.Trim = "T" Then strTckx = "T"
         Next
         colSel.Visible = strTckx = "T"
         showPackageMx()
