@@ -131,9 +131,9 @@ Partial Public Class FrmIcDetail
         strSql += "from " & gPara.gstrSvwName.Trim & ".dbo.tb_cl with(nolock) where fpzh='" & Replace(TxtPzh.Text.Trim, "'", "''") & "' "
         dstmp = modPublic.GetDatasetNoSchema(strSql)
         If dstmp.Tables(0).Rows.Count > 0 Then
-            dtpBxxb.Value = If(IsDBNull(dstmp.Tables(0).Rows(0).Item("fbxdqsj")), Now, dstmp.Tables(0).Rows(0).Item("fbxdqsj"))   '车辆交强险到期时间
-            dtpJqzz.Value = If(IsDBNull(dstmp.Tables(0).Rows(0).Item("fjqzzrq")), Now, dstmp.Tables(0).Rows(0).Item("fjqzzrq"))
-            dtpClnj.Value = If(IsDBNull(dstmp.Tables(0).Rows(0).Item("fgcrq")), Now, dstmp.Tables(0).Rows(0).Item("fgcrq"))
+            dtpBxxb.Value = DateOrToday(dstmp.Tables(0).Rows(0).Item("fbxdqsj"))   '车辆交强险到期时间
+            dtpJqzz.Value = DateOrToday(dstmp.Tables(0).Rows(0).Item("fjqzzrq"))
+            dtpClnj.Value = DateOrToday(dstmp.Tables(0).Rows(0).Item("fgcrq"))
         End If
 
         Return True
@@ -204,8 +204,8 @@ Partial Public Class FrmIcDetail
         Txtknje.Text = GetICMoney(PIcStart.Trim & TxtIckh.Text.Trim, "现金") '可用金额 
         txtTotalJf.Text = dstmp.Tables(0).Rows(0).Item("ftotalpoint").ToString.Trim  '积分累计
         dtpBxxb.Text = dstmp.Tables(0).Rows(0).Item("fbxxb").ToString.Trim   '保险险别
-        dtpClby.Value = If(IsDBNull(dstmp.Tables(0).Rows(0).Item("fbyrq")), Now, dstmp.Tables(0).Rows(0).Item("fbyrq"))      '车辆保养日期
-        dtpClnj.Value = If(IsDBNull(dstmp.Tables(0).Rows(0).Item("fnjrq")), Now, dstmp.Tables(0).Rows(0).Item("fnjrq"))      '车辆年检日期
+        dtpClby.Value = DateOrToday(dstmp.Tables(0).Rows(0).Item("fbyrq"))      '车辆保养日期
+        dtpClnj.Value = DateOrToday(dstmp.Tables(0).Rows(0).Item("fnjrq"))      '车辆年检日期
         txtQQ.Text = dstmp.Tables(0).Rows(0).Item("flxqq").ToString.Trim '联系QQ
         TxtIckh.ReadOnly = True
         TxtPzh.ReadOnly = True

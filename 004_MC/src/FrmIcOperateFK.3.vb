@@ -419,17 +419,17 @@ Partial Public Class FrmIcOperateFK
             cmbClxz.Text = dt_Cl.Rows(0).Item("fclyt").ToString.Trim
         End If
 
-        dtpBxdq.Value = If(IsDBNull(dt_Cl.Rows(0).Item("fbxdqsj")) OrElse dt_Cl.Rows(0).Item("fbxdqsj").ToString.Trim = "", Now, dt_Cl.Rows(0).Item("fbxdqsj"))
+        dtpBxdq.Value = DateOrToday(dt_Cl.Rows(0).Item("fbxdqsj"))
 
         ' Only local mode fills this picker from fjqzzrq. In every dealer mode it takes fbxdqsj,
         ' the same value as dtpBxdq.
         If Pstr_Icream = "" Or Pstr_Icream = "F" Then
-            dtpJqzz.Value = If(IsDBNull(dt_Cl.Rows(0).Item("fjqzzrq")) OrElse dt_Cl.Rows(0).Item("fjqzzrq").ToString.Trim = "", Now, dt_Cl.Rows(0).Item("fjqzzrq"))
+            dtpJqzz.Value = DateOrToday(dt_Cl.Rows(0).Item("fjqzzrq"))
         Else
-            dtpJqzz.Value = If(IsDBNull(dt_Cl.Rows(0).Item("fbxdqsj")) OrElse dt_Cl.Rows(0).Item("fbxdqsj").ToString.Trim = "", Now, dt_Cl.Rows(0).Item("fbxdqsj"))
+            dtpJqzz.Value = DateOrToday(dt_Cl.Rows(0).Item("fbxdqsj"))
         End If
 
-        dtpNjrq.Value = If(IsDBNull(dt_Cl.Rows(0).Item("fgcrq")) OrElse dt_Cl.Rows(0).Item("fgcrq").ToString.Trim = "", Now, dt_Cl.Rows(0).Item("fgcrq"))
+        dtpNjrq.Value = DateOrToday(dt_Cl.Rows(0).Item("fgcrq"))
 
 
         ' The card date always starts at dtToday, not at any date stored for the vehicle.

@@ -499,8 +499,8 @@ Partial Public Class frmCustomerCarManage_Edit
         Me.TxtFDJH.Text = MytableCL.Rows(0).Item("ffdjh").ToString.Trim
         Me.cmb_clxz.Text = MytableCL.Rows(0).Item("fclxz").ToString.Trim
         Me.cmbClyt.Text = MytableCL.Rows(0).Item("fclyt").ToString.Trim
-        Me.dtpGcrq.Value = If(IsDBNull(MytableCL.Rows(0).Item("flzrq")), Now, MytableCL.Rows(0).Item("flzrq"))
-        Me.dtpSprq.Value = If(IsDBNull(MytableCL.Rows(0).Item("fgcrq")), Now, MytableCL.Rows(0).Item("fgcrq"))
+        Me.dtpGcrq.Value = DateOrToday(MytableCL.Rows(0).Item("flzrq"))
+        Me.dtpSprq.Value = DateOrToday(MytableCL.Rows(0).Item("fgcrq"))
         Me.cmbYs.Text = MytableCL.Rows(0).Item("fys").ToString.Trim
         Me.txtGls.Text = MytableCL.Rows(0).Item("fgls").ToString.Trim
         Me.txtHbgls.Text = MytableCL.Rows(0).Item("fhbgl").ToString.Trim

@@ -370,8 +370,8 @@ Public Class frmIcDiscount
         ChkValidDate.Checked = IIf(Dgv.SelectedRows(0).Cells("Colisvalid").Value.ToString.Trim = "T", True, False)
 
         If ChkValidDate.Checked = True Then
-            dtpBegin.Value = If(IsDBNull(Dgv.SelectedRows(0).Cells("Colvalidbegin").Value), Now, Dgv.SelectedRows(0).Cells("Colvalidbegin").Value)
-            dtpEnd.Value = If(IsDBNull(Dgv.SelectedRows(0).Cells("Colvalidend").Value), Now, Dgv.SelectedRows(0).Cells("Colvalidend").Value)
+            dtpBegin.Value = DateOrToday(Dgv.SelectedRows(0).Cells("Colvalidbegin").Value)
+            dtpEnd.Value = DateOrToday(Dgv.SelectedRows(0).Cells("Colvalidend").Value)
         Else
             dtpBegin.Value = #1/1/1900#
             dtpEnd.Value = #1/1/1900#

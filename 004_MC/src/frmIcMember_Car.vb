@@ -562,7 +562,7 @@ Public Class frmIcMember_Car
         txtMobile.Text = dgrArr.Rows(0)("fmobile").ToString.Trim
         ' The queries convert flzrq with style 120, which gives yyyy-mm-dd text. That matches the
         ' picker's CustomFormat, so the assignment parses it.
-        dtplzrq.Value = If(IsDBNull(dgrArr.Rows(0)("flzrq")), Now, dgrArr.Rows(0)("flzrq"))
+        dtplzrq.Value = DateOrToday(dgrArr.Rows(0)("flzrq"))
     End Sub
     Private Sub txtlxr_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtlxr.Validating
         Me.txtlxr.Text = QuanJiaoConvert(Me.txtlxr.Text)

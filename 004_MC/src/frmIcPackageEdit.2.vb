@@ -127,7 +127,7 @@ Partial Public Class frmIcPackageEdit
             If .Tables(0).Rows.Count > 0 Then
                 txttcmc.Text = .Tables(0).Rows(0).Item("fpackname").ToString.Trim
                 cmbzdr.Text = .Tables(0).Rows(0).Item("fuser").ToString.Trim
-                dtpzdrq.Value = If(IsDBNull(.Tables(0).Rows(0).Item("fdate")), Now, .Tables(0).Rows(0).Item("fdate"))
+                dtpzdrq.Value = DateOrToday(.Tables(0).Rows(0).Item("fdate"))
                 ' Only "T" turns the package validity limit on. Any other value, including NULL,
                 ' disables the date pickers.
                 If .Tables(0).Rows(0).Item("fisvalid").ToString.Trim = "T" Then
@@ -144,8 +144,8 @@ Partial Public Class frmIcPackageEdit
                 Else
                     Me.chkTcsel.Checked = False
                 End If
-                dtpB.Value = If(IsDBNull(.Tables(0).Rows(0).Item("fvalidbegin")), Now, .Tables(0).Rows(0).Item("fvalidbegin"))
-                dtpE.Value = If(IsDBNull(.Tables(0).Rows(0).Item("fvalidend")), Now, .Tables(0).Rows(0).Item("fvalidend"))
+                dtpB.Value = DateOrToday(.Tables(0).Rows(0).Item("fvalidbegin"))
+                dtpE.Value = DateOrToday(.Tables(0).Rows(0).Item("fvalidend"))
                 txtRemark.Text = .Tables(0).Rows(0).Item("fremark").ToString.Trim
                 txtsyry.Text = .Tables(0).Rows(0).Item("foperater").ToString.Trim
                 txthyjb.Text = .Tables(0).Rows(0).Item("fclsno").ToString.Trim

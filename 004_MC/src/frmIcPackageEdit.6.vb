@@ -297,7 +297,7 @@ Partial Public Class frmIcPackageEdit
         cmbxzfs.Text = DGViewQuery.SelectedRows(0).Cells("collimittype").Value.ToString.Trim
         ' Option Strict Off lets the cell text be converted to the Decimal the control expects.
         NumericUpDown1.Value = DGViewQuery.SelectedRows(0).Cells("colvaliddays").Value.ToString.Trim
-        dtpjzrq.Value = If(IsDBNull(DGViewQuery.SelectedRows(0).Cells("collimitdate").Value), Now, DGViewQuery.SelectedRows(0).Cells("collimitdate").Value)
+        dtpjzrq.Value = DateOrToday(DGViewQuery.SelectedRows(0).Cells("collimitdate").Value)
         txtxmsyyw.Text = DGViewQuery.SelectedRows(0).Cells("colopername").Value.ToString.Trim
 
         txtxllx.Text = DGViewQuery.SelectedRows(0).Cells("colxllx").Value.ToString.Trim

@@ -229,7 +229,7 @@ Public Class frmIcPackageEdit_New
         txtQty.Text = dgvPackagedetail_New.SelectedRows(0).Cells("colQty").Value.ToString.Trim                    '数量
         TxtRemark_Mx.Text = dgvPackagedetail_New.SelectedRows(0).Cells("colRemark").Value.ToString.Trim              '备注说明
         cmbLimittype.Text = dgvPackagedetail_New.SelectedRows(0).Cells("colLimittype").Value.ToString.Trim     '有效期类型
-        dtpLimitdate.Value = If(IsDate(dgvPackagedetail_New.SelectedRows(0).Cells("colLimitdate").Value), dgvPackagedetail_New.SelectedRows(0).Cells("colLimitdate").Value, Now)     '有效期
+        dtpLimitdate.Value = DateOrToday(dgvPackagedetail_New.SelectedRows(0).Cells("colLimitdate").Value)     '有效期
         nudValiddays.Value = dgvPackagedetail_New.SelectedRows(0).Cells("colValiddays").Value.ToString.Trim     '有效期天数
         btnDel.Enabled = True
     End Sub

@@ -201,6 +201,15 @@ Module modPublic
         Return Convert.ToDateTime(GetScalar("select getdate()"))
     End Function
 
+    ''' <summary>
+    ''' A stored date for a date box's Value: NULL or an empty text gives today, as setting the box's
+    ''' text to "" did (Mono's DateTimePicker parses its text only in its own display format).
+    ''' </summary>
+    Public Function DateOrToday(ByVal value As Object) As Date
+        If IsDBNull(value) OrElse value.ToString.Trim = "" Then Return Now
+        Return CDate(value)
+    End Function
+
     ''' <summary>fcsvalue of the tb_ywcs row named paraName; "" when there is none.</summary>
     Public Function GetParaValue(ByVal paraName As String) As String
         Dim o As Object = GetScalar("select fcsvalue from " & gPara.gstrSvwName.Trim & ".dbo.tb_ywcs with(nolock) where fcsmc='" & paraName.Replace("'", "''") & "'")
