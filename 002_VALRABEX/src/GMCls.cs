@@ -262,7 +262,10 @@ namespace VALRABEX
                             strSql.Append(" values (");
                             strSql.Append(strSql2.ToString().Remove(strSql2.Length - 1));
                             strSql.Append(")");
-                            SQLStringList.Add(strSql.ToString());
+                            if (!SQLStringList.Contains(strSql.ToString()))
+                            {
+                                SQLStringList.Add(strSql.ToString());
+                            }
                         }
                     }
                 }
@@ -1079,7 +1082,7 @@ namespace VALRABEX
                 {
                     st_REPAIR_TYPE_CODE = set.Tables["TM_REPAIR_TYPE"].Rows[i]["REPAIR_TYPE_CODE"].ToString().Trim();
                     st_REPAIR_TYPE_NAME = set.Tables["TM_REPAIR_TYPE"].Rows[i]["REPAIR_TYPE_NAME"].ToString().Trim();
-                    if (table.Select("REPAIR_TYPE_NAME='" + st_REPAIR_TYPE_NAME + "'").Length <= 0)
+                    if (table.Select("REPAIR_TYPE_CODE='" + st_REPAIR_TYPE_CODE + "'").Length <= 0)
                     {
                         DataRow row = table.NewRow();
                         row["REPAIR_TYPE_CODE"] = st_REPAIR_TYPE_CODE;
