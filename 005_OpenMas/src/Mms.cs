@@ -52,6 +52,9 @@ namespace OpenMas
             // parts, can be up to 2 MB of text.
             quotas.MaxStringContentLength = 2097152; //2MB
             httpbind.ReaderQuotas = quotas;
+            // The received message size and buffer size follow the same 2 MB limit.
+            httpbind.MaxReceivedMessageSize = quotas.MaxStringContentLength;
+            httpbind.MaxBufferSize = quotas.MaxStringContentLength;
             ChannelFactory<IMms> chan = new ChannelFactory<IMms>(httpbind, add);
             mmsClient = chan.CreateChannel();
         }
