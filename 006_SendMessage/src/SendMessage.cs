@@ -118,7 +118,7 @@ namespace SendMessage
                     for (int i = 0; i < lstPhoneByGroup.Count; i++)
                     {
                         //发送短信
-                        strRetrun = submit("sendsms", lstPhoneByGroup[i], lstSmsContentByGroup[i]);
+                        strRetrun = submit("sendsms", lstPhoneByGroup[i], i < lstSmsContentByGroup.Count ? lstSmsContentByGroup[i] : content);
                         if (!string.IsNullOrEmpty(strRetrun))
                         {
                             //解析返回值，当返回的是状态码，并且是以0开头，
