@@ -204,7 +204,10 @@ namespace VALRABEX
                             strSql.Append(" values (");
                             strSql.Append(strSql2.ToString().Remove(strSql2.Length - 1));
                             strSql.Append(")");
-                            SQLStringList.Add(strSql.ToString());
+                            if (!SQLStringList.Contains(strSql.ToString()))
+                            {
+                                SQLStringList.Add(strSql.ToString());
+                            }
                         }
                     }
                 }
