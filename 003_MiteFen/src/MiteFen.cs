@@ -188,7 +188,8 @@ namespace MiteFen
                             strSql.Append(strSql2.ToString().Remove(strSql2.Length - 1));
                             strSql.Append(")");
 
-                            SQLStringList.Add(strSql.ToString());
+                            if (!SQLStringList.Contains(strSql.ToString()))
+                                SQLStringList.Add(strSql.ToString());
                         }
                     }
 
@@ -502,7 +503,8 @@ namespace MiteFen
                             strSql.Append(strSql2.ToString().Remove(strSql2.Length - 1));
                             strSql.Append(")");
 
-                            SQLStringList.Add(strSql.ToString());
+                            if (!SQLStringList.Contains(strSql.ToString()))
+                                SQLStringList.Add(strSql.ToString());
                         }
                     }
                 }
