@@ -586,7 +586,8 @@ namespace BRADETO
                             strSql.Append(strSql2.ToString().Remove(strSql2.Length - 1));
                             strSql.Append(")");
 
-                            SQLStringList.Add(strSql.ToString());
+                            if (!SQLStringList.Contains(strSql.ToString()))
+                                SQLStringList.Add(strSql.ToString());
                         }
                     }
                 }
