@@ -3,6 +3,7 @@ using System.Collections;
 using System.Collections.Generic;
 using System.Data;
 using System.Data.SqlClient;
+using System.Linq;
 using System.Reflection;
 using System.Threading;
 using System.Windows.Forms;
@@ -184,6 +185,24 @@ if object_id('tb_cl') is null create table tb_cl (fpzh varchar(20) not null defa
                 return f;
             }, "dgvMessage_CellClick", new DataGridViewCellEventArgs(0, 0));
             Assert.Equal("√", dt.Rows[0]["fchoice"]);
+        }
+
+        // A form whose handler sends one text to every number in groups of 10000.
+        class OneTextForm : Form
+        {
+            public string Numbers, Result;
+            void Send(object sender, EventArgs e) { Result = SendMessage.send_Batch(Numbers, "本月保养八折"); }
+        }
+
+        [Fact]
+        public void BatchSendOfOneTextReachesEveryGroupOfTenThousandNumbers()
+        {
+            OneTextForm form = new OneTextForm();
+            form.Numbers = string.Join(",", Enumerable.Range(0, 10001).Select(i => (13900000000L + i).ToString()).ToArray());
+            int before = Balance();
+            Assert.Empty(Click(() => form, "Send"));
+            Assert.Equal("0", form.Result);
+            Assert.Equal(before - 10001, Balance());
         }
 
         [Fact]

@@ -11,7 +11,7 @@ create table TM_USER (USER_ID integer primary key, USER_NAME varchar(30));
 insert into TM_USER values (1,'管理员'),(2,'前台小周');
 
 create table TM_BRAND (BRAND_CODE varchar(10) primary key, BRAND_NAME varchar(30));
-insert into TM_BRAND values ('B01','大众'),('B02','斯柯达');
+insert into TM_BRAND values ('B01','大众'),('B02','斯柯达'),('B03','大众');
 
 create table TM_SERIES (SERIES_CODE varchar(10) primary key, SERIES_NAME varchar(30), BRAND_CODE varchar(10));
 insert into TM_SERIES values ('S01','朗逸','B01'),('S02','明锐','B02');
@@ -20,7 +20,7 @@ create table TM_MODEL (MODEL_CODE varchar(20) primary key, MODEL_NAME varchar(60
 insert into TM_MODEL values ('M001','朗逸 1.6L 自动舒适版','S01','B01'),('M002','明锐 1.4T 豪华版','S02','B02');
 
 create table TM_REPAIR_TYPE (REPAIR_TYPE_CODE varchar(10) primary key, REPAIR_TYPE_NAME varchar(30), R_TYPE_GROUP_CODE varchar(10));
-insert into TM_REPAIR_TYPE values ('R01','定期保养','G1'),('R02','一般维修','G2');
+insert into TM_REPAIR_TYPE values ('R01','定期保养','G1'),('R03','一般维修','G2'),('R02','一般维修','G2');
 
 create table TM_EMPLOYEE (EMPLOYEE_NO varchar(10) primary key, EMPLOYEE_NAME varchar(30), GENDER integer,
  IS_SERVICE_ADVISOR integer, IS_TECHNICIAN integer);

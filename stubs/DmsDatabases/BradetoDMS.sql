@@ -16,7 +16,7 @@ GO
 if object_id('v_svc300_01_all') is null create table v_svc300_01_all (cwtsbh varchar(20) not null, cpzh varchar(20) not null, cdph varchar(20) not null, clxr varchar(30) null, nysclf decimal(18,2) not null default 0, nysgsf decimal(18,2) not null default 0, djsrq datetime null, dsxrq datetime null, cfwgwxm varchar(30) null, cwxzt int not null default 0)
 GO
 if not exists (select * from svcc02)
-insert into svcc02 (cgsh, Ccp, Ccpsm) select '01', 'VW', '大众' union all select '01', 'AUDI', '奥迪' union all select '01', 'X', ''
+insert into svcc02 (cgsh, Ccp, Ccpsm) select '01', 'VW', '大众' union all select '01', 'AUDI', '奥迪' union all select '02', 'VW', '大众' union all select '01', 'X', ''
 GO
 -- the third model is no longer in use (ltybs 1)
 if not exists (select * from svcc04)
@@ -27,7 +27,7 @@ union all select '01', 'FV7200', 'A4L 2.0T', 'AUDI', '0'
 union all select '01', 'FV7140', '捷达1.4', 'VW', '1'
 GO
 if not exists (select * from svcc90)
-insert into svcc90 (cwtslb, clbsm) select 'B', '保养' union all select 'R', '维修'
+insert into svcc90 (cwtslb, clbsm) select 'B', '保养' union all select 'M', '保养' union all select 'R', '维修'
 GO
 if not exists (select * from SYSC01)
 insert into SYSC01 (Cczydm, Cczymc, ltybs) select 'S01', '赵强', 0 union all select 'S02', '孙丽', 0 union all select 'S03', '周离职', 1
