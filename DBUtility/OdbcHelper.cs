@@ -33,9 +33,9 @@ namespace DBUtility
             {
                 DataSet ds = new DataSet();
                 connection.Open();
-                OdbcDataAdapter command = new OdbcDataAdapter(SQLString, connection);
-                command.SelectCommand.CommandTimeout = Times;
-                command.Fill(ds, "ds");
+                OdbcDataAdapter adapter = new OdbcDataAdapter(SQLString, connection);
+                adapter.SelectCommand.CommandTimeout = Times;
+                adapter.Fill(ds, "ds");
                 return ds;
             }
         }
