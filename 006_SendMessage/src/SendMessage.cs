@@ -33,7 +33,7 @@ namespace SendMessage
 
             if (!string.IsNullOrEmpty(rq))
             {
-                strDate =Convert.ToDateTime(rq).GetDateTimeFormats('D')[0].ToString();
+                strDate =Convert.ToDateTime(rq).GetDateTimeFormats('D')[0];
             }
             strContent = Content.Replace("%rq%", strDate).Replace("%jxs%", jxs).Replace("%ljxf%", ljxf).Replace("%csjf%", csjf).Replace("%ljjf%", ljjf).Replace("%yk%", yk).Replace("%sjk%", sjk).Replace("%sxjf%", sxjf).Replace(",", "，");
             return strContent;
@@ -50,7 +50,7 @@ namespace SendMessage
         public static string send_single(string fssjhm, string content)
         {
             //一次最多发送的条数
-            int maxCount = Convert.ToInt32(10000);
+            int maxCount = 10000;
 
             string strError = string.Empty;
             //发送短信
@@ -99,7 +99,7 @@ namespace SendMessage
         /// <param name="content">内容</param>
         public static string send_Batch(string fssjhm, string content)
         {
-            int maxCount = Convert.ToInt32(10000);
+            int maxCount = 10000;
 
             string strError = string.Empty;
 
