@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports MC
 
 ''' <summary>
-''' Issue 13's card and member jobs through the forms' own code, on database mc_j13t through the
+''' The card and member jobs through the forms' own code, on database mc_j13t through the
 ''' SQL Server stand-in, with the made-up station data of tests/data/issue13.sql (station 10001,
 ''' cards 13000000001 on 苏A13001 and 13000000002 on 苏A13002, clerk 张三, no prefix, typed cards).
 ''' </summary>

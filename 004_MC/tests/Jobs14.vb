@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports MC
 
 ''' <summary>
-''' Issue 14's package, stored-value, collection and points jobs through the forms' own code, on
+''' The package, stored-value, collection and points jobs through the forms' own code, on
 ''' database mc_j14t through the SQL Server stand-in, with the made-up data of tests/data/issue14.sql
 ''' (station 10001, clerk 郑十四, cards 14000000001 and 14000000002, typed cards, no prefix).
 ''' </summary>

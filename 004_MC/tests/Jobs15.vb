@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports MC
 
 ''' <summary>
-''' Issue 15's settlement, undo and slip jobs through the forms' own code, on database mc_j15t
+''' The settlement, undo and slip jobs through the forms' own code, on database mc_j15t
 ''' through the SQL Server stand-in, with the made-up data of tests/data/issue15.sql (station 10001,
 ''' clerk 钱十五, cards 15000000001 and 15000000002, typed cards, no prefix).
 ''' </summary>

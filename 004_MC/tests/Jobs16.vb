@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports MC
 
 ''' <summary>
-''' Issue 16's query, analysis, parameter and message screens through their own code, on database
+''' The query, analysis, parameter and message screens through their own code, on database
 ''' mc_j16t through the SQL Server stand-in, with the made-up data of tests/data/issue16.sql
 ''' (station 10001, cards 16000000001 of 周一 and 16000000002 of 吴二, clerk 张三, typed cards).
 ''' </summary>

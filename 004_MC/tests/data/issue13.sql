@@ -1,4 +1,4 @@
--- Made-up data for the card and member jobs of issue 13 (station 10001 of 004_MC/db/SVW.sql), in a
+-- Made-up data for the card and member jobs (station 10001 of 004_MC/db/SVW.sql), in a
 -- club database the program has started on once (its tables exist): a clerk who may do member
 -- business (login 1301, password 13), two classes, the lists the card form offers, four cars of
 -- which two hold cards, a registered card range and two referral business types.

@@ -1,4 +1,4 @@
--- Made-up data for the package, stored-value, collection and points jobs of issue 14 (station 10001
+-- Made-up data for the package, stored-value, collection and points jobs (station 10001
 -- of 004_MC/db/SVW.sql), in a club database the program has started on once (its tables exist):
 -- clerk 郑十四 (J14, in the club's and the dealer system's users), class 普通卡, cards 14000000001 (苏A14001, 200 cash, 300 points) and
 -- 14000000002 (苏A14002, empty), the business types, a package P14A with a labour and a voucher

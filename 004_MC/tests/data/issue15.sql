@@ -1,4 +1,4 @@
--- Made-up data for the settlement jobs of issue 15 (station 10001 of 004_MC/db/SVW.sql), in a club
+-- Made-up data for the settlement jobs (station 10001 of 004_MC/db/SVW.sql), in a club
 -- database the program has started on once (its tables exist): clerk 钱十五 (login J15, password
 -- 15), classes 普通卡 (1) and 金卡 (2), cars 沪A12345 (the Crs DMS stand-in's car, orders W2026001
 -- and W2026002), 吉A88888 (the BRADETO DMS stand-in's car, order B26030001) and 浙A12345 (the DB2

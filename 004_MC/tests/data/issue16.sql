@@ -1,4 +1,4 @@
--- Made-up data for the query, analysis, parameter and message jobs of issue 16 (station 10001 of
+-- Made-up data for the query, analysis, parameter and message jobs (station 10001 of
 -- 004_MC/db/SVW.sql), in a club database the program has started on once (its tables exist):
 -- two classes, two members with cards 16000000001 (苏A16001) and 16000000002 (苏A16002), their
 -- card operations, a referral of each, package items of the first card, repair types and car types.
