@@ -6,7 +6,7 @@ Imports MC
 ''' SQL Server stand-in, with the made-up station data of tests/data/issue13.sql (station 10001,
 ''' cards 13000000001 on 苏A13001 and 13000000002 on 苏A13002, clerk 张三, no prefix, typed cards).
 ''' </summary>
-Public Class Jobs13
+Public Class CardAndMemberJobs
 
     Public Sub New()
         SetUp("mc_j13t", "issue13.sql")

@@ -6,7 +6,7 @@ Imports MC
 ''' database mc_j14t through the SQL Server stand-in, with the made-up data of tests/data/issue14.sql
 ''' (station 10001, clerk 郑十四, cards 14000000001 and 14000000002, typed cards, no prefix).
 ''' </summary>
-Public Class Jobs14
+Public Class PackageAndStoredValueJobs
 
     Public Sub New()
         SetUp("mc_j14t", "issue14.sql")

@@ -7,7 +7,7 @@ Imports MC
 ''' through the SQL Server stand-in, with the made-up data of tests/data/issue15.sql (station 10001,
 ''' clerk 钱十五, cards 15000000001 and 15000000002, typed cards, no prefix).
 ''' </summary>
-Public Class Jobs15
+Public Class SettlementJobs
 
     Public Sub New()
         SetUp("mc_j15t", "issue15.sql")
