@@ -4,13 +4,13 @@ Imports MC
 
 ''' <summary>
 ''' The query, analysis, parameter and message screens through their own code, on database
-''' mc_j16t through the SQL Server stand-in, with the made-up data of tests/data/issue16.sql
+''' mc_j16t through the SQL Server stand-in, with the made-up data of tests/data/query_message_screen_jobs.sql
 ''' (station 10001, cards 16000000001 of 周一 and 16000000002 of 吴二, clerk 张三, typed cards).
 ''' </summary>
 Public Class QueryAndMessageScreenJobs
 
     Public Sub New()
-        SetUp("mc_j16t", "issue16.sql")
+        SetUp("mc_j16t", "query_message_screen_jobs.sql")
         gPara.gstrUserName = "张三"
     End Sub
 
@@ -261,7 +261,7 @@ Public Class QueryAndMessageScreenJobs
         C(frm, "TextBox1").Text = "速腾1.4T"
         Assert.Contains("车型已经存在!", Answered(DialogResult.OK, Sub() Press(frm, "Button4_Click")))
 
-        Dim book As String = Path.Combine(Path.GetDirectoryName(GetType(QueryAndMessageScreenJobs).Assembly.Location), "..", "..", "data", "issue16-cllx.xlsx")
+        Dim book As String = Path.Combine(Path.GetDirectoryName(GetType(QueryAndMessageScreenJobs).Assembly.Location), "..", "..", "data", "car_types.xlsx")
         CType(C(frm, "dlgOpen"), OpenFileDialog).FileName = Path.GetFullPath(book)
         Assert.Contains("导入成功!", Answered(DialogResult.OK, Sub() Press(frm, "btnImport_Click")))
         Assert.Equal("明锐|明锐 1.4T 自动", Scalar("select fcrmcxdl+'|'+fcxmc from tb_cllx where fcllx='明锐1.4T'"))
