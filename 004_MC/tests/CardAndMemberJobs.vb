@@ -2,14 +2,14 @@ Imports System.Windows.Forms
 Imports MC
 
 ''' <summary>
-''' The card and member jobs through the forms' own code, on database mc_j13t through the
+''' The card and member jobs through the forms' own code, on database mc_cardjobs through the
 ''' SQL Server stand-in, with the made-up station data of tests/data/card_member_jobs.sql (station 10001,
 ''' cards 13000000001 on 苏A13001 and 13000000002 on 苏A13002, clerk 张三, no prefix, typed cards).
 ''' </summary>
 Public Class CardAndMemberJobs
 
     Public Sub New()
-        SetUp("mc_j13t", "card_member_jobs.sql")
+        SetUp("mc_cardjobs", "card_member_jobs.sql")
         gPara.gstrUserName = "张三"
     End Sub
 

@@ -3,13 +3,13 @@ Imports MC
 
 ''' <summary>
 ''' The package, stored-value, collection and points jobs through the forms' own code, on
-''' database mc_j14t through the SQL Server stand-in, with the made-up data of tests/data/package_stored_value_jobs.sql
+''' database mc_packagejobs through the SQL Server stand-in, with the made-up data of tests/data/package_stored_value_jobs.sql
 ''' (station 10001, clerk 郑十四, cards 14000000001 and 14000000002, typed cards, no prefix).
 ''' </summary>
 Public Class PackageAndStoredValueJobs
 
     Public Sub New()
-        SetUp("mc_j14t", "package_stored_value_jobs.sql")
+        SetUp("mc_packagejobs", "package_stored_value_jobs.sql")
         gPara.gstrUserName = "郑十四"
     End Sub
 

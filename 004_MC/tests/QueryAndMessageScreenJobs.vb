@@ -4,13 +4,13 @@ Imports MC
 
 ''' <summary>
 ''' The query, analysis, parameter and message screens through their own code, on database
-''' mc_j16t through the SQL Server stand-in, with the made-up data of tests/data/query_message_screen_jobs.sql
+''' mc_queryjobs through the SQL Server stand-in, with the made-up data of tests/data/query_message_screen_jobs.sql
 ''' (station 10001, cards 16000000001 of 周一 and 16000000002 of 吴二, clerk 张三, typed cards).
 ''' </summary>
 Public Class QueryAndMessageScreenJobs
 
     Public Sub New()
-        SetUp("mc_j16t", "query_message_screen_jobs.sql")
+        SetUp("mc_queryjobs", "query_message_screen_jobs.sql")
         gPara.gstrUserName = "张三"
     End Sub
 

@@ -3,14 +3,14 @@ Imports System.Windows.Forms
 Imports MC
 
 ''' <summary>
-''' The settlement, undo and slip jobs through the forms' own code, on database mc_j15t
+''' The settlement, undo and slip jobs through the forms' own code, on database mc_settlementjobs
 ''' through the SQL Server stand-in, with the made-up data of tests/data/settlement_jobs.sql (station 10001,
 ''' clerk 钱十五, cards 15000000001 and 15000000002, typed cards, no prefix).
 ''' </summary>
 Public Class SettlementJobs
 
     Public Sub New()
-        SetUp("mc_j15t", "settlement_jobs.sql")
+        SetUp("mc_settlementjobs", "settlement_jobs.sql")
         subExcuteSQL("delete from tb_icjsxx where ickh like '1500000000_'")
         subExcuteSQL("delete from tb_jswts where fpzh in ('沪A12345','吉A88888','浙A12345')")
         subExcuteSQL("delete from tb_jszxx where fpzh in ('沪A12345','吉A88888','浙A12345')")
