@@ -30,7 +30,7 @@ Public Class QueryAndMessageScreenJobs
         Press(frm, "btnCheck_Click")
         Assert.Equal("16000000001|钱包丢失|张三", Column(C(frm, "dgv"), "ColHykh") & "|" & Column(C(frm, "dgv"), "ColFsyy") & "|" & Column(C(frm, "dgv"), "ColCzy"))
         Assert.Equal("共有 1 条记录", C(frm, "Lblsl").Text)
-        saveAs = Path.Combine(Path.GetTempPath, "j16-log.xls")
+        saveAs = Path.Combine(Path.GetTempPath, "operation-log.xls")
         File.Delete(saveAs)
         Assert.Contains("导出完成!", Answered(DialogResult.OK, Sub() Press(frm, "btnPrint_Click")))
         Assert.Contains(vbTab & "挂失" & vbTab, File.ReadAllText(saveAs, Text.Encoding.GetEncoding("gb2312")))
