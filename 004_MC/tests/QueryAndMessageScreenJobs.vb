@@ -3,14 +3,14 @@ Imports System.Windows.Forms
 Imports MC
 
 ''' <summary>
-''' Issue 16's query, analysis, parameter and message screens through their own code, on database
-''' mc_j16t through the SQL Server stand-in, with the made-up data of tests/data/issue16.sql
+''' The query, analysis, parameter and message screens through their own code, on database
+''' mc_queryjobs through the SQL Server stand-in, with the made-up data of tests/data/query_message_screen_jobs.sql
 ''' (station 10001, cards 16000000001 of 周一 and 16000000002 of 吴二, clerk 张三, typed cards).
 ''' </summary>
-Public Class Jobs16
+Public Class QueryAndMessageScreenJobs
 
     Public Sub New()
-        SetUp("mc_j16t", "issue16.sql")
+        SetUp("mc_queryjobs", "query_message_screen_jobs.sql")
         gPara.gstrUserName = "张三"
     End Sub
 
@@ -30,7 +30,7 @@ Public Class Jobs16
         Press(frm, "btnCheck_Click")
         Assert.Equal("16000000001|钱包丢失|张三", Column(C(frm, "dgv"), "ColHykh") & "|" & Column(C(frm, "dgv"), "ColFsyy") & "|" & Column(C(frm, "dgv"), "ColCzy"))
         Assert.Equal("共有 1 条记录", C(frm, "Lblsl").Text)
-        saveAs = Path.Combine(Path.GetTempPath, "j16-log.xls")
+        saveAs = Path.Combine(Path.GetTempPath, "operation-log.xls")
         File.Delete(saveAs)
         Assert.Contains("导出完成!", Answered(DialogResult.OK, Sub() Press(frm, "btnPrint_Click")))
         Assert.Contains(vbTab & "挂失" & vbTab, File.ReadAllText(saveAs, Text.Encoding.GetEncoding("gb2312")))
@@ -261,7 +261,7 @@ Public Class Jobs16
         C(frm, "TextBox1").Text = "速腾1.4T"
         Assert.Contains("车型已经存在!", Answered(DialogResult.OK, Sub() Press(frm, "Button4_Click")))
 
-        Dim book As String = Path.Combine(Path.GetDirectoryName(GetType(Jobs16).Assembly.Location), "..", "..", "data", "issue16-cllx.xlsx")
+        Dim book As String = Path.Combine(Path.GetDirectoryName(GetType(QueryAndMessageScreenJobs).Assembly.Location), "..", "..", "data", "car_types.xlsx")
         CType(C(frm, "dlgOpen"), OpenFileDialog).FileName = Path.GetFullPath(book)
         Assert.Contains("导入成功!", Answered(DialogResult.OK, Sub() Press(frm, "btnImport_Click")))
         Assert.Equal("明锐|明锐 1.4T 自动", Scalar("select fcrmcxdl+'|'+fcxmc from tb_cllx where fcllx='明锐1.4T'"))
