@@ -5,7 +5,7 @@ Public Class FrmIcMemberJlkf
     Dim dstmp As DataSet
     Dim strValidate As String = ""
     Dim strState As String = ""
-    Dim intClsno As String = ""
+    Dim strClsno As String = ""
     Dim strDhfs As String
     Dim douDhdj As Double = 0
     Dim strDay As String = ""
@@ -43,7 +43,6 @@ Public Class FrmIcMemberJlkf
     '读卡
     Private Sub BtnRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnRead.Click
         Dim strIckh As String = ""
-        Dim strGetCmpno As String = gPara.gstrSSTCODE
         If PIcType = "T" Then
             '初始化接触式IC卡
             If IcDevice_Prepare() = False Then
@@ -100,8 +99,8 @@ Public Class FrmIcMemberJlkf
         ' ''获取卡片信息
         Dim cardNo As String = ""
         If TxtIckh.ReadOnly Then Exit Sub
-        If TxtIckh.Text.ToString.Trim = "" Then Exit Sub
-        If TxtIckh.Text.ToString.Trim.Length < PIcLen - PIcStart.Trim.Length And TxtIckh.Text.ToString.Trim.Length > 0 Then
+        If TxtIckh.Text.Trim = "" Then Exit Sub
+        If TxtIckh.Text.Trim.Length < PIcLen - PIcStart.Trim.Length And TxtIckh.Text.Trim.Length > 0 Then
             TxtIckh.Text = ""
             MsgBox("会员卡号长度必须为" & (PIcLen - PIcStart.Length).ToString.Trim & "!", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "系统提示")
             TxtIckh.Focus()
@@ -116,8 +115,8 @@ Public Class FrmIcMemberJlkf
         Dim ds As DataSet
         strSql = "select top 1 fjf_b,fjf_e,fdhfs,fdj,convert(char(10),dateadd(day,fday,getdate()),120)as fday,fperson,fhyjb,fremark,fid " & _
                  "from Tb_card_jfdhfs where fcmpno='" & gPara.gstrSSTCODE.Trim & "' " & vbCrLf
-        If intClsno.ToString.Trim <> "" Then
-            strSql = strSql & " and (charindex('|" & intClsno.ToString.Trim & "|','|'+fhyjb+'|')>0 or fhyjb='') " & vbCrLf
+        If strClsno.Trim <> "" Then
+            strSql = strSql & " and (charindex('|" & strClsno.Trim & "|','|'+fhyjb+'|')>0 or fhyjb='') " & vbCrLf
         End If
         strSql = strSql & " and (charindex('|" & gPara.gstrUserName.Trim & "|','|'+fperson+'|')>0 or fperson='') " & vbCrLf
         strSql = strSql & "and fjf_b<=" & TxtJf1.Text.Trim & " and fjf_e>" & TxtJf1.Text.Trim & "" & vbCrLf
@@ -194,7 +193,7 @@ Public Class FrmIcMemberJlkf
             TxtLxdh.Text = dstmp.Tables(0).Rows(0).Item("flxdh").ToString.Trim
             TxtDph.Text = dstmp.Tables(0).Rows(0).Item("fdph").ToString.Trim
             TxtCllx.Text = dstmp.Tables(0).Rows(0).Item("fcllx").ToString.Trim
-            intClsno = CInt(dstmp.Tables(0).Rows(0).Item("fclsno").ToString.Trim)
+            strClsno = CInt(dstmp.Tables(0).Rows(0).Item("fclsno").ToString.Trim)
             If Not Icjfkf(PIcStart.Trim & TxtIckh.Text.Trim) Then
                 MsgBox("当前会员没有满足条件的兑换规则!", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "系统提示")
                 TxtdhJf.ReadOnly = True
@@ -235,17 +234,17 @@ Public Class FrmIcMemberJlkf
 
             txtAddTotalJf.Text = "0.00"
             txtTotalJf2.Text = txtTotalJf1.Text
-            txtJl.Text = Format(CDbl(TxtdhJf.Text.Trim) * douDhdj, "###0.00").ToString.Trim
+            txtJl.Text = Format(CDbl(TxtdhJf.Text.Trim) * douDhdj, "###0.00").Trim
             '扣分
-            txtAddJf.Text = Format(CDbl(TxtdhJf.Text.Trim) * -1, "###0.00").ToString.Trim
-            TxtJf2.Text = Format(CDbl(TxtJf1.Text.Trim) - CDbl(TxtdhJf.Text.Trim), "###0.00").ToString.Trim
+            txtAddJf.Text = Format(CDbl(TxtdhJf.Text.Trim) * -1, "###0.00").Trim
+            TxtJf2.Text = Format(CDbl(TxtJf1.Text.Trim) - CDbl(TxtdhJf.Text.Trim), "###0.00").Trim
             '工时券
             If strDhfs.Trim = "工时券" Then
                 TxtAddGsq.Text = txtJl.Text
                 TxtAddJe.Text = "0.00"
                 TxtAddDjq.Text = "0.00"
                 TxtDjq2.Text = TxtDjq1.Text
-                TxtGsq2.Text = Format(CDbl(TxtGsq1.Text) + CDbl(TxtAddGsq.Text), "###0.00").ToString.Trim
+                TxtGsq2.Text = Format(CDbl(TxtGsq1.Text) + CDbl(TxtAddGsq.Text), "###0.00").Trim
                 TxtJe2.Text = TxtJe1.Text
             End If
             '现金
@@ -255,14 +254,14 @@ Public Class FrmIcMemberJlkf
                 TxtAddDjq.Text = "0.00"
                 TxtDjq2.Text = TxtDjq1.Text
                 TxtGsq2.Text = TxtGsq1.Text
-                TxtJe2.Text = Format(CDbl(TxtJe1.Text) + CDbl(TxtAddJe.Text), "###0.00").ToString.Trim
+                TxtJe2.Text = Format(CDbl(TxtJe1.Text) + CDbl(TxtAddJe.Text), "###0.00").Trim
             End If
             '代金券
             If strDhfs.Trim = "代金券" Then
                 TxtAddDjq.Text = txtJl.Text
                 TxtAddJe.Text = "0.00"
                 TxtAddGsq.Text = "0.00"
-                TxtDjq2.Text = Format(CDbl(TxtDjq1.Text) + CDbl(TxtAddDjq.Text), "###0.00").ToString.Trim
+                TxtDjq2.Text = Format(CDbl(TxtDjq1.Text) + CDbl(TxtAddDjq.Text), "###0.00").Trim
                 TxtGsq2.Text = TxtGsq1.Text
                 TxtJe2.Text = TxtJe1.Text
             End If
@@ -274,7 +273,7 @@ Public Class FrmIcMemberJlkf
         ''清空业务表格
         strValidate = ""
         strState = ""
-        intClsno = ""
+        strClsno = ""
         strDay = ""
         strDhfs = ""
         douDhdj = 0
@@ -326,7 +325,7 @@ Public Class FrmIcMemberJlkf
     End Sub
     Private Sub btnKnls_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKnls.Click
         If TxtIckh.Text.Trim = "" Then Exit Sub
-        Dim frmTcls As New frmIcTcls(PIcStart.Trim & TxtIckh.Text.ToString.Trim)
+        Dim frmTcls As New frmIcTcls(PIcStart.Trim & TxtIckh.Text.Trim)
         frmTcls.ShowDialog()
         frmTcls.Dispose()
     End Sub
@@ -337,7 +336,6 @@ Public Class FrmIcMemberJlkf
         Dim strSql As String
         Dim strCardNo As String = PIcStart.Trim & TxtIckh.Text.Trim
         Dim strPzh As String = TxtPzh.Text.Trim
-        Dim dblJfdhjf As Double = 0.0
 
         Dim strVacardno As String
         Dim strConType As String
@@ -429,12 +427,12 @@ Public Class FrmIcMemberJlkf
         strSql = "insert into tb_card_exchangedetail(fitem,fmcardno,fpzh,ftype,fprice,fValue," & vbCrLf
         strSql = strSql & "fExchangeDate,fconsumeDjh,fconsumeType,fcmpno)" & vbCrLf
         strSql = strSql & "values('积分兑换" & strDhfs.Trim & "','" & Replace(strCardNo, "'", "''") & "','" & Replace(strPzh, "'", "''") &
-        "','积分'," & douDhdj.ToString.Trim & "," & TxtdhJf.Text.ToString.Trim & "," & vbCrLf
+        "','积分'," & douDhdj.ToString.Trim & "," & TxtdhJf.Text.Trim & "," & vbCrLf
         strSql = strSql & "getdate(),'" & strVacardno & "','" & strConType & "','" & gPara.gstrSSTCODE.Trim & "')"
         funExcuteSQL(strSql)
         Dim strMyBzsm As String = ""
-        strMyBzsm = "兑换【" & strDhfs.ToString.Trim & "】,每个积分可兑换【" & douDhdj.ToString.Trim & "】元," & _
-           "参与兑换积分数量【" & TxtdhJf.Text.ToString.Trim & "】 "
+        strMyBzsm = "兑换【" & strDhfs.Trim & "】,每个积分可兑换【" & douDhdj.ToString.Trim & "】元," & _
+           "参与兑换积分数量【" & TxtdhJf.Text.Trim & "】 "
         '处理IC卡软件中项目数量
         LookItem("积分", 0, douDhdj, "F", strMyBzsm)
         ''----------------------修改卡片资料-----------------------------------------
@@ -442,48 +440,48 @@ Public Class FrmIcMemberJlkf
         strSql = strSql & "fgsmoney=" & CDbl(IIf(TxtGsq2.Text.Trim = "", "0", TxtGsq2.Text.Trim)) & ","
         strSql = strSql & "fdjmoney=" & CDbl(IIf(TxtDjq2.Text.Trim = "", "0", TxtDjq2.Text.Trim)) & ","
         strSql = strSql & "fmoney=" & CDbl(IIf(TxtJe2.Text.Trim = "", "0", TxtJe2.Text.Trim)) & "" & vbCrLf
-        strSql = strSql & "where fmcardno='" & Replace(PIcStart.Trim & TxtIckh.Text.ToString.Trim, "'", "''") & "' and fcmpno='" & gPara.gstrSSTCODE.Trim & "' "
+        strSql = strSql & "where fmcardno='" & Replace(PIcStart.Trim & TxtIckh.Text.Trim, "'", "''") & "' and fcmpno='" & gPara.gstrSSTCODE.Trim & "' "
         funExcuteSQL(strSql)
         ''------------------------流水账新增--------------------------------------
         strSql = " insert into Tb_card_operate(fmcardno, Foperno,Fopertype,Fdate, Fuser,fcmpno,"
         strSql = strSql & "fvaliddate,fclsno,fdjh,fpoint,fknmoney,fgsmoney,fdjmoney,fxllx,fgsf,fclf,fzje,fdpstType,fmoney)" & vbCrLf
-        strSql = strSql & "  values('" & Replace(PIcStart.Trim & TxtIckh.Text.ToString.Trim, "'", "''") & "','" & TxtDjh.Text.Trim & "','礼品兑换',getdate(),"
+        strSql = strSql & "  values('" & Replace(PIcStart.Trim & TxtIckh.Text.Trim, "'", "''") & "','" & TxtDjh.Text.Trim & "','礼品兑换',getdate(),"
         strSql = strSql & "  '" & gPara.gstrUserName.Trim.Trim & "','" & gPara.gstrSSTCODE.Trim & "',"
-        strSql = strSql & "'" & strValidate.ToString.Trim & "'," & intClsno & ",'" & TxtDjh.Text.ToString.Trim & "',"
-        strSql = strSql & " " & CDbl(IIf(TxtJf2.Text.ToString.Trim = "", "0", TxtJf2.Text.ToString.Trim)) & ","
-        strSql = strSql & " " & CDbl(IIf(TxtJe2.Text.ToString.Trim = "", "0", TxtJe2.Text.ToString.Trim)) & ","
-        strSql = strSql & " " & CDbl(IIf(TxtGsq2.Text.ToString.Trim = "", "0", TxtGsq2.Text.ToString.Trim)) & ","
-        strSql = strSql & " " & CDbl(IIf(TxtDjq2.Text.ToString.Trim = "", "0", TxtDjq2.Text.ToString.Trim)) & ","
-        strSql = strSql & " '',0,0,0,'兑换'," & CDbl(IIf(TxtAddJe.Text.ToString.Trim = "", "0", TxtAddJe.Text.Trim)) & ")"
+        strSql = strSql & "'" & strValidate.Trim & "'," & strClsno & ",'" & TxtDjh.Text.Trim & "',"
+        strSql = strSql & " " & CDbl(IIf(TxtJf2.Text.Trim = "", "0", TxtJf2.Text.Trim)) & ","
+        strSql = strSql & " " & CDbl(IIf(TxtJe2.Text.Trim = "", "0", TxtJe2.Text.Trim)) & ","
+        strSql = strSql & " " & CDbl(IIf(TxtGsq2.Text.Trim = "", "0", TxtGsq2.Text.Trim)) & ","
+        strSql = strSql & " " & CDbl(IIf(TxtDjq2.Text.Trim = "", "0", TxtDjq2.Text.Trim)) & ","
+        strSql = strSql & " '',0,0,0,'兑换'," & CDbl(IIf(TxtAddJe.Text.Trim = "", "0", TxtAddJe.Text.Trim)) & ")"
         funExcuteSQL(strSql)
 
         strSql = " insert into Tb_card_operate(fmcardno,Foperno,Fopertype,Fdate,Fuser,fcmpno,fvaliddate,fclsno,fdjh,"
         strSql = strSql & "fmoney,fknmoney,fgsmoney,fdjmoney,fpoint,fconsumeMoney,ftjcs,fremark,fdpstType)"
-        strSql = strSql & " values('" & Replace(PIcStart.Trim & TxtIckh.Text.ToString.Trim, "'", "''") & "','" & strConDjh & "','维修保养',getdate(),"
-        strSql = strSql & "  '" & gPara.gstrUserName & "','" & gPara.gstrSSTCODE.Trim & "','" & strDay.ToString.Trim & "',"
-        strSql = strSql & intClsno.ToString.Trim & ",'" & TxtDjh.Text.ToString.Trim & "',"
-        strSql = strSql & " " & CDbl(IIf(TxtAddJe.Text.ToString.Trim = "", "0", TxtAddJe.Text.ToString.Trim)) & ","
-        strSql = strSql & " " & CDbl(IIf(TxtJe2.Text.ToString.Trim = "", "0", TxtJe2.Text.ToString.Trim)) & ","
-        strSql = strSql & " " & CDbl(IIf(TxtGsq2.Text.ToString.Trim = "", "0", TxtGsq2.Text.ToString.Trim)) & ","
-        strSql = strSql & " " & CDbl(IIf(TxtDjq2.Text.ToString.Trim = "", "0", TxtDjq2.Text.ToString.Trim)) & ","
-        strSql = strSql & " " & CDbl(IIf(TxtJf2.Text.ToString.Trim = "", "0", TxtJf2.Text.ToString.Trim)) & "," & TxtdhJf.Text.Trim & ",1,'来源：积分兑换','储值')" & vbCrLf
+        strSql = strSql & " values('" & Replace(PIcStart.Trim & TxtIckh.Text.Trim, "'", "''") & "','" & strConDjh & "','维修保养',getdate(),"
+        strSql = strSql & "  '" & gPara.gstrUserName & "','" & gPara.gstrSSTCODE.Trim & "','" & strDay.Trim & "',"
+        strSql = strSql & strClsno.Trim & ",'" & TxtDjh.Text.Trim & "',"
+        strSql = strSql & " " & CDbl(IIf(TxtAddJe.Text.Trim = "", "0", TxtAddJe.Text.Trim)) & ","
+        strSql = strSql & " " & CDbl(IIf(TxtJe2.Text.Trim = "", "0", TxtJe2.Text.Trim)) & ","
+        strSql = strSql & " " & CDbl(IIf(TxtGsq2.Text.Trim = "", "0", TxtGsq2.Text.Trim)) & ","
+        strSql = strSql & " " & CDbl(IIf(TxtDjq2.Text.Trim = "", "0", TxtDjq2.Text.Trim)) & ","
+        strSql = strSql & " " & CDbl(IIf(TxtJf2.Text.Trim = "", "0", TxtJf2.Text.Trim)) & "," & TxtdhJf.Text.Trim & ",1,'来源：积分兑换','储值')" & vbCrLf
         funExcuteSQL(strSql)
 
         strSql = " insert into tb_card_itemdetail(Fdjh,Fpackno,Fpackname,Fmcardno,Fitemno,Fitemtype,Fitemname,Fprice,Fqty," & vbCrLf
         strSql = strSql & "Fremark,Fcmpno,Fvalidlimit,Flimitdate,flimittype,fvaliddays,fopername)" & vbCrLf
         strSql = strSql & "select '" & strConDjh.Trim & "',fpackno=case when '" & strDhfs.Trim & "'='现金' then 'XJ000001' when '" & strDhfs.Trim & "'='代金券' then 'DJQ00001' when  '" & strDhfs.Trim & "'='工时券' then 'GSQ00001' end,"
-        strSql = strSql & "Fpackname='" & strDhfs & "','" & Replace(PIcStart.Trim & TxtIckh.Text.ToString.Trim, "'", "''") & "',"
+        strSql = strSql & "Fpackname='" & strDhfs & "','" & Replace(PIcStart.Trim & TxtIckh.Text.Trim, "'", "''") & "',"
         strSql = strSql & "case when '" & strDhfs.Trim & "'='现金' then 'XJ000001' when '" & strDhfs.Trim & "'='代金券' then 'DJQ00001' when  '" & strDhfs.Trim & "'='工时券' then 'GSQ00001' end as fitemno," & vbCrLf
-        strSql = strSql & "fitemtype='" & strDhfs & "',fitemname=case when '" & strDhfs & "'='现金' then '预充值' else '" & strDhfs & "' end ,1," & txtJl.Text.ToString.Trim & "," & vbCrLf
+        strSql = strSql & "fitemtype='" & strDhfs & "',fitemname=case when '" & strDhfs & "'='现金' then '预充值' else '" & strDhfs & "' end ,1," & txtJl.Text.Trim & "," & vbCrLf
         strSql = strSql & " '积分兑换发放的套餐','" & gPara.gstrSSTCODE & "',fvalidlimit='T','" & strDay & "',flimittype='指定日期',fvaliddays=0,fopername='奖励扣分'" & vbCrLf
         ''流水表
         funExcuteSQL(strSql)
         strSql = " insert into tb_card_itemdetail_flow(Fdjh,Fpackno,Fpackname,Fmcardno,Fitemno,Fitemtype,Fitemname,Fprice,Fqty," & vbCrLf
         strSql = strSql & "Fremark,Fcmpno,Fvalidlimit,Flimitdate,flimittype,fvaliddays,fopername,fczy,fconsumetype)" & vbCrLf
         strSql = strSql & "select '" & strConDjh.Trim & "',fpackno=case when '" & strDhfs.Trim & "'='现金' then 'XJ000001' when '" & strDhfs.Trim & "'='代金券' then 'DJQ00001' when  '" & strDhfs.Trim & "'='工时券' then 'GSQ00001' end,"
-        strSql = strSql & "Fpackname='" & strDhfs & "','" & Replace(PIcStart.Trim & TxtIckh.Text.ToString.Trim, "'", "''") & "',"
+        strSql = strSql & "Fpackname='" & strDhfs & "','" & Replace(PIcStart.Trim & TxtIckh.Text.Trim, "'", "''") & "',"
         strSql = strSql & "case when '" & strDhfs.Trim & "'='现金' then 'XJ000001' when '" & strDhfs.Trim & "'='代金券' then 'DJQ00001' when  '" & strDhfs.Trim & "'='工时券' then 'GSQ00001' end as fitemno," & vbCrLf
-        strSql = strSql & "fitemtype='" & strDhfs & "',fitemname=case when '" & strDhfs & "'='现金' then '预充值' else '" & strDhfs & "' end ,1," & txtJl.Text.ToString.Trim & "," & vbCrLf
+        strSql = strSql & "fitemtype='" & strDhfs & "',fitemname=case when '" & strDhfs & "'='现金' then '预充值' else '" & strDhfs & "' end ,1," & txtJl.Text.Trim & "," & vbCrLf
         strSql = strSql & " '积分兑换发放的套餐','" & gPara.gstrSSTCODE & "',fvalidlimit='T','" & strDay & "',flimittype='指定日期',fvaliddays=0,fopername='奖励扣分','" & gPara.gstrUserName.Trim & "','储值'"
         funExcuteSQL(strSql)
 
@@ -500,7 +498,7 @@ Public Class FrmIcMemberJlkf
         Dim dblValue As Double
         Select Case strMyType
             Case "积分"   '修改本身值
-                dblValue = CDbl(Me.TxtdhJf.Text.ToString.Trim)
+                dblValue = CDbl(Me.TxtdhJf.Text.Trim)
                 UpdateCardItem(strMyType, dblValue, dblItemPrice, strFlag, strBzsm)
 
         End Select

@@ -4,7 +4,7 @@ Public Class frmIcCsh
     ''' <summary>
     ''' The company code is read once, when the form is created.
     ''' </summary>
-    Dim strCmpno As String = gPara.gstrSSTCODE.ToString().Trim()
+    Dim strCmpno As String = gPara.gstrSSTCODE.Trim()
     Dim dstmp As DataSet
     Dim strMyFlag As String = ""
     Private Sub frmIcCsh_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -156,7 +156,7 @@ Public Class frmIcCsh
         ' The card is read again and must carry the same number that was shown on screen. This
         ' stops a card swapped after the lookup from being wiped. The prefix is stripped because
         ' TxtIckh holds the number without it.
-        If strCardno.ToString().Trim().Substring(PIcStart.Trim().Length) <> Me.TxtIckh.Text.Trim() Then
+        If strCardno.Trim().Substring(PIcStart.Trim().Length) <> Me.TxtIckh.Text.Trim() Then
             MsgBox("该卡与之前所读的卡号不一致!", MsgBoxStyle.Critical, "系统提示") : Exit Sub
         End If
         ' The default button is No, so pressing Enter does not start the reset.
@@ -261,10 +261,10 @@ Public Class frmIcCsh
         ' A typed number is looked up only in "C" mode, and only while the box is still editable.
         If PIcType <> "C" Then Exit Sub
         If Me.TxtIckh.ReadOnly = True Then Exit Sub
-        If Me.TxtIckh.Text.ToString().Trim() = "" Then Exit Sub
+        If Me.TxtIckh.Text.Trim() = "" Then Exit Sub
         ' Anything shorter than the expected length is rejected. MaxLength already stops longer
         ' input.
-        If Me.TxtIckh.Text.ToString().Trim().Length < PIcLen - PIcStart.Trim().Length And Me.TxtIckh.Text.ToString().Trim().Length > 0 Then
+        If Me.TxtIckh.Text.Trim().Length < PIcLen - PIcStart.Trim().Length And Me.TxtIckh.Text.Trim().Length > 0 Then
             Me.TxtIckh.Text = "" : MsgBox("会员卡号长度必须为" + (PIcLen - PIcStart.Length).ToString().Trim() + "!", MsgBoxStyle.Exclamation, "系统提示") : Me.TxtIckh.Focus() : Exit Sub
         End If
         ' The prefix is added back so the lookup uses the full stored card number.

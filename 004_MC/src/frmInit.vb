@@ -189,7 +189,7 @@ a:
 
     Private Sub cmbUser_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles cmbUser.Validating
 
-        Me.cmbUser.Text = CStr(QuanJiaoConvert(cmbUser.Text.Trim))
+        Me.cmbUser.Text = QuanJiaoConvert(cmbUser.Text.Trim)
     End Sub
 
 
@@ -355,12 +355,12 @@ a:
             If pDSUser.Tables(0).Rows.Count > 0 Then
                 Dim strTmp() As String
                 strTmp = pDSUser.Tables(0).Rows(0)("fcsvalue").ToString.Trim.Split(New Char() {":"c})
-                If strTmp(0).ToString.Trim = "T" Then
+                If strTmp(0).Trim = "T" Then
 
                     strSndMsg = pDSUser.Tables(0).Rows(0)("fsm").ToString.Trim
 
                     If strSndMsg <> "" Then
-                        If strSndMsg.IndexOf(gPara.gstrUserName.ToString.Trim + "|") >= 0 Then
+                        If strSndMsg.IndexOf(gPara.gstrUserName.Trim + "|") >= 0 Then
 
                             Dim dxsl As Integer
                             Dim strErr As String = ""

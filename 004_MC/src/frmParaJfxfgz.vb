@@ -54,7 +54,7 @@ Public Class frmParaJfxfgz
             TxtClass.Text = "''"
         End If
 
-        SpkLook = New frmIcLook("HYJB", TxtClass.Text.ToString.Trim, "")
+        SpkLook = New frmIcLook("HYJB", TxtClass.Text.Trim, "")
         SpkLook.ShowDialog()
 
         ' PWTSH is read after the lookup closes. Anything shorter than two characters counts as no
@@ -115,11 +115,6 @@ Public Class frmParaJfxfgz
     Private Sub BtnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnOk.Click
         Dim ds As DataSet
         Dim strSql As String = ""
-        Dim strRangeSql As String
-        Dim strSelIcno As String = "F"
-        Dim strCode As String = ""
-        Dim strName As String = ""
-        Dim strGssy As String = ""
         If TxtItem.Text.Trim = "" Then
             MsgBox("规则名称!", MsgBoxStyle.Exclamation, "系统提示")
             TxtItem.Focus()
@@ -372,7 +367,7 @@ Public Class frmParaJfxfgz
 
         ' The current text is passed to the lookup, and its result replaces the box. A result
         ' shorter than two characters clears the box.
-        SpkLook = New frmIcLook("Cllx", txtCllx.Text.ToString.Trim, "")
+        SpkLook = New frmIcLook("Cllx", txtCllx.Text.Trim, "")
         SpkLook.ShowDialog()
 
         If PWTSH.Trim.Length < 2 Then
@@ -389,7 +384,7 @@ Public Class frmParaJfxfgz
             txtClxz.Text = "''"
         End If
 
-        SpkLook = New frmIcLook("ConCLXZ", txtClxz.Text.ToString.Trim, "")
+        SpkLook = New frmIcLook("ConCLXZ", txtClxz.Text.Trim, "")
         SpkLook.ShowDialog()
 
         If PWTSH.Trim.Length < 2 Then
