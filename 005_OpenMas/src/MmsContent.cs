@@ -131,8 +131,9 @@ namespace OpenMas
         public static MmsContent CreateFromstring(String content)
         {
             // Encodes with "gb2312", the charset the part records.
-            return new MmsContent(
+            MmsContent cents = new MmsContent(
                 Encoding.GetEncoding("gb2312").GetBytes(content));
+            return cents;
         }
 
         /// <summary>
@@ -199,7 +200,8 @@ namespace OpenMas
                 {
                     Console.WriteLine(ex);
                 }
-                return new MmsContent(bytes);
+                MmsContent cents = new MmsContent(bytes);
+                return cents;
             }
         }
         /// <summary>
@@ -237,7 +239,8 @@ namespace OpenMas
                         Console.WriteLine(ex);
                     }
                     bytes = outBuffer2.ToArray();
-                    return new MmsContent(bytes);
+                    MmsContent cents = new MmsContent(bytes);
+                    return cents;
                 }
             }
         }
@@ -248,7 +251,8 @@ namespace OpenMas
         /// <returns></returns>
         public static MmsContent CreateFromBytes(byte[] data)
         {
-            return new MmsContent(data);
+            MmsContent cents = new MmsContent(data);
+            return cents;
         }
         /// <summary>
         ///设置彩信内容用一个文件路径
