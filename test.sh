@@ -8,8 +8,9 @@ dotnet build Enterprise.sln -nologo -v q -clp:ErrorsOnly || { echo "0 passed, 1 
 mkdir -p .run
 bash stubs/start.sh || { echo "0 passed, 1 failed"; exit 1; }
 if [ -z "${DISPLAY:-}" ]; then
-  # an Xvfb of its own, on the first free display number
-  exec 3>.run/display; Xvfb -displayfd 3 -screen 0 1280x1024x24 >/dev/null 2>&1 &
+  # an Xvfb of its own, on the first free display number; -noreset, or a test run that connects
+  # while the server resets after the last one left cannot open the display
+  exec 3>.run/display; Xvfb -displayfd 3 -noreset -screen 0 1280x1024x24 >/dev/null 2>&1 &
   XVFB=$!; exec 3>&-
   for i in $(seq 50); do [ -s .run/display ] && break; sleep 0.1; done
   export DISPLAY=:$(cat .run/display)
