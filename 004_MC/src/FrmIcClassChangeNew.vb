@@ -152,17 +152,17 @@ Public Class FrmIcClassChangeNew
     End Sub
 
     Private Sub TxtJjpzh_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TxtJjpzh.Validating
-        TxtJjpzh.Text = CStr(QuanJiaoConvert(TxtJjpzh.Text))
+        TxtJjpzh.Text = QuanJiaoConvert(TxtJjpzh.Text)
 
     End Sub
 
     Private Sub TxtJjIckh_start_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TxtJjIckh_start.Validating
-        TxtJjIckh_start.Text = CStr(QuanJiaoConvert(TxtJjIckh_start.Text))
+        TxtJjIckh_start.Text = QuanJiaoConvert(TxtJjIckh_start.Text)
 
     End Sub
 
     Private Sub TxtJjIckh_end_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TxtJjIckh_end.Validating
-        TxtJjIckh_end.Text = CStr(QuanJiaoConvert(TxtJjIckh_end.Text))
+        TxtJjIckh_end.Text = QuanJiaoConvert(TxtJjIckh_end.Text)
 
     End Sub
 

@@ -189,7 +189,7 @@ a:
 
     Private Sub cmbUser_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles cmbUser.Validating
 
-        Me.cmbUser.Text = CStr(QuanJiaoConvert(cmbUser.Text.Trim))
+        Me.cmbUser.Text = QuanJiaoConvert(cmbUser.Text.Trim)
     End Sub
 
 
