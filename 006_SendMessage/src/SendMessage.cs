@@ -50,7 +50,7 @@ namespace SendMessage
         public static string send_single(string fssjhm, string content)
         {
             //一次最多发送的条数
-            int maxCount = Convert.ToInt32(10000);
+            int maxCount = 10000;
 
             string strError = string.Empty;
             //发送短信
@@ -99,7 +99,7 @@ namespace SendMessage
         /// <param name="content">内容</param>
         public static string send_Batch(string fssjhm, string content)
         {
-            int maxCount = Convert.ToInt32(10000);
+            int maxCount = 10000;
 
             string strError = string.Empty;
 
