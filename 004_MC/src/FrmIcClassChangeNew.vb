@@ -54,11 +54,11 @@ Public Class FrmIcClassChangeNew
 
         ''如果按卡查询
         If ChkJjIckh.Checked Then
-            If TxtJjIckh_start.Text.ToString.Trim = "" Then
+            If TxtJjIckh_start.Text.Trim = "" Then
                 MsgBox("请输入查询的开始卡号!", MsgBoxStyle.Information, "系统提示")
                 TxtJjIckh_start.Focus()
                 Exit Sub
-            ElseIf TxtJjIckh_end.Text.ToString.Trim = "" Then
+            ElseIf TxtJjIckh_end.Text.Trim = "" Then
                 MsgBox("请输入查询的结束卡号!", MsgBoxStyle.Information, "系统提示")
                 TxtJjIckh_end.Focus()
                 Exit Sub
@@ -91,15 +91,15 @@ Public Class FrmIcClassChangeNew
         If TxtJjIckh_start.Text.Trim <> "" Then
             ' The prefix is added because stored numbers include it. The range compares as text,
             ' so numbers of unequal length compare character by character.
-            strSql = strSql & " and a.fmcardno>='" & Replace(PIcStart.Trim & TxtJjIckh_start.Text.ToString.Trim, "'", "''") & "'"
+            strSql = strSql & " and a.fmcardno>='" & Replace(PIcStart.Trim & TxtJjIckh_start.Text.Trim, "'", "''") & "'"
         End If
         If TxtJjIckh_end.Text.Trim <> "" Then
-            strSql = strSql & " and a.fmcardno<='" & Replace(PIcStart.Trim & TxtJjIckh_end.Text.ToString.Trim, "'", "''") & "'"
+            strSql = strSql & " and a.fmcardno<='" & Replace(PIcStart.Trim & TxtJjIckh_end.Text.Trim, "'", "''") & "'"
         End If
 
 
-        If TxtJjpzh.Text.ToString.Trim <> "" Then
-            strSql = strSql & " and a.fpzh like '%" & Replace(TxtJjpzh.Text.ToString.Trim, "'", "''") & "%'"
+        If TxtJjpzh.Text.Trim <> "" Then
+            strSql = strSql & " and a.fpzh like '%" & Replace(TxtJjpzh.Text.Trim, "'", "''") & "%'"
         End If
 
         ds = GetDataset(strSql)

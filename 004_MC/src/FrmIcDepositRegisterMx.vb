@@ -160,7 +160,7 @@ Public Class FrmIcDepositRegisterMx
         intClass = CInt(strClass)
 
         '拆修大类.类型
-        dstmp = GetDataset("select fcrmcxdl from tb_cllx  where fcllx='" & TxtCllx.Text.ToString.Trim.Replace("'", "''") & "'")
+        dstmp = GetDataset("select fcrmcxdl from tb_cllx  where fcllx='" & TxtCllx.Text.Trim.Replace("'", "''") & "'")
         ' When the vehicle type has no row, strCxdl keeps its earlier value.
         If dstmp.Tables(0).Rows.Count > 0 Then strCxdl = dstmp.Tables(0).Rows(0)("fcrmcxdl").ToString().Trim
         Return True
@@ -170,7 +170,7 @@ Public Class FrmIcDepositRegisterMx
 
         strSql = " select fpoint,fmoney,fgsmoney,fdjmoney from tb_card_member2 with(nolock) where "
 
-        strSql &= " fmcardno='" & TxtIckh.Text.ToString.Trim.Replace("'", "''") & "' and fcmpno='" & gPara.gstrSSTCODE.Trim & "'"
+        strSql &= " fmcardno='" & TxtIckh.Text.Trim.Replace("'", "''") & "' and fcmpno='" & gPara.gstrSSTCODE.Trim & "'"
         dstmp = GetDataset(strSql)
         If dstmp.Tables(0).Rows.Count > 0 Then
 
@@ -431,13 +431,13 @@ Public Class FrmIcDepositRegisterMx
 
         strSql = " select fpoint,fmoney,fgsmoney,fdjmoney from tb_card_member with(nolock) where "
 
-        strSql &= " fmcardno='" & TxtIckh.Text.ToString.Trim.Replace("'", "''") & "' and fcmpno='" & gPara.gstrSSTCODE.Trim & "'"
+        strSql &= " fmcardno='" & TxtIckh.Text.Trim.Replace("'", "''") & "' and fcmpno='" & gPara.gstrSSTCODE.Trim & "'"
         dstmp = GetDataset(strSql)
         If dstmp.Tables(0).Rows.Count > 0 Then
-            dblPoint = GetICMoney(TxtIckh.Text.ToString.Trim, "积分")
-            dblGsMoney = GetICMoney(TxtIckh.Text.ToString.Trim, "工时券")
-            dblDjMoney = GetICMoney(TxtIckh.Text.ToString.Trim, "代金券")
-            dblMoney = GetICMoney(TxtIckh.Text.ToString.Trim, "现金")
+            dblPoint = GetICMoney(TxtIckh.Text.Trim, "积分")
+            dblGsMoney = GetICMoney(TxtIckh.Text.Trim, "工时券")
+            dblDjMoney = GetICMoney(TxtIckh.Text.Trim, "代金券")
+            dblMoney = GetICMoney(TxtIckh.Text.Trim, "现金")
 
             dblNowPoint = dblPoint
             dblNowMoney = dblMoney

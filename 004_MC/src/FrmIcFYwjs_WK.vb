@@ -403,8 +403,8 @@ Public Class FrmIcFYwjs_WK
 
     Private Sub txtXkpzh_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtXkpzh.Validating
         If txtXkpzh.ReadOnly = True Then Return
-        If txtXkpzh.Text.ToString.Trim() <> "" Then
-            get_cardInfo(txtXkpzh.Text.ToString.Trim(), "PZH", "XK")
+        If txtXkpzh.Text.Trim() <> "" Then
+            get_cardInfo(txtXkpzh.Text.Trim(), "PZH", "XK")
             If Me.strSuccFlag = "F" Then
                 txtXkpzh.Text = ""
                 Return
@@ -430,13 +430,13 @@ Public Class FrmIcFYwjs_WK
 
     Private Sub TxtXkIckh_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TxtXkIckh.Validating
         If TxtXkIckh.ReadOnly = True Then Return
-        If TxtXkIckh.Text.ToString.Trim.Trim() <> "" Then
-            get_cardInfo(PIcStart.Trim & TxtXkIckh.Text.ToString.Trim, "ICKH", "XK")
+        If TxtXkIckh.Text.Trim.Trim() <> "" Then
+            get_cardInfo(PIcStart.Trim & TxtXkIckh.Text.Trim, "ICKH", "XK")
             If Me.strSuccFlag = "F" Then
                 TxtXkIckh.Text = ""
                 Return
             End If
-            If Not get_cardInfo(PIcStart.Trim & TxtXkIckh.Text.ToString.Trim, "ICKH", "XK") Then
+            If Not get_cardInfo(PIcStart.Trim & TxtXkIckh.Text.Trim, "ICKH", "XK") Then
                 Return
             End If
 
@@ -636,15 +636,15 @@ Public Class FrmIcFYwjs_WK
                 txtXsyhl.Text = ds.Tables(0).Rows(0)("fxsclyhl").ToString.Trim
                 txtGsyh.Text = Format(CType(ds.Tables(0).Rows(0)("fyzxcost").ToString.Trim, Double), "###0.00")
                 txtclyh.Text = Format(CType(ds.Tables(0).Rows(0)("fyxlcost").ToString.Trim, Double), "###0.00")
-                lnGsyhl = Format(CType(Me.txtGsyhl.Text.ToString.Trim, Double), "###0.00")
-                lnXlclyhl = Format(CType(Me.txtPjyhl.Text.ToString.Trim, Double), "###0.00")
-                lnXsclyhl = Format(CType(Me.txtXsyhl.Text.ToString.Trim, Double), "###0.00")
-                gsyhl = Format(CType(Me.txtGsyhl.Text.ToString.Trim, Double), "###0.00")
-                xlclyhl = Format(CType(Me.txtPjyhl.Text.ToString.Trim, Double), "###0.00")
-                xsclyhl = Format(CType(Me.txtXsyhl.Text.ToString.Trim, Double), "###0.00")
+                lnGsyhl = Format(CType(Me.txtGsyhl.Text.Trim, Double), "###0.00")
+                lnXlclyhl = Format(CType(Me.txtPjyhl.Text.Trim, Double), "###0.00")
+                lnXsclyhl = Format(CType(Me.txtXsyhl.Text.Trim, Double), "###0.00")
+                gsyhl = Format(CType(Me.txtGsyhl.Text.Trim, Double), "###0.00")
+                xlclyhl = Format(CType(Me.txtPjyhl.Text.Trim, Double), "###0.00")
+                xsclyhl = Format(CType(Me.txtXsyhl.Text.Trim, Double), "###0.00")
 
-                lnGsyh = Format(CType(Me.txtGsyh.Text.ToString.Trim, Double), "###0.00")
-                lnXlclyh = Format(CType(Me.txtclyh.Text.ToString.Trim, Double), "###0.00")
+                lnGsyh = Format(CType(Me.txtGsyh.Text.Trim, Double), "###0.00")
+                lnXlclyh = Format(CType(Me.txtclyh.Text.Trim, Double), "###0.00")
             Else
                 CmbJslx.Text = "钣金油漆"
                 txtGsyhl.Text = "0.00"
@@ -681,14 +681,14 @@ Public Class FrmIcFYwjs_WK
             tx_xlclhj.Text = Format(CType(ds.Tables(0).Rows(0)("fxlcost").ToString.Trim, Double), "###0.00")
             tx_xsclhj.Text = Format(CType(ds.Tables(0).Rows(0)("fxscost").ToString.Trim, Double), "###0.00")
             tx_qthj.Text = Format(CType(ds.Tables(0).Rows(0)("fqtf").ToString.Trim, Double), "###0.00")
-            Ed_Zje.Text = Format(CType(tx_gshj.Text.ToString.Trim, Double) + CType(tx_xlclhj.Text.ToString.Trim, Double) + CType(tx_xsclhj.Text.ToString.Trim, Double) + CType(tx_qthj.Text.ToString.Trim, Double), "###0.00").ToString.Trim
+            Ed_Zje.Text = Format(CType(tx_gshj.Text.Trim, Double) + CType(tx_xlclhj.Text.Trim, Double) + CType(tx_xsclhj.Text.Trim, Double) + CType(tx_qthj.Text.Trim, Double), "###0.00").ToString.Trim
             Ed_bcyszk.Text = ds.Tables(0).Rows(0)("fzje").ToString.Trim
             ED_SKJE.Text = ds.Tables(0).Rows(0)("fyszk").ToString.Trim
 
             ED_YHJE.Text = Format(CType(ds.Tables(0).Rows(0)("fyhje").ToString.Trim, Double), "###0.00")
             txtRemark1.Text = ds.Tables(0).Rows(0)("fremark").ToString.Trim
 
-            If Not get_cardInfo(PIcStart.Trim & TxtXkIckh.Text.ToString.Trim, "ICKH", "XK") Then
+            If Not get_cardInfo(PIcStart.Trim & TxtXkIckh.Text.Trim, "ICKH", "XK") Then
                 txtWtsh.Text = ""
                 InitValue()
                 Return

@@ -100,8 +100,8 @@ Public Class FrmIcMemberJlkf
         ' ''获取卡片信息
         Dim cardNo As String = ""
         If TxtIckh.ReadOnly Then Exit Sub
-        If TxtIckh.Text.ToString.Trim = "" Then Exit Sub
-        If TxtIckh.Text.ToString.Trim.Length < PIcLen - PIcStart.Trim.Length And TxtIckh.Text.ToString.Trim.Length > 0 Then
+        If TxtIckh.Text.Trim = "" Then Exit Sub
+        If TxtIckh.Text.Trim.Length < PIcLen - PIcStart.Trim.Length And TxtIckh.Text.Trim.Length > 0 Then
             TxtIckh.Text = ""
             MsgBox("会员卡号长度必须为" & (PIcLen - PIcStart.Length).ToString.Trim & "!", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "系统提示")
             TxtIckh.Focus()
@@ -326,7 +326,7 @@ Public Class FrmIcMemberJlkf
     End Sub
     Private Sub btnKnls_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKnls.Click
         If TxtIckh.Text.Trim = "" Then Exit Sub
-        Dim frmTcls As New frmIcTcls(PIcStart.Trim & TxtIckh.Text.ToString.Trim)
+        Dim frmTcls As New frmIcTcls(PIcStart.Trim & TxtIckh.Text.Trim)
         frmTcls.ShowDialog()
         frmTcls.Dispose()
     End Sub
@@ -429,12 +429,12 @@ Public Class FrmIcMemberJlkf
         strSql = "insert into tb_card_exchangedetail(fitem,fmcardno,fpzh,ftype,fprice,fValue," & vbCrLf
         strSql = strSql & "fExchangeDate,fconsumeDjh,fconsumeType,fcmpno)" & vbCrLf
         strSql = strSql & "values('积分兑换" & strDhfs.Trim & "','" & Replace(strCardNo, "'", "''") & "','" & Replace(strPzh, "'", "''") &
-        "','积分'," & douDhdj.ToString.Trim & "," & TxtdhJf.Text.ToString.Trim & "," & vbCrLf
+        "','积分'," & douDhdj.ToString.Trim & "," & TxtdhJf.Text.Trim & "," & vbCrLf
         strSql = strSql & "getdate(),'" & strVacardno & "','" & strConType & "','" & gPara.gstrSSTCODE.Trim & "')"
         funExcuteSQL(strSql)
         Dim strMyBzsm As String = ""
         strMyBzsm = "兑换【" & strDhfs.ToString.Trim & "】,每个积分可兑换【" & douDhdj.ToString.Trim & "】元," & _
-           "参与兑换积分数量【" & TxtdhJf.Text.ToString.Trim & "】 "
+           "参与兑换积分数量【" & TxtdhJf.Text.Trim & "】 "
         '处理IC卡软件中项目数量
         LookItem("积分", 0, douDhdj, "F", strMyBzsm)
         ''----------------------修改卡片资料-----------------------------------------
@@ -442,48 +442,48 @@ Public Class FrmIcMemberJlkf
         strSql = strSql & "fgsmoney=" & CDbl(IIf(TxtGsq2.Text.Trim = "", "0", TxtGsq2.Text.Trim)) & ","
         strSql = strSql & "fdjmoney=" & CDbl(IIf(TxtDjq2.Text.Trim = "", "0", TxtDjq2.Text.Trim)) & ","
         strSql = strSql & "fmoney=" & CDbl(IIf(TxtJe2.Text.Trim = "", "0", TxtJe2.Text.Trim)) & "" & vbCrLf
-        strSql = strSql & "where fmcardno='" & Replace(PIcStart.Trim & TxtIckh.Text.ToString.Trim, "'", "''") & "' and fcmpno='" & gPara.gstrSSTCODE.Trim & "' "
+        strSql = strSql & "where fmcardno='" & Replace(PIcStart.Trim & TxtIckh.Text.Trim, "'", "''") & "' and fcmpno='" & gPara.gstrSSTCODE.Trim & "' "
         funExcuteSQL(strSql)
         ''------------------------流水账新增--------------------------------------
         strSql = " insert into Tb_card_operate(fmcardno, Foperno,Fopertype,Fdate, Fuser,fcmpno,"
         strSql = strSql & "fvaliddate,fclsno,fdjh,fpoint,fknmoney,fgsmoney,fdjmoney,fxllx,fgsf,fclf,fzje,fdpstType,fmoney)" & vbCrLf
-        strSql = strSql & "  values('" & Replace(PIcStart.Trim & TxtIckh.Text.ToString.Trim, "'", "''") & "','" & TxtDjh.Text.Trim & "','礼品兑换',getdate(),"
+        strSql = strSql & "  values('" & Replace(PIcStart.Trim & TxtIckh.Text.Trim, "'", "''") & "','" & TxtDjh.Text.Trim & "','礼品兑换',getdate(),"
         strSql = strSql & "  '" & gPara.gstrUserName.Trim.Trim & "','" & gPara.gstrSSTCODE.Trim & "',"
-        strSql = strSql & "'" & strValidate.ToString.Trim & "'," & intClsno & ",'" & TxtDjh.Text.ToString.Trim & "',"
-        strSql = strSql & " " & CDbl(IIf(TxtJf2.Text.ToString.Trim = "", "0", TxtJf2.Text.ToString.Trim)) & ","
-        strSql = strSql & " " & CDbl(IIf(TxtJe2.Text.ToString.Trim = "", "0", TxtJe2.Text.ToString.Trim)) & ","
-        strSql = strSql & " " & CDbl(IIf(TxtGsq2.Text.ToString.Trim = "", "0", TxtGsq2.Text.ToString.Trim)) & ","
-        strSql = strSql & " " & CDbl(IIf(TxtDjq2.Text.ToString.Trim = "", "0", TxtDjq2.Text.ToString.Trim)) & ","
-        strSql = strSql & " '',0,0,0,'兑换'," & CDbl(IIf(TxtAddJe.Text.ToString.Trim = "", "0", TxtAddJe.Text.Trim)) & ")"
+        strSql = strSql & "'" & strValidate.ToString.Trim & "'," & intClsno & ",'" & TxtDjh.Text.Trim & "',"
+        strSql = strSql & " " & CDbl(IIf(TxtJf2.Text.Trim = "", "0", TxtJf2.Text.Trim)) & ","
+        strSql = strSql & " " & CDbl(IIf(TxtJe2.Text.Trim = "", "0", TxtJe2.Text.Trim)) & ","
+        strSql = strSql & " " & CDbl(IIf(TxtGsq2.Text.Trim = "", "0", TxtGsq2.Text.Trim)) & ","
+        strSql = strSql & " " & CDbl(IIf(TxtDjq2.Text.Trim = "", "0", TxtDjq2.Text.Trim)) & ","
+        strSql = strSql & " '',0,0,0,'兑换'," & CDbl(IIf(TxtAddJe.Text.Trim = "", "0", TxtAddJe.Text.Trim)) & ")"
         funExcuteSQL(strSql)
 
         strSql = " insert into Tb_card_operate(fmcardno,Foperno,Fopertype,Fdate,Fuser,fcmpno,fvaliddate,fclsno,fdjh,"
         strSql = strSql & "fmoney,fknmoney,fgsmoney,fdjmoney,fpoint,fconsumeMoney,ftjcs,fremark,fdpstType)"
-        strSql = strSql & " values('" & Replace(PIcStart.Trim & TxtIckh.Text.ToString.Trim, "'", "''") & "','" & strConDjh & "','维修保养',getdate(),"
+        strSql = strSql & " values('" & Replace(PIcStart.Trim & TxtIckh.Text.Trim, "'", "''") & "','" & strConDjh & "','维修保养',getdate(),"
         strSql = strSql & "  '" & gPara.gstrUserName & "','" & gPara.gstrSSTCODE.Trim & "','" & strDay.ToString.Trim & "',"
-        strSql = strSql & intClsno.ToString.Trim & ",'" & TxtDjh.Text.ToString.Trim & "',"
-        strSql = strSql & " " & CDbl(IIf(TxtAddJe.Text.ToString.Trim = "", "0", TxtAddJe.Text.ToString.Trim)) & ","
-        strSql = strSql & " " & CDbl(IIf(TxtJe2.Text.ToString.Trim = "", "0", TxtJe2.Text.ToString.Trim)) & ","
-        strSql = strSql & " " & CDbl(IIf(TxtGsq2.Text.ToString.Trim = "", "0", TxtGsq2.Text.ToString.Trim)) & ","
-        strSql = strSql & " " & CDbl(IIf(TxtDjq2.Text.ToString.Trim = "", "0", TxtDjq2.Text.ToString.Trim)) & ","
-        strSql = strSql & " " & CDbl(IIf(TxtJf2.Text.ToString.Trim = "", "0", TxtJf2.Text.ToString.Trim)) & "," & TxtdhJf.Text.Trim & ",1,'来源：积分兑换','储值')" & vbCrLf
+        strSql = strSql & intClsno.ToString.Trim & ",'" & TxtDjh.Text.Trim & "',"
+        strSql = strSql & " " & CDbl(IIf(TxtAddJe.Text.Trim = "", "0", TxtAddJe.Text.Trim)) & ","
+        strSql = strSql & " " & CDbl(IIf(TxtJe2.Text.Trim = "", "0", TxtJe2.Text.Trim)) & ","
+        strSql = strSql & " " & CDbl(IIf(TxtGsq2.Text.Trim = "", "0", TxtGsq2.Text.Trim)) & ","
+        strSql = strSql & " " & CDbl(IIf(TxtDjq2.Text.Trim = "", "0", TxtDjq2.Text.Trim)) & ","
+        strSql = strSql & " " & CDbl(IIf(TxtJf2.Text.Trim = "", "0", TxtJf2.Text.Trim)) & "," & TxtdhJf.Text.Trim & ",1,'来源：积分兑换','储值')" & vbCrLf
         funExcuteSQL(strSql)
 
         strSql = " insert into tb_card_itemdetail(Fdjh,Fpackno,Fpackname,Fmcardno,Fitemno,Fitemtype,Fitemname,Fprice,Fqty," & vbCrLf
         strSql = strSql & "Fremark,Fcmpno,Fvalidlimit,Flimitdate,flimittype,fvaliddays,fopername)" & vbCrLf
         strSql = strSql & "select '" & strConDjh.Trim & "',fpackno=case when '" & strDhfs.Trim & "'='现金' then 'XJ000001' when '" & strDhfs.Trim & "'='代金券' then 'DJQ00001' when  '" & strDhfs.Trim & "'='工时券' then 'GSQ00001' end,"
-        strSql = strSql & "Fpackname='" & strDhfs & "','" & Replace(PIcStart.Trim & TxtIckh.Text.ToString.Trim, "'", "''") & "',"
+        strSql = strSql & "Fpackname='" & strDhfs & "','" & Replace(PIcStart.Trim & TxtIckh.Text.Trim, "'", "''") & "',"
         strSql = strSql & "case when '" & strDhfs.Trim & "'='现金' then 'XJ000001' when '" & strDhfs.Trim & "'='代金券' then 'DJQ00001' when  '" & strDhfs.Trim & "'='工时券' then 'GSQ00001' end as fitemno," & vbCrLf
-        strSql = strSql & "fitemtype='" & strDhfs & "',fitemname=case when '" & strDhfs & "'='现金' then '预充值' else '" & strDhfs & "' end ,1," & txtJl.Text.ToString.Trim & "," & vbCrLf
+        strSql = strSql & "fitemtype='" & strDhfs & "',fitemname=case when '" & strDhfs & "'='现金' then '预充值' else '" & strDhfs & "' end ,1," & txtJl.Text.Trim & "," & vbCrLf
         strSql = strSql & " '积分兑换发放的套餐','" & gPara.gstrSSTCODE & "',fvalidlimit='T','" & strDay & "',flimittype='指定日期',fvaliddays=0,fopername='奖励扣分'" & vbCrLf
         ''流水表
         funExcuteSQL(strSql)
         strSql = " insert into tb_card_itemdetail_flow(Fdjh,Fpackno,Fpackname,Fmcardno,Fitemno,Fitemtype,Fitemname,Fprice,Fqty," & vbCrLf
         strSql = strSql & "Fremark,Fcmpno,Fvalidlimit,Flimitdate,flimittype,fvaliddays,fopername,fczy,fconsumetype)" & vbCrLf
         strSql = strSql & "select '" & strConDjh.Trim & "',fpackno=case when '" & strDhfs.Trim & "'='现金' then 'XJ000001' when '" & strDhfs.Trim & "'='代金券' then 'DJQ00001' when  '" & strDhfs.Trim & "'='工时券' then 'GSQ00001' end,"
-        strSql = strSql & "Fpackname='" & strDhfs & "','" & Replace(PIcStart.Trim & TxtIckh.Text.ToString.Trim, "'", "''") & "',"
+        strSql = strSql & "Fpackname='" & strDhfs & "','" & Replace(PIcStart.Trim & TxtIckh.Text.Trim, "'", "''") & "',"
         strSql = strSql & "case when '" & strDhfs.Trim & "'='现金' then 'XJ000001' when '" & strDhfs.Trim & "'='代金券' then 'DJQ00001' when  '" & strDhfs.Trim & "'='工时券' then 'GSQ00001' end as fitemno," & vbCrLf
-        strSql = strSql & "fitemtype='" & strDhfs & "',fitemname=case when '" & strDhfs & "'='现金' then '预充值' else '" & strDhfs & "' end ,1," & txtJl.Text.ToString.Trim & "," & vbCrLf
+        strSql = strSql & "fitemtype='" & strDhfs & "',fitemname=case when '" & strDhfs & "'='现金' then '预充值' else '" & strDhfs & "' end ,1," & txtJl.Text.Trim & "," & vbCrLf
         strSql = strSql & " '积分兑换发放的套餐','" & gPara.gstrSSTCODE & "',fvalidlimit='T','" & strDay & "',flimittype='指定日期',fvaliddays=0,fopername='奖励扣分','" & gPara.gstrUserName.Trim & "','储值'"
         funExcuteSQL(strSql)
 
@@ -500,7 +500,7 @@ Public Class FrmIcMemberJlkf
         Dim dblValue As Double
         Select Case strMyType
             Case "积分"   '修改本身值
-                dblValue = CDbl(Me.TxtdhJf.Text.ToString.Trim)
+                dblValue = CDbl(Me.TxtdhJf.Text.Trim)
                 UpdateCardItem(strMyType, dblValue, dblItemPrice, strFlag, strBzsm)
 
         End Select

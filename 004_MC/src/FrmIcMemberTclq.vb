@@ -695,9 +695,9 @@ Public Class FrmIcMemberTclq
         If TxtIckh.ReadOnly Then Exit Sub                               '如果是只读,则不用验证了
 
         Dim sql = ""
-        If TxtIckh.Text.ToString.Trim = "" Then Exit Sub
+        If TxtIckh.Text.Trim = "" Then Exit Sub
         ' Too-short input is cleared, while empty input is left alone.
-        If TxtIckh.Text.ToString.Trim.Length < PIcLen - PIcStart.Trim.Length And TxtIckh.Text.ToString.Trim.Length > 0 Then
+        If TxtIckh.Text.Trim.Length < PIcLen - PIcStart.Trim.Length And TxtIckh.Text.Trim.Length > 0 Then
             TxtIckh.Text = ""
             MsgBox("会员卡号长度必须为" + (PIcLen - PIcStart.Length).ToString.Trim + "!", MsgBoxStyle.Exclamation, "系统提示")
             TxtIckh.Focus()
@@ -711,7 +711,7 @@ Public Class FrmIcMemberTclq
 
     Private Sub btnKnls_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKnls.Click
         If TxtIckh.Text.Trim = "" Then Exit Sub
-        Dim frm As New frmIcTcls(PIcStart.Trim & TxtIckh.Text.ToString.Trim)
+        Dim frm As New frmIcTcls(PIcStart.Trim & TxtIckh.Text.Trim)
         frm.ShowDialog()
         frm.Dispose()
     End Sub

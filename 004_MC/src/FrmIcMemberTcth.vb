@@ -237,7 +237,7 @@ Public Class FrmIcMemberTcth
     Private Sub txtDph_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
         txtDph.Text = QuanJiaoConvert(txtDph.Text) '将输入的为全角的都转成半角
         Dim ds As DataSet
-        sql = "select fdph from " & gPara.gstrSvwName.Trim & ".dbo.tb_cl with(nolock) where fdph ='" & txtDph.Text.ToString.Trim.Replace("'", "''") & "' "
+        sql = "select fdph from " & gPara.gstrSvwName.Trim & ".dbo.tb_cl with(nolock) where fdph ='" & txtDph.Text.Trim.Replace("'", "''") & "' "
         ds = GetDataset(sql)
         If ds.Tables(0).Rows.Count > 0 Then
         Else

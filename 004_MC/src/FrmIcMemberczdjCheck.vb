@@ -336,7 +336,7 @@ Public Class FrmIcMemberczdjCheck
             txtfkhj.Text = "''"
         End If
         ' The current text is passed in as the initial selection.
-        Dim fm As frmLookItemNew = New frmLookItemNew("FKHJ", txtfkhj.Text.ToString, "")
+        Dim fm As frmLookItemNew = New frmLookItemNew("FKHJ", txtfkhj.Text, "")
         fm.ShowDialog()
         ' The picker's result is read from PWTSH after the dialog closes, and it always replaces
         ' the box text.
@@ -347,7 +347,7 @@ Public Class FrmIcMemberczdjCheck
         If txtHyjb.Text Is Nothing Then
             txtHyjb.Text = "''"
         End If
-        Dim fm As frmLookItemNew = New frmLookItemNew("HYJBDJ", txtHyjb.Text.ToString, "")
+        Dim fm As frmLookItemNew = New frmLookItemNew("HYJBDJ", txtHyjb.Text, "")
         fm.ShowDialog()
         txtHyjb.Text = PWTSH
     End Sub
@@ -356,7 +356,7 @@ Public Class FrmIcMemberczdjCheck
         If txtHyzt.Text Is Nothing Then
             txtHyzt.Text = "''"
         End If
-        Dim fm As frmLookItemNew = New frmLookItemNew("HYZTDJ", txtHyzt.Text.ToString, "")
+        Dim fm As frmLookItemNew = New frmLookItemNew("HYZTDJ", txtHyzt.Text, "")
         fm.ShowDialog()
         txtHyzt.Text = PWTSH
     End Sub
@@ -404,7 +404,7 @@ Public Class FrmIcMemberczdjCheck
         If txtYwlx.Text Is Nothing Then
             txtYwlx.Text = "''"
         End If
-        Dim fm As frmLookItemNew = New frmLookItemNew("YWLX_CZDH", txtYwlx.Text.ToString, "")
+        Dim fm As frmLookItemNew = New frmLookItemNew("YWLX_CZDH", txtYwlx.Text, "")
         fm.ShowDialog()
         txtYwlx.Text = PWTSH
     End Sub

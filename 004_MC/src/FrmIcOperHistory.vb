@@ -163,7 +163,7 @@ Public Class FrmIcOperHistory
         Dim OutCompFrm As String = ""
         If TxtYwlx.Text Is Nothing Then TxtYwlx.Text = "''"
 
-        Dim Frm As New frmIcLook("BKCL", TxtYwlx.Text.ToString.Trim, "")
+        Dim Frm As New frmIcLook("BKCL", TxtYwlx.Text.Trim, "")
         Frm.ShowDialog()
 
         If PWTSH.Trim.Length < 2 Then

@@ -136,7 +136,7 @@ Public Class FrmIcRecm_OperationCheck
         If txtJsyw.Text Is Nothing Then
             txtJsyw.Text = "''"
         End If
-        Dim frmLook As New frmLookItemNew("JSYW", txtJsyw.Text.ToString, "")
+        Dim frmLook As New frmLookItemNew("JSYW", txtJsyw.Text, "")
         frmLook.ShowDialog()
         txtJsyw.Text = PWTSH
     End Sub

@@ -52,11 +52,11 @@ Partial Public Class FrmIcYwjs_WK
         End If
 
         ' An empty box does nothing and does not cancel validation, so focus can still leave it.
-        If Not txtXkpzh.Text.ToString().Trim() = "" Then
+        If Not txtXkpzh.Text.Trim() = "" Then
             ' Reset before the lookup so that an F left by the previous customer cannot clear this
             ' entry.
             strSuccFlag = "T"
-            Dim blnOk As Boolean = get_cardInfo(txtXkpzh.Text.ToString().Trim(), "PZH", "XK")
+            Dim blnOk As Boolean = get_cardInfo(txtXkpzh.Text.Trim(), "PZH", "XK")
             ' F means the card is missing or not active, so the typed plate is cleared. False
             ' without F (an expired card) keeps the text, so staff can see what was entered.
             If strSuccFlag = "F" Then
@@ -69,8 +69,8 @@ Partial Public Class FrmIcYwjs_WK
             Call GetJfMax()
             ' TxtXkIckh was filled by get_cardInfo, so plate lookups and card-number lookups bind
             ' the same prefixed card number.
-            Call BindCardNew(modPublic.PIcStart.Trim & TxtXkIckh.Text.ToString().Trim())
-            Call BindCmbDPH(modPublic.PIcStart.Trim & TxtXkIckh.Text.ToString().Trim())
+            Call BindCardNew(modPublic.PIcStart.Trim & TxtXkIckh.Text.Trim())
+            Call BindCmbDPH(modPublic.PIcStart.Trim & TxtXkIckh.Text.Trim())
             txtRemark.ReadOnly = False
             BtnXkRead.Enabled = False
             BtnJS.Enabled = True
@@ -101,8 +101,8 @@ Partial Public Class FrmIcYwjs_WK
         ' Reset before the lookup so that an F left by the previous customer cannot clear this
         ' entry.
         strSuccFlag = "T"
-        If Not TxtXkIckh.Text.ToString.Trim().Trim = "" Then
-            Dim blnOk As Boolean = get_cardInfo(modPublic.PIcStart.Trim & TxtXkIckh.Text.ToString().Trim(), "ICKH", "XK")
+        If Not TxtXkIckh.Text.Trim().Trim = "" Then
+            Dim blnOk As Boolean = get_cardInfo(modPublic.PIcStart.Trim & TxtXkIckh.Text.Trim(), "ICKH", "XK")
             If strSuccFlag = "F" Then
                 TxtXkIckh.Text = ""
                 Exit Sub
@@ -111,8 +111,8 @@ Partial Public Class FrmIcYwjs_WK
             Call GetGsqMax()
             Call GetDjqMax()
             Call GetJfMax()
-            Call BindCardNew(modPublic.PIcStart.Trim & TxtXkIckh.Text.ToString().Trim())
-            Call BindCmbDPH(modPublic.PIcStart.Trim & TxtXkIckh.Text.ToString().Trim())
+            Call BindCardNew(modPublic.PIcStart.Trim & TxtXkIckh.Text.Trim())
+            Call BindCmbDPH(modPublic.PIcStart.Trim & TxtXkIckh.Text.Trim())
             ' Selects the first settlement type. This path needs CmbJslx to hold at least one
             ' item; the plate path makes no selection.
             Me.CmbJslx.SelectedIndex = 0

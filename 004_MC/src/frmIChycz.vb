@@ -205,7 +205,7 @@ Public Class frmIChycz
         '充值明细
         strSql = " insert into Tb_card_operate(fmcardno, Foperno,Fopertype, Fdate, Fuser, fcmpno,fvaliddate,fclsno,fdjh,"
         strSql += "fmoney,fknmoney,fgsmoney,fdjmoney,fpoint,fconsumeMoney,ftjcs,fremark,fdpstType)"
-        strSql &= " values('" & (PIcStart.Trim & TxtIckh.Text.ToString.Trim).Replace("'", "''") & "','" & strHyCzDjh & "','会员储值','" & dtNow & "',"
+        strSql &= " values('" & (PIcStart.Trim & TxtIckh.Text.Trim).Replace("'", "''") & "','" & strHyCzDjh & "','会员储值','" & dtNow & "',"
         strSql &= "  '" & strUser & "','" & gPara.gstrSSTCODE.Trim & "','" & strValidate.ToString.Trim & "'," & intClass & ",'',"
         strSql &= "  " & (dblNum + dblZsje).ToString & "," & dblNowMoney & "," & dblNowGsMoney & "," & dblNowDjMoney & ","
         strSql &= " " & dblNowPoint & "," & dblNum.ToString & ",'0','" & TxtRemark.Text.Trim.Replace("'", "''") & "','储值')" & vbCrLf
@@ -215,7 +215,7 @@ Public Class frmIChycz
         strSql = " insert into Tb_card_ItemDetail(Fdjh,Fpackno,Fpackname,Fmcardno,Fitemno,flimittype,fvaliddays,fsetNum,fopername, " & vbCrLf
         strSql &= " fxllx,fminmoney,fmaxmoney,fcalctype,fcalcmoney,fcalcrate,Fitemtype,Fitemname,Fprice,Fqty,Fbmoney,Fdiscrate,Fdiscmoney, " & vbCrLf
         strSql &= " Famoney,Fremark,Fcmpno,Fgwh,Fpjdm,Fsetno,Fvalidlimit,Flimitdate) " & vbCrLf
-        strSql &= " values('" & strHyCzDjh & "','XTCZ0001','现金储值','" & (PIcStart.Trim & TxtIckh.Text.ToString.Trim).Replace("'", "''") & "', " & vbCrLf
+        strSql &= " values('" & strHyCzDjh & "','XTCZ0001','现金储值','" & (PIcStart.Trim & TxtIckh.Text.Trim).Replace("'", "''") & "', " & vbCrLf
         strSql &= " 'XJ000001','指定日期',0,0,'','',0.00,0.00,'按次',0.00,0.00,'现金','预充值',1,'" & dblNum.ToString & "',0.00,0.00,0.00, " & vbCrLf
         strSql &= " 0.00,'" & IIf(TxtRemark.Text.Trim = "", "会员储值", TxtRemark.Text.Trim.Replace("'", "''")) & "','" & gPara.gstrSSTCODE.Trim & "','','','','T','2050-12-31') " & vbCrLf
         FunExcuteSQL(strSql)
@@ -226,7 +226,7 @@ Public Class frmIChycz
             strSql = " insert into Tb_card_ItemDetail(Fdjh,Fpackno,Fpackname,Fmcardno,Fitemno,flimittype,fvaliddays,fsetNum,fopername, " & vbCrLf
             strSql &= " fxllx,fminmoney,fmaxmoney,fcalctype,fcalcmoney,fcalcrate,Fitemtype,Fitemname,Fprice,Fqty,Fbmoney,Fdiscrate,Fdiscmoney, " & vbCrLf
             strSql &= " Famoney,Fremark,Fcmpno,Fgwh,Fpjdm,Fsetno,Fvalidlimit,Flimitdate) " & vbCrLf
-            strSql &= " values('" & strHyCzDjh & "','XTCZ0001','现金储值','" & (PIcStart.Trim & TxtIckh.Text.ToString.Trim).Replace("'", "''") & "', " & vbCrLf
+            strSql &= " values('" & strHyCzDjh & "','XTCZ0001','现金储值','" & (PIcStart.Trim & TxtIckh.Text.Trim).Replace("'", "''") & "', " & vbCrLf
             strSql &= " 'XJ000001','指定日期',0,0,'','',0.00,0.00,'比率',0.00,0.00,'现金','充值赠送',1,'" & dblZsje.ToString & "',0.00,0.00,0.00, " & vbCrLf
             strSql &= " 0.00,'" & TxtRemark.Text.Trim.Replace("'", "''") & "','" & gPara.gstrSSTCODE.Trim & "','','','','T','2050-12-31') " & vbCrLf
             FunExcuteSQL(strSql)
@@ -237,7 +237,7 @@ Public Class frmIChycz
         strSql = " insert into Tb_card_ItemDetail_flow(Fdjh,Fpackno,Fpackname,Fmcardno,Fitemno,flimittype,fczy,fconsumeType, " & vbCrLf
         strSql &= " fconsumetime,fvaliddays,fopername,fxllx,fminmoney,fmaxmoney,fcalctype,fcalcmoney,fcalcrate,Fitemtype,Fitemname, " & vbCrLf
         strSql &= " Fprice,Fqty,fbmoney,Fdiscrate,Fdiscmoney,Famoney,Fremark,Fcmpno,Fgwh,Fpjdm,Fvalidlimit,Fsetno,Flimitdate) " & vbCrLf
-        strSql &= " values('" & strHyCzDjh & "','XTCZ0001','现金储值','" & (PIcStart.Trim & TxtIckh.Text.ToString.Trim).Replace("'", "''") & "', " & vbCrLf
+        strSql &= " values('" & strHyCzDjh & "','XTCZ0001','现金储值','" & (PIcStart.Trim & TxtIckh.Text.Trim).Replace("'", "''") & "', " & vbCrLf
         strSql &= " 'XJ000001','指定日期','" & gPara.gstrUserName.Trim & "','储值','" & dtNow & "',0,'会员储值','',0.00, " & vbCrLf
         strSql &= " 0.00,'按次',0.00,0.00,'现金','预充值',1,'" & dblNum.ToString & "',0.00,0.00,0.00,0.00,'" & _
                     IIf(TxtRemark.Text.Trim = "", "会员储值", TxtRemark.Text.Trim.Replace("'", "''")) & "', " & vbCrLf
@@ -249,7 +249,7 @@ Public Class frmIChycz
             strSql = " insert into Tb_card_ItemDetail_flow(Fdjh,Fpackno,Fpackname,Fmcardno,Fitemno,flimittype,fczy,fconsumeType, " & vbCrLf
             strSql &= " fconsumetime,fvaliddays,fopername,fxllx,fminmoney,fmaxmoney,fcalctype,fcalcmoney,fcalcrate,Fitemtype,Fitemname, " & vbCrLf
             strSql &= " Fprice,Fqty,fbmoney,Fdiscrate,Fdiscmoney,Famoney,Fremark,Fcmpno,Fgwh,Fpjdm,Fvalidlimit,Fsetno,Flimitdate) " & vbCrLf
-            strSql &= " values('" & strHyCzDjh & "','XTCZ0001','现金储值','" & (PIcStart.Trim & TxtIckh.Text.ToString.Trim).Replace("'", "''") & "', " & vbCrLf
+            strSql &= " values('" & strHyCzDjh & "','XTCZ0001','现金储值','" & (PIcStart.Trim & TxtIckh.Text.Trim).Replace("'", "''") & "', " & vbCrLf
             strSql &= " 'XJ000001','指定日期','" & gPara.gstrUserName.Trim & "','储值','" & dtNow & "',0,'会员储值','',0.00, " & vbCrLf
             strSql &= " 0.00,'比率',0.00,0.00,'现金','充值赠送',1,'" & dblZsje.ToString & "',0.00,0.00,0.00,0.00,'" & _
                         IIf(TxtRemark.Text.Trim = "", "储值赠送", TxtRemark.Text.Trim.Replace("'", "''")) & "', " & vbCrLf
@@ -259,7 +259,7 @@ Public Class frmIChycz
 
         '充值金额
         strSql = "update tb_card_member set fmoney=fmoney+(" & (dblNum + dblZsje).ToString & ") " & _
-                 "where fmcardno='" & (PIcStart.Trim & TxtIckh.Text.ToString.Trim).Replace("'", "''") & "'"
+                 "where fmcardno='" & (PIcStart.Trim & TxtIckh.Text.Trim).Replace("'", "''") & "'"
         FunExcuteSQL(strSql)
 
         subEndTransaction()
@@ -297,7 +297,7 @@ Public Class frmIChycz
         End If
         MsgBox("储值成功!", 64 + 0, "系统提示")
 
-        bindDgvTcxs(PIcStart.Trim & TxtIckh.Text.ToString.Trim)
+        bindDgvTcxs(PIcStart.Trim & TxtIckh.Text.Trim)
 
         BtnWrite.Enabled = False
         BtnPrint.Enabled = True
@@ -509,7 +509,7 @@ Public Class frmIChycz
     Private Sub getCardPointAndMoney()
         '获取卡内的余额、积分等
         strSql = " select fpoint,fmoney,fgsmoney,fdjmoney,fTotalPoint from tb_card_member with(nolock) where "
-        strSql &= " fmcardno='" & (PIcStart.Trim & TxtIckh.Text.ToString.Trim).Replace("'", "''") & "' and fcmpno='" & strCmpno & "'"
+        strSql &= " fmcardno='" & (PIcStart.Trim & TxtIckh.Text.Trim).Replace("'", "''") & "' and fcmpno='" & strCmpno & "'"
         dstmp = GetDataset(strSql)
         If dstmp.Tables(0).Rows.Count > 0 Then
             '判断卡内的余额
@@ -628,7 +628,7 @@ Public Class frmIChycz
         intClass = CInt(strClass)
 
         ''是否有出险代理
-        dstmp = GetDataset("select fcrmcxdl from " & gPara.gstrSvwName.Trim & ".dbo.tb_cllx where fcllx='" & TxtCllx.Text.ToString.Trim.Replace("'", "''") & "'")
+        dstmp = GetDataset("select fcrmcxdl from " & gPara.gstrSvwName.Trim & ".dbo.tb_cllx where fcllx='" & TxtCllx.Text.Trim.Replace("'", "''") & "'")
         If dstmp.Tables(0).Rows.Count > 0 Then
             strCxdl = dstmp.Tables(0).Rows(0)("fcrmcxdl").ToString.Trim
         End If
@@ -666,8 +666,8 @@ Public Class frmIChycz
     Private Sub TxtIckh_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TxtIckh.Validating
         If PIcType <> "C" Then
         ElseIf TxtIckh.ReadOnly Then
-        ElseIf TxtIckh.Text.ToString.Trim = "" Then
-        ElseIf TxtIckh.Text.ToString.Trim.Length < PIcLen - PIcStart.Trim.Length And TxtIckh.Text.ToString.Trim.Length > 0 Then
+        ElseIf TxtIckh.Text.Trim = "" Then
+        ElseIf TxtIckh.Text.Trim.Length < PIcLen - PIcStart.Trim.Length And TxtIckh.Text.Trim.Length > 0 Then
             TxtIckh.Text = ""
             MsgBox("会员卡号长度必须为" & (PIcLen - PIcStart.Length).ToString.Trim & "!", 48 + 0, "系统提示")
             TxtIckh.Focus()
@@ -756,7 +756,7 @@ Public Class frmIChycz
         If TxtPzh.Text.Trim <> "" Then
             TxtPzh.Text = QuanJiaoConvert(TxtPzh.Text.Trim)
             strSql = "select fdph,ffdjh,fcllx,convert(char(10),flzrq,120) as flzrq,fkhmc,flxr,flxdz,flxdh,fdhqh,fmobile,fyb " & vbCrLf
-            strSql &= "from " & gPara.gstrSvwName.Trim & ".dbo.tb_cl with(nolock) where fpzh like '%" & TxtPzh.Text.ToString.Trim.Replace("'", "''") & "%'"
+            strSql &= "from " & gPara.gstrSvwName.Trim & ".dbo.tb_cl with(nolock) where fpzh like '%" & TxtPzh.Text.Trim.Replace("'", "''") & "%'"
             Dim dsCh As DataSet = GetDataset(strSql)
             If dsCh.Tables(0).Rows.Count = 1 Then
                 TxtDph.Text = dsCh.Tables(0).Rows(0)("fdph").ToString.Trim
@@ -774,7 +774,7 @@ Public Class frmIChycz
                     TxtPzh.Text = strPzh
                     TxtPzh_Validated(Nothing, Nothing)
                 Else
-                    MsgBox("系统中不存在牌照号为[" & TxtPzh.Text.ToString.Trim & "]的车辆!", 48 + 0, "系统提示")
+                    MsgBox("系统中不存在牌照号为[" & TxtPzh.Text.Trim & "]的车辆!", 48 + 0, "系统提示")
                     TxtPzh.Focus()
                     TxtPzh.Text = ""
                 End If
@@ -812,10 +812,10 @@ Public Class frmIChycz
 
         Try
             If TxtConsumeMoney.Text <> "-" Then
-                dblConsumeMoney = IIf(TxtConsumeMoney.Text.ToString.Trim = "", "0", TxtConsumeMoney.Text.ToString.Trim)
-                dblzsjes = IIf(txtZsje.Text.ToString.Trim = "", "0", txtZsje.Text.ToString.Trim)
+                dblConsumeMoney = IIf(TxtConsumeMoney.Text.Trim = "", "0", TxtConsumeMoney.Text.Trim)
+                dblzsjes = IIf(txtZsje.Text.Trim = "", "0", txtZsje.Text.Trim)
 
-                dblMoney = IIf(TxtJe.Text.ToString.Trim = "", "0", TxtJe.Text.ToString.Trim)
+                dblMoney = IIf(TxtJe.Text.Trim = "", "0", TxtJe.Text.Trim)
 
                 TxtAddJe.Text = dblConsumeMoney + dblzsjes
 
@@ -849,10 +849,10 @@ Public Class frmIChycz
 
     Private Sub txtZsje_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtZsje.Validating
         Try
-            dblConsumeMoney = IIf(TxtConsumeMoney.Text.ToString.Trim = "" Or TxtConsumeMoney.Text.ToString.Trim = "-", "0", TxtConsumeMoney.Text.ToString.Trim)
-            dblzsjes = IIf(txtZsje.Text.ToString.Trim = "", "0", txtZsje.Text.ToString.Trim)
+            dblConsumeMoney = IIf(TxtConsumeMoney.Text.Trim = "" Or TxtConsumeMoney.Text.Trim = "-", "0", TxtConsumeMoney.Text.Trim)
+            dblzsjes = IIf(txtZsje.Text.Trim = "", "0", txtZsje.Text.Trim)
 
-            dblMoney = IIf(TxtJe.Text.ToString.Trim = "", "0", TxtJe.Text.ToString.Trim)
+            dblMoney = IIf(TxtJe.Text.Trim = "", "0", TxtJe.Text.Trim)
 
             TxtAddJe.Text = dblConsumeMoney + dblzsjes
 
@@ -870,7 +870,7 @@ Public Class frmIChycz
         If TxtIckh.Text.Trim = "" Then
             Exit Sub
         End If
-        Dim frmIcTcls As New frmIcTcls(PIcStart.Trim & TxtIckh.Text.ToString.Trim)
+        Dim frmIcTcls As New frmIcTcls(PIcStart.Trim & TxtIckh.Text.Trim)
         frmIcTcls.ShowDialog()
         frmIcTcls.Dispose()
     End Sub

@@ -261,10 +261,10 @@ Public Class frmIcCsh
         ' A typed number is looked up only in "C" mode, and only while the box is still editable.
         If PIcType <> "C" Then Exit Sub
         If Me.TxtIckh.ReadOnly = True Then Exit Sub
-        If Me.TxtIckh.Text.ToString().Trim() = "" Then Exit Sub
+        If Me.TxtIckh.Text.Trim() = "" Then Exit Sub
         ' Anything shorter than the expected length is rejected. MaxLength already stops longer
         ' input.
-        If Me.TxtIckh.Text.ToString().Trim().Length < PIcLen - PIcStart.Trim().Length And Me.TxtIckh.Text.ToString().Trim().Length > 0 Then
+        If Me.TxtIckh.Text.Trim().Length < PIcLen - PIcStart.Trim().Length And Me.TxtIckh.Text.Trim().Length > 0 Then
             Me.TxtIckh.Text = "" : MsgBox("会员卡号长度必须为" + (PIcLen - PIcStart.Length).ToString().Trim() + "!", MsgBoxStyle.Exclamation, "系统提示") : Me.TxtIckh.Focus() : Exit Sub
         End If
         ' The prefix is added back so the lookup uses the full stored card number.

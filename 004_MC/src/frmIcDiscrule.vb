@@ -622,7 +622,7 @@ Public Class frmIcDiscrule
     Private Sub btncxdl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btncxdl.Click
         Dim frm As frmIcLook
         If txtcxdl.Text Is Nothing Then txtcxdl.Text = "''"
-        frm = New frmIcLook("CXDL", txtcxdl.Text.ToString().Trim, "")
+        frm = New frmIcLook("CXDL", txtcxdl.Text.Trim, "")
         frm.ShowDialog()
         If PWTSH.Trim().Length < 2 Then
             txtcxdl.Text = ""
@@ -634,7 +634,7 @@ Public Class frmIcDiscrule
     Private Sub btnxllx_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnxllx.Click
         Dim frm As frmIcLook
         If txtxllx.Text Is Nothing Then txtxllx.Text = "''"
-        frm = New frmIcLook("XLLX", txtxllx.Text.ToString().Trim, "")
+        frm = New frmIcLook("XLLX", txtxllx.Text.Trim, "")
         frm.ShowDialog()
         If PWTSH.Trim().Length < 2 Then
             txtxllx.Text = ""
@@ -646,7 +646,7 @@ Public Class frmIcDiscrule
     Private Sub btnHyjb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHyjb.Click
         Dim frm As frmIcLook
         If txthyjb.Text Is Nothing Then txthyjb.Text = "''"
-        frm = New frmIcLook("HYJB", txthyjb.Text.ToString().Trim, "")
+        frm = New frmIcLook("HYJB", txthyjb.Text.Trim, "")
         frm.ShowDialog()
         If PWTSH.Trim().Length < 2 Then
             txthyjb.Text = ""

@@ -76,7 +76,7 @@ Public Class frmIcItemEdit
             Me.Close()
         Else
             '同一个分店的项目类别+项目名称必须是唯一的
-            strsql = "select fitemno from tb_card_item with(nolock) where fcmpno='" + SqlText(gPara.gstrSSTCODE.ToString().Trim) + "' and fitemtype='" + SqlText(Me.ckbItemType.Text.ToString()) + "' and fitemname='" + SqlText(Me.txtItemName.Text.Trim) + "'"
+            strsql = "select fitemno from tb_card_item with(nolock) where fcmpno='" + SqlText(gPara.gstrSSTCODE.ToString().Trim) + "' and fitemtype='" + SqlText(Me.ckbItemType.Text) + "' and fitemname='" + SqlText(Me.txtItemName.Text.Trim) + "'"
             ' Uniqueness is checked on category plus name within this store. The item number
             ' itself comes from GetItemNo.
             ds = GetDataset(strsql)
@@ -86,8 +86,8 @@ Public Class frmIcItemEdit
                 Exit Sub
             End If
             strsql = "insert into tb_card_item (fitemno,fitemname,fitemtype,fgwh,fpjdm,fremark,fcmpno,fitempydm) values ("
-            strsql = strsql + vbCrLf + "'" + SqlText(Me.txtItemNo.Text.ToString().Trim) + "','" + SqlText(Me.txtItemName.Text.Trim) + "','" + SqlText(Me.ckbItemType.Text.ToString().Trim) + "',"
-            strsql = strsql + vbCrLf + "'" + SqlText(Me.txtdygw.Text.Trim) + "','" + SqlText(Me.txtDypj.Text.ToString) + "','" + SqlText(Me.txtRemark.Text.ToString().Trim) + "',"
+            strsql = strsql + vbCrLf + "'" + SqlText(Me.txtItemNo.Text.Trim) + "','" + SqlText(Me.txtItemName.Text.Trim) + "','" + SqlText(Me.ckbItemType.Text.Trim) + "',"
+            strsql = strsql + vbCrLf + "'" + SqlText(Me.txtdygw.Text.Trim) + "','" + SqlText(Me.txtDypj.Text) + "','" + SqlText(Me.txtRemark.Text.Trim) + "',"
             strsql = strsql + vbCrLf + "'" + SqlText(gPara.gstrSSTCODE.Trim) + "','" + SqlText(Me.txtpydm.Text.Trim) + "')"
             If ExecuteSQLCommand(strsql) = False Then
                 MsgBox("项目信息插入失败 ！", MsgBoxStyle.Exclamation, "系统提示")
@@ -203,7 +203,7 @@ Public Class frmIcItemEdit
         If Me.txtdygw.Text Is Nothing Then
             Me.txtdygw.Text = "''"
         End If
-        Dim f As frmIcLook = New frmIcLook("XLGW", Me.txtdygw.Text.ToString, "True")
+        Dim f As frmIcLook = New frmIcLook("XLGW", Me.txtdygw.Text, "True")
         f.ShowDialog()
         ' The dialog's result is read from PWTSH. Anything shorter than 2 characters counts as no
         ' selection, and commas are stored as "|".
@@ -218,7 +218,7 @@ Public Class frmIcItemEdit
         If Me.txtDypj.Text Is Nothing Then
             Me.txtDypj.Text = "''"
         End If
-        Dim f As frmIcLook = New frmIcLook("SYPJ", Me.txtDypj.Text.ToString, "True")
+        Dim f As frmIcLook = New frmIcLook("SYPJ", Me.txtDypj.Text, "True")
         f.ShowDialog()
         If PWTSH.Trim.Length < 2 Then
             Me.txtDypj.Text = ""
@@ -243,7 +243,7 @@ Public Class frmIcItemEdit
             If Me.ckbItemType.Text = "现金" Then
                 Me.txtItemName.Text = "预充值"
             Else
-                Me.txtItemName.Text = Me.ckbItemType.Text.ToString().Trim
+                Me.txtItemName.Text = Me.ckbItemType.Text.Trim
             End If
         End If
     End Sub

@@ -256,14 +256,14 @@ Public Class frmIcMember_Car
             strSql += "convert(char(10),a.fbxdqsj,120)as fbxdqsj,convert(char(10),a.fjqzzrq,120)as fjqzzrq,convert(char(10),a.fgcrq,120)as fgcrq,b.fcxmc " & vbCrLf
             strSql += "from " & gPara.gstrSvwName.Trim & ".dbo.tb_cl a with(nolock) " & vbCrLf
             strSql += "left join " & gPara.gstrSvwName.Trim & ".dbo.tb_cllx b with(nolock) on a.fcllx=b.fcllx " & vbCrLf
-            strSql += "where a.fpzh ='" + SqlQuote(txtpzh.Text.ToString.Trim) + "'"
+            strSql += "where a.fpzh ='" + SqlQuote(txtpzh.Text.Trim) + "'"
             tmpds = GetDataset(strSql)
             dgrArr = tmpds.Tables(0).Copy
             ' A count other than 1 covers both a missing plate and a duplicated one. Both go to
             ' the picker.
             If tmpds.Tables(0).Rows.Count <> 1 Then
                 '如果不存在该车辆,提示
-                Dim fCar As New frmLookCl(txtpzh.Text.ToString.Trim, "T", "T", "")
+                Dim fCar As New frmLookCl(txtpzh.Text.Trim, "T", "T", "")
                 fCar.ShowDialog()
                 fCar.Dispose()
                 ' The pickers report back through PWTSH: "NEW" asks to create a vehicle, and
@@ -271,11 +271,11 @@ Public Class frmIcMember_Car
                 ' itself to look up the new plate. It never reads sender or e, so passing Nothing
                 ' works.
                 If PWTSH.ToString.Trim = "NEW" Then
-                    If MsgBox("系统中不存在牌照号为 [" + txtpzh.Text.ToString.Trim + "]的车辆,是否新建?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "系统提示") = vbNo Then
+                    If MsgBox("系统中不存在牌照号为 [" + txtpzh.Text.Trim + "]的车辆,是否新建?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "系统提示") = vbNo Then
                         PWTSH = ""
                         Exit Sub
                     Else
-                        Dim NewCust As New FrmInsureNewKH_Jl(txtpzh.Text.ToString.Trim, "", "")
+                        Dim NewCust As New FrmInsureNewKH_Jl(txtpzh.Text.Trim, "", "")
                         NewCust.ShowDialog()
                         NewCust.Dispose()
                         txtpzh_Validating(Nothing, Nothing)
@@ -293,7 +293,7 @@ Public Class frmIcMember_Car
                     strSql += "convert(char(10),a.fbxdqsj,120)as fbxdqsj,convert(char(10),a.fjqzzrq,120)as fjqzzrq,convert(char(10),a.fgcrq,120)as fgcrq,b.fcxmc " & vbCrLf
                     strSql += "from " & gPara.gstrSvwName.Trim & ".dbo.tb_cl a with(nolock) " & vbCrLf
                     strSql += "left join " & gPara.gstrSvwName.Trim & ".dbo.tb_cllx b with(nolock) on a.fcllx=b.fcllx " & vbCrLf
-                    strSql += "where a.fpzh ='" + SqlQuote(txtpzh.Text.ToString.Trim) + "'"
+                    strSql += "where a.fpzh ='" + SqlQuote(txtpzh.Text.Trim) + "'"
                     tmpds = GetDataset(strSql)
                     dgrArr = tmpds.Tables(0).Copy
                 End If
@@ -304,7 +304,7 @@ Public Class frmIcMember_Car
             strSql += "a.femail,a.fyb,a.fjlrq,a.fclyt,fpydm='' " & vbCrLf
             strSql += "from " & gPara.gstrSvwName.Trim & ".dbo.tb_cl a with(nolock) " & vbCrLf
             strSql += "left join " & gPara.gstrSvwName.Trim & ".dbo.tb_cllx b with(nolock) on a.fcllx=b.fcllx " & vbCrLf
-            strSql += "where a.fpzh ='" + SqlQuote(txtpzh.Text.ToString.Trim) + "'"
+            strSql += "where a.fpzh ='" + SqlQuote(txtpzh.Text.Trim) + "'"
             tmpds = GetDataset(strSql)
             dgrArr = tmpds.Tables(0).Copy
 
@@ -317,15 +317,15 @@ Public Class frmIcMember_Car
                 If dgrArr Is Nothing Then Exit Sub
                 If dgrArr.Rows.Count <> 1 Then
                     '如果不存在该车辆,提示
-                    Dim fCar As New frmLookCl_Icream(txtpzh.Text.ToString.Trim, "T", "T", "")
+                    Dim fCar As New frmLookCl_Icream(txtpzh.Text.Trim, "T", "T", "")
                     fCar.ShowDialog()
                     fCar.Dispose()
                     If PWTSH.ToString.Trim = "NEW" Then
-                        If MsgBox("系统中不存在牌照号为 [" + txtpzh.Text.ToString.Trim + "]的车辆,是否新建?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "系统提示") = vbNo Then
+                        If MsgBox("系统中不存在牌照号为 [" + txtpzh.Text.Trim + "]的车辆,是否新建?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "系统提示") = vbNo Then
                             PWTSH = ""
                             Exit Sub
                         Else
-                            Dim NewCust As New FrmInsureNewKH_Jl(txtpzh.Text.ToString.Trim, "", "")
+                            Dim NewCust As New FrmInsureNewKH_Jl(txtpzh.Text.Trim, "", "")
                             NewCust.ShowDialog()
                             NewCust.Dispose()
                             txtpzh_Validating(Nothing, Nothing)
@@ -348,15 +348,15 @@ Public Class frmIcMember_Car
                 ' Several local rows need the picker. Exactly one local row is used as it is.
                 If dgrArr.Rows.Count > 1 Then
                     '如果存在那么多该车辆,提示
-                    Dim fCar As New frmLookCl(txtpzh.Text.ToString.Trim, "T", "T", "")
+                    Dim fCar As New frmLookCl(txtpzh.Text.Trim, "T", "T", "")
                     fCar.ShowDialog()
                     fCar.Dispose()
                     If PWTSH.ToString.Trim = "NEW" Then
-                        If MsgBox("系统中不存在牌照号为 [" + txtpzh.Text.ToString.Trim + "]的车辆,是否新建?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "系统提示") = vbNo Then
+                        If MsgBox("系统中不存在牌照号为 [" + txtpzh.Text.Trim + "]的车辆,是否新建?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "系统提示") = vbNo Then
                             PWTSH = ""
                             Exit Sub
                         Else
-                            Dim NewCust As New FrmInsureNewKH_Jl(txtpzh.Text.ToString.Trim, "", "")
+                            Dim NewCust As New FrmInsureNewKH_Jl(txtpzh.Text.Trim, "", "")
                             NewCust.ShowDialog()
                             NewCust.Dispose()
                             txtpzh_Validating(Nothing, Nothing)
@@ -373,7 +373,7 @@ Public Class frmIcMember_Car
                         strSql += "a.femail,a.fyb,a.fjlrq,a.fclyt,fpydm='' " & vbCrLf
                         strSql += "from " & gPara.gstrSvwName.Trim & ".dbo.tb_cl a with(nolock) " & vbCrLf
                         strSql += "left join " & gPara.gstrSvwName.Trim & ".dbo.tb_cllx b with(nolock) on a.fcllx=b.fcllx " & vbCrLf
-                        strSql += "where a.fpzh ='" + SqlQuote(txtpzh.Text.ToString.Trim) + "'"
+                        strSql += "where a.fpzh ='" + SqlQuote(txtpzh.Text.Trim) + "'"
                         tmpds = GetDataset(strSql)
                         dgrArr = tmpds.Tables(0).Copy
                     End If
@@ -385,28 +385,28 @@ Public Class frmIcMember_Car
             strSql += "a.femail,a.fyb,a.fjlrq,a.fclyt,fpydm='' " & vbCrLf
             strSql += "from " & gPara.gstrSvwName.Trim & ".dbo.tb_cl a with(nolock) " & vbCrLf
             strSql += "left join " & gPara.gstrSvwName.Trim & ".dbo.tb_cllx b on a.fcllx=b.fcllx " & vbCrLf
-            strSql += "where a.fpzh ='" + SqlQuote(txtpzh.Text.ToString.Trim) + "'"
+            strSql += "where a.fpzh ='" + SqlQuote(txtpzh.Text.Trim) + "'"
             dgrArr = DBUtility.DbHelperSQL.Query(strSql).Tables(0)
             If dgrArr.Rows.Count <> 1 Then
                 '如果不存在该车辆,提示
-                dgrArr = VALRABEX.GMCls.GetCl(txtpzh.Text.ToString.Trim, "")
+                dgrArr = VALRABEX.GMCls.GetCl(txtpzh.Text.Trim, "")
                 If dgrArr Is Nothing Then Exit Sub
                 If dgrArr.Rows.Count <> 1 Then
                     Dim onestr As String = ""
                     ' The picker gets the plate only when the connected system returned several
                     ' rows. When it returned none, the picker gets an empty string.
-                    If dgrArr.Rows.Count > 0 Then onestr = txtpzh.Text.ToString.Trim
+                    If dgrArr.Rows.Count > 0 Then onestr = txtpzh.Text.Trim
                     Dim fCar As New frmLookCl_GM(onestr, "T", "T", "")
                     fCar.ShowDialog()
                     fCar.Dispose()
                     If PWTSH.ToString.Trim = "NEW" Then
-                        If MsgBox("系统中不存在牌照号为 [" + txtpzh.Text.ToString.Trim + "]的车辆,是否新建?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "系统提示") = vbNo Then
+                        If MsgBox("系统中不存在牌照号为 [" + txtpzh.Text.Trim + "]的车辆,是否新建?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "系统提示") = vbNo Then
                             txtpzh.Text = PStr_qspzhqz
                             txtpzh.Focus()
                             Exit Sub
                         Else
                             PWTSH = ""
-                            Dim NewCust As New FrmInsureNewKH_Jl(txtpzh.Text.ToString.Trim, "", "")
+                            Dim NewCust As New FrmInsureNewKH_Jl(txtpzh.Text.Trim, "", "")
                             NewCust.ShowDialog()
                             NewCust.Dispose()
                             ' After the create-vehicle form closes, PWTSH is used as a chassis
@@ -447,26 +447,26 @@ Public Class frmIcMember_Car
             strSql += "a.femail,a.fyb,a.fjlrq,a.fclyt,fpydm='' " & vbCrLf
             strSql += "from " & gPara.gstrSvwName.Trim & ".dbo.tb_cl a with(nolock) " & vbCrLf
             strSql += "left join " & gPara.gstrSvwName.Trim & ".dbo.tb_cllx b on a.fcllx=b.fcllx " & vbCrLf
-            strSql += "where a.fpzh ='" + SqlQuote(txtpzh.Text.ToString.Trim) + "'"
+            strSql += "where a.fpzh ='" + SqlQuote(txtpzh.Text.Trim) + "'"
             dgrArr = DBUtility.DbHelperSQL.Query(strSql).Tables(0)
             If dgrArr.Rows.Count <> 1 Then
                 '如果不存在该车辆,提示
-                dgrArr = BRADETO.BRADETOCls.GetCl(txtpzh.Text.ToString.Trim, "", "")
+                dgrArr = BRADETO.BRADETOCls.GetCl(txtpzh.Text.Trim, "", "")
                 If dgrArr Is Nothing Then Exit Sub
                 If dgrArr.Rows.Count <> 1 Then
                     Dim onestr As String = ""
-                    If dgrArr.Rows.Count > 0 Then onestr = txtpzh.Text.ToString.Trim
+                    If dgrArr.Rows.Count > 0 Then onestr = txtpzh.Text.Trim
                     Dim fCar As New frmLookCl_BRADETO(onestr, "T", "T", "")
                     fCar.ShowDialog()
                     fCar.Dispose()
                     If PWTSH.ToString.Trim = "NEW" Then
-                        If MsgBox("系统中不存在牌照号为 [" + txtpzh.Text.ToString.Trim + "]的车辆,是否新建?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "系统提示") = vbNo Then
+                        If MsgBox("系统中不存在牌照号为 [" + txtpzh.Text.Trim + "]的车辆,是否新建?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "系统提示") = vbNo Then
                             txtpzh.Text = PStr_qspzhqz
                             txtpzh.Focus()
                             Exit Sub
                         Else
                             PWTSH = ""
-                            Dim NewCust As New FrmInsureNewKH_Jl(txtpzh.Text.ToString.Trim, "", "")
+                            Dim NewCust As New FrmInsureNewKH_Jl(txtpzh.Text.Trim, "", "")
                             NewCust.ShowDialog()
                             NewCust.Dispose()
                             If PWTSH = "" Then
@@ -502,26 +502,26 @@ Public Class frmIcMember_Car
             strSql += "a.femail,a.fyb,a.fjlrq,a.fclyt,fpydm='' " & vbCrLf
             strSql += "from " & gPara.gstrSvwName.Trim & ".dbo.tb_cl a with(nolock) " & vbCrLf
             strSql += "left join " & gPara.gstrSvwName.Trim & ".dbo.tb_cllx b on a.fcllx=b.fcllx " & vbCrLf
-            strSql += "where a.fpzh ='" + SqlQuote(txtpzh.Text.ToString.Trim) + "'"
+            strSql += "where a.fpzh ='" + SqlQuote(txtpzh.Text.Trim) + "'"
             dgrArr = DBUtility.DbHelperSQL.Query(strSql).Tables(0)
             If dgrArr.Rows.Count <> 1 Then
                 '如果不存在该车辆,提示
-                dgrArr = Crs.CrsCls.GetCl(txtpzh.Text.ToString.Trim, "", "")
+                dgrArr = Crs.CrsCls.GetCl(txtpzh.Text.Trim, "", "")
                 If dgrArr Is Nothing Then Exit Sub
                 If dgrArr.Rows.Count <> 1 Then
                     Dim onestr As String = ""
-                    If dgrArr.Rows.Count > 0 Then onestr = txtpzh.Text.ToString.Trim
+                    If dgrArr.Rows.Count > 0 Then onestr = txtpzh.Text.Trim
                     Dim fCar As New frmLookCl_Crs(onestr, "T", "T", "")
                     fCar.ShowDialog()
                     fCar.Dispose()
                     If PWTSH.ToString.Trim = "NEW" Then
-                        If MsgBox("系统中不存在牌照号为 [" + txtpzh.Text.ToString.Trim + "]的车辆,是否新建?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "系统提示") = vbNo Then
+                        If MsgBox("系统中不存在牌照号为 [" + txtpzh.Text.Trim + "]的车辆,是否新建?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "系统提示") = vbNo Then
                             txtpzh.Text = PStr_qspzhqz
                             txtpzh.Focus()
                             Exit Sub
                         Else
                             PWTSH = ""
-                            Dim NewCust As New FrmInsureNewKH_Jl(txtpzh.Text.ToString.Trim, "", "")
+                            Dim NewCust As New FrmInsureNewKH_Jl(txtpzh.Text.Trim, "", "")
                             NewCust.ShowDialog()
                             NewCust.Dispose()
                             If PWTSH = "" Then

@@ -150,13 +150,13 @@ Public Class FrmIcOperateGS
             Me.TxtGspzh.Focus()
             Exit Sub
         End If
-        If Me.TxtLostReason.Text.ToString.Trim.Trim = "" Then
+        If Me.TxtLostReason.Text.Trim.Trim = "" Then
             MsgBox("请输入挂失原因!", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "系统提示")
             Me.TxtLostReason.Focus()
             Exit Sub
         End If
 
-        If Me.CmbGssfsf.Text.ToString().Trim() = "是" Then
+        If Me.CmbGssfsf.Text.Trim() = "是" Then
             If Me.TxtGssxf.Text.Trim = "" Then
                 MsgBox("请输入手续费!", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "系统提示")
                 Me.TxtGssxf.Focus()
@@ -167,7 +167,7 @@ Public Class FrmIcOperateGS
         ' The fee goes into an Integer, so a fractional fee is rounded (12.6 becomes 13). Text
         ' that is not a number throws here, outside the Try block. Choosing 否 has already cleared
         ' the fee text, so 0 is recorded.
-        If Me.CmbGssfsf.Text.ToString().Trim() = "" Then strSxf = 0 Else strSxf = IIf(Me.TxtGssxf.Text.ToString().Trim() = "", "0", Me.TxtGssxf.Text.ToString().Trim())
+        If Me.CmbGssfsf.Text.Trim() = "" Then strSxf = 0 Else strSxf = IIf(Me.TxtGssxf.Text.Trim() = "", "0", Me.TxtGssxf.Text.Trim())
 
         ' After a successful lookup both boxes are always filled, so the confirmation question is
         ' normally asked.
@@ -177,7 +177,7 @@ Public Class FrmIcOperateGS
             End If
         End If
 
-        Dim clNo As String = Me.TxtGspzh.Text.ToString().Trim()
+        Dim clNo As String = Me.TxtGspzh.Text.Trim()
         Reason = "会员卡号[" & Me.TxtGsickh.Text.Trim() & "];挂失人[" & gPara.gstrUserName.Trim() & "];挂失原因[" & Me.TxtLostReason.Text.Trim() & "];收费[" & strSxf.ToString() & "];挂失说明[" & Me.TxtLostRemark.Text.Trim() & "]"
         Try
             ' The bill number is taken before the transaction begins, so it is not part of the
@@ -189,7 +189,7 @@ Public Class FrmIcOperateGS
 
             Sql = "insert into Tb_card_operate(fmcardno,Foperno,Fcardnonew,Fopertype,Fdate,Fuser,Freason,fcmpno,fsxf," & vbCrLf
             Sql = Sql & "Fclsno,fvaliddate,Fgsmoney,Fdjmoney,Fpoint,Fknmoney,Fremark) values ('" & strMcard.Replace("'", "''") & "','" & strBillCode.Replace("'", "''") & "','', " & vbCrLf
-            Sql = Sql & "'挂失',getdate(),'" & gPara.gstrUserName.Trim.Replace("'", "''") & "','" & Me.TxtLostReason.Text.ToString.Trim().Replace("'", "''") & "','" & gPara.gstrSSTCODE.Trim.Replace("'", "''") & "'," & CStr(strSxf) & ", " & vbCrLf
+            Sql = Sql & "'挂失',getdate(),'" & gPara.gstrUserName.Trim.Replace("'", "''") & "','" & Me.TxtLostReason.Text.Trim().Replace("'", "''") & "','" & gPara.gstrSSTCODE.Trim.Replace("'", "''") & "'," & CStr(strSxf) & ", " & vbCrLf
             Sql = Sql & "'" & Me.TxtGsclass.Text.Trim.Split("|"c)(0).Replace("'", "''") & "','" & strYxq.Replace("'", "''") & "'," & dblGsmoney & "," & dblDjmoney & "," & vbCrLf
             Sql = Sql & dblPoint & "," & dblKnje & ",'" & Reason.Replace("'", "''") & "')" & vbCrLf
             subExcuteSQL(Sql)
@@ -269,8 +269,8 @@ Public Class FrmIcOperateGS
         ' get_cardInfo only ever sets strSuccFlag to "F", so it has to be reset to "T" before each
         ' lookup. Callers check this flag, not the return value.
         strSuccFlag = "T"
-        If Not Me.TxtGspzh.Text.ToString().Trim() = "" Then
-            get_cardInfo(Me.TxtGspzh.Text.ToString().Trim(), "PZH", "GS")
+        If Not Me.TxtGspzh.Text.Trim() = "" Then
+            get_cardInfo(Me.TxtGspzh.Text.Trim(), "PZH", "GS")
             If strSuccFlag = "F" Then
                 Me.TxtGspzh.Text = ""
                 Exit Sub
@@ -295,8 +295,8 @@ Public Class FrmIcOperateGS
         If Me.TxtGsickh.ReadOnly = True Then Exit Sub
         Me.TxtGsickh.Text = QuanJiaoConvert(Me.TxtGsickh.Text.Trim())
         strSuccFlag = "T"
-        If Not Me.TxtGsickh.Text.ToString().Trim().Trim() = "" Then
-            get_cardInfo(Me.TxtGsickh.Text.ToString().Trim(), "ICKH", "GS")
+        If Not Me.TxtGsickh.Text.Trim().Trim() = "" Then
+            get_cardInfo(Me.TxtGsickh.Text.Trim(), "ICKH", "GS")
             If strSuccFlag = "F" Then
                 Me.TxtGsickh.Text = ""
                 Exit Sub
@@ -319,7 +319,7 @@ Public Class FrmIcOperateGS
     ''' Choosing 否 locks and clears the fee, so nothing typed earlier is charged.
     ''' </summary>
     Private Sub CmbGssfsf_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbGssfsf.SelectedIndexChanged
-        If Me.CmbGssfsf.Text.ToString().Trim() = "是" Then
+        If Me.CmbGssfsf.Text.Trim() = "是" Then
             Me.TxtGssxf.ReadOnly = False
         Else
             Me.TxtGssxf.ReadOnly = True

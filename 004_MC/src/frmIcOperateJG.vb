@@ -242,7 +242,7 @@ Public Class FrmIcOperateJG
         End If
 
         If Me.CmbJgSxf.Text.Trim = "是" Then
-            If Me.TxtJgSxf.Text.ToString.Trim = "" Then
+            If Me.TxtJgSxf.Text.Trim = "" Then
                 MsgBox("请输入解挂的费用!", MsgBoxStyle.Exclamation, "系统提示")
                 Me.TxtJgSxf.Focus()
                 Exit Sub
@@ -251,14 +251,14 @@ Public Class FrmIcOperateJG
 
         ' An empty fee is recorded as 0. A numeric fee is stored in an Integer, so "12.5" becomes
         ' 12 and "0.4" becomes 0, which is then rejected.
-        If Me.TxtJgSxf.Text.ToString.Trim = "" Then
+        If Me.TxtJgSxf.Text.Trim = "" Then
             i = 0
         ElseIf Not IsNumeric(Me.TxtJgSxf.Text.Trim) Then
             MsgBox("收费金额输入错误!", MsgBoxStyle.Exclamation, "系统提示")
             Me.TxtJgSxf.Focus()
             Exit Sub
         Else
-            i = Me.TxtJgSxf.Text.ToString.Trim
+            i = Me.TxtJgSxf.Text.Trim
             If i <= 0 Then
                 MsgBox("收费金额要大于0!", MsgBoxStyle.Exclamation, "系统提示")
                 Me.TxtJgSxf.Focus()
@@ -266,7 +266,7 @@ Public Class FrmIcOperateJG
             End If
         End If
 
-        If Me.TxtJgRemark.Text.ToString.Trim.Trim = "" Then
+        If Me.TxtJgRemark.Text.Trim.Trim = "" Then
             MsgBox("请输入解挂备注说明!", MsgBoxStyle.Exclamation, "系统提示")
             Me.TxtJgRemark.Focus()
             Exit Sub
@@ -279,7 +279,7 @@ Public Class FrmIcOperateJG
             End If
         End If
 
-        strPZH = Me.TxtJgPzh.Text.ToString.Trim
+        strPZH = Me.TxtJgPzh.Text.Trim
         ' This text is used both as the operation remark and as the system log message.
         strTime = "会员卡号[" & Me.TxtJgIckh.Text.Trim & ";收费[" & i.ToString & "];解挂说明[" & Me.TxtJgRemark.Text.Trim & "]"
 
@@ -387,8 +387,8 @@ Public Class FrmIcOperateJG
         End If
         strSuccFlag = "T"
         Me.TxtJgPzh.Text = QuanJiaoConvert(Me.TxtJgPzh.Text.Trim)
-        If Me.TxtJgPzh.Text.ToString.Trim <> "" Then
-            Call get_cardInfo(Me.TxtJgPzh.Text.ToString.Trim, "PZH", "JG")
+        If Me.TxtJgPzh.Text.Trim <> "" Then
+            Call get_cardInfo(Me.TxtJgPzh.Text.Trim, "PZH", "JG")
             If strSuccFlag = "F" Then
                 Me.TxtJgPzh.Text = ""
                 Exit Sub
@@ -412,9 +412,9 @@ Public Class FrmIcOperateJG
         End If
         Me.TxtJgIckh.Text = QuanJiaoConvert(Me.TxtJgIckh.Text.Trim)
         strSuccFlag = "T"
-        If Me.TxtJgIckh.Text.ToString.Trim.Trim <> "" Then
+        If Me.TxtJgIckh.Text.Trim.Trim <> "" Then
             ' The box holds the number without its prefix, so the prefix is added for the lookup.
-            Call get_cardInfo(PIcStart.Trim & Me.TxtJgIckh.Text.ToString.Trim, "ICKH", "JG") '获取记录
+            Call get_cardInfo(PIcStart.Trim & Me.TxtJgIckh.Text.Trim, "ICKH", "JG") '获取记录
             If strSuccFlag = "F" Then
                 Me.TxtJgIckh.Text = ""
                 Exit Sub
@@ -434,7 +434,7 @@ Public Class FrmIcOperateJG
 
     Private Sub CmbJgSxf_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmbJgSxf.SelectedIndexChanged
         ' Switching to "否" clears the fee, so an amount entered earlier is not charged.
-        If Me.CmbJgSxf.Text.ToString.Trim = "是" Then
+        If Me.CmbJgSxf.Text.Trim = "是" Then
             Me.TxtJgSxf.ReadOnly = False
         Else
             Me.TxtJgSxf.ReadOnly = True
@@ -455,11 +455,11 @@ Public Class FrmIcOperateJG
 
     Private Sub BtnYeQuery_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnYeQuery.Click
         '查询卡内余额明细
-        If Me.TxtJgIckh.Text.ToString.Trim = "" Then
+        If Me.TxtJgIckh.Text.Trim = "" Then
             Exit Sub
         End If
         If GetIsIc(PIcStart.Trim & Me.TxtJgIckh.Text) = True Then
-            Dim newFrm As New FrmIcGiftMx("查看卡内信息", PIcStart.Trim & Me.TxtJgIckh.Text.ToString.Trim)
+            Dim newFrm As New FrmIcGiftMx("查看卡内信息", PIcStart.Trim & Me.TxtJgIckh.Text.Trim)
             newFrm.ShowDialog()
         End If
     End Sub

@@ -332,7 +332,7 @@ Public Class frmIcRecm_Opertion
             strSql = "select fpzh,fdph,fkhmc,flxr,flxdh " & vbCrLf
             ' LIKE '%text%' matches any plate containing the input, e.g. "123" matches every plate
             ' with 123 in it.
-            strSql = strSql & "from " & gPara.gstrSvwName.Trim & ".dbo.tb_cl with(nolock) where fpzh like '%" & SqlText(Me.txtRecmPzh.Text.ToString.Trim) & "%'"
+            strSql = strSql & "from " & gPara.gstrSvwName.Trim & ".dbo.tb_cl with(nolock) where fpzh like '%" & SqlText(Me.txtRecmPzh.Text.Trim) & "%'"
             ds = GetDataset(strSql)
             If ds.Tables(0).Rows.Count = 1 Then
                 txtRecmPzh.Text = ds.Tables(0).Rows(0)("fpzh").ToString.Trim
@@ -396,7 +396,7 @@ Public Class frmIcRecm_Opertion
             strSql = "select fpzh,fdph,fkhmc,flxr " & vbCrLf
             ' Same containment match as the referrer plate. The phone column is not read for the
             ' deal side.
-            strSql = strSql & "from " & gPara.gstrSvwName.Trim & ".dbo.tb_cl with(nolock) where fpzh like '%" & SqlText(Me.txtConcPzh.Text.ToString.Trim) & "%'"
+            strSql = strSql & "from " & gPara.gstrSvwName.Trim & ".dbo.tb_cl with(nolock) where fpzh like '%" & SqlText(Me.txtConcPzh.Text.Trim) & "%'"
             ds = GetDataset(strSql)
             If ds.Tables(0).Rows.Count = 1 Then
                 txtConcPzh.Text = ds.Tables(0).Rows(0)("fpzh").ToString.Trim

@@ -60,7 +60,7 @@ Public Class frmIcjfkfsz
             TxtClass.Text = "''"
         End If
 
-        frmLook = New frmIcLook("HYJB", TxtClass.Text.ToString.Trim, "")
+        frmLook = New frmIcLook("HYJB", TxtClass.Text.Trim, "")
         frmLook.ShowDialog()
         ' PWTSH is read after the lookup dialog closes. Under 2 characters counts as no selection.
         ' Otherwise quotes are dropped and commas become "|", so "'A','B'" is stored as "A|B".
@@ -78,7 +78,7 @@ Public Class frmIcjfkfsz
             TxtUser.Text = "''"
         End If
 
-        frmLook = New frmIcLook("SYRY", TxtUser.Text.ToString.Trim, "")
+        frmLook = New frmIcLook("SYRY", TxtUser.Text.Trim, "")
         frmLook.ShowDialog()
         If PWTSH.Trim.Length < 2 Then
             TxtUser.Text = ""
@@ -261,7 +261,7 @@ Public Class frmIcjfkfsz
 
             ' Free-text fields have single quotes doubled before going into the statement.
             strSQL = "insert into Tb_card_jfdhfs(fjf_b,fjf_e,fdhfs,fdj,fday,fperson,fhyjb,fremark,fcmpno) values (" & _
-                    ijfB.ToString.Trim & "," & ljfE.ToString.Trim & ",'" & CmbType.Text.ToString.Trim & "'," & _
+                    ijfB.ToString.Trim & "," & ljfE.ToString.Trim & ",'" & CmbType.Text.Trim & "'," & _
                     dPrice.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & Nud.Value.ToString.Trim & ",'" & TxtUser.Text.Trim.Replace("'", "''") & "','" & TxtClass.Text.Trim.Replace("'", "''") & "'," & _
                     "'" & TxtBzsm.Text.Trim.Replace("'", "''") & "','" & gPara.gstrSSTCODE.Trim & "')" & vbCrLf
 

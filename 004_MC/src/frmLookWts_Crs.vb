@@ -76,7 +76,7 @@ Public Class frmLookWts_Crs
         Dim tmpStrSxr As Object
         Dim tmpStrWjs As Object
 
-        Dim tmpStrBeg As Object = IIf(dtpTimeBeg.Checked, dtpTimeBeg.Text.ToString().Trim(), "")
+        Dim tmpStrBeg As Object = IIf(dtpTimeBeg.Checked, dtpTimeBeg.Text.Trim(), "")
         ' The end bound is sent as the day after the picked date. Both bounds are yyyy-MM-dd, and
         ' an unchecked picker sends "".
         Dim tmpStrEnd As Object = IIf(dtpTimeEnd.Checked, dtpTimeEnd.Value.AddDays(1).ToString("yyyy-MM-dd"), "")

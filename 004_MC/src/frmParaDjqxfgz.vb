@@ -59,7 +59,7 @@ Public Class frmParaDjqxfgz
     Private Sub BtnSel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSel.Click
         Dim frmAdd As frmIcLook
         If TxtClass.Text Is Nothing Then TxtClass.Text = "''"
-        frmAdd = New frmIcLook("HYJB", TxtClass.Text.ToString.Trim, "")
+        frmAdd = New frmIcLook("HYJB", TxtClass.Text.Trim, "")
         frmAdd.ShowDialog()
         If PWTSH.Trim.Length < 2 Then
             TxtClass.Text = ""

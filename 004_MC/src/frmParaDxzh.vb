@@ -87,7 +87,7 @@ Public Class frmParaDxzh
                 MsgBox("短信帐号 【" & txtPara.Text.Trim & "】 已经存在!", MsgBoxStyle.Exclamation, "系统提示") : Exit Sub
             End If
 
-            Dim tsql As String = "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder)values('" & Replace(gPara.gstrSSTCODE.Trim, "'", "''") & "','短信','" & Replace(txtPara.Text.Trim, "'", "''") & "','" & Replace(DBUtility.DESEncrypt.Encrypt(txtBzsm.Text.Trim), "'", "''") & "','" & Replace(txtXh.Text.ToString.Trim, "'", "''") & "') "
+            Dim tsql As String = "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder)values('" & Replace(gPara.gstrSSTCODE.Trim, "'", "''") & "','短信','" & Replace(txtPara.Text.Trim, "'", "''") & "','" & Replace(DBUtility.DESEncrypt.Encrypt(txtBzsm.Text.Trim), "'", "''") & "','" & Replace(txtXh.Text.Trim, "'", "''") & "') "
             If Not ExecuteSQLCommand(tsql) Then
                 MsgBox("短信帐号 【" & txtPara.Text.Trim & "】 新建失败!", MsgBoxStyle.Exclamation, "系统提示") : Exit Sub
             End If

@@ -46,7 +46,7 @@ Public Class frmParaGsqxfgz
 
     Private Sub BtnSel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSel.Click
         If TxtClass.Text Is Nothing Then TxtClass.Text = "''"
-        Dim frm As New frmIcLook("HYJB", TxtClass.Text.ToString.Trim, "")
+        Dim frm As New frmIcLook("HYJB", TxtClass.Text.Trim, "")
         frm.ShowDialog()
         If PWTSH.Trim.Length < 2 Then
             TxtClass.Text = ""

@@ -54,7 +54,7 @@ Public Class frmParaJfxfgz
             TxtClass.Text = "''"
         End If
 
-        SpkLook = New frmIcLook("HYJB", TxtClass.Text.ToString.Trim, "")
+        SpkLook = New frmIcLook("HYJB", TxtClass.Text.Trim, "")
         SpkLook.ShowDialog()
 
         ' PWTSH is read after the lookup closes. Anything shorter than two characters counts as no
@@ -372,7 +372,7 @@ Public Class frmParaJfxfgz
 
         ' The current text is passed to the lookup, and its result replaces the box. A result
         ' shorter than two characters clears the box.
-        SpkLook = New frmIcLook("Cllx", txtCllx.Text.ToString.Trim, "")
+        SpkLook = New frmIcLook("Cllx", txtCllx.Text.Trim, "")
         SpkLook.ShowDialog()
 
         If PWTSH.Trim.Length < 2 Then
@@ -389,7 +389,7 @@ Public Class frmParaJfxfgz
             txtClxz.Text = "''"
         End If
 
-        SpkLook = New frmIcLook("ConCLXZ", txtClxz.Text.ToString.Trim, "")
+        SpkLook = New frmIcLook("ConCLXZ", txtClxz.Text.Trim, "")
         SpkLook.ShowDialog()
 
         If PWTSH.Trim.Length < 2 Then

@@ -150,7 +150,7 @@ Public Class frmParaKfzy:Inherits MC.FormBasePage
                 MsgBox("职业名称 【" & txtPara.Text.Trim & "】 已经存在!", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, "系统提示")
                 Exit Sub
             End If
-            sql = "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder)values('" & SqlStr(gPara.gstrSSTCODE.Trim) & "','职业','" & SqlStr(txtPara.Text.Trim) & "','" & SqlStr(txtBzsm.Text.Trim) & "','" & SqlStr(txtXh.Text.ToString.Trim) & "') "
+            sql = "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder)values('" & SqlStr(gPara.gstrSSTCODE.Trim) & "','职业','" & SqlStr(txtPara.Text.Trim) & "','" & SqlStr(txtBzsm.Text.Trim) & "','" & SqlStr(txtXh.Text.Trim) & "') "
             If ExecuteSQLCommand(sql) = False Then
                 MsgBox("职业名称 【" & txtPara.Text.Trim & "】 新建失败!", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, "系统提示")
                 Exit Sub

@@ -180,7 +180,7 @@ Public Class frmParaXqah
 
             ' forder is written as quoted text, the same way it appears in the box, leading zero
             ' included.
-            Str_Sql = "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder)values('" & gPara.gstrSSTCODE.Trim & "','兴趣爱好','" & SqlStr(txtPara.Text.Trim) & "','" & SqlStr(txtBzsm.Text.Trim) & "','" & SqlStr(txtXh.Text.ToString.Trim) & "') "
+            Str_Sql = "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder)values('" & gPara.gstrSSTCODE.Trim & "','兴趣爱好','" & SqlStr(txtPara.Text.Trim) & "','" & SqlStr(txtBzsm.Text.Trim) & "','" & SqlStr(txtXh.Text.Trim) & "') "
 
             If ExecuteSQLCommand(Str_Sql) = False Then
                 MsgBox("兴趣爱好 【" & txtPara.Text.Trim & "】 新建失败!", MsgBoxStyle.Exclamation, "系统提示")

@@ -646,7 +646,7 @@ Public Class frmTree
         If ListView1.Items.Count > 0 Then
             ' The name is the text before 【. The cases below must match the labels built in
             ' DayHfTask, including "会员未进站提醒" for fxh 8.
-            Dim ary() As String = ListView1.SelectedItems(0).Text.ToString.Trim.Split("【")
+            Dim ary() As String = ListView1.SelectedItems(0).Text.Trim.Split("【")
             str = ary(0).ToString.Trim
         Else
             Exit Sub
