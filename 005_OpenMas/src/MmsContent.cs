@@ -131,9 +131,8 @@ namespace OpenMas
         public static MmsContent CreateFromstring(String content)
         {
             // Encodes with "gb2312", the charset the part records.
-            MmsContent cents = new MmsContent(
+            return new MmsContent(
                 Encoding.GetEncoding("gb2312").GetBytes(content));
-            return cents;
         }
 
         /// <summary>
@@ -200,8 +199,7 @@ namespace OpenMas
                 {
                     Console.WriteLine(ex);
                 }
-                MmsContent cents = new MmsContent(bytes);
-                return cents;
+                return new MmsContent(bytes);
             }
         }
         /// <summary>
@@ -239,8 +237,7 @@ namespace OpenMas
                         Console.WriteLine(ex);
                     }
                     bytes = outBuffer2.ToArray();
-                    MmsContent cents = new MmsContent(bytes);
-                    return cents;
+                    return new MmsContent(bytes);
                 }
             }
         }
@@ -251,8 +248,7 @@ namespace OpenMas
         /// <returns></returns>
         public static MmsContent CreateFromBytes(byte[] data)
         {
-            MmsContent cents = new MmsContent(data);
-            return cents;
+            return new MmsContent(data);
         }
         /// <summary>
         ///设置彩信内容用一个文件路径
