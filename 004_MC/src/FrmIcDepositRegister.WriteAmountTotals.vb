@@ -35,7 +35,7 @@ Partial Public Class FrmIcDepositRegister
             Next
 
         End If
-        strWritePoint = CStr(dblNowPoint * 100).ToString().Trim()
+        strWritePoint = CStr(dblNowPoint * 100).Trim()
 
 
         txtTotalJf.Text = CStr(dblTotalPoint)
@@ -59,7 +59,7 @@ Partial Public Class FrmIcDepositRegister
 
         End If
 
-        strWriteMoney = CStr(dblNowMoney * 100).ToString().Trim()
+        strWriteMoney = CStr(dblNowMoney * 100).Trim()
 
         TxtJe.Text = CStr(dblMoney)
         TxtJe2.Text = CStr(dblNowMoney)
@@ -74,7 +74,7 @@ Partial Public Class FrmIcDepositRegister
             Next
 
         End If
-        strWriteGSQ = CStr(dblNowGsMoney * 100).ToString().Trim()
+        strWriteGSQ = CStr(dblNowGsMoney * 100).Trim()
 
         TxtGsq.Text = CStr(dblGsMoney)
         TxtGsq2.Text = CStr(dblNowGsMoney)
@@ -87,7 +87,7 @@ Partial Public Class FrmIcDepositRegister
 
             Next
         End If
-        strWriteDJQ = CStr(dblNowDjMoney * 100).ToString().Trim()
+        strWriteDJQ = CStr(dblNowDjMoney * 100).Trim()
         TxtDjq.Text = CStr(dblDjMoney)
         TxtDjq2.Text = CStr(dblNowDjMoney)
 
@@ -115,7 +115,7 @@ Partial Public Class FrmIcDepositRegister
             Next
 
         End If
-        strWritePoint = CStr(dblNowPoint * 100).ToString().Trim()
+        strWritePoint = CStr(dblNowPoint * 100).Trim()
 
 
         txtTotalJf.Text = CStr(dblTotalPoint)
@@ -137,7 +137,7 @@ Partial Public Class FrmIcDepositRegister
 
         End If
 
-        strWriteMoney = CStr(dblNowMoney * 100).ToString().Trim()
+        strWriteMoney = CStr(dblNowMoney * 100).Trim()
 
         TxtJe.Text = CStr(dblMoney)
         TxtJe2.Text = CStr(dblNowMoney)
@@ -152,7 +152,7 @@ Partial Public Class FrmIcDepositRegister
             Next
 
         End If
-        strWriteGSQ = CStr(dblNowGsMoney * 100).ToString().Trim()
+        strWriteGSQ = CStr(dblNowGsMoney * 100).Trim()
 
         TxtGsq.Text = CStr(dblGsMoney)
         TxtGsq2.Text = CStr(dblNowGsMoney)
@@ -165,7 +165,7 @@ Partial Public Class FrmIcDepositRegister
 
             Next
         End If
-        strWriteDJQ = CStr(dblNowDjMoney * 100).ToString().Trim()
+        strWriteDJQ = CStr(dblNowDjMoney * 100).Trim()
         TxtDjq.Text = CStr(dblDjMoney)
         TxtDjq2.Text = CStr(dblNowDjMoney)
 
