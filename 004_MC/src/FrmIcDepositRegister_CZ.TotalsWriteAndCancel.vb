@@ -28,7 +28,7 @@ Partial Public Class FrmIcDepositRegister_CZ
         End If
         ' The card stores hundredths as text: a total of 25 is written as "2500", and 12.34 as
         ' "1234".
-        strWritePoint = CStr(dblNowPoint * 100).ToString.Trim
+        strWritePoint = CStr(dblNowPoint * 100).Trim
         TxtJf.Text = CStr(dblPoint)
         TxtJf2.Text = CStr(dblNowPoint)
         TxtAddJf.Text = CStr(dblNowPoint - dblPoint)
@@ -46,7 +46,7 @@ Partial Public Class FrmIcDepositRegister_CZ
                 dblNowMoney = dblNowMoney + CDbl(arr(i).Item("fprice").ToString.Trim) * CDbl(arr(i).Item("fqty").ToString.Trim)
             Next
         End If
-        strWriteMoney = CStr(dblNowMoney * 100).ToString.Trim
+        strWriteMoney = CStr(dblNowMoney * 100).Trim
         TxtJe.Text = CStr(dblMoney)
         TxtJe2.Text = CStr(dblNowMoney)
         TxtAddJe.Text = CStr(dblNowMoney - dblMoney)
@@ -63,7 +63,7 @@ Partial Public Class FrmIcDepositRegister_CZ
             Next
         End If
 
-        strWriteGSQ = CStr(dblNowGsMoney * 100).ToString.Trim
+        strWriteGSQ = CStr(dblNowGsMoney * 100).Trim
         TxtGsq.Text = CStr(dblGsMoney)
         TxtGsq2.Text = CStr(dblNowGsMoney)
         TxtAddGsq.Text = CStr(dblNowGsMoney - dblGsMoney)
@@ -81,7 +81,7 @@ Partial Public Class FrmIcDepositRegister_CZ
             Next
         End If
 
-        strWriteDJQ = CStr(dblNowDjMoney * 100).ToString.Trim
+        strWriteDJQ = CStr(dblNowDjMoney * 100).Trim
         TxtDjq.Text = CStr(dblDjMoney)
         TxtDjq2.Text = CStr(dblNowDjMoney)
         TxtAddDjq.Text = CStr(dblNowDjMoney - dblDjMoney)
@@ -103,7 +103,7 @@ Partial Public Class FrmIcDepositRegister_CZ
                 dblNowPoint = dblNowPoint + CDbl(arrJf(i).Item("fqty").ToString.Trim) * CDbl(arrJf(i).Item("fprice").ToString.Trim)
             Next
         End If
-        strWritePoint = CStr(dblNowPoint * 100).ToString.Trim
+        strWritePoint = CStr(dblNowPoint * 100).Trim
         TxtJf.Text = CStr(dblPoint)
         TxtJf2.Text = CStr(dblNowPoint)
         TxtAddJf.Text = CStr(dblNowPoint - dblPoint)
@@ -119,7 +119,7 @@ Partial Public Class FrmIcDepositRegister_CZ
                 dblNowMoney = dblNowMoney + CDbl(arr(i).Item("fprice").ToString.Trim) * CDbl(arr(i).Item("fqty").ToString.Trim)
             Next
         End If
-        strWriteMoney = CStr(dblNowMoney * 100).ToString.Trim
+        strWriteMoney = CStr(dblNowMoney * 100).Trim
         TxtJe.Text = CStr(dblMoney)
         TxtJe2.Text = CStr(dblNowMoney)
         TxtAddJe.Text = CStr(dblNowMoney - dblMoney)
@@ -136,7 +136,7 @@ Partial Public Class FrmIcDepositRegister_CZ
             Next
         End If
 
-        strWriteGSQ = CStr(dblNowGsMoney * 100).ToString.Trim
+        strWriteGSQ = CStr(dblNowGsMoney * 100).Trim
         TxtGsq.Text = CStr(dblGsMoney)
         TxtGsq2.Text = CStr(dblNowGsMoney)
         TxtAddGsq.Text = CStr(dblNowGsMoney - dblGsMoney)
@@ -154,7 +154,7 @@ Partial Public Class FrmIcDepositRegister_CZ
             Next
         End If
 
-        strWriteDJQ = CStr(dblNowDjMoney * 100).ToString.Trim
+        strWriteDJQ = CStr(dblNowDjMoney * 100).Trim
         TxtDjq.Text = CStr(dblDjMoney)
         TxtDjq2.Text = CStr(dblNowDjMoney)
         TxtAddDjq.Text = CStr(dblNowDjMoney - dblDjMoney)
