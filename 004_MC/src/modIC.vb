@@ -2300,285 +2300,285 @@ Public Module modIC
     ''' </summary>
     Public Function InsertIcDefaultValue(ByVal wxzbh As String) As Boolean
         Dim strSql As String = ""
-        Dim str2 As String = ""
-        Dim str1 As String = ""
+        Dim strDefaultSql As String = ""
+        Dim strClassSql As String = ""
         wxzbh = SqlText(wxzbh)
         Try
             '公用部分
             '1.1增加卡片信息卡消费类型表
             strSql = "select count(*) from tb_card_ItemType with(nolock) where fcmpno='" + wxzbh.Trim + "'"
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_ItemType (fcmpno,fpxh,fitemtype,fbzsm) values('" + wxzbh.Trim + "','1','礼品','') " & vbCrLf
-                str2 += "insert into tb_card_ItemType (fcmpno,fpxh,fitemtype,fbzsm) values('" + wxzbh.Trim + "','2','现金','') " & vbCrLf
-                str2 += "insert into tb_card_ItemType (fcmpno,fpxh,fitemtype,fbzsm) values('" + wxzbh.Trim + "','3','积分','') " & vbCrLf
-                str2 += "insert into tb_card_ItemType (fcmpno,fpxh,fitemtype,fbzsm) values('" + wxzbh.Trim + "','4','工时券','') " & vbCrLf
-                str2 += "insert into tb_card_ItemType (fcmpno,fpxh,fitemtype,fbzsm) values('" + wxzbh.Trim + "','5','代金券','') " & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_ItemType (fcmpno,fpxh,fitemtype,fbzsm) values('" + wxzbh.Trim + "','1','礼品','') " & vbCrLf
+                strDefaultSql += "insert into tb_card_ItemType (fcmpno,fpxh,fitemtype,fbzsm) values('" + wxzbh.Trim + "','2','现金','') " & vbCrLf
+                strDefaultSql += "insert into tb_card_ItemType (fcmpno,fpxh,fitemtype,fbzsm) values('" + wxzbh.Trim + "','3','积分','') " & vbCrLf
+                strDefaultSql += "insert into tb_card_ItemType (fcmpno,fpxh,fitemtype,fbzsm) values('" + wxzbh.Trim + "','4','工时券','') " & vbCrLf
+                strDefaultSql += "insert into tb_card_ItemType (fcmpno,fpxh,fitemtype,fbzsm) values('" + wxzbh.Trim + "','5','代金券','') " & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             '增加卡状态表
             strSql = "select count(*) from tb_card_state with(nolock) where fcmpno='" + wxzbh.Trim + "'"
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_state(fcmpno,fno,fstate,fremark) values ('" + wxzbh.Trim + "','1','正常','')" & vbCrLf
-                str2 += "insert into tb_card_state (fcmpno,fno,fstate,fremark) values ('" + wxzbh.Trim + "','2','挂失','')" & vbCrLf
-                str2 += "insert into tb_card_state (fcmpno,fno,fstate,fremark) values ('" + wxzbh.Trim + "','3','作废','')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_state(fcmpno,fno,fstate,fremark) values ('" + wxzbh.Trim + "','1','正常','')" & vbCrLf
+                strDefaultSql += "insert into tb_card_state (fcmpno,fno,fstate,fremark) values ('" + wxzbh.Trim + "','2','挂失','')" & vbCrLf
+                strDefaultSql += "insert into tb_card_state (fcmpno,fno,fstate,fremark) values ('" + wxzbh.Trim + "','3','作废','')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             '1.3增加操作类型表
             strSql = "select count(*) from tb_card_OperateType with(nolock) where fcmpno='" + wxzbh.Trim + "'"
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_OperateType (fcmpno,fpxh,foperatetype,fbzsm) values ('" + wxzbh.Trim + "','1','发卡','')" & vbCrLf
-                str2 += "insert into tb_card_OperateType (fcmpno,fpxh,foperatetype,fbzsm) values ('" + wxzbh.Trim + "','2','升级','')" & vbCrLf
-                str2 += "insert into tb_card_OperateType (fcmpno,fpxh,foperatetype,fbzsm) values ('" + wxzbh.Trim + "','3','续卡','')" & vbCrLf
-                str2 += "insert into tb_card_OperateType (fcmpno,fpxh,foperatetype,fbzsm) values ('" + wxzbh.Trim + "','4','挂失','')" & vbCrLf
-                str2 += "insert into tb_card_OperateType (fcmpno,fpxh,foperatetype,fbzsm) values ('" + wxzbh.Trim + "','5','解挂','')" & vbCrLf
-                str2 += "insert into tb_card_OperateType (fcmpno,fpxh,foperatetype,fbzsm) values ('" + wxzbh.Trim + "','6','换卡','')" & vbCrLf
-                str2 += "insert into tb_card_OperateType (fcmpno,fpxh,foperatetype,fbzsm) values ('" + wxzbh.Trim + "','7','退卡','')" & vbCrLf
-                str2 += "insert into tb_card_OperateType (fcmpno,fpxh,foperatetype,fbzsm) values ('" + wxzbh.Trim + "','8','作废','')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_OperateType (fcmpno,fpxh,foperatetype,fbzsm) values ('" + wxzbh.Trim + "','1','发卡','')" & vbCrLf
+                strDefaultSql += "insert into tb_card_OperateType (fcmpno,fpxh,foperatetype,fbzsm) values ('" + wxzbh.Trim + "','2','升级','')" & vbCrLf
+                strDefaultSql += "insert into tb_card_OperateType (fcmpno,fpxh,foperatetype,fbzsm) values ('" + wxzbh.Trim + "','3','续卡','')" & vbCrLf
+                strDefaultSql += "insert into tb_card_OperateType (fcmpno,fpxh,foperatetype,fbzsm) values ('" + wxzbh.Trim + "','4','挂失','')" & vbCrLf
+                strDefaultSql += "insert into tb_card_OperateType (fcmpno,fpxh,foperatetype,fbzsm) values ('" + wxzbh.Trim + "','5','解挂','')" & vbCrLf
+                strDefaultSql += "insert into tb_card_OperateType (fcmpno,fpxh,foperatetype,fbzsm) values ('" + wxzbh.Trim + "','6','换卡','')" & vbCrLf
+                strDefaultSql += "insert into tb_card_OperateType (fcmpno,fpxh,foperatetype,fbzsm) values ('" + wxzbh.Trim + "','7','退卡','')" & vbCrLf
+                strDefaultSql += "insert into tb_card_OperateType (fcmpno,fpxh,foperatetype,fbzsm) values ('" + wxzbh.Trim + "','8','作废','')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             '消费类型
             strSql = "select count(*) from Tb_card_ConsumeType with(nolock) where fcmpno='" + wxzbh.Trim + "'"
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into Tb_card_ConsumeType(fno,fconsumeType,fcmpno) values (1,'礼品兑换','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into Tb_card_ConsumeType(fno,fconsumeType,fcmpno) values (2,'维修保养','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into Tb_card_ConsumeType(fno,fconsumeType,fcmpno) values (3,'新车销售','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into Tb_card_ConsumeType(fno,fconsumeType,fcmpno) values (4,'保险续保','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into Tb_card_ConsumeType(fno,fconsumeType,fcmpno) values (5,'套餐领取','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into Tb_card_ConsumeType(fno,fconsumeType,fcmpno) values (6,'附件销售','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into Tb_card_ConsumeType(fno,fconsumeType,fcmpno) values (7,'活动参与','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into Tb_card_ConsumeType(fno,fconsumeType,fcmpno) values (8,'公司回馈','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into Tb_card_ConsumeType(fno,fconsumeType,fcmpno) values (9,'业务介绍','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into Tb_card_ConsumeType(fno,fconsumeType,fcmpno) values (10,'会员储值','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into Tb_card_ConsumeType(fno,fconsumeType,fcmpno) values (11,'投诉抱怨','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into Tb_card_ConsumeType(fno,fconsumeType,fcmpno) values (1,'礼品兑换','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into Tb_card_ConsumeType(fno,fconsumeType,fcmpno) values (2,'维修保养','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into Tb_card_ConsumeType(fno,fconsumeType,fcmpno) values (3,'新车销售','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into Tb_card_ConsumeType(fno,fconsumeType,fcmpno) values (4,'保险续保','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into Tb_card_ConsumeType(fno,fconsumeType,fcmpno) values (5,'套餐领取','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into Tb_card_ConsumeType(fno,fconsumeType,fcmpno) values (6,'附件销售','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into Tb_card_ConsumeType(fno,fconsumeType,fcmpno) values (7,'活动参与','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into Tb_card_ConsumeType(fno,fconsumeType,fcmpno) values (8,'公司回馈','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into Tb_card_ConsumeType(fno,fconsumeType,fcmpno) values (9,'业务介绍','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into Tb_card_ConsumeType(fno,fconsumeType,fcmpno) values (10,'会员储值','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into Tb_card_ConsumeType(fno,fconsumeType,fcmpno) values (11,'投诉抱怨','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
 
             strSql = "select count(*) from tb_card_operation with(nolock) where fcmpno='" + wxzbh.Trim + "'"
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = " insert into tb_card_operation(fno,fcmpno,fopername,fIsNeedDjh,fremark,fdatasource)values(1,'" + wxzbh.Trim + "','新车销售','否','购买新车后，享受的特定套餐','手工录入')" & vbCrLf
-                str2 += "insert into tb_card_operation(fno,fcmpno,fopername,fIsNeedDjh,fremark,fdatasource)values(2,'" + wxzbh.Trim + "','保险续保','否','购买保险后，享受的特定套餐','手工录入')" & vbCrLf
-                str2 += "insert into tb_card_operation(fno,fcmpno,fopername,fIsNeedDjh,fremark,fdatasource)values(3,'" + wxzbh.Trim + "','维修保养','是','维修保养后，享受的特定套餐','系统')" & vbCrLf
-                str2 += "insert into tb_card_operation(fno,fcmpno,fopername,fIsNeedDjh,fremark,fdatasource)values(4,'" + wxzbh.Trim + "','附件销售','否','购买附近后，享受的特定套餐','手工录入')" & vbCrLf
-                str2 += "insert into tb_card_operation(fno,fcmpno,fopername,fIsNeedDjh,fremark,fdatasource)values(5,'" + wxzbh.Trim + "','活动参与','否','参与本站活动，发放的特定套餐','手工录入')" & vbCrLf
-                str2 += "insert into tb_card_operation(fno,fcmpno,fopername,fIsNeedDjh,fremark,fdatasource)values(6,'" + wxzbh.Trim + "','公司回馈','否','对于本站贡献突出客户，享受的特定套餐','手工录入')" & vbCrLf
-                str2 += "insert into tb_card_operation(fno,fcmpno,fopername,fIsNeedDjh,fremark,fdatasource)values(7,'" + wxzbh.Trim + "','业务介绍','是','帮公司拓展业务，享受的特定套餐','系统')" & vbCrLf
-                str2 += "insert into tb_card_operation(fno,fcmpno,fopername,fIsNeedDjh,fremark,fdatasource)values(8,'" + wxzbh.Trim + "','会员储值','否','会员储存一定金额','手工录入')" & vbCrLf
-                str2 += "insert into tb_card_operation(fno,fcmpno,fopername,fIsNeedDjh,fremark,fdatasource)values(9,'" + wxzbh.Trim + "','投诉抱怨','否','安抚抱怨客户，发放的特定套餐','手工录入')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = " insert into tb_card_operation(fno,fcmpno,fopername,fIsNeedDjh,fremark,fdatasource)values(1,'" + wxzbh.Trim + "','新车销售','否','购买新车后，享受的特定套餐','手工录入')" & vbCrLf
+                strDefaultSql += "insert into tb_card_operation(fno,fcmpno,fopername,fIsNeedDjh,fremark,fdatasource)values(2,'" + wxzbh.Trim + "','保险续保','否','购买保险后，享受的特定套餐','手工录入')" & vbCrLf
+                strDefaultSql += "insert into tb_card_operation(fno,fcmpno,fopername,fIsNeedDjh,fremark,fdatasource)values(3,'" + wxzbh.Trim + "','维修保养','是','维修保养后，享受的特定套餐','系统')" & vbCrLf
+                strDefaultSql += "insert into tb_card_operation(fno,fcmpno,fopername,fIsNeedDjh,fremark,fdatasource)values(4,'" + wxzbh.Trim + "','附件销售','否','购买附近后，享受的特定套餐','手工录入')" & vbCrLf
+                strDefaultSql += "insert into tb_card_operation(fno,fcmpno,fopername,fIsNeedDjh,fremark,fdatasource)values(5,'" + wxzbh.Trim + "','活动参与','否','参与本站活动，发放的特定套餐','手工录入')" & vbCrLf
+                strDefaultSql += "insert into tb_card_operation(fno,fcmpno,fopername,fIsNeedDjh,fremark,fdatasource)values(6,'" + wxzbh.Trim + "','公司回馈','否','对于本站贡献突出客户，享受的特定套餐','手工录入')" & vbCrLf
+                strDefaultSql += "insert into tb_card_operation(fno,fcmpno,fopername,fIsNeedDjh,fremark,fdatasource)values(7,'" + wxzbh.Trim + "','业务介绍','是','帮公司拓展业务，享受的特定套餐','系统')" & vbCrLf
+                strDefaultSql += "insert into tb_card_operation(fno,fcmpno,fopername,fIsNeedDjh,fremark,fdatasource)values(8,'" + wxzbh.Trim + "','会员储值','否','会员储存一定金额','手工录入')" & vbCrLf
+                strDefaultSql += "insert into tb_card_operation(fno,fcmpno,fopername,fIsNeedDjh,fremark,fdatasource)values(9,'" + wxzbh.Trim + "','投诉抱怨','否','安抚抱怨客户，发放的特定套餐','手工录入')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             ' '入会套餐' is checked by name, so it is added even for companies whose other
             ' operations already exist.
             strSql = "select count(*) from tb_card_operation with(nolock) where fcmpno='" + wxzbh.Trim + "' and fopername='入会套餐'"
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_operation(fno,fcmpno,fopername,fIsNeedDjh,fremark,fdatasource)values(9,'" + wxzbh.Trim + "','入会套餐','否','发卡自动赠送套餐','系统')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_operation(fno,fcmpno,fopername,fIsNeedDjh,fremark,fdatasource)values(9,'" + wxzbh.Trim + "','入会套餐','否','发卡自动赠送套餐','系统')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             '会员等级
             strSql = "select count(*) from Tb_card_class with(nolock) where fcmpno='" + wxzbh.Trim + "'"
             ' Classes 1–7 are added only when the company has no class at all.
             If CInt(GetScalar(strSql)) = 0 Then
-                str1 = "select count(*) from Tb_card_class with(nolock) where fcmpno='" + wxzbh.Trim + "' " & vbCrLf
-                str1 += "and Fclsno=1"
-                If GetScalar(str1) = 0 Then
-                    str1 = "insert into Tb_card_class (Fclsno,Fclsname,fcmpno,fupcore) values " & vbCrLf
-                    str1 += "(1,'内部员工卡','" + wxzbh.Trim + "',0)"
-                    subExcuteSQL(str1)
+                strClassSql = "select count(*) from Tb_card_class with(nolock) where fcmpno='" + wxzbh.Trim + "' " & vbCrLf
+                strClassSql += "and Fclsno=1"
+                If GetScalar(strClassSql) = 0 Then
+                    strClassSql = "insert into Tb_card_class (Fclsno,Fclsname,fcmpno,fupcore) values " & vbCrLf
+                    strClassSql += "(1,'内部员工卡','" + wxzbh.Trim + "',0)"
+                    subExcuteSQL(strClassSql)
                 End If
 
-                str1 = "select count(*) from Tb_card_class with(nolock) where fcmpno='" + wxzbh.Trim + "' " & vbCrLf
-                str1 += "and Fclsno=2"
-                If GetScalar(str1) = 0 Then
-                    str1 = "insert into Tb_card_class (Fclsno,Fclsname,fcmpno) values " & vbCrLf
-                    str1 += "(2,'关爱卡','" + wxzbh.Trim + "')"
-                    subExcuteSQL(str1)
+                strClassSql = "select count(*) from Tb_card_class with(nolock) where fcmpno='" + wxzbh.Trim + "' " & vbCrLf
+                strClassSql += "and Fclsno=2"
+                If GetScalar(strClassSql) = 0 Then
+                    strClassSql = "insert into Tb_card_class (Fclsno,Fclsname,fcmpno) values " & vbCrLf
+                    strClassSql += "(2,'关爱卡','" + wxzbh.Trim + "')"
+                    subExcuteSQL(strClassSql)
                 End If
 
-                str1 = "select count(*) from Tb_card_class with(nolock) where fcmpno='" + wxzbh.Trim + "' " & vbCrLf
-                str1 += "and Fclsno=3"
-                If GetScalar(str1) = 0 Then
-                    str1 = "insert into Tb_card_class (Fclsno,Fclsname,fcmpno) values " & vbCrLf
-                    str1 += "(3,'普通卡','" + wxzbh.Trim + "')"
-                    subExcuteSQL(str1)
+                strClassSql = "select count(*) from Tb_card_class with(nolock) where fcmpno='" + wxzbh.Trim + "' " & vbCrLf
+                strClassSql += "and Fclsno=3"
+                If GetScalar(strClassSql) = 0 Then
+                    strClassSql = "insert into Tb_card_class (Fclsno,Fclsname,fcmpno) values " & vbCrLf
+                    strClassSql += "(3,'普通卡','" + wxzbh.Trim + "')"
+                    subExcuteSQL(strClassSql)
                 End If
 
-                str1 = "select count(*) from Tb_card_class with(nolock) where fcmpno='" + wxzbh.Trim + "' " & vbCrLf
-                str1 += "and Fclsno=4"
-                If GetScalar(str1) = 0 Then
-                    str1 = "insert into Tb_card_class (Fclsno,Fclsname,fcmpno) values " & vbCrLf
-                    str1 += "(4,'银卡','" + wxzbh.Trim + "')"
-                    subExcuteSQL(str1)
+                strClassSql = "select count(*) from Tb_card_class with(nolock) where fcmpno='" + wxzbh.Trim + "' " & vbCrLf
+                strClassSql += "and Fclsno=4"
+                If GetScalar(strClassSql) = 0 Then
+                    strClassSql = "insert into Tb_card_class (Fclsno,Fclsname,fcmpno) values " & vbCrLf
+                    strClassSql += "(4,'银卡','" + wxzbh.Trim + "')"
+                    subExcuteSQL(strClassSql)
                 End If
 
-                str1 = "select count(*) from Tb_card_class with(nolock) where fcmpno='" + wxzbh.Trim + "' " & vbCrLf
-                str1 += "and Fclsno=5"
-                If GetScalar(str1) = 0 Then
-                    str1 = "insert into Tb_card_class (Fclsno,Fclsname,fcmpno) values " & vbCrLf
-                    str1 += "(5,'金卡','" + wxzbh.Trim + "')"
-                    subExcuteSQL(str1)
+                strClassSql = "select count(*) from Tb_card_class with(nolock) where fcmpno='" + wxzbh.Trim + "' " & vbCrLf
+                strClassSql += "and Fclsno=5"
+                If GetScalar(strClassSql) = 0 Then
+                    strClassSql = "insert into Tb_card_class (Fclsno,Fclsname,fcmpno) values " & vbCrLf
+                    strClassSql += "(5,'金卡','" + wxzbh.Trim + "')"
+                    subExcuteSQL(strClassSql)
                 End If
 
-                str1 = "select count(*) from Tb_card_class with(nolock) where fcmpno='" + wxzbh.Trim + "' " & vbCrLf
-                str1 += "and Fclsno=6"
-                If GetScalar(str1) = 0 Then
-                    str1 = "insert into Tb_card_class (Fclsno,Fclsname,fcmpno) values " & vbCrLf
-                    str1 += "(6,'钻石卡','" + wxzbh.Trim + "')"
-                    subExcuteSQL(str1)
+                strClassSql = "select count(*) from Tb_card_class with(nolock) where fcmpno='" + wxzbh.Trim + "' " & vbCrLf
+                strClassSql += "and Fclsno=6"
+                If GetScalar(strClassSql) = 0 Then
+                    strClassSql = "insert into Tb_card_class (Fclsno,Fclsname,fcmpno) values " & vbCrLf
+                    strClassSql += "(6,'钻石卡','" + wxzbh.Trim + "')"
+                    subExcuteSQL(strClassSql)
                 End If
 
-                str1 = "select count(*) from Tb_card_class with(nolock) where fcmpno='" + wxzbh.Trim + "' " & vbCrLf
-                str1 += "and Fclsno=7"
-                If GetScalar(str1) = 0 Then
-                    str1 = "insert into Tb_card_class (Fclsno,Fclsname,fcmpno) values " & vbCrLf
-                    str1 += "(7,'至尊卡','" + wxzbh.Trim + "')"
-                    subExcuteSQL(str1)
+                strClassSql = "select count(*) from Tb_card_class with(nolock) where fcmpno='" + wxzbh.Trim + "' " & vbCrLf
+                strClassSql += "and Fclsno=7"
+                If GetScalar(strClassSql) = 0 Then
+                    strClassSql = "insert into Tb_card_class (Fclsno,Fclsname,fcmpno) values " & vbCrLf
+                    strClassSql += "(7,'至尊卡','" + wxzbh.Trim + "')"
+                    subExcuteSQL(strClassSql)
                 End If
             End If
             strSql = "select count(*) from tb_card_item with(nolock) where fcmpno='" + wxzbh.Trim + "'"
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_item (fitemno,fitemname,fitempydm,fitemtype,fcmpno) values ('DJQ00001','代金券','DJQ','代金券','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_item (fitemno,fitemname,fitempydm,fitemtype,fcmpno) values ('GSQ00001','工时券','GSQ','工时券','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_item (fitemno,fitemname,fitempydm,fitemtype,fcmpno) values ('JF000001','积分','JF','积分','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_item (fitemno,fitemname,fitempydm,fitemtype,fcmpno) values ('XJ000001','预充值','YCZ','现金','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_item (fitemno,fitemname,fitempydm,fitemtype,fcmpno) values ('DJQ00001','代金券','DJQ','代金券','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_item (fitemno,fitemname,fitempydm,fitemtype,fcmpno) values ('GSQ00001','工时券','GSQ','工时券','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_item (fitemno,fitemname,fitempydm,fitemtype,fcmpno) values ('JF000001','积分','JF','积分','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_item (fitemno,fitemname,fitempydm,fitemtype,fcmpno) values ('XJ000001','预充值','YCZ','现金','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='职业'"
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('职业','个体','01','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('职业','企业人员','02','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('职业','司法机关','03','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('职业','金融、保险业','04','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('职业','建筑业','05','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('职业','房地产管理、公用事业、居民服务和咨询服务业','06','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('职业','国家机关、党政机关和社会团体','07','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('职业','交通运输业、邮电通信业','08','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('职业','教师','09','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('职业','教育、文化艺术和广播电视业','10','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('职业','科学研究和综合技术服务业','11','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('职业','商业、公共餐饮业、物资供应和仓储业','12','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('职业','卫生、体育和社会福利事业','13','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('职业','其他行业','14','','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('职业','个体','01','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('职业','企业人员','02','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('职业','司法机关','03','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('职业','金融、保险业','04','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('职业','建筑业','05','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('职业','房地产管理、公用事业、居民服务和咨询服务业','06','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('职业','国家机关、党政机关和社会团体','07','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('职业','交通运输业、邮电通信业','08','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('职业','教师','09','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('职业','教育、文化艺术和广播电视业','10','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('职业','科学研究和综合技术服务业','11','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('职业','商业、公共餐饮业、物资供应和仓储业','12','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('职业','卫生、体育和社会福利事业','13','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('职业','其他行业','14','','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='兴趣爱好'"
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('兴趣爱好','电影','01','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','KTV','02','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','酒会','03','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','健身','04','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','羽毛球','05','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','网球','06','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','篮球','07','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','足球','08','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','乒乓球','09','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','自驾游','10','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','户外/烧烤','11','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','亲子活动','12','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','高尔夫','13','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','台球','14','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','棋牌','15','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','爬山/旅行','16','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','摄影','16','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','收藏','17','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','阅读','18','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','舞蹈','19','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','公益活动','20','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','美术','21','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','乐器','22','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','上网','23','','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('兴趣爱好','电影','01','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','KTV','02','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','酒会','03','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','健身','04','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','羽毛球','05','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','网球','06','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','篮球','07','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','足球','08','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','乒乓球','09','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','自驾游','10','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','户外/烧烤','11','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','亲子活动','12','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','高尔夫','13','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','台球','14','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','棋牌','15','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','爬山/旅行','16','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','摄影','16','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','收藏','17','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','阅读','18','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','舞蹈','19','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','公益活动','20','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','美术','21','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','乐器','22','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('兴趣爱好','上网','23','','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='婚姻状况'"
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('婚姻状况','单身','01','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('婚姻状况','两口之家','02','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('婚姻状况','三口之家','03','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('婚姻状况','四口之家','04','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('婚姻状况','五口之家','05','','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('婚姻状况','单身','01','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('婚姻状况','两口之家','02','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('婚姻状况','三口之家','03','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('婚姻状况','四口之家','04','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('婚姻状况','五口之家','05','','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='期望联系方式'"
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('期望联系方式','电话','01','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('期望联系方式','短信','02','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('期望联系方式','微信','03','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('期望联系方式','QQ','04','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('期望联系方式','邮件','05','','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('期望联系方式','电话','01','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('期望联系方式','短信','02','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('期望联系方式','微信','03','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('期望联系方式','QQ','04','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('期望联系方式','邮件','05','','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='车辆使用频率'"
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('车辆使用频率','500公里/月','01','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('车辆使用频率','1500公里/月','02','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('车辆使用频率','3000公里/月','03','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('车辆使用频率','5000公里/月','04','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('车辆使用频率','7500公里/月','05','','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('车辆使用频率','500公里/月','01','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('车辆使用频率','1500公里/月','02','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('车辆使用频率','3000公里/月','03','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('车辆使用频率','5000公里/月','04','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('车辆使用频率','7500公里/月','05','','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='上网目的'"
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('上网目的','聊天','01','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('上网目的','工作','02','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('上网目的','影视','03','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('上网目的','打游戏','04','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('上网目的','了解新闻','05','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('上网目的','论坛贴吧','06','','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('上网目的','聊天','01','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('上网目的','工作','02','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('上网目的','影视','03','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('上网目的','打游戏','04','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('上网目的','了解新闻','05','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('上网目的','论坛贴吧','06','','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='希望参与活动'"
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('希望参与活动','公益活动','01','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('希望参与活动','休闲运动','02','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('希望参与活动','自驾游','03','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('希望参与活动','爱车课堂','04','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('希望参与活动','会员聚会','05','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('希望参与活动','主题派对','06','','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('希望参与活动','公益活动','01','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('希望参与活动','休闲运动','02','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('希望参与活动','自驾游','03','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('希望参与活动','爱车课堂','04','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('希望参与活动','会员聚会','05','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('希望参与活动','主题派对','06','','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='希望活动时间'"
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('希望活动时间','随时','01','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('希望活动时间','周末双休','02','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('希望活动时间','法定节假日','03','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('希望活动时间','建议及其它','04','','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('希望活动时间','随时','01','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('希望活动时间','周末双休','02','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('希望活动时间','法定节假日','03','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('希望活动时间','建议及其它','04','','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='希望优惠方式'"
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('希望优惠方式','经销店消费折扣','01','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('希望优惠方式','特约商户消费折扣','02','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('希望优惠方式','储值卡优惠','03','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('希望优惠方式','高端VIP休息室','04','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('希望优惠方式','积分兑换','05','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('希望优惠方式','续保赠送交强险','06','','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('希望优惠方式','经销店消费折扣','01','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('希望优惠方式','特约商户消费折扣','02','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('希望优惠方式','储值卡优惠','03','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('希望优惠方式','高端VIP休息室','04','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('希望优惠方式','积分兑换','05','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('希望优惠方式','续保赠送交强险','06','','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='学历信息'"
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('学历信息','博士','01','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('学历信息','硕士','02','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('学历信息','本科','03','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('学历信息','大专','04','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('学历信息','中专','05','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('学历信息','高中','06','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('学历信息','初中','07','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('学历信息','小学','08','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('学历信息','其他','09','','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('学历信息','博士','01','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('学历信息','硕士','02','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('学历信息','本科','03','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('学历信息','大专','04','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('学历信息','中专','05','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('学历信息','高中','06','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('学历信息','初中','07','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('学历信息','小学','08','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('学历信息','其他','09','','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='车辆性质'"
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('车辆性质','私家车','01','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('车辆性质','出租车','02','','" + wxzbh.Trim + "')" & vbCrLf
-                str2 += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('车辆性质','公务车','03','','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('车辆性质','私家车','01','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('车辆性质','出租车','02','','" + wxzbh.Trim + "')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values ('车辆性质','公务车','03','','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             Try
                 ' Old SMS type names are deleted on every run, before the new names are seeded
                 ' below.
                 strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='短信类别' and fparaname in ('会员新入会回复','生日祝福短信','代办年审提醒','会员消费回复','积分升级回复','积分到期短信') "
                 If CInt(GetScalar(strSql)) > 0 Then
-                    str2 = "delete from tb_card_para where fcmpno='" + wxzbh.Trim + "' and fparatype='短信类别' and fparaname in ('会员新入会回复','生日祝福短信','代办年审提醒','会员消费回复','积分升级回复','积分到期短信')"
-                    subExcuteSQL(str2)
+                    strDefaultSql = "delete from tb_card_para where fcmpno='" + wxzbh.Trim + "' and fparatype='短信类别' and fparaname in ('会员新入会回复','生日祝福短信','代办年审提醒','会员消费回复','积分升级回复','积分到期短信')"
+                    subExcuteSQL(strDefaultSql)
                 End If
             Catch ex As Exception
                 Throw New AlterDatabaseException("删除原始短信类别参数失败!", ex)
@@ -2587,18 +2587,18 @@ Public Module modIC
             ' the new list.
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='短信类别'"
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder) values('" + wxzbh.Trim + "','短信类别','会员新入会','','01')" & vbCrLf
-                str2 += "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder) values('" + wxzbh.Trim + "','短信类别','积分到期','','02')" & vbCrLf
-                str2 += "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder) values('" + wxzbh.Trim + "','短信类别','工时券到期','','03')" & vbCrLf
-                str2 += "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder) values('" + wxzbh.Trim + "','短信类别','生日祝福','','04')" & vbCrLf
-                str2 += "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder) values('" + wxzbh.Trim + "','短信类别','会员结算','','05')" & vbCrLf
-                str2 += "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder) values('" + wxzbh.Trim + "','短信类别','代办年审','','06')" & vbCrLf
-                str2 += "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder) values('" + wxzbh.Trim + "','短信类别','会员升级','','07')" & vbCrLf
-                str2 += "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder) values('" + wxzbh.Trim + "','短信类别','保险到期','','08')" & vbCrLf
-                str2 += "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder) values('" + wxzbh.Trim + "','短信类别','质保到期','','09')" & vbCrLf
-                str2 += "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder) values('" + wxzbh.Trim + "','短信类别','代金券到期','','10')" & vbCrLf
-                str2 += "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder) values('" + wxzbh.Trim + "','短信类别','综合提醒','','11')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder) values('" + wxzbh.Trim + "','短信类别','会员新入会','','01')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder) values('" + wxzbh.Trim + "','短信类别','积分到期','','02')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder) values('" + wxzbh.Trim + "','短信类别','工时券到期','','03')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder) values('" + wxzbh.Trim + "','短信类别','生日祝福','','04')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder) values('" + wxzbh.Trim + "','短信类别','会员结算','','05')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder) values('" + wxzbh.Trim + "','短信类别','代办年审','','06')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder) values('" + wxzbh.Trim + "','短信类别','会员升级','','07')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder) values('" + wxzbh.Trim + "','短信类别','保险到期','','08')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder) values('" + wxzbh.Trim + "','短信类别','质保到期','','09')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder) values('" + wxzbh.Trim + "','短信类别','代金券到期','','10')" & vbCrLf
+                strDefaultSql += "insert into tb_card_para(fcmpno,fparatype,fparaname,fremark,forder) values('" + wxzbh.Trim + "','短信类别','综合提醒','','11')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             Try
                 ' This count and delete cover sys_info_model for all companies, not only
@@ -2649,8 +2649,8 @@ Public Module modIC
             Try
                 strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='会员新入会回复' and fparaname='日期' "
                 If CInt(GetScalar(strSql)) > 0 Then
-                    str2 = "delete from tb_card_para where fcmpno='" + wxzbh.Trim + "' and fparatype='会员新入会回复' and fparaname in('日期')"
-                    subExcuteSQL(str2)
+                    strDefaultSql = "delete from tb_card_para where fcmpno='" + wxzbh.Trim + "' and fparatype='会员新入会回复' and fparaname in('日期')"
+                    subExcuteSQL(strDefaultSql)
                 End If
             Catch ex As Exception
                 Throw New AlterDatabaseException("删除原始会员新入会模版参数失败!", ex)
@@ -2658,8 +2658,8 @@ Public Module modIC
             Try
                 strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='会员消费回复' and fparaname in('经销商','累计消费','产生积分','累计积分','日期') "
                 If CInt(GetScalar(strSql)) > 0 Then
-                    str2 = "delete from tb_card_para where fcmpno='" + wxzbh.Trim + "' and fparatype='会员消费回复' and fparaname in('经销商','累计消费','产生积分','累计积分','日期')"
-                    subExcuteSQL(str2)
+                    strDefaultSql = "delete from tb_card_para where fcmpno='" + wxzbh.Trim + "' and fparatype='会员消费回复' and fparaname in('经销商','累计消费','产生积分','累计积分','日期')"
+                    subExcuteSQL(strDefaultSql)
                 End If
             Catch ex As Exception
                 Throw New AlterDatabaseException("删除原始会员消费回复模版参数失败!", ex)
@@ -2667,8 +2667,8 @@ Public Module modIC
             Try
                 strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='积分升级回复' and fparaname in('原卡','升级卡','所需积分') "
                 If CInt(GetScalar(strSql)) > 0 Then
-                    str2 = "delete from tb_card_para where fcmpno='" + wxzbh.Trim + "' and fparatype='积分升级回复' and fparaname in('原卡','升级卡','所需积分')"
-                    subExcuteSQL(str2)
+                    strDefaultSql = "delete from tb_card_para where fcmpno='" + wxzbh.Trim + "' and fparatype='积分升级回复' and fparaname in('原卡','升级卡','所需积分')"
+                    subExcuteSQL(strDefaultSql)
                 End If
             Catch ex As Exception
                 Throw New AlterDatabaseException("删除原始积分升级回复模版参数失败!", ex)
@@ -2676,8 +2676,8 @@ Public Module modIC
             Try
                 strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='积分到期短信' and fparaname in('原卡','可用积分','日期') "
                 If CInt(GetScalar(strSql)) > 0 Then
-                    str2 = "delete from tb_card_para where fcmpno='" + wxzbh.Trim + "' and fparatype='积分到期短信' and fparaname in('原卡','可用积分','日期')"
-                    subExcuteSQL(str2)
+                    strDefaultSql = "delete from tb_card_para where fcmpno='" + wxzbh.Trim + "' and fparatype='积分到期短信' and fparaname in('原卡','可用积分','日期')"
+                    subExcuteSQL(strDefaultSql)
                 End If
             Catch ex As Exception
                 Throw New AlterDatabaseException("删除原始积分到期短信模版参数失败!", ex)
@@ -2686,118 +2686,118 @@ Public Module modIC
             ' that are missing.
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='会员新入会' and fparaname='入会日期' "
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('会员新入会','入会日期','01','%rq%','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('会员新入会','入会日期','01','%rq%','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='会员新入会' and fparaname='会员卡级别' "
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('会员新入会','会员卡级别','02','%yk%','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('会员新入会','会员卡级别','02','%yk%','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='会员结算' and fparaname='网点' "
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('会员结算','网点','01','%jxs%','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('会员结算','网点','01','%jxs%','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='会员结算' and fparaname='累计消费' "
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('会员结算','累计消费','02','%ljxf%','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('会员结算','累计消费','02','%ljxf%','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='会员结算' and fparaname='产生积分' "
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('会员结算','产生积分','03','%csjf%','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('会员结算','产生积分','03','%csjf%','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='会员结算' and fparaname='累计积分' "
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('会员结算','累计积分','04','%ljjf%','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('会员结算','累计积分','04','%ljjf%','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='会员结算' and fparaname='结算日期' "
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('会员结算','结算日期','05','%rq%','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('会员结算','结算日期','05','%rq%','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='会员升级' and fparaname='旧卡级别' "
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('会员升级','旧卡级别','01','%yk%','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('会员升级','旧卡级别','01','%yk%','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='会员升级' and fparaname='新卡级别' "
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('会员升级','新卡级别','02','%sjk%','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('会员升级','新卡级别','02','%sjk%','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='会员升级' and fparaname='所需积分' "
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('会员升级','所需积分','03','%sxjf%','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('会员升级','所需积分','03','%sxjf%','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='积分到期' and fparaname='会员卡级别' "
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('积分到期','会员卡级别','01',' %yk%','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('积分到期','会员卡级别','01',' %yk%','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='积分到期' and fparaname='累计积分' "
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('积分到期','累计积分','02','%ljjf%','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('积分到期','累计积分','02','%ljjf%','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='积分到期' and fparaname='到期积分' "
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('积分到期','到期积分','03','%csjf%','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('积分到期','到期积分','03','%csjf%','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='积分到期' and fparaname='到期时间' "
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('积分到期','到期时间','04','%rq%','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('积分到期','到期时间','04','%rq%','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='工时券到期' and fparaname='会员卡级别' "
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('工时券到期','会员卡级别','01',' %yk%','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('工时券到期','会员卡级别','01',' %yk%','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='工时券到期' and fparaname='累计工时券' "
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('工时券到期','累计工时券','02','%ljjf%','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('工时券到期','累计工时券','02','%ljjf%','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='工时券到期' and fparaname='到期工时券' "
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('工时券到期','到期工时券','03','%csjf%','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('工时券到期','到期工时券','03','%csjf%','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='工时券到期' and fparaname='到期时间' "
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('工时券到期','到期时间','04','%rq%','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('工时券到期','到期时间','04','%rq%','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='代金券到期' and fparaname='会员卡级别' "
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('代金券到期','会员卡级别','01',' %yk%','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('代金券到期','会员卡级别','01',' %yk%','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='代金券到期' and fparaname='累计代金券' "
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('代金券到期','累计代金券','02','%ljjf%','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('代金券到期','累计代金券','02','%ljjf%','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='代金券到期' and fparaname='到期代金券' "
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('代金券到期','到期代金券','03','%csjf%','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('代金券到期','到期代金券','03','%csjf%','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='代金券到期' and fparaname='到期时间' "
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('代金券到期','到期时间','04','%rq%','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('代金券到期','到期时间','04','%rq%','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
             strSql = "select count(*) from tb_card_para with(nolock) where fcmpno='" + wxzbh.Trim + "' and fparatype='生日祝福' and fparaname='生日日期' "
             If CInt(GetScalar(strSql)) = 0 Then
-                str2 = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('生日祝福','生日日期','01','%rq%','" + wxzbh.Trim + "')" & vbCrLf
-                subExcuteSQL(str2)
+                strDefaultSql = "insert into tb_card_para (fparatype,fparaname,forder,fremark,fcmpno) values  ('生日祝福','生日日期','01','%rq%','" + wxzbh.Trim + "')" & vbCrLf
+                subExcuteSQL(strDefaultSql)
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
