@@ -493,10 +493,10 @@ namespace VALRABEX
                 string st_DISTRICT = "";
                 for (int i = 0; i < dataTable.Rows.Count; i++)
                 {
-                    st_YB_CODE = dataTable.Rows[i]["zip_code"] == null ? "" : dataTable.Rows[i]["zip_code"].ToString().Trim().ToString().Trim();
-                    st_OWNER_NO = dataTable.Rows[i]["owner_no"] == null ? "" : dataTable.Rows[i]["owner_no"].ToString().Trim().ToString().Trim();
-                    st_VIN = dataTable.Rows[i]["vin"] == null ? "" : dataTable.Rows[i]["vin"].ToString().Trim().ToString().Trim();
-                    st_LICENSE = dataTable.Rows[i]["license"] == null ? "" : dataTable.Rows[i]["license"].ToString().Trim().ToString().Trim();
+                    st_YB_CODE = dataTable.Rows[i]["zip_code"] == null ? "" : dataTable.Rows[i]["zip_code"].ToString().Trim();
+                    st_OWNER_NO = dataTable.Rows[i]["owner_no"] == null ? "" : dataTable.Rows[i]["owner_no"].ToString().Trim();
+                    st_VIN = dataTable.Rows[i]["vin"] == null ? "" : dataTable.Rows[i]["vin"].ToString().Trim();
+                    st_LICENSE = dataTable.Rows[i]["license"] == null ? "" : dataTable.Rows[i]["license"].ToString().Trim();
                     if (st_LICENSE.Trim() == "")
                     {
                         if (st_VIN.Length >= 7)
@@ -508,45 +508,45 @@ namespace VALRABEX
                             st_LICENSE = st_VIN;
                         }
                     }
-                    st_ENGINE_NO = dataTable.Rows[i]["engine_no"] == null ? "" : dataTable.Rows[i]["engine_no"].ToString().Trim().ToString().Trim();
-                    st_WRT_BEGIN_DATE = dataTable.Rows[i]["wrt_begin_date"] == null ? "" : dataTable.Rows[i]["wrt_begin_date"].ToString().Trim().ToString().Trim();
+                    st_ENGINE_NO = dataTable.Rows[i]["engine_no"] == null ? "" : dataTable.Rows[i]["engine_no"].ToString().Trim();
+                    st_WRT_BEGIN_DATE = dataTable.Rows[i]["wrt_begin_date"] == null ? "" : dataTable.Rows[i]["wrt_begin_date"].ToString().Trim();
                     if (st_WRT_BEGIN_DATE == "")
                     {
                         st_WRT_BEGIN_DATE = "1900-01-01";
                     }
-                    st_LICENSE_DATE = dataTable.Rows[i]["license_date"] == null ? "" : dataTable.Rows[i]["license_date"].ToString().Trim().ToString().Trim();
+                    st_LICENSE_DATE = dataTable.Rows[i]["license_date"] == null ? "" : dataTable.Rows[i]["license_date"].ToString().Trim();
                     if (st_LICENSE_DATE == "")
                     {
                         st_LICENSE_DATE = "1900-01-01";
                     }
                     st_VEHICLE_PROPERTY = "私家车";
-                    st_INSURANCE_END_DATE = dataTable.Rows[i]["insurance_end_date"] == null ? "" : dataTable.Rows[i]["insurance_end_date"].ToString().Trim().ToString().Trim();
+                    st_INSURANCE_END_DATE = dataTable.Rows[i]["insurance_end_date"] == null ? "" : dataTable.Rows[i]["insurance_end_date"].ToString().Trim();
                     if (st_INSURANCE_END_DATE == "")
                     {
                         st_INSURANCE_END_DATE = "1900-01-01";
                     }
-                    st_MODEL = dataTable.Rows[i]["model"] == null ? "" : dataTable.Rows[i]["model"].ToString().Trim().ToString().Trim();
+                    st_MODEL = dataTable.Rows[i]["model"] == null ? "" : dataTable.Rows[i]["model"].ToString().Trim();
                     if (!string.IsNullOrEmpty(st_MODEL))
                     {
                         st_MODEL = modelTable.Select("MODEL_CODE='" + st_MODEL + "'")[0]["CHINESE_NAME"].ToString().Trim();
                     }
-                    st_OWNER_NAME = dataTable.Rows[i]["owner_name"] == null ? "" : dataTable.Rows[i]["owner_name"].ToString().Trim().ToString().Trim();
-                    st_PHONE = dataTable.Rows[i]["contactor_phone"] == null ? "" : dataTable.Rows[i]["contactor_phone"].ToString().Trim().ToString().Trim();
-                    st_MOBILE = dataTable.Rows[i]["contactor_mobile"] == null ? "" : dataTable.Rows[i]["contactor_mobile"].ToString().Trim().ToString().Trim();
-                    st_OWNER_CREDIT = dataTable.Rows[i]["owner_credit"] == null ? "" : dataTable.Rows[i]["owner_credit"].ToString().Trim().ToString().Trim();
-                    st_ADDRESS = dataTable.Rows[i]["contactor_address"] == null ? "" : dataTable.Rows[i]["contactor_address"].ToString().Trim().ToString().Trim();
-                    st_CONTACTOR_NAME = dataTable.Rows[i]["contactor_name"] == null ? "" : dataTable.Rows[i]["contactor_name"].ToString().Trim().ToString().Trim();
-                    st_SERIES_NAME = dataTable.Rows[i]["series"] == null ? "" : dataTable.Rows[i]["series"].ToString().Trim().ToString().Trim();
+                    st_OWNER_NAME = dataTable.Rows[i]["owner_name"] == null ? "" : dataTable.Rows[i]["owner_name"].ToString().Trim();
+                    st_PHONE = dataTable.Rows[i]["contactor_phone"] == null ? "" : dataTable.Rows[i]["contactor_phone"].ToString().Trim();
+                    st_MOBILE = dataTable.Rows[i]["contactor_mobile"] == null ? "" : dataTable.Rows[i]["contactor_mobile"].ToString().Trim();
+                    st_OWNER_CREDIT = dataTable.Rows[i]["owner_credit"] == null ? "" : dataTable.Rows[i]["owner_credit"].ToString().Trim();
+                    st_ADDRESS = dataTable.Rows[i]["contactor_address"] == null ? "" : dataTable.Rows[i]["contactor_address"].ToString().Trim();
+                    st_CONTACTOR_NAME = dataTable.Rows[i]["contactor_name"] == null ? "" : dataTable.Rows[i]["contactor_name"].ToString().Trim();
+                    st_SERIES_NAME = dataTable.Rows[i]["series"] == null ? "" : dataTable.Rows[i]["series"].ToString().Trim();
                     if (!string.IsNullOrEmpty(st_SERIES_NAME))
                     {
                         st_SERIES_NAME = seriesTable.Select("SERIES_CODE='" + st_SERIES_NAME + "'")[0]["CHINESE_NAME"].ToString().Trim();
                     }
-                    st_BRAND_NAME = dataTable.Rows[i]["brand"] == null ? "" : dataTable.Rows[i]["brand"].ToString().Trim().ToString().Trim();
+                    st_BRAND_NAME = dataTable.Rows[i]["brand"] == null ? "" : dataTable.Rows[i]["brand"].ToString().Trim();
                     if (!string.IsNullOrEmpty(st_BRAND_NAME))
                     {
                         st_BRAND_NAME = brandTable.Select("BRAND_CODE='" + st_BRAND_NAME + "'")[0]["CHINESE_NAME"].ToString().Trim();
                     }
-                    st_CREATE_DATE = dataTable.Rows[i]["create_date"] == null ? "" : dataTable.Rows[i]["create_date"].ToString().Trim().ToString().Trim();
+                    st_CREATE_DATE = dataTable.Rows[i]["create_date"] == null ? "" : dataTable.Rows[i]["create_date"].ToString().Trim();
                     if (st_CREATE_DATE == "")
                     {
                         st_CREATE_DATE = "1900-01-01";
@@ -676,21 +676,21 @@ namespace VALRABEX
                 string st_BALNCE_NO = string.Empty;
                 for (int i = 0; i < dataTable.Rows.Count; i++)
                 {
-                    st_LICENSE = dataTable.Rows[i]["license"] == null ? "" : dataTable.Rows[i]["license"].ToString().Trim().ToString().Trim();
-                    st_RO_NO = dataTable.Rows[i]["ro_No"] == null ? "" : dataTable.Rows[i]["ro_No"].ToString().Trim().ToString().Trim();
-                    st_VIN = dataTable.Rows[i]["vin"] == null ? "" : dataTable.Rows[i]["vin"].ToString().Trim().ToString().Trim();
-                    st_OWNER_NAME = dataTable.Rows[i]["owner_Name"] == null ? "" : dataTable.Rows[i]["owner_Name"].ToString().Trim().ToString().Trim();
-                    st_REPAIR_TYPE = dataTable.Rows[i]["repair_Type"] == null ? "" : dataTable.Rows[i]["repair_Type"].ToString().Trim().ToString().Trim();
+                    st_LICENSE = dataTable.Rows[i]["license"] == null ? "" : dataTable.Rows[i]["license"].ToString().Trim();
+                    st_RO_NO = dataTable.Rows[i]["ro_No"] == null ? "" : dataTable.Rows[i]["ro_No"].ToString().Trim();
+                    st_VIN = dataTable.Rows[i]["vin"] == null ? "" : dataTable.Rows[i]["vin"].ToString().Trim();
+                    st_OWNER_NAME = dataTable.Rows[i]["owner_Name"] == null ? "" : dataTable.Rows[i]["owner_Name"].ToString().Trim();
+                    st_REPAIR_TYPE = dataTable.Rows[i]["repair_Type"] == null ? "" : dataTable.Rows[i]["repair_Type"].ToString().Trim();
                     if (!string.IsNullOrEmpty(st_REPAIR_TYPE))
                     {
                         st_REPAIR_TYPE = wxlx.Select("REPAIR_TYPE_CODE='" + st_REPAIR_TYPE + "'")[0]["REPAIR_TYPE_NAME"].ToString().Trim();
                     }
-                    st_REPAIR_PART_AMOUNT = PublicClass.StringToDecimal(dataTable.Rows[i]["repair_Part_Amount"] == null ? "" : dataTable.Rows[i]["repair_Part_Amount"].ToString().Trim().ToString().Trim(), 2).ToString("F2");
-                    st_LABOUR_AMOUNT = PublicClass.StringToDecimal(dataTable.Rows[i]["labour_Amount"] == null ? "" : dataTable.Rows[i]["labour_Amount"].ToString().Trim().ToString().Trim(), 2).ToString("F2");
-                    st_SALE_PART_AMOUNT = PublicClass.StringToDecimal(dataTable.Rows[i]["sale_Part_Amount"] == null ? "" : dataTable.Rows[i]["sale_Part_Amount"].ToString().Trim().ToString().Trim(), 2).ToString("F2");
-                    st_TOTAL_AMOUNT = PublicClass.StringToDecimal(dataTable.Rows[i]["total_Amount"] == null ? "" : dataTable.Rows[i]["total_Amount"].ToString().Trim().ToString().Trim(), 2).ToString("F2");
-                    st_BALANCE_TIME = dataTable.Rows[i]["balance_Time"] == null ? "" : dataTable.Rows[i]["balance_Time"].ToString().Trim().ToString().Trim();
-                    st_BALNCE_NO = dataTable.Rows[i]["balance_No"] == null ? "" : dataTable.Rows[i]["balance_No"].ToString().Trim().ToString().Trim();
+                    st_REPAIR_PART_AMOUNT = PublicClass.StringToDecimal(dataTable.Rows[i]["repair_Part_Amount"] == null ? "" : dataTable.Rows[i]["repair_Part_Amount"].ToString().Trim(), 2).ToString("F2");
+                    st_LABOUR_AMOUNT = PublicClass.StringToDecimal(dataTable.Rows[i]["labour_Amount"] == null ? "" : dataTable.Rows[i]["labour_Amount"].ToString().Trim(), 2).ToString("F2");
+                    st_SALE_PART_AMOUNT = PublicClass.StringToDecimal(dataTable.Rows[i]["sale_Part_Amount"] == null ? "" : dataTable.Rows[i]["sale_Part_Amount"].ToString().Trim(), 2).ToString("F2");
+                    st_TOTAL_AMOUNT = PublicClass.StringToDecimal(dataTable.Rows[i]["total_Amount"] == null ? "" : dataTable.Rows[i]["total_Amount"].ToString().Trim(), 2).ToString("F2");
+                    st_BALANCE_TIME = dataTable.Rows[i]["balance_Time"] == null ? "" : dataTable.Rows[i]["balance_Time"].ToString().Trim();
+                    st_BALNCE_NO = dataTable.Rows[i]["balance_No"] == null ? "" : dataTable.Rows[i]["balance_No"].ToString().Trim();
                     DataRow row = result.NewRow();
                     row["fpzh"] = st_LICENSE;
                     row["fwtsh"] = st_RO_NO;
@@ -754,12 +754,12 @@ namespace VALRABEX
                 string st_REPAIR_TYPE = "";
                 for (int i = 0; i < set.Tables["TT_BALANCE_LABOUR"].Rows.Count; i++)
                 {
-                    st_LABOUR_CODE = set.Tables["TT_BALANCE_LABOUR"].Rows[i]["SGM_LABOUR_CODE"] == null ? "" : set.Tables["TT_BALANCE_LABOUR"].Rows[i]["SGM_LABOUR_CODE"].ToString().Trim().ToString().Trim();
-                    st_LABOUR_NAME = set.Tables["TT_BALANCE_LABOUR"].Rows[i]["LOCAL_LABOUR_NAME"] == null ? "" : set.Tables["TT_BALANCE_LABOUR"].Rows[i]["LOCAL_LABOUR_NAME"].ToString().Trim().ToString().Trim();
-                    st_ITEM_PRICE = PublicClass.StringToDecimal(set.Tables["TT_BALANCE_LABOUR"].Rows[i]["ITEM_PRICE"] == null ? "" : set.Tables["TT_BALANCE_LABOUR"].Rows[i]["ITEM_PRICE"].ToString().Trim().ToString().Trim(), 2).ToString("F2");
-                    st_LABOUR_HOUR = PublicClass.StringToDecimal(set.Tables["TT_BALANCE_LABOUR"].Rows[i]["STD_LABOUR_HOUR"] == null ? "" : set.Tables["TT_BALANCE_LABOUR"].Rows[i]["STD_LABOUR_HOUR"].ToString().Trim().ToString().Trim(), 2).ToString("F2");
-                    st_LABOUR_AMOUNT = PublicClass.StringToDecimal(set.Tables["TT_BALANCE_LABOUR"].Rows[i]["LABOUR_AMOUNT"] == null ? "" : set.Tables["TT_BALANCE_LABOUR"].Rows[i]["LABOUR_AMOUNT"].ToString().Trim().ToString().Trim(), 2).ToString("F2");
-                    st_LABOUR_AMOUNT1 = PublicClass.StringToDecimal(set.Tables["TT_BALANCE_LABOUR"].Rows[i]["LABOUR_AMOUNT"] == null ? "" : set.Tables["TT_BALANCE_LABOUR"].Rows[i]["LABOUR_AMOUNT"].ToString().Trim().ToString().Trim(), 2).ToString("F2");
+                    st_LABOUR_CODE = set.Tables["TT_BALANCE_LABOUR"].Rows[i]["SGM_LABOUR_CODE"] == null ? "" : set.Tables["TT_BALANCE_LABOUR"].Rows[i]["SGM_LABOUR_CODE"].ToString().Trim();
+                    st_LABOUR_NAME = set.Tables["TT_BALANCE_LABOUR"].Rows[i]["LOCAL_LABOUR_NAME"] == null ? "" : set.Tables["TT_BALANCE_LABOUR"].Rows[i]["LOCAL_LABOUR_NAME"].ToString().Trim();
+                    st_ITEM_PRICE = PublicClass.StringToDecimal(set.Tables["TT_BALANCE_LABOUR"].Rows[i]["ITEM_PRICE"] == null ? "" : set.Tables["TT_BALANCE_LABOUR"].Rows[i]["ITEM_PRICE"].ToString().Trim(), 2).ToString("F2");
+                    st_LABOUR_HOUR = PublicClass.StringToDecimal(set.Tables["TT_BALANCE_LABOUR"].Rows[i]["STD_LABOUR_HOUR"] == null ? "" : set.Tables["TT_BALANCE_LABOUR"].Rows[i]["STD_LABOUR_HOUR"].ToString().Trim(), 2).ToString("F2");
+                    st_LABOUR_AMOUNT = PublicClass.StringToDecimal(set.Tables["TT_BALANCE_LABOUR"].Rows[i]["LABOUR_AMOUNT"] == null ? "" : set.Tables["TT_BALANCE_LABOUR"].Rows[i]["LABOUR_AMOUNT"].ToString().Trim(), 2).ToString("F2");
+                    st_LABOUR_AMOUNT1 = PublicClass.StringToDecimal(set.Tables["TT_BALANCE_LABOUR"].Rows[i]["LABOUR_AMOUNT"] == null ? "" : set.Tables["TT_BALANCE_LABOUR"].Rows[i]["LABOUR_AMOUNT"].ToString().Trim(), 2).ToString("F2");
                     DataRow row = result.NewRow();
                     row["fsel"] = st_SEL;
                     row["fgwh"] = st_LABOUR_CODE;
@@ -821,13 +821,13 @@ namespace VALRABEX
                 string st_REPAIR_TYPE = "";
                 for (int i = 0; i < set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows.Count; i++)
                 {
-                    st_STORAGE_CODE = set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["STORAGE_CODE"] == null ? "" : set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["STORAGE_CODE"].ToString().Trim().ToString().Trim();
-                    st_PART_NO = set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["PART_NO"] == null ? "" : set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["PART_NO"].ToString().Trim().ToString().Trim();
-                    st_PART_NAME = set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["PART_NAME"] == null ? "" : set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["PART_NAME"].ToString().Trim().ToString().Trim();
-                    st_PART_QUANTITY = PublicClass.StringToDecimal(set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["PART_QUANTITY"] == null ? "" : set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["PART_QUANTITY"].ToString().Trim().ToString().Trim(), 2).ToString("F2");
-                    st_PART_SALE_PRICE = PublicClass.StringToDecimal(set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["PART_SALE_PRICE"] == null ? "" : set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["PART_SALE_PRICE"].ToString().Trim().ToString().Trim(), 2).ToString("F2");
-                    st_PART_SALE_AMOUNT = PublicClass.StringToDecimal(set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["PART_SALE_AMOUNT"] == null ? "" : set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["PART_SALE_AMOUNT"].ToString().Trim().ToString().Trim(), 2).ToString("F2");
-                    st_PART_SALE_AMOUNT1 = PublicClass.StringToDecimal(set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["PART_SALE_AMOUNT"] == null ? "" : set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["PART_SALE_AMOUNT"].ToString().Trim().ToString().Trim(), 2).ToString("F2");
+                    st_STORAGE_CODE = set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["STORAGE_CODE"] == null ? "" : set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["STORAGE_CODE"].ToString().Trim();
+                    st_PART_NO = set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["PART_NO"] == null ? "" : set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["PART_NO"].ToString().Trim();
+                    st_PART_NAME = set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["PART_NAME"] == null ? "" : set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["PART_NAME"].ToString().Trim();
+                    st_PART_QUANTITY = PublicClass.StringToDecimal(set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["PART_QUANTITY"] == null ? "" : set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["PART_QUANTITY"].ToString().Trim(), 2).ToString("F2");
+                    st_PART_SALE_PRICE = PublicClass.StringToDecimal(set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["PART_SALE_PRICE"] == null ? "" : set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["PART_SALE_PRICE"].ToString().Trim(), 2).ToString("F2");
+                    st_PART_SALE_AMOUNT = PublicClass.StringToDecimal(set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["PART_SALE_AMOUNT"] == null ? "" : set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["PART_SALE_AMOUNT"].ToString().Trim(), 2).ToString("F2");
+                    st_PART_SALE_AMOUNT1 = PublicClass.StringToDecimal(set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["PART_SALE_AMOUNT"] == null ? "" : set.Tables["TT_BALANCE_REPAIR_PARTS"].Rows[i]["PART_SALE_AMOUNT"].ToString().Trim(), 2).ToString("F2");
                     DataRow row = result.NewRow();
                     row["fsel"] = st_SEL;
                     row["fckdm"] = st_STORAGE_CODE;
