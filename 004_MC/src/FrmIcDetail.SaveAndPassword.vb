@@ -330,14 +330,13 @@ Partial Public Class FrmIcDetail
                 MsgBox("密码录入器COM端口设置不正确!", vbCritical + vbOKOnly, "系统提示")
                 Exit Sub
             End If
-            Dim strOPwd1 As String = strOPwd
-            If strPwd.Trim <> strOPwd1.Trim Then
+            If strPwd.Trim <> strOPwd.Trim Then
                 MsgBox("两次输入密码不一致,请用户重新输入!", vbCritical + vbOKOnly, "系统提示")
                 Exit Sub
             End If
             ' The password is only written to the box when both entries match. It is saved only
             ' when Save is pressed.
-            txtCsxfPwd.Text = strOPwd1.Trim
+            txtCsxfPwd.Text = strOPwd.Trim
         Catch ex As Exception
             strRead.Close()
         End Try
