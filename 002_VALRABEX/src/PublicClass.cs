@@ -307,7 +307,7 @@ namespace VALRABEX
                 {
                     // Known error codes map to specific messages. Any other code gives the general
                     // failure text.
-                    resultCode = doc.SelectSingleNode("response/errorcode").InnerText == null ? "" : doc.SelectSingleNode("response/errorcode").InnerText.ToString().Trim();
+                    resultCode = doc.SelectSingleNode("response/errorcode").InnerText == null ? "" : doc.SelectSingleNode("response/errorcode").InnerText.Trim();
                     if (resultCode == "-6002")
                     {
                         return "登录失败,用户或密码为空,请注册DMS";

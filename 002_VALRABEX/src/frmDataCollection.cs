@@ -572,7 +572,7 @@ namespace VALRABEX
                 }
                 else
                 {
-                    string errorcode = (xmlDoc.SelectSingleNode("response/errorcode").InnerText == null ? "" : xmlDoc.SelectSingleNode("response/errorcode").InnerText.ToString().Trim());
+                    string errorcode = (xmlDoc.SelectSingleNode("response/errorcode").InnerText == null ? "" : xmlDoc.SelectSingleNode("response/errorcode").InnerText.Trim());
                     if (errorcode == "-6002")
                     {
                         this.lblStatus.Text = "fail:用户或密码为空,点击【设置DMS信息】按钮重新设置";
@@ -2176,7 +2176,7 @@ namespace VALRABEX
                     {
                         if (matchtable && line.Trim() != "")
                         {
-                            strSql1.AppendLine("[" + line.Split('=')[0].ToString().Trim() + "] [varchar](" + line.Split('=')[1].ToString().Trim() + ") not null default(''),");
+                            strSql1.AppendLine("[" + line.Split('=')[0].Trim() + "] [varchar](" + line.Split('=')[1].Trim() + ") not null default(''),");
                         }
                         if (line.ToUpper().ToString().Trim() == "[" + table.ToUpper().ToString().Trim() + "]")
                         {

@@ -33,7 +33,7 @@ namespace SendMessage
 
             if (!string.IsNullOrEmpty(rq))
             {
-                strDate =Convert.ToDateTime(rq).GetDateTimeFormats('D')[0].ToString();
+                strDate =Convert.ToDateTime(rq).GetDateTimeFormats('D')[0];
             }
             strContent = Content.Replace("%rq%", strDate).Replace("%jxs%", jxs).Replace("%ljxf%", ljxf).Replace("%csjf%", csjf).Replace("%ljjf%", ljjf).Replace("%yk%", yk).Replace("%sjk%", sjk).Replace("%sxjf%", sxjf).Replace(",", "，");
             return strContent;
