@@ -2967,7 +2967,6 @@ Public Module modIC
         Dim n As Integer
         Dim newPrice As Double = 0, newQty As Double = 0, oldQty As Double = 0, oldValue As Double = 0
         Dim str As String = "", strType As String = "", strName As String = "", newValue As Double = 0
-        Dim str1 As String = ""
         Dim strCount As Double
         strIcCard = SqlText(strIcCard)
         strDjh = SqlText(strDjh)
