@@ -10,8 +10,8 @@ Public Class FrmIcDepositRegisterMx
     ''' Taken once when the form is built, not when it loads.
     ''' </summary>
     Private dtToday As Date = Now
-    Private strUser As String = gPara.gstrUserName.ToString.Trim
-    Private strCmpno As String = gPara.gstrSSTCODE.ToString.Trim
+    Private strUser As String = gPara.gstrUserName.Trim
+    Private strCmpno As String = gPara.gstrSSTCODE.Trim
     Private dstmp As DataSet
     Private strSuccFlag As String = "T"       '更新标志
     Private strClass As String = ""           '会员级别
@@ -210,7 +210,7 @@ Public Class FrmIcDepositRegisterMx
                 dblNowPoint = dblNowPoint + CDbl(drArr(inti)("fqty").ToString.Trim) * CDbl(drArr(inti)("fprice").ToString.Trim)
             Next
         End If
-        strWritePoint = CStr(dblNowPoint * 100).ToString.Trim
+        strWritePoint = CStr(dblNowPoint * 100).Trim
         TxtJf.Text = CStr(dblPoint)
         TxtJf2.Text = CStr(dblNowPoint)
         TxtAddJf.Text = CStr(dblNowPoint - dblPoint)
@@ -221,7 +221,7 @@ Public Class FrmIcDepositRegisterMx
                 dblNowMoney = dblNowMoney + CDbl(drArr(inti)("fprice").ToString.Trim) * CDbl(drArr(inti)("fqty").ToString.Trim)
             Next
         End If
-        strWriteMoney = CStr(dblNowMoney * 100).ToString.Trim
+        strWriteMoney = CStr(dblNowMoney * 100).Trim
         TxtJe.Text = CStr(dblMoney)
         TxtJe2.Text = CStr(dblNowMoney)
         TxtAddJe.Text = CStr(dblNowMoney - dblMoney)
@@ -232,7 +232,7 @@ Public Class FrmIcDepositRegisterMx
                 dblNowGsMoney = dblNowGsMoney + CDbl(drArr(inti)("fprice").ToString.Trim) * CDbl(drArr(inti)("fqty").ToString.Trim)
             Next
         End If
-        strWriteGSQ = CStr(dblNowGsMoney * 100).ToString.Trim
+        strWriteGSQ = CStr(dblNowGsMoney * 100).Trim
         TxtGsq.Text = CStr(dblGsMoney)
         TxtGsq2.Text = CStr(dblNowGsMoney)
         TxtAddGsq.Text = CStr(dblNowGsMoney - dblGsMoney)
@@ -243,7 +243,7 @@ Public Class FrmIcDepositRegisterMx
                 dblNowDjMoney = dblNowDjMoney + CDbl(drArr(inti)("fprice").ToString.Trim) * CDbl(drArr(inti)("fqty").ToString.Trim)
             Next
         End If
-        strWriteDJQ = CStr(dblNowDjMoney * 100).ToString.Trim
+        strWriteDJQ = CStr(dblNowDjMoney * 100).Trim
         TxtDjq.Text = CStr(dblDjMoney)
         TxtDjq2.Text = CStr(dblNowDjMoney)
         TxtAddDjq.Text = CStr(dblNowDjMoney - dblDjMoney)
@@ -380,7 +380,7 @@ Public Class FrmIcDepositRegisterMx
         End If
 
         ' The value is kept in hundredths as text, so 200 becomes "20000".
-        strWritePoint = CStr(dblNowPoint * 100).ToString.Trim
+        strWritePoint = CStr(dblNowPoint * 100).Trim
         TxtJf.Text = CStr(dblPoint)
         TxtJf2.Text = CStr(dblNowPoint)
         TxtAddJf.Text = CStr(dblNowPoint - dblPoint)
@@ -392,7 +392,7 @@ Public Class FrmIcDepositRegisterMx
             Next
         End If
 
-        strWriteMoney = CStr(dblNowMoney * 100).ToString.Trim
+        strWriteMoney = CStr(dblNowMoney * 100).Trim
         TxtJe.Text = CStr(dblMoney)
         TxtJe2.Text = CStr(dblNowMoney)
         TxtAddJe.Text = CStr(dblNowMoney - dblMoney)
@@ -404,7 +404,7 @@ Public Class FrmIcDepositRegisterMx
             Next
         End If
 
-        strWriteGSQ = CStr(dblNowGsMoney * 100).ToString.Trim
+        strWriteGSQ = CStr(dblNowGsMoney * 100).Trim
         TxtGsq.Text = CStr(dblGsMoney)
         TxtGsq2.Text = CStr(dblNowGsMoney)
         TxtAddGsq.Text = CStr(dblNowGsMoney - dblGsMoney)
@@ -416,7 +416,7 @@ Public Class FrmIcDepositRegisterMx
             Next
         End If
 
-        strWriteDJQ = CStr(dblNowDjMoney * 100).ToString.Trim
+        strWriteDJQ = CStr(dblNowDjMoney * 100).Trim
         TxtDjq.Text = CStr(dblDjMoney)
         TxtDjq2.Text = CStr(dblNowDjMoney)
         TxtAddDjq.Text = CStr(dblNowDjMoney - dblDjMoney)

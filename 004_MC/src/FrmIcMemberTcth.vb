@@ -130,7 +130,7 @@ Public Class FrmIcMemberTcth
     End Sub
 
     Private Function get_cardInfo(ByVal strCardPara As String) As Boolean
-        sql = " select * from tb_card_member where fmcardno='" & Replace(strCardPara, "'", "''") & "' and fcmpno='" & gPara.gstrSSTCODE.ToString.Trim & "'"
+        sql = " select * from tb_card_member where fmcardno='" & Replace(strCardPara, "'", "''") & "' and fcmpno='" & gPara.gstrSSTCODE.Trim & "'"
         Dim ds As DataSet
         ds = GetDataset(sql)
         If ds.Tables(0).Rows.Count = 0 Then

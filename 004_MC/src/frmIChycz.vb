@@ -8,8 +8,8 @@ Public Class frmIChycz
     Dim strPzh As String = ""
     Dim strSql As String = ""
     Dim dtToday As Date = Date.Now
-    Dim strUser As String = gPara.gstrUserName.ToString.Trim
-    Dim strCmpno As String = gPara.gstrSSTCODE.ToString.Trim
+    Dim strUser As String = gPara.gstrUserName.Trim
+    Dim strCmpno As String = gPara.gstrSSTCODE.Trim
     Dim dstmp As DataSet
     Dim strSuccFlag As String = "T" '判断查询卡信息成功标志
     Dim strClass As String = "" '卡级别

@@ -4,7 +4,7 @@ Public Class frmIcCsh
     ''' <summary>
     ''' The company code is read once, when the form is created.
     ''' </summary>
-    Dim strCmpno As String = gPara.gstrSSTCODE.ToString().Trim()
+    Dim strCmpno As String = gPara.gstrSSTCODE.Trim()
     Dim dstmp As DataSet
     Dim strMyFlag As String = ""
     Private Sub frmIcCsh_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -76,7 +76,7 @@ Public Class frmIcItemEdit
             Me.Close()
         Else
             '同一个分店的项目类别+项目名称必须是唯一的
-            strsql = "select fitemno from tb_card_item with(nolock) where fcmpno='" + SqlText(gPara.gstrSSTCODE.ToString().Trim) + "' and fitemtype='" + SqlText(Me.ckbItemType.Text) + "' and fitemname='" + SqlText(Me.txtItemName.Text.Trim) + "'"
+            strsql = "select fitemno from tb_card_item with(nolock) where fcmpno='" + SqlText(gPara.gstrSSTCODE.Trim) + "' and fitemtype='" + SqlText(Me.ckbItemType.Text) + "' and fitemname='" + SqlText(Me.txtItemName.Text.Trim) + "'"
             ' Uniqueness is checked on category plus name within this store. The item number
             ' itself comes from GetItemNo.
             ds = GetDataset(strsql)

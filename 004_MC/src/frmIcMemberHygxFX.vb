@@ -141,8 +141,8 @@ Public Partial Class frmIcMemberHygxFX
             If Pstr_CarMemberYkdc = "T" Then
                 ' This strips the card prefix. With PIcStart of length 2 and PIcLen 10, it becomes
                 ' substring(fmcardno,3,10-2), keeping characters 3 to 10.
-                strSql = "select distinct substring(a.fmcardno," & (PIcStart.Length + 1) & "," & PIcLen.ToString.Trim & "-" & CStr(PIcStart.Length).ToString.Trim & ") as fmcardno," & vbCrLf
-                strSql += "substring(a.fcardnoold," & (PIcStart.Length + 1) & "," & PIcLen.ToString.Trim & "-" & CStr(PIcStart.Length).ToString.Trim & ") as fcardnoold," & vbCrLf
+                strSql = "select distinct substring(a.fmcardno," & (PIcStart.Length + 1) & "," & PIcLen.ToString.Trim & "-" & CStr(PIcStart.Length).Trim & ") as fmcardno," & vbCrLf
+                strSql += "substring(a.fcardnoold," & (PIcStart.Length + 1) & "," & PIcLen.ToString.Trim & "-" & CStr(PIcStart.Length).Trim & ") as fcardnoold," & vbCrLf
                 strSql += "a.fclsno,b.fclsname,convert(char(10),a.fissudate,120)fissudate," & vbCrLf
                 strSql += "convert(char(10),a.fvaliddate,120)fvaliddate,case when a.ffree='T' then '是' else '' end as ffree," & vbCrLf
                 strSql += "a.fcardmoney,case when a.fdeposit='T' then '是' else '' end as fdeposit,a.fdpstmoney, " & vbCrLf
@@ -190,8 +190,8 @@ Public Partial Class frmIcMemberHygxFX
                 ' and through the member's own plate is counted once. SQL Server takes INTO only
                 ' in the first SELECT of a union, so this second part has none.
                 strSql += " union "
-                strSql += "select substring(a.fmcardno," & (PIcStart.Length + 1) & "," & PIcLen.ToString.Trim & "-" & CStr(PIcStart.Length).ToString.Trim & ") as fmcardno," & vbCrLf
-                strSql += "substring(a.fcardnoold," & (PIcStart.Length + 1) & "," & PIcLen.ToString.Trim & "-" & CStr(PIcStart.Length).ToString.Trim & ") as fcardnoold," & vbCrLf
+                strSql += "select substring(a.fmcardno," & (PIcStart.Length + 1) & "," & PIcLen.ToString.Trim & "-" & CStr(PIcStart.Length).Trim & ") as fmcardno," & vbCrLf
+                strSql += "substring(a.fcardnoold," & (PIcStart.Length + 1) & "," & PIcLen.ToString.Trim & "-" & CStr(PIcStart.Length).Trim & ") as fcardnoold," & vbCrLf
                 strSql += "a.fclsno,b.fclsname,convert(char(10),a.fissudate,120)fissudate," & vbCrLf
                 strSql += "convert(char(10),a.fvaliddate,120)fvaliddate,case when a.ffree='T' then '是' else '' end as ffree," & vbCrLf
                 strSql += "a.fcardmoney,case when a.fdeposit='T' then '是' else '' end as fdeposit,a.fdpstmoney, " & vbCrLf
@@ -220,8 +220,8 @@ Public Partial Class frmIcMemberHygxFX
                 strSql += "and d.fjsrq>='" & Me.dptrkrqB.Text & "' and d.fjsrq<'" & CDate(Me.dtprkrqE.Value.Date.AddDays(1)).ToString & "' "
                 ExecuteSQLCommand(strSql)
             Else
-                strSql = "select substring(a.fmcardno," & (PIcStart.Length + 1) & "," & PIcLen.ToString.Trim & "-" & CStr(PIcStart.Length).ToString.Trim & ") as fmcardno," & vbCrLf
-                strSql += "substring(a.fcardnoold," & (PIcStart.Length + 1) & "," & PIcLen.ToString.Trim & "-" & CStr(PIcStart.Length).ToString.Trim & ") as fcardnoold," & vbCrLf
+                strSql = "select substring(a.fmcardno," & (PIcStart.Length + 1) & "," & PIcLen.ToString.Trim & "-" & CStr(PIcStart.Length).Trim & ") as fmcardno," & vbCrLf
+                strSql += "substring(a.fcardnoold," & (PIcStart.Length + 1) & "," & PIcLen.ToString.Trim & "-" & CStr(PIcStart.Length).Trim & ") as fcardnoold," & vbCrLf
                 strSql += "a.fclsno,b.fclsname,convert(char(10),a.fissudate,120)fissudate," & vbCrLf
                 strSql += "convert(char(10),a.fvaliddate,120)fvaliddate,case when a.ffree='T' then '是' else '' end as ffree," & vbCrLf
                 strSql += "a.fcardmoney,case when a.fdeposit='T' then '是' else '' end as fdeposit,a.fdpstmoney, " & vbCrLf

@@ -184,7 +184,7 @@ Public Class FrmIcOperateGS
             ' transaction.
             strBillCode = F_CreatMaxDjh("挂失IC卡")
             subBeginTransaction()
-            Sql = "update tb_card_member set fstate='挂失' where fmcardno='" & strMcard.Replace("'", "''") & "' and fcmpno='" & gPara.gstrSSTCODE.ToString.Trim.Replace("'", "''") & "'"
+            Sql = "update tb_card_member set fstate='挂失' where fmcardno='" & strMcard.Replace("'", "''") & "' and fcmpno='" & gPara.gstrSSTCODE.Trim.Replace("'", "''") & "'"
             subExcuteSQL(Sql)
 
             Sql = "insert into Tb_card_operate(fmcardno,Foperno,Fcardnonew,Fopertype,Fdate,Fuser,Freason,fcmpno,fsxf," & vbCrLf

@@ -290,7 +290,7 @@ Public Class FrmIcOperateJG
             ' The full card number is rebuilt from the prefix and the typed digits. The state
             ' change and the operation record are written in one transaction so that they go
             ' together.
-            strSql = "update tb_card_member set fstate='正常' where fmcardno='" & PIcStart.Trim & Replace(Me.TxtJgIckh.Text, "'", "''") & "' and fcmpno='" & gPara.gstrSSTCODE.ToString.Trim & "'"
+            strSql = "update tb_card_member set fstate='正常' where fmcardno='" & PIcStart.Trim & Replace(Me.TxtJgIckh.Text, "'", "''") & "' and fcmpno='" & gPara.gstrSSTCODE.Trim & "'"
             subExcuteSQL(strSql)
 
             strSql = "insert into Tb_card_operate(fmcardno,Foperno,Fcardnonew,Fopertype,Fdate,Fuser,fcmpno,fsxf," & vbCrLf

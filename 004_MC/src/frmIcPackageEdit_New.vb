@@ -1,6 +1,6 @@
 Public Class frmIcPackageEdit_New
-    Private strUser As String = gPara.gstrUserName.ToString.Trim '当前操作员
-    Private strCmpno As String = gPara.gstrSSTCODE.ToString.Trim '店号
+    Private strUser As String = gPara.gstrUserName.Trim '当前操作员
+    Private strCmpno As String = gPara.gstrSSTCODE.Trim '店号
     Private strEditType As String = "N"   ''编辑模式(N-新增  U-修改  )
     Private strPackNo As String = ""   ''入会套餐编号
     Private dtPackagedetail As DataTable ''入会套餐内容明细表

@@ -360,7 +360,7 @@ a:
                     strSndMsg = pDSUser.Tables(0).Rows(0)("fsm").ToString.Trim
 
                     If strSndMsg <> "" Then
-                        If strSndMsg.IndexOf(gPara.gstrUserName.ToString.Trim + "|") >= 0 Then
+                        If strSndMsg.IndexOf(gPara.gstrUserName.Trim + "|") >= 0 Then
 
                             Dim dxsl As Integer
                             Dim strErr As String = ""

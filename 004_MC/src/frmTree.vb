@@ -337,7 +337,7 @@ Public Class frmTree
                 strUserID = rs.Tables(0).Rows(0)("fsm").ToString.Trim
                 ' Matches when the user name plus "|" occurs in fsm plus "|", e.g. fsm "u1|u2"
                 ' matches user "u2".
-                If (strUserID & "|").IndexOf(gPara.gstrUserName.ToString.Trim & "|") >= 0 Then
+                If (strUserID & "|").IndexOf(gPara.gstrUserName.Trim & "|") >= 0 Then
                     strDay = ary(1).ToString.Trim
                     strStartDate = GetScalar("select convert(char(10),getdate(),120)")
                     ' The window runs from today to today plus strDay, taken from the server clock
@@ -367,7 +367,7 @@ Public Class frmTree
                 rs = GetDataset("select * from " & gPara.gstrSvwName.Trim & ".dbo.tb_ywcs with(nolock) where fcsmc='套餐到期提醒'")
                 ary = rs.Tables(0).Rows(0)("fcsvalue").ToString.Trim.Split(":")
                 strUserID = rs.Tables(0).Rows(0)("fsm").ToString.Trim
-                If (strUserID & "|").IndexOf(gPara.gstrUserName.ToString.Trim & "|") >= 0 Then
+                If (strUserID & "|").IndexOf(gPara.gstrUserName.Trim & "|") >= 0 Then
                     strDay = ary(1).ToString.Trim
                     strStartDate = GetScalar("select convert(char(10),getdate(),120)")
                     strEndDate = GetScalar("select convert(char(10),dateadd(day," & strDay & ",getdate()),120)")
@@ -398,7 +398,7 @@ Public Class frmTree
                 rs = GetDataset("select * from " & gPara.gstrSvwName.Trim & ".dbo.tb_ywcs with(nolock) where fcsmc='会员生日提醒'")
                 ary = rs.Tables(0).Rows(0)("fcsvalue").ToString.Trim.Split(":")
                 strUserID = rs.Tables(0).Rows(0)("fsm").ToString.Trim
-                If (strUserID & "|").IndexOf(gPara.gstrUserName.ToString.Trim & "|") >= 0 Then
+                If (strUserID & "|").IndexOf(gPara.gstrUserName.Trim & "|") >= 0 Then
                     strDay = ary(1).ToString.Trim
                     strStartDate = GetScalar("select convert(char(10),getdate(),120)")
                     strEndDate = GetScalar("select convert(char(10),dateadd(day," & strDay & ",getdate()),120)")
@@ -447,7 +447,7 @@ Public Class frmTree
                 ' or 6th anniversary falls within the next strDays days. Older vehicles are due
                 ' every year. A 29 February date is shifted to 1 March and the count reduced by
                 ' one day, so years without that date still get a valid date string.
-                If (strUserID & "|").IndexOf(gPara.gstrUserName.ToString.Trim & "|") >= 0 And ary.Length = 5 Then
+                If (strUserID & "|").IndexOf(gPara.gstrUserName.Trim & "|") >= 0 And ary.Length = 5 Then
                     strYears = ary(1).ToString.Trim
                     strMaxTimes = ary(2).ToString.Trim
                     strDay = ary(3).ToString.Trim
@@ -486,7 +486,7 @@ Public Class frmTree
                 rs = GetDataset("select * from " & gPara.gstrSvwName.Trim & ".dbo.tb_ywcs with(nolock) where fcsmc='会员质保期提醒'")
                 ary = rs.Tables(0).Rows(0)("fcsvalue").ToString.Trim.Split(":")
                 strUserID = rs.Tables(0).Rows(0)("fsm").ToString.Trim
-                If (strUserID & "|").IndexOf(gPara.gstrUserName.ToString.Trim & "|") >= 0 Then
+                If (strUserID & "|").IndexOf(gPara.gstrUserName.Trim & "|") >= 0 Then
                     strZBNX = ary(1).ToString.Trim
                     strZBGls = ary(2).ToString.Trim
                     strDay = ary(3).ToString.Trim
@@ -522,7 +522,7 @@ Public Class frmTree
                 rs = GetDataset("select * from " & gPara.gstrSvwName.Trim & ".dbo.tb_ywcs with(nolock) where fcsmc='会员保险提醒'")
                 ary = rs.Tables(0).Rows(0)("fcsvalue").ToString.Trim.Split(":")
                 strUserID = rs.Tables(0).Rows(0)("fsm").ToString.Trim
-                If (strUserID & "|").IndexOf(gPara.gstrUserName.ToString.Trim & "|") >= 0 Then
+                If (strUserID & "|").IndexOf(gPara.gstrUserName.Trim & "|") >= 0 Then
                     strDay = ary(1).ToString.Trim
                     strStartDate = GetScalar("select convert(char(10),getdate(),120)")
                     strEndDate = GetScalar("select convert(char(10),dateadd(day," & strDay & ",getdate()),120)")
@@ -549,7 +549,7 @@ Public Class frmTree
             Try
                 rs = GetDataset("select * from " & gPara.gstrSvwName.Trim & ".dbo.tb_ywcs with(nolock) where fcsmc='会员升级提醒'")
                 strUserID = rs.Tables(0).Rows(0)("fsm").ToString.Trim
-                If (strUserID & "|").IndexOf(gPara.gstrUserName.ToString.Trim & "|") >= 0 Then
+                If (strUserID & "|").IndexOf(gPara.gstrUserName.Trim & "|") >= 0 Then
 
                     If strSql <> "" Then strSql = strSql & " union " & vbNewLine
                     strSql = strSql & "select fxh=7,frwlb='会员升级提醒  【' + ltrim(rtrim(str(count(*)))) +'】' " & vbNewLine
@@ -580,7 +580,7 @@ Public Class frmTree
                 rs = GetDataset("select * from " & gPara.gstrSvwName.Trim & ".dbo.tb_ywcs with(nolock) where fcsmc='会员流失提醒'")
                 ary = rs.Tables(0).Rows(0)("fcsvalue").ToString.Trim.Split(":")
                 strUserID = rs.Tables(0).Rows(0)("fsm").ToString.Trim
-                If (strUserID & "|").IndexOf(gPara.gstrUserName.ToString.Trim & "|") >= 0 Then
+                If (strUserID & "|").IndexOf(gPara.gstrUserName.Trim & "|") >= 0 Then
                     strDay = ary(1).ToString.Trim
                     ' Counts members whose fnewrq is strDay or more days ago. 1900-01-01 is
                     ' excluded as a no-visit value.
@@ -608,7 +608,7 @@ Public Class frmTree
                 rs = GetDataset("select * from " & gPara.gstrSvwName.Trim & ".dbo.tb_ywcs with(nolock) where fcsmc='会员首保提醒'")
                 ary = rs.Tables(0).Rows(0)("fcsvalue").ToString.Trim.Split(":")
                 strUserID = rs.Tables(0).Rows(0)("fsm").ToString.Trim
-                If (strUserID & "|").IndexOf(gPara.gstrUserName.ToString.Trim & "|") >= 0 Then
+                If (strUserID & "|").IndexOf(gPara.gstrUserName.Trim & "|") >= 0 Then
                     ' The window is flzrq between ary(2) and ary(1) days ago, e.g. "T:30:60"
                     ' selects 60 to 30 days ago. If ary(2) is smaller than ary(1), the window is
                     ' empty.

@@ -1018,7 +1018,7 @@ Public Module modIC
                 If stValue2.Trim.Length >= 11 Then
                     ' Only cards in a state other than 作废 count, so a voided number can be
                     ' issued again. The card number is quoted through SqlText.
-                    stValue = "select count(*) from tb_card_member with(nolock) where fcmpno='" + gPara.gstrSSTCODE.ToString.Trim + "' and fmcardno='" + SqlText(stValue2.Substring(0, 11)) + "' and fstate<>'作废'"
+                    stValue = "select count(*) from tb_card_member with(nolock) where fcmpno='" + gPara.gstrSSTCODE.Trim + "' and fmcardno='" + SqlText(stValue2.Substring(0, 11)) + "' and fstate<>'作废'"
                     If GetScalar(stValue) <> 0 Then
                         MsgBox("该卡在系统中已存在,请先作废!", MsgBoxStyle.Critical, "系统提示")
                         Return False
@@ -2229,7 +2229,7 @@ Public Module modIC
         Dim ds As DataSet
         Dim strSql As String = ""
         strBizType = SqlText(strBizType)
-        strSql = " select * from Tb_card_spcontrol with(nolock) where fopername='" + strBizType + "' and fcmpno='" + gPara.gstrSSTCODE.ToString.Trim + "' and fiscontrol='T'"
+        strSql = " select * from Tb_card_spcontrol with(nolock) where fopername='" + strBizType + "' and fcmpno='" + gPara.gstrSSTCODE.Trim + "' and fiscontrol='T'"
         ds = GetDataset(strSql)
         If ds.Tables(0).Rows.Count > 0 Then
             Return True

@@ -1688,17 +1688,17 @@ Module modICDB
         '-----------------------------------------------------------------------
         Try
             strSQL = "select c.Name " & vbCrLf
-            strSQL = strSQL + "From " & gPara.gstrSvwName.ToString & ".dbo.SysObjects a    " & vbCrLf
-            strSQL = strSQL + "Left Outer Join " & gPara.gstrSvwName.ToString & ".dbo.SysColumns b On a.[Id]=b.[Id]  " & vbCrLf
-            strSQL = strSQL + "Left Outer Join " & gPara.gstrSvwName.ToString & ".dbo.SysTypes c On b.xUserType=c.xUserType  " & vbCrLf
+            strSQL = strSQL + "From " & gPara.gstrSvwName & ".dbo.SysObjects a    " & vbCrLf
+            strSQL = strSQL + "Left Outer Join " & gPara.gstrSvwName & ".dbo.SysColumns b On a.[Id]=b.[Id]  " & vbCrLf
+            strSQL = strSQL + "Left Outer Join " & gPara.gstrSvwName & ".dbo.SysTypes c On b.xUserType=c.xUserType  " & vbCrLf
             strSQL += "Where a.Name='tb_ywcs' AND b.name='fcsvalue' " & vbCrLf
 
             Select Case GetScalar(strSQL)
                 Case "char"
                     strSQL = "select b.Length " & vbCrLf
-                    strSQL = strSQL + "From " & gPara.gstrSvwName.ToString & ".dbo.SysObjects a    " & vbCrLf
-                    strSQL = strSQL + "Left Outer Join " & gPara.gstrSvwName.ToString & ".dbo.SysColumns b On a.[Id]=b.[Id]  " & vbCrLf
-                    strSQL = strSQL + "Left Outer Join " & gPara.gstrSvwName.ToString & ".dbo.SysTypes c On b.xUserType=c.xUserType  " & vbCrLf
+                    strSQL = strSQL + "From " & gPara.gstrSvwName & ".dbo.SysObjects a    " & vbCrLf
+                    strSQL = strSQL + "Left Outer Join " & gPara.gstrSvwName & ".dbo.SysColumns b On a.[Id]=b.[Id]  " & vbCrLf
+                    strSQL = strSQL + "Left Outer Join " & gPara.gstrSvwName & ".dbo.SysTypes c On b.xUserType=c.xUserType  " & vbCrLf
                     strSQL += "Where a.Name='tb_ywcs' and b.name='fcsvalue' " & vbCrLf
                     If Convert.ToInt32(GetScalar(strSQL)) < 500 Then
                         strSQL = "alter table " & gPara.gstrSvwName.Trim & ".dbo.tb_ywcs alter column fcsvalue char(500) not null "
@@ -1706,9 +1706,9 @@ Module modICDB
                     End If
                 Case "varchar"
                     strSQL = "select b.Length " & vbCrLf
-                    strSQL = strSQL + "From " & gPara.gstrSvwName.ToString & ".dbo.SysObjects a    " & vbCrLf
-                    strSQL = strSQL + "Left Outer Join " & gPara.gstrSvwName.ToString & ".dbo.SysColumns b On a.[Id]=b.[Id]  " & vbCrLf
-                    strSQL = strSQL + "Left Outer Join " & gPara.gstrSvwName.ToString & ".dbo.SysTypes c On b.xUserType=c.xUserType  " & vbCrLf
+                    strSQL = strSQL + "From " & gPara.gstrSvwName & ".dbo.SysObjects a    " & vbCrLf
+                    strSQL = strSQL + "Left Outer Join " & gPara.gstrSvwName & ".dbo.SysColumns b On a.[Id]=b.[Id]  " & vbCrLf
+                    strSQL = strSQL + "Left Outer Join " & gPara.gstrSvwName & ".dbo.SysTypes c On b.xUserType=c.xUserType  " & vbCrLf
                     strSQL += "Where a.Name='tb_ywcs' and b.name='fcsvalue' " & vbCrLf
                     If Convert.ToInt32(GetScalar(strSQL)) < 500 Then
                         strSQL = "alter table " & gPara.gstrSvwName.Trim & ".dbo.tb_ywcs alter column fcsvalue varchar(500) not null "
