@@ -284,11 +284,11 @@ Partial Public Class FrmIcYwjs_WK
 
             End If
 
-            Me.txt_cardGsq.Text = CType(pNumCardGSQ, String)
-            Me.txt_cardGsqDk.Text = CType(pNumCardGSQ, String)
-            Me.txt_cardDjq.Text = CType(pNumCardDJQ, String)
-            Me.txt_CardXj.Text = CType(pNumCardJE, String)
-            Me.txt_CardJf.Text = CType(pNumCardJF_JE, String)
+            Me.txt_cardGsq.Text = pNumCardGSQ
+            Me.txt_cardGsqDk.Text = pNumCardGSQ
+            Me.txt_cardDjq.Text = pNumCardDJQ
+            Me.txt_CardXj.Text = pNumCardJE
+            Me.txt_CardJf.Text = pNumCardJF_JE
 
             Me.txtDkhj.Text = Format(Me.pNumCardGSQ + Me.pNumCardDJQ + Me.pNumCardJE + Me.pNumCardJF_JE, "###0.00")
 
