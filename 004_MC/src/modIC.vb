@@ -782,7 +782,7 @@ Public Module modIC
             MsgBox("客户积分写入失败！", MsgBoxStyle.Critical, "系统提示")
             Return False
         End If
-        dev_beep("10")
+        dev_beep(okBeepTime)
         Return True
     End Function
 #Region "修改部分IC卡初普代码"
