@@ -5,7 +5,7 @@ Partial Public Class FrmIcYwjs_WK
         ED_SKJE.Focus()
         strJssm_LP = ""
         Dim strsql As String = ""
-        Dim ActionInfo As String
+        Dim CardNum As String
         Dim yls As Double
         Dim i As Integer
         Dim j As Double = 0
@@ -27,7 +27,7 @@ Partial Public Class FrmIcYwjs_WK
         Dim colIsPtjf As String = "F"
         Dim valPtjf As Double = 0
 
-        ActionInfo = ""
+        CardNum = ""
         dblYishou = 0.0
         dblGsf = 0.0
         dblClf = 0.0
@@ -133,9 +133,9 @@ Partial Public Class FrmIcYwjs_WK
         Next
 
         '校验卡号
-        ActionInfo = PIcStart & TxtXkIckh.Text.Trim
-        If Not Me.TxtXkIckh.Text.Trim.Trim = ActionInfo.Trim.Substring(PIcStart.Trim.Length) Then
-            MsgBox("该车对应的卡号是:【" & TxtXkIckh.Text.Trim.Trim & "】,而此卡号是【" & ActionInfo.Trim.Substring(PIcStart.Trim.Length) & "】,请查看!", vbExclamation + vbDefaultButton1, "系统提示")
+        CardNum = PIcStart & TxtXkIckh.Text.Trim
+        If Not Me.TxtXkIckh.Text.Trim.Trim = CardNum.Trim.Substring(PIcStart.Trim.Length) Then
+            MsgBox("该车对应的卡号是:【" & TxtXkIckh.Text.Trim.Trim & "】,而此卡号是【" & CardNum.Trim.Substring(PIcStart.Trim.Length) & "】,请查看!", vbExclamation + vbDefaultButton1, "系统提示")
             rf_closeDevice()
             Exit Sub
         End If
@@ -156,7 +156,7 @@ Partial Public Class FrmIcYwjs_WK
                     MsgBox("本次套餐发放中,涉及到现金领取,储值消费密码未输入!", vbCritical, "系统提示")
                     Exit Sub
                 Else
-                    strsql = "select fpassword from Tb_card_member where fmcardno='" & QuoteSqlLiteral(ActionInfo) & "' and fcmpno='" & gPara.gstrSSTCODE.Trim() & "'"
+                    strsql = "select fpassword from Tb_card_member where fmcardno='" & QuoteSqlLiteral(CardNum) & "' and fcmpno='" & gPara.gstrSSTCODE.Trim() & "'"
 
                     Dim strPwTsh As String = GetScalar(strsql).ToString
 
@@ -352,7 +352,7 @@ Partial Public Class FrmIcYwjs_WK
 
             strsql = "insert into " & gPara.gstrSvwName.Trim() & ".dbo.tb_icjsxx(ickh,ickhh,icwts,icwxz,icjssj,icljfy,icsjfy,icdqjf,icsjjf,icfjsbz,"
             strsql = strsql & "icczy,fzje,fgsf,fclf,fxse,fqtf,fjsrq,fyszk,fjsdjh,fxsdjh,fkhh,fwtsh,fwxjs,fclsno)" & vbCrLf
-            strsql = strsql & "values('" & QuoteSqlLiteral(ActionInfo) & "','" & khh & "','" & QuoteSqlLiteral(txtWtsh.Text.Trim) & "','" & gPara.gstrSSTCODE.Trim & "',"
+            strsql = strsql & "values('" & QuoteSqlLiteral(CardNum) & "','" & khh & "','" & QuoteSqlLiteral(txtWtsh.Text.Trim) & "','" & gPara.gstrSSTCODE.Trim & "',"
             strsql = strsql & "getdate()," & yls.ToString.Trim & "," & dblYishou.ToString.Trim & "," & (lnNewPoint - pNumCardJF).ToString.Trim & "," & lnAddPoint.ToString.Trim & ",'F','"
             strsql = strsql & gPara.gstrUserName.Trim & "'," & dblYishou.ToString.Trim & "," & dblGsf.ToString.Trim & "," & dblClf.ToString.Trim & "," & dblXsf.ToString().Trim() & "," & dblQtf.ToString.Trim & ","
             strsql = strsql & "getdate()," & dblSkje.ToString.Trim & ",'" & QuoteSqlLiteral(txtJsdjh.Text.Trim) & "','','" & khh & "','" & QuoteSqlLiteral(txtWtsh.Text.Trim) & "','T'," & strClass & ")"
@@ -360,7 +360,7 @@ Partial Public Class FrmIcYwjs_WK
 
             strsql = "insert into Tb_card_operate(fmcardno,Foperno,Fopertype,Fdate,Fuser,fcmpno,"
             strsql = strsql & "fvaliddate,fclsno,fdjh,fpoint,fknmoney,fgsmoney,fdjmoney,fxllx,fgsf,fclf,fxse,fzje,fremark,fdpstType,ftjcs,fconsumemoney)" & vbCrLf
-            strsql = strsql & "values('" & QuoteSqlLiteral(ActionInfo) & "','" & strHyCzDjh & "','维修保养',getdate(),'" & gPara.gstrUserName.Trim & "','" & gPara.gstrSSTCODE.Trim & "','"
+            strsql = strsql & "values('" & QuoteSqlLiteral(CardNum) & "','" & strHyCzDjh & "','维修保养',getdate(),'" & gPara.gstrUserName.Trim & "','" & gPara.gstrSSTCODE.Trim & "','"
             strsql = strsql & ldValiddate.Trim & "','" & strClass.Trim & "','" & QuoteSqlLiteral(txtJsdjh.Text.Trim) & "'," & lnNewPoint.ToString.Trim & "," & lnMoney.ToString.Trim & ","
             strsql = strsql & lnGsmoney.ToString.Trim & "," & lnDjmoney.ToString.Trim & "," & "'',"
             strsql = strsql & dblGsf.ToString.Trim & "," & dblClf.ToString.Trim & "," & dblXsf.ToString.Trim & "," & dblYishou.ToString.Trim & ",'" & QuoteSqlLiteral(txtRemark.Text.Trim & "  " & strJssm_LP) & "','储值',"
@@ -380,19 +380,19 @@ Partial Public Class FrmIcYwjs_WK
             ''积分增加
             If strJslx = "维修保养" Then
                 strsql = "insert into tb_card_itemdetail_flow(fitemno,fitemname,fdjh,fitemtype,Fmcardno,fczy,fconsumeType,fconsumetime,Fqty,fprice,Fcmpno,flimittype,Fvalidlimit,fopername,flimitdate,fremark)" & vbCrLf
-                strsql = strsql & "values('JF000001','积分','" & strHyCzDjh & "','积分','" & QuoteSqlLiteral(ActionInfo) & "','" & gPara.gstrUserName.Trim & "','储值',getdate()," & lnAddPoint.ToString.Trim & ",1,'"
+                strsql = strsql & "values('JF000001','积分','" & strHyCzDjh & "','积分','" & QuoteSqlLiteral(CardNum) & "','" & gPara.gstrUserName.Trim & "','储值',getdate()," & lnAddPoint.ToString.Trim & ",1,'"
                 strsql = strsql & gPara.gstrSSTCODE.Trim & "','指定日期','T','维修保养',dateadd(day," & n.ToString.Trim & ",getdate()),'" & IIf(Pstr_CarMemberYkdc = "T", "维修结算积分【" & QuoteSqlLiteral(txtXkpzh.Text.Trim) & "】", "维修结算积分") & "')"
                 subExcuteSQL(strsql)
 
                 strsql = "insert into tb_card_itemdetail(fitemno,fitemname,fdjh,fitemtype,Fmcardno,Fqty,fprice,Fcmpno,flimittype,Fvalidlimit,flimitdate,fremark)" & vbCrLf
-                strsql = strsql & "values('JF000001','积分','" & strHyCzDjh & "','积分','" & QuoteSqlLiteral(ActionInfo) & "'," & lnAddPoint.ToString.Trim & ",1 ,'"
+                strsql = strsql & "values('JF000001','积分','" & strHyCzDjh & "','积分','" & QuoteSqlLiteral(CardNum) & "'," & lnAddPoint.ToString.Trim & ",1 ,'"
                 strsql = strsql & gPara.gstrSSTCODE.Trim & "','指定日期','T'," & "dateadd(day," & n.ToString.Trim & ",getdate()),'" & IIf(Pstr_CarMemberYkdc = "T", "维修结算积分【" & QuoteSqlLiteral(txtXkpzh.Text.Trim) & "】", "维修结算积分") & "')"
                 subExcuteSQL(strsql)
             End If
 
             strsql = "insert into tb_card_discountMx(fmcardno,Fclsno,fcmpno,fpzh,fkhmc,fuser,fdiscountDate,fdiscountDjh,fDjh,fGsMoney,fWxclMoney,fXsclMoney,fDisGsMoney," & vbCrLf
             strsql = strsql & "fDisWxclMoney,fDisXsclMoney,fdiscountType)" & vbCrLf
-            strsql = strsql & "values('" & QuoteSqlLiteral(ActionInfo) & "','" & strClass & "','" & gPara.gstrSSTCODE.Trim & "','" & QuoteSqlLiteral(txtXkpzh.Text.Trim) & "','" & QuoteSqlLiteral(Me.TxtXkkhmc.Text.Trim) & "','"
+            strsql = strsql & "values('" & QuoteSqlLiteral(CardNum) & "','" & strClass & "','" & gPara.gstrSSTCODE.Trim & "','" & QuoteSqlLiteral(txtXkpzh.Text.Trim) & "','" & QuoteSqlLiteral(Me.TxtXkkhmc.Text.Trim) & "','"
             strsql = strsql & gPara.gstrUserName.Trim & "',getdate(),'" & strHyCzDjh & "','" & QuoteSqlLiteral(txtJsdjh.Text.Trim) & "'," & CDbl(tx_gshj.Text.ToString.Trim).ToString & "," & CDbl(tx_xlclhj.Text.ToString.Trim).ToString & "," & CDbl(tx_xsclhj.Text.ToString.Trim).ToString & ","
             strsql = strsql & dblGsf.ToString.Trim & "," & dblClf.ToString.Trim & "," & dblXsf.ToString.Trim & ",'维修保养')"
             subExcuteSQL(strsql)
@@ -420,7 +420,7 @@ Partial Public Class FrmIcYwjs_WK
                         strsql = "  insert into tb_card_itemdetail_flow(fpackno,fpackname,fdjh,fmcardno,fopername,fitemtype,fitemno,fitemname,fprice,fqty,fcmpno,fconsumetype,fczy,flimittype," _
                                     & "Fvalidlimit,Flimitdate,fvaliddays,fremark,fxmid,fkjtc)" & vbCrLf
                         strsql = strsql & "values('" & DgvCardPack.Rows(i1).Cells("Colpackno").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("ColTcmc").Value.ToString.Trim & "','"
-                        strsql = strsql & QuoteSqlLiteral(txtJsdjh.Text.Trim) & "','" & QuoteSqlLiteral(ActionInfo) & "','维修保养','" & DgvCardPack.Rows(i1).Cells("ColXmlb").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("Colitemno").Value.ToString.Trim & "','"
+                        strsql = strsql & QuoteSqlLiteral(txtJsdjh.Text.Trim) & "','" & QuoteSqlLiteral(CardNum) & "','维修保养','" & DgvCardPack.Rows(i1).Cells("ColXmlb").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("Colitemno").Value.ToString.Trim & "','"
                         If Not PIcCarMemberGSUSE = "T" Then
                             strsql = strsql & DgvCardPack.Rows(i1).Cells("Colxmmc").Value.ToString.Trim & "',1,(-1)*" & CDbl(DgvCardPack.Rows(i1).Cells("Colbcsysl").Value.ToString.Trim).ToString & ",'"
                         Else
@@ -457,7 +457,7 @@ Partial Public Class FrmIcYwjs_WK
                         strsql = "  insert into tb_card_itemdetail_flow(fpackno,fpackname,fdjh,fmcardno,fopername,fitemtype,fitemno,fitemname,fprice,fqty,fcmpno,fconsumetype,fczy,flimittype," _
                                     & "Fvalidlimit,Flimitdate,fvaliddays,fremark,fxmid,fkjtc)" & vbCrLf
                         strsql = strsql & "values('" & DgvCardPack.Rows(i1).Cells("Colpackno").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("ColTcmc").Value.ToString.Trim & "','"
-                        strsql = strsql & QuoteSqlLiteral(txtJsdjh.Text.Trim) & "','" & QuoteSqlLiteral(ActionInfo) & "','维修保养','" & DgvCardPack.Rows(i1).Cells("ColXmlb").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("Colitemno").Value.ToString.Trim & "','"
+                        strsql = strsql & QuoteSqlLiteral(txtJsdjh.Text.Trim) & "','" & QuoteSqlLiteral(CardNum) & "','维修保养','" & DgvCardPack.Rows(i1).Cells("ColXmlb").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("Colitemno").Value.ToString.Trim & "','"
                         If Not PIcCarMemberDJUSE = "T" Then
                             strsql = strsql & DgvCardPack.Rows(i1).Cells("Colxmmc").Value.ToString.Trim & "',1,(-1)*" & CDbl(DgvCardPack.Rows(i1).Cells("Colbcsysl").Value.ToString.Trim).ToString & ",'"
                         Else
@@ -489,7 +489,7 @@ Partial Public Class FrmIcYwjs_WK
                         strsql = "  insert into tb_card_itemdetail_flow(fpackno,fpackname,fdjh,fmcardno,fopername,fitemtype,fitemno,fitemname,fprice,fqty,fcmpno,fconsumetype,fczy,flimittype," _
                                     & "Fvalidlimit,Flimitdate,fvaliddays,fremark,fxmid,fkjtc)"
                         strsql = strsql & "values('" & DgvCardPack.Rows(i1).Cells("Colpackno").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("ColTcmc").Value.ToString.Trim & "','"
-                        strsql = strsql & QuoteSqlLiteral(txtJsdjh.Text.Trim) & "','" & QuoteSqlLiteral(ActionInfo) & "','维修保养','" & DgvCardPack.Rows(i1).Cells("ColXmlb").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("Colitemno").Value.ToString.Trim & "','"
+                        strsql = strsql & QuoteSqlLiteral(txtJsdjh.Text.Trim) & "','" & QuoteSqlLiteral(CardNum) & "','维修保养','" & DgvCardPack.Rows(i1).Cells("ColXmlb").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("Colitemno").Value.ToString.Trim & "','"
                         strsql = strsql & DgvCardPack.Rows(i1).Cells("Colxmmc").Value.ToString.Trim & "',1,(-1)*" & CDbl(DgvCardPack.Rows(i1).Cells("Colbcsysl").Value.ToString.Trim).ToString & ",'"
                         strsql = strsql & gPara.gstrSSTCODE.Trim & "','消费','" & gPara.gstrUserName.Trim & "','" & DgvCardPack.Rows(i1).Cells("collimittype").Value.ToString.Trim & "','"
                         strsql = strsql & DgvCardPack.Rows(i1).Cells("Colvalidlimit").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("colYxq").Value.ToString.Trim & "',"
@@ -512,7 +512,7 @@ Partial Public Class FrmIcYwjs_WK
                         strsql = "  insert into tb_card_itemdetail_flow(fpackno,fpackname,fdjh,fmcardno,fopername,fitemtype,fitemno,fitemname,fprice,fqty,fcmpno,fconsumetype,fczy,flimittype," _
                                         & "Fvalidlimit,Flimitdate,fvaliddays,fremark,fxmid,fkjtc)" & vbCrLf
                         strsql = strsql & "values('" & DgvCardPack.Rows(i1).Cells("Colpackno").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("ColTcmc").Value.ToString.Trim & "','"
-                        strsql = strsql & QuoteSqlLiteral(txtJsdjh.Text.Trim) & "','" & QuoteSqlLiteral(ActionInfo) & "','维修保养','" & DgvCardPack.Rows(i1).Cells("ColXmlb").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("Colitemno").Value.ToString.Trim & "','"
+                        strsql = strsql & QuoteSqlLiteral(txtJsdjh.Text.Trim) & "','" & QuoteSqlLiteral(CardNum) & "','维修保养','" & DgvCardPack.Rows(i1).Cells("ColXmlb").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("Colitemno").Value.ToString.Trim & "','"
                         strsql = strsql & DgvCardPack.Rows(i1).Cells("Colxmmc").Value.ToString.Trim & "',1,(-1)*" & CDbl(DgvCardPack.Rows(i1).Cells("Colbcsysl").Value.ToString.Trim).ToString & ",'"
                         strsql = strsql & gPara.gstrSSTCODE.Trim & "','兑换','" & gPara.gstrUserName.Trim & "','" & DgvCardPack.Rows(i1).Cells("collimittype").Value.ToString.Trim & "','"
                         strsql = strsql & DgvCardPack.Rows(i1).Cells("Colvalidlimit").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("colYxq").Value.ToString.Trim & "',"
@@ -535,7 +535,7 @@ Partial Public Class FrmIcYwjs_WK
                         strsql = "  insert into tb_card_itemdetail_flow(fpackno,fpackname,fdjh,fmcardno,fopername,fitemtype,fitemno,fitemname,fprice,fqty,fcmpno,fconsumetype,fczy,flimittype," _
                                     & "Fvalidlimit,Flimitdate,fvaliddays,fremark,fxmid,fkjtc)"
                         strsql = strsql & "values('" & DgvCardPack.Rows(i1).Cells("Colpackno").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("ColTcmc").Value.ToString.Trim & "','"
-                        strsql = strsql & QuoteSqlLiteral(txtJsdjh.Text.Trim) & "','" & QuoteSqlLiteral(ActionInfo) & "','维修保养','" & DgvCardPack.Rows(i1).Cells("ColXmlb").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("Colitemno").Value.ToString.Trim & "','"
+                        strsql = strsql & QuoteSqlLiteral(txtJsdjh.Text.Trim) & "','" & QuoteSqlLiteral(CardNum) & "','维修保养','" & DgvCardPack.Rows(i1).Cells("ColXmlb").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("Colitemno").Value.ToString.Trim & "','"
                         strsql = strsql & DgvCardPack.Rows(i1).Cells("Colxmmc").Value.ToString.Trim & "',0,(-1)*" & CDbl(DgvCardPack.Rows(i1).Cells("Colbcsysl").Value.ToString.Trim).ToString & ",'"
                         strsql = strsql & gPara.gstrSSTCODE.Trim & "','套餐项目领取','" & gPara.gstrUserName.Trim & "','" & DgvCardPack.Rows(i1).Cells("collimittype").Value.ToString.Trim & "','"
                         strsql = strsql & DgvCardPack.Rows(i1).Cells("Colvalidlimit").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("colYxq").Value.ToString.Trim & "',"
@@ -549,7 +549,7 @@ Partial Public Class FrmIcYwjs_WK
 
             strsql = "update tb_card_member set ftotalpoint=ftotalpoint+" & lnAddPoint.ToString.Trim & ",fpoint=" & (lnNewPoint - dblBnskJfq).ToString.Trim & ",fljfy=" & yls.ToString.Trim & ","
             strsql = strsql & "fgsmoney=fgsmoney-" & dblBnskGsq.ToString.Trim & ",fdjmoney=fdjmoney-" & dblBnskDjq.ToString.Trim & ",fmoney=fmoney-" & dblBnskZxje.ToString.Trim
-            strsql = strsql & " where fmcardno='" & QuoteSqlLiteral(ActionInfo) & "' and fcmpno='" & gPara.gstrSSTCODE.Trim & "' "
+            strsql = strsql & " where fmcardno='" & QuoteSqlLiteral(CardNum) & "' and fcmpno='" & gPara.gstrSSTCODE.Trim & "' "
             subExcuteSQL(strsql)
 
 
@@ -592,7 +592,7 @@ Partial Public Class FrmIcYwjs_WK
                         subExcuteSQL(strsql)
 
                         strsql = "update tb_card_member set fpzh='" & QuoteSqlLiteral(txtDmsPZH.Text.Trim()) & "' "
-                        strsql = strsql & " where fmcardno='" & QuoteSqlLiteral(ActionInfo) & "' and fcmpno='" & gPara.gstrSSTCODE.Trim & "' "
+                        strsql = strsql & " where fmcardno='" & QuoteSqlLiteral(CardNum) & "' and fcmpno='" & gPara.gstrSSTCODE.Trim & "' "
                         subExcuteSQL(strsql)
 
                         strsql = "update " & gPara.gstrSvwName.Trim() & ".dbo.tb_jswts set fpzh='" & QuoteSqlLiteral(txtDmsPZH.Text.Trim()) & "' where fpzh='" & QuoteSqlLiteral(txtXkpzh.Text.Trim()) & "' "
