@@ -5,7 +5,7 @@ Public Class FrmIcMemberJlkf
     Dim dstmp As DataSet
     Dim strValidate As String = ""
     Dim strState As String = ""
-    Dim intClsno As String = ""
+    Dim strClsno As String = ""
     Dim strDhfs As String
     Dim douDhdj As Double = 0
     Dim strDay As String = ""
@@ -116,8 +116,8 @@ Public Class FrmIcMemberJlkf
         Dim ds As DataSet
         strSql = "select top 1 fjf_b,fjf_e,fdhfs,fdj,convert(char(10),dateadd(day,fday,getdate()),120)as fday,fperson,fhyjb,fremark,fid " & _
                  "from Tb_card_jfdhfs where fcmpno='" & gPara.gstrSSTCODE.Trim & "' " & vbCrLf
-        If intClsno.ToString.Trim <> "" Then
-            strSql = strSql & " and (charindex('|" & intClsno.ToString.Trim & "|','|'+fhyjb+'|')>0 or fhyjb='') " & vbCrLf
+        If strClsno.ToString.Trim <> "" Then
+            strSql = strSql & " and (charindex('|" & strClsno.ToString.Trim & "|','|'+fhyjb+'|')>0 or fhyjb='') " & vbCrLf
         End If
         strSql = strSql & " and (charindex('|" & gPara.gstrUserName.Trim & "|','|'+fperson+'|')>0 or fperson='') " & vbCrLf
         strSql = strSql & "and fjf_b<=" & TxtJf1.Text.Trim & " and fjf_e>" & TxtJf1.Text.Trim & "" & vbCrLf
@@ -194,7 +194,7 @@ Public Class FrmIcMemberJlkf
             TxtLxdh.Text = dstmp.Tables(0).Rows(0).Item("flxdh").ToString.Trim
             TxtDph.Text = dstmp.Tables(0).Rows(0).Item("fdph").ToString.Trim
             TxtCllx.Text = dstmp.Tables(0).Rows(0).Item("fcllx").ToString.Trim
-            intClsno = CInt(dstmp.Tables(0).Rows(0).Item("fclsno").ToString.Trim)
+            strClsno = CInt(dstmp.Tables(0).Rows(0).Item("fclsno").ToString.Trim)
             If Not Icjfkf(PIcStart.Trim & TxtIckh.Text.Trim) Then
                 MsgBox("当前会员没有满足条件的兑换规则!", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "系统提示")
                 TxtdhJf.ReadOnly = True
@@ -274,7 +274,7 @@ Public Class FrmIcMemberJlkf
         ''清空业务表格
         strValidate = ""
         strState = ""
-        intClsno = ""
+        strClsno = ""
         strDay = ""
         strDhfs = ""
         douDhdj = 0
@@ -449,7 +449,7 @@ Public Class FrmIcMemberJlkf
         strSql = strSql & "fvaliddate,fclsno,fdjh,fpoint,fknmoney,fgsmoney,fdjmoney,fxllx,fgsf,fclf,fzje,fdpstType,fmoney)" & vbCrLf
         strSql = strSql & "  values('" & Replace(PIcStart.Trim & TxtIckh.Text.Trim, "'", "''") & "','" & TxtDjh.Text.Trim & "','礼品兑换',getdate(),"
         strSql = strSql & "  '" & gPara.gstrUserName.Trim.Trim & "','" & gPara.gstrSSTCODE.Trim & "',"
-        strSql = strSql & "'" & strValidate.ToString.Trim & "'," & intClsno & ",'" & TxtDjh.Text.Trim & "',"
+        strSql = strSql & "'" & strValidate.ToString.Trim & "'," & strClsno & ",'" & TxtDjh.Text.Trim & "',"
         strSql = strSql & " " & CDbl(IIf(TxtJf2.Text.Trim = "", "0", TxtJf2.Text.Trim)) & ","
         strSql = strSql & " " & CDbl(IIf(TxtJe2.Text.Trim = "", "0", TxtJe2.Text.Trim)) & ","
         strSql = strSql & " " & CDbl(IIf(TxtGsq2.Text.Trim = "", "0", TxtGsq2.Text.Trim)) & ","
@@ -461,7 +461,7 @@ Public Class FrmIcMemberJlkf
         strSql = strSql & "fmoney,fknmoney,fgsmoney,fdjmoney,fpoint,fconsumeMoney,ftjcs,fremark,fdpstType)"
         strSql = strSql & " values('" & Replace(PIcStart.Trim & TxtIckh.Text.Trim, "'", "''") & "','" & strConDjh & "','维修保养',getdate(),"
         strSql = strSql & "  '" & gPara.gstrUserName & "','" & gPara.gstrSSTCODE.Trim & "','" & strDay.ToString.Trim & "',"
-        strSql = strSql & intClsno.ToString.Trim & ",'" & TxtDjh.Text.Trim & "',"
+        strSql = strSql & strClsno.ToString.Trim & ",'" & TxtDjh.Text.Trim & "',"
         strSql = strSql & " " & CDbl(IIf(TxtAddJe.Text.Trim = "", "0", TxtAddJe.Text.Trim)) & ","
         strSql = strSql & " " & CDbl(IIf(TxtJe2.Text.Trim = "", "0", TxtJe2.Text.Trim)) & ","
         strSql = strSql & " " & CDbl(IIf(TxtGsq2.Text.Trim = "", "0", TxtGsq2.Text.Trim)) & ","

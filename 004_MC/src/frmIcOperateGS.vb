@@ -138,7 +138,7 @@ Public Class FrmIcOperateGS
 
     Private Sub BtnLost_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnLost.Click
         Dim Sql, strMcard, Reason, Remark, Oper As String
-        Dim strSxf As Integer
+        Dim intSxf As Integer
         Dim strBillCode As String = ""
         Reason = ""
         Oper = "挂失"
@@ -167,7 +167,7 @@ Public Class FrmIcOperateGS
         ' The fee goes into an Integer, so a fractional fee is rounded (12.6 becomes 13). Text
         ' that is not a number throws here, outside the Try block. Choosing 否 has already cleared
         ' the fee text, so 0 is recorded.
-        If Me.CmbGssfsf.Text.Trim() = "" Then strSxf = 0 Else strSxf = IIf(Me.TxtGssxf.Text.Trim() = "", "0", Me.TxtGssxf.Text.Trim())
+        If Me.CmbGssfsf.Text.Trim() = "" Then intSxf = 0 Else intSxf = IIf(Me.TxtGssxf.Text.Trim() = "", "0", Me.TxtGssxf.Text.Trim())
 
         ' After a successful lookup both boxes are always filled, so the confirmation question is
         ' normally asked.
@@ -178,7 +178,7 @@ Public Class FrmIcOperateGS
         End If
 
         Dim clNo As String = Me.TxtGspzh.Text.Trim()
-        Reason = "会员卡号[" & Me.TxtGsickh.Text.Trim() & "];挂失人[" & gPara.gstrUserName.Trim() & "];挂失原因[" & Me.TxtLostReason.Text.Trim() & "];收费[" & strSxf.ToString() & "];挂失说明[" & Me.TxtLostRemark.Text.Trim() & "]"
+        Reason = "会员卡号[" & Me.TxtGsickh.Text.Trim() & "];挂失人[" & gPara.gstrUserName.Trim() & "];挂失原因[" & Me.TxtLostReason.Text.Trim() & "];收费[" & intSxf.ToString() & "];挂失说明[" & Me.TxtLostRemark.Text.Trim() & "]"
         Try
             ' The bill number is taken before the transaction begins, so it is not part of the
             ' transaction.
@@ -189,7 +189,7 @@ Public Class FrmIcOperateGS
 
             Sql = "insert into Tb_card_operate(fmcardno,Foperno,Fcardnonew,Fopertype,Fdate,Fuser,Freason,fcmpno,fsxf," & vbCrLf
             Sql = Sql & "Fclsno,fvaliddate,Fgsmoney,Fdjmoney,Fpoint,Fknmoney,Fremark) values ('" & strMcard.Replace("'", "''") & "','" & strBillCode.Replace("'", "''") & "','', " & vbCrLf
-            Sql = Sql & "'挂失',getdate(),'" & gPara.gstrUserName.Trim.Replace("'", "''") & "','" & Me.TxtLostReason.Text.Trim().Replace("'", "''") & "','" & gPara.gstrSSTCODE.Trim.Replace("'", "''") & "'," & CStr(strSxf) & ", " & vbCrLf
+            Sql = Sql & "'挂失',getdate(),'" & gPara.gstrUserName.Trim.Replace("'", "''") & "','" & Me.TxtLostReason.Text.Trim().Replace("'", "''") & "','" & gPara.gstrSSTCODE.Trim.Replace("'", "''") & "'," & CStr(intSxf) & ", " & vbCrLf
             Sql = Sql & "'" & Me.TxtGsclass.Text.Trim.Split("|"c)(0).Replace("'", "''") & "','" & strYxq.Replace("'", "''") & "'," & dblGsmoney & "," & dblDjmoney & "," & vbCrLf
             Sql = Sql & dblPoint & "," & dblKnje & ",'" & Reason.Replace("'", "''") & "')" & vbCrLf
             subExcuteSQL(Sql)

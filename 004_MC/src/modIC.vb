@@ -2967,11 +2967,11 @@ Public Module modIC
         Dim n As Integer
         Dim newPrice As Double = 0, newQty As Double = 0, oldQty As Double = 0, oldValue As Double = 0
         Dim str As String = "", strType As String = "", strName As String = "", newValue As Double = 0
-        Dim strCount As Double
+        Dim dblOrigValue As Double
         strIcCard = SqlText(strIcCard)
         strDjh = SqlText(strDjh)
         strBzsm = SqlText(strBzsm)
-        strCount = dblValue
+        dblOrigValue = dblValue
         For n = 0 To ds1.Tables(0).Rows.Count - 1
             i = CInt(ds1.Tables(0).Rows(n)("fno"))
             newPrice = CDbl(ds1.Tables(0).Rows(n)("fprice"))
@@ -2994,7 +2994,7 @@ Public Module modIC
                     ' (-1).ToString is the text "-1", and Option Strict Off multiplies it back
                     ' as a number. An original dblValue of 70 is therefore written as Fqty
                     ' -70.
-                    str += "1," & strCount * (-1).ToString & ",'" & gPara.gstrSSTCODE.Trim & "','指定日期',"
+                    str += "1," & dblOrigValue * (-1).ToString & ",'" & gPara.gstrSSTCODE.Trim & "','指定日期',"
                     str += "'" & ds1.Tables(0).Rows(n)("Fvalidlimit").ToString.Trim & "','" & ds1.Tables(0).Rows(n)("Flimitdate").ToString.Trim & "',"
                     str += "'" & ds1.Tables(0).Rows(n)("fitemtype").ToString.Trim & "','" & ds1.Tables(0).Rows(n)("fitemno").ToString.Trim & "',"
                     str += "'" & ds1.Tables(0).Rows(n)("fitemname").ToString.Trim & "','礼品兑换','" & strBzsm & "'," & i.ToString.Trim & ")"
@@ -3012,7 +3012,7 @@ Public Module modIC
                     str += "fconsumetime,Fprice,Fqty,Fcmpno,flimittype,Fvalidlimit,Flimitdate,fitemtype,fitemno,fitemname,fopername,fremark,fxmid)" & vbCrLf
                     str += "values('" & ds1.Tables(0).Rows(n)("fpackno").ToString.Trim & "','" & ds1.Tables(0).Rows(n)("fpackname").ToString.Trim & "','" & strDjh.Trim & "',"
                     str += "'" & strIcCard.Trim & "','" & gPara.gstrUserName.Trim & "','兑换',getdate(),"
-                    str += "1," & strCount * (-1).ToString & ",'" & gPara.gstrSSTCODE.Trim & "','指定日期',"
+                    str += "1," & dblOrigValue * (-1).ToString & ",'" & gPara.gstrSSTCODE.Trim & "','指定日期',"
                     str += "'" & ds1.Tables(0).Rows(n)("Fvalidlimit").ToString.Trim & "','" & ds1.Tables(0).Rows(n)("Flimitdate").ToString.Trim & "',"
                     str += "'" & ds1.Tables(0).Rows(n)("fitemtype").ToString.Trim & "','" & ds1.Tables(0).Rows(n)("fitemno").ToString.Trim & "',"
                     str += "'" & ds1.Tables(0).Rows(n)("fitemname").ToString.Trim & "','礼品兑换','" & strBzsm & "'," & i.ToString.Trim & ")"
