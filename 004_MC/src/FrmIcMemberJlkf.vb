@@ -116,8 +116,8 @@ Public Class FrmIcMemberJlkf
         Dim ds As DataSet
         strSql = "select top 1 fjf_b,fjf_e,fdhfs,fdj,convert(char(10),dateadd(day,fday,getdate()),120)as fday,fperson,fhyjb,fremark,fid " & _
                  "from Tb_card_jfdhfs where fcmpno='" & gPara.gstrSSTCODE.Trim & "' " & vbCrLf
-        If strClsno.ToString.Trim <> "" Then
-            strSql = strSql & " and (charindex('|" & strClsno.ToString.Trim & "|','|'+fhyjb+'|')>0 or fhyjb='') " & vbCrLf
+        If strClsno.Trim <> "" Then
+            strSql = strSql & " and (charindex('|" & strClsno.Trim & "|','|'+fhyjb+'|')>0 or fhyjb='') " & vbCrLf
         End If
         strSql = strSql & " and (charindex('|" & gPara.gstrUserName.Trim & "|','|'+fperson+'|')>0 or fperson='') " & vbCrLf
         strSql = strSql & "and fjf_b<=" & TxtJf1.Text.Trim & " and fjf_e>" & TxtJf1.Text.Trim & "" & vbCrLf
@@ -433,7 +433,7 @@ Public Class FrmIcMemberJlkf
         strSql = strSql & "getdate(),'" & strVacardno & "','" & strConType & "','" & gPara.gstrSSTCODE.Trim & "')"
         funExcuteSQL(strSql)
         Dim strMyBzsm As String = ""
-        strMyBzsm = "兑换【" & strDhfs.ToString.Trim & "】,每个积分可兑换【" & douDhdj.ToString.Trim & "】元," & _
+        strMyBzsm = "兑换【" & strDhfs.Trim & "】,每个积分可兑换【" & douDhdj.ToString.Trim & "】元," & _
            "参与兑换积分数量【" & TxtdhJf.Text.Trim & "】 "
         '处理IC卡软件中项目数量
         LookItem("积分", 0, douDhdj, "F", strMyBzsm)
@@ -449,7 +449,7 @@ Public Class FrmIcMemberJlkf
         strSql = strSql & "fvaliddate,fclsno,fdjh,fpoint,fknmoney,fgsmoney,fdjmoney,fxllx,fgsf,fclf,fzje,fdpstType,fmoney)" & vbCrLf
         strSql = strSql & "  values('" & Replace(PIcStart.Trim & TxtIckh.Text.Trim, "'", "''") & "','" & TxtDjh.Text.Trim & "','礼品兑换',getdate(),"
         strSql = strSql & "  '" & gPara.gstrUserName.Trim.Trim & "','" & gPara.gstrSSTCODE.Trim & "',"
-        strSql = strSql & "'" & strValidate.ToString.Trim & "'," & strClsno & ",'" & TxtDjh.Text.Trim & "',"
+        strSql = strSql & "'" & strValidate.Trim & "'," & strClsno & ",'" & TxtDjh.Text.Trim & "',"
         strSql = strSql & " " & CDbl(IIf(TxtJf2.Text.Trim = "", "0", TxtJf2.Text.Trim)) & ","
         strSql = strSql & " " & CDbl(IIf(TxtJe2.Text.Trim = "", "0", TxtJe2.Text.Trim)) & ","
         strSql = strSql & " " & CDbl(IIf(TxtGsq2.Text.Trim = "", "0", TxtGsq2.Text.Trim)) & ","
@@ -460,8 +460,8 @@ Public Class FrmIcMemberJlkf
         strSql = " insert into Tb_card_operate(fmcardno,Foperno,Fopertype,Fdate,Fuser,fcmpno,fvaliddate,fclsno,fdjh,"
         strSql = strSql & "fmoney,fknmoney,fgsmoney,fdjmoney,fpoint,fconsumeMoney,ftjcs,fremark,fdpstType)"
         strSql = strSql & " values('" & Replace(PIcStart.Trim & TxtIckh.Text.Trim, "'", "''") & "','" & strConDjh & "','维修保养',getdate(),"
-        strSql = strSql & "  '" & gPara.gstrUserName & "','" & gPara.gstrSSTCODE.Trim & "','" & strDay.ToString.Trim & "',"
-        strSql = strSql & strClsno.ToString.Trim & ",'" & TxtDjh.Text.Trim & "',"
+        strSql = strSql & "  '" & gPara.gstrUserName & "','" & gPara.gstrSSTCODE.Trim & "','" & strDay.Trim & "',"
+        strSql = strSql & strClsno.Trim & ",'" & TxtDjh.Text.Trim & "',"
         strSql = strSql & " " & CDbl(IIf(TxtAddJe.Text.Trim = "", "0", TxtAddJe.Text.Trim)) & ","
         strSql = strSql & " " & CDbl(IIf(TxtJe2.Text.Trim = "", "0", TxtJe2.Text.Trim)) & ","
         strSql = strSql & " " & CDbl(IIf(TxtGsq2.Text.Trim = "", "0", TxtGsq2.Text.Trim)) & ","

@@ -410,10 +410,10 @@ Public Class FrmIcMemberTcth
         Dim strJe As String = IIf(Me.ds.Tables(0).Compute("sum(fmoney)", "fsel='√'") Is DBNull.Value, "0.00", Me.ds.Tables(0).Compute("sum(fmoney)", "fsel='√'"))
         Dim strMessage As String = String.Empty
         strMessage = "请确认本次套餐退回信息：" & vbCrLf
-        If strFfgsq <> "0.00" Then strMessage = strMessage & "工时券：[" & strFfgsq.ToString & "] " & vbCrLf
-        If strFfdjq <> "0.00" Then strMessage = strMessage & "代金券：[" & strFfdjq.ToString & "] " & vbCrLf
-        If strFfJf <> "0.00" Then strMessage = strMessage & "积分：[" & strFfJf.ToString & "] " & vbCrLf
-        If strJe <> "0.00" Then strMessage = strMessage & "储值金额：[" & strJe.ToString & "] " & vbCrLf
+        If strFfgsq <> "0.00" Then strMessage = strMessage & "工时券：[" & strFfgsq & "] " & vbCrLf
+        If strFfdjq <> "0.00" Then strMessage = strMessage & "代金券：[" & strFfdjq & "] " & vbCrLf
+        If strFfJf <> "0.00" Then strMessage = strMessage & "积分：[" & strFfJf & "] " & vbCrLf
+        If strJe <> "0.00" Then strMessage = strMessage & "储值金额：[" & strJe & "] " & vbCrLf
         '处理礼品
         Dim DR() As DataRow
         Dim strDjh As String = ""
@@ -448,11 +448,11 @@ Public Class FrmIcMemberTcth
                     subExcuteSQL(sql)
                 End If
             Next
-            sql = " update Tb_card_member set fpoint=fpoint-'" & strFfJf.ToString & "', "
-            sql = sql & " fgsmoney=fgsmoney-" & strFfgsq.ToString & ", "
-            sql = sql & " fdjmoney=fdjmoney-" & strFfdjq.ToString & ", "
-            sql = sql & " fmoney=fmoney-" & strJe.ToString & ", "
-            sql = sql & " fTotalPoint=fTotalPoint- " & strFfJf.ToString
+            sql = " update Tb_card_member set fpoint=fpoint-'" & strFfJf & "', "
+            sql = sql & " fgsmoney=fgsmoney-" & strFfgsq & ", "
+            sql = sql & " fdjmoney=fdjmoney-" & strFfdjq & ", "
+            sql = sql & " fmoney=fmoney-" & strJe & ", "
+            sql = sql & " fTotalPoint=fTotalPoint- " & strFfJf
             sql = sql & " where fcmpno='" & gPara.gstrSSTCODE.Trim & "' and fmcardno='" & Replace(PIcStart & Me.ds.Tables(0).Rows(0).Item("fmcardno"), "'", "''") & "' "
             subExcuteSQL(sql)
 
@@ -462,10 +462,10 @@ Public Class FrmIcMemberTcth
             Dim strContent As String = String.Empty
             strContent = "卡号为[" + Me.ds.Tables(0).Rows(0).Item("fmcardno").Trim + "]的会员卡被操作员" + gPara.gstrUserName.Trim + "进行了套餐退回操作，" & vbCrLf
             strContent = strContent & "本次套餐退回详细信息为：" & vbCrLf
-            strContent = strContent & "工时券：[" & strFfgsq.ToString & "] " & vbCrLf
-            strContent = strContent & "代金券：[" & strFfdjq.ToString & "] " & vbCrLf
-            strContent = strContent & "积分：[" & strFfJf.ToString & "] " & vbCrLf
-            strContent = strContent & "储值金额：[" & strJe.ToString & "]! " & vbCrLf
+            strContent = strContent & "工时券：[" & strFfgsq & "] " & vbCrLf
+            strContent = strContent & "代金券：[" & strFfdjq & "] " & vbCrLf
+            strContent = strContent & "积分：[" & strFfJf & "] " & vbCrLf
+            strContent = strContent & "储值金额：[" & strJe & "]! " & vbCrLf
             If strLisg.Trim <> "" Then strContent = strContent & strLisg
             WriteSysLog("套餐退回", strContent, "套餐退回")
             bind("F")

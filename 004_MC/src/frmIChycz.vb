@@ -206,7 +206,7 @@ Public Class frmIChycz
         strSql = " insert into Tb_card_operate(fmcardno, Foperno,Fopertype, Fdate, Fuser, fcmpno,fvaliddate,fclsno,fdjh,"
         strSql += "fmoney,fknmoney,fgsmoney,fdjmoney,fpoint,fconsumeMoney,ftjcs,fremark,fdpstType)"
         strSql &= " values('" & (PIcStart.Trim & TxtIckh.Text.Trim).Replace("'", "''") & "','" & strHyCzDjh & "','会员储值','" & dtNow & "',"
-        strSql &= "  '" & strUser & "','" & gPara.gstrSSTCODE.Trim & "','" & strValidate.ToString.Trim & "'," & intClass & ",'',"
+        strSql &= "  '" & strUser & "','" & gPara.gstrSSTCODE.Trim & "','" & strValidate.Trim & "'," & intClass & ",'',"
         strSql &= "  " & (dblNum + dblZsje).ToString & "," & dblNowMoney & "," & dblNowGsMoney & "," & dblNowDjMoney & ","
         strSql &= " " & dblNowPoint & "," & dblNum.ToString & ",'0','" & TxtRemark.Text.Trim.Replace("'", "''") & "','储值')" & vbCrLf
         FunExcuteSQL(strSql)
@@ -485,7 +485,7 @@ Public Class frmIChycz
             rf_closeDevice()
             Exit Sub
         Else
-            If strClass.ToString.Trim = "0" Then
+            If strClass.Trim = "0" Then
                 MsgBox("该卡是礼品卡,只可以发[工时券]和[代金券]！", 48 + 0, "系统提示")
             End If
             getCardPointAndMoney()
@@ -676,7 +676,7 @@ Public Class frmIChycz
             If Not get_cardInfo(strCardno, "ICKH") Then
                 Exit Sub
             Else
-                If strClass.ToString.Trim = "0" Then
+                If strClass.Trim = "0" Then
                     MsgBox("该卡是礼品卡,只可以发[工时券]和[代金券]！", 48 + 0, "系统提示")
                 End If
                 getCardPointAndMoney()

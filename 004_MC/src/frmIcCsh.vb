@@ -156,7 +156,7 @@ Public Class frmIcCsh
         ' The card is read again and must carry the same number that was shown on screen. This
         ' stops a card swapped after the lookup from being wiped. The prefix is stripped because
         ' TxtIckh holds the number without it.
-        If strCardno.ToString().Trim().Substring(PIcStart.Trim().Length) <> Me.TxtIckh.Text.Trim() Then
+        If strCardno.Trim().Substring(PIcStart.Trim().Length) <> Me.TxtIckh.Text.Trim() Then
             MsgBox("该卡与之前所读的卡号不一致!", MsgBoxStyle.Critical, "系统提示") : Exit Sub
         End If
         ' The default button is No, so pressing Enter does not start the reset.
