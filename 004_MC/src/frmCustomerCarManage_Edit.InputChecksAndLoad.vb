@@ -282,7 +282,7 @@ Partial Public Class frmCustomerCarManage_Edit
     End Sub
 
     Private Sub txt_txbygls_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_txbygls.Validating
-        txt_txbygls.Text = QuanJiaoConvert(txt_txbygls.Text.ToString.ToString)
+        txt_txbygls.Text = QuanJiaoConvert(txt_txbygls.Text.ToString)
         Dim str_yysj As String
         Dim str_now As String
 
