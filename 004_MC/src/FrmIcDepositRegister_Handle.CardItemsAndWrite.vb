@@ -20,7 +20,7 @@ Partial Public Class FrmIcDepositRegister_Handle              '普通卡，钱�
             Me.Enabled = False
             Exit Sub
         End If
-        strLjjf = CStr(GetParaValue("累计积分升级"))
+        strLjjf = GetParaValue("累计积分升级")
         '初始化业务类型
         strSql = " select fopername from tb_card_operation with(nolock) where fcmpno='" & gPara.gstrSSTCODE.Trim & "' and fopername<>'会员储值' " & vbCrLf
         strSql &= "order by fno " & vbCrLf
@@ -58,7 +58,7 @@ Partial Public Class FrmIcDepositRegister_Handle              '普通卡，钱�
         '表只读
         If TxtPzh.ReadOnly = True Then Exit Sub
         ' Full-width characters are converted before the text is used for lookup.
-        TxtPzh.Text = CStr(QuanJiaoConvert(Me.TxtPzh.Text.Trim))
+        TxtPzh.Text = QuanJiaoConvert(Me.TxtPzh.Text.Trim)
         strPzh = TxtPzh.Text.Trim
         Try
             ' KeyValue 113 is F2.
@@ -83,7 +83,7 @@ Partial Public Class FrmIcDepositRegister_Handle              '普通卡，钱�
         ' An empty plate skips the lookup but still falls through and enables the editing
         ' controls.
         If TxtPzh.Text.Trim <> "" Then
-            TxtPzh.Text = CStr(QuanJiaoConvert(Me.TxtPzh.Text.Trim))
+            TxtPzh.Text = QuanJiaoConvert(Me.TxtPzh.Text.Trim)
             strSql = "select fdph,ffdjh,fcllx,convert(char(10),flzrq,120) as flzrq,fkhmc,flxr,flxdz,flxdh,fdhqh,fmobile,fyb " & vbCrLf
             ' The plate is matched with LIKE '%...%', so a partial plate can match several
             ' vehicles. Several matches open the picker below.
