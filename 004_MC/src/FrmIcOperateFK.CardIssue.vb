@@ -456,7 +456,7 @@ Partial Public Class FrmIcOperateFK
 
 
                     strSql += "'" & Me.TxtFkKhmc.Text.Trim & "','" & dt_Cl.Rows(0).Item("fkhh").ToString.Trim & "','" & dt_Cl.Rows(0).Item("ffdjh").ToString.Trim & "'," & vbCrLf
-                    strSql += "'" & CStr(dt_Cl.Rows(0).Item("fcllx").ToString.Trim) & "'," & vbCrLf
+                    strSql += "'" & dt_Cl.Rows(0).Item("fcllx").ToString.Trim & "'," & vbCrLf
                     strSql += "'" & Me.TxtFkLzrq.Text.Trim & "','" & dtpNjrq.Text.Trim & "','" & Me.TxtFkLxr.Text.Trim & "','" & Me.TxtFkLxdh.Text.Trim & "'," & vbCrLf
                     strSql += "'" & Me.TxtFkmobile.Text.Trim & "','" & Me.TxtFkmobile.Text.Trim & "','" & txtAddress.Text.Trim & "',"
                     strSql += "'" & dt_Cl.Rows(0).Item("CONTACTOR_PROVINCE").ToString.Trim & "','" & dt_Cl.Rows(0).Item("CONTACTOR_CITY").ToString.Trim & "','" & dt_Cl.Rows(0).Item("CONTACTOR_DISTRICT").ToString.Trim & "'," & vbCrLf
