@@ -681,7 +681,7 @@ Public Class FrmIcFYwjs_WK
             tx_xlclhj.Text = Format(CType(ds.Tables(0).Rows(0)("fxlcost").ToString.Trim, Double), "###0.00")
             tx_xsclhj.Text = Format(CType(ds.Tables(0).Rows(0)("fxscost").ToString.Trim, Double), "###0.00")
             tx_qthj.Text = Format(CType(ds.Tables(0).Rows(0)("fqtf").ToString.Trim, Double), "###0.00")
-            Ed_Zje.Text = Format(CType(tx_gshj.Text.Trim, Double) + CType(tx_xlclhj.Text.Trim, Double) + CType(tx_xsclhj.Text.Trim, Double) + CType(tx_qthj.Text.Trim, Double), "###0.00").ToString.Trim
+            Ed_Zje.Text = Format(CType(tx_gshj.Text.Trim, Double) + CType(tx_xlclhj.Text.Trim, Double) + CType(tx_xsclhj.Text.Trim, Double) + CType(tx_qthj.Text.Trim, Double), "###0.00").Trim
             Ed_bcyszk.Text = ds.Tables(0).Rows(0)("fzje").ToString.Trim
             ED_SKJE.Text = ds.Tables(0).Rows(0)("fyszk").ToString.Trim
 

@@ -235,17 +235,17 @@ Public Class FrmIcMemberJlkf
 
             txtAddTotalJf.Text = "0.00"
             txtTotalJf2.Text = txtTotalJf1.Text
-            txtJl.Text = Format(CDbl(TxtdhJf.Text.Trim) * douDhdj, "###0.00").ToString.Trim
+            txtJl.Text = Format(CDbl(TxtdhJf.Text.Trim) * douDhdj, "###0.00").Trim
             '扣分
-            txtAddJf.Text = Format(CDbl(TxtdhJf.Text.Trim) * -1, "###0.00").ToString.Trim
-            TxtJf2.Text = Format(CDbl(TxtJf1.Text.Trim) - CDbl(TxtdhJf.Text.Trim), "###0.00").ToString.Trim
+            txtAddJf.Text = Format(CDbl(TxtdhJf.Text.Trim) * -1, "###0.00").Trim
+            TxtJf2.Text = Format(CDbl(TxtJf1.Text.Trim) - CDbl(TxtdhJf.Text.Trim), "###0.00").Trim
             '工时券
             If strDhfs.Trim = "工时券" Then
                 TxtAddGsq.Text = txtJl.Text
                 TxtAddJe.Text = "0.00"
                 TxtAddDjq.Text = "0.00"
                 TxtDjq2.Text = TxtDjq1.Text
-                TxtGsq2.Text = Format(CDbl(TxtGsq1.Text) + CDbl(TxtAddGsq.Text), "###0.00").ToString.Trim
+                TxtGsq2.Text = Format(CDbl(TxtGsq1.Text) + CDbl(TxtAddGsq.Text), "###0.00").Trim
                 TxtJe2.Text = TxtJe1.Text
             End If
             '现金
@@ -255,14 +255,14 @@ Public Class FrmIcMemberJlkf
                 TxtAddDjq.Text = "0.00"
                 TxtDjq2.Text = TxtDjq1.Text
                 TxtGsq2.Text = TxtGsq1.Text
-                TxtJe2.Text = Format(CDbl(TxtJe1.Text) + CDbl(TxtAddJe.Text), "###0.00").ToString.Trim
+                TxtJe2.Text = Format(CDbl(TxtJe1.Text) + CDbl(TxtAddJe.Text), "###0.00").Trim
             End If
             '代金券
             If strDhfs.Trim = "代金券" Then
                 TxtAddDjq.Text = txtJl.Text
                 TxtAddJe.Text = "0.00"
                 TxtAddGsq.Text = "0.00"
-                TxtDjq2.Text = Format(CDbl(TxtDjq1.Text) + CDbl(TxtAddDjq.Text), "###0.00").ToString.Trim
+                TxtDjq2.Text = Format(CDbl(TxtDjq1.Text) + CDbl(TxtAddDjq.Text), "###0.00").Trim
                 TxtGsq2.Text = TxtGsq1.Text
                 TxtJe2.Text = TxtJe1.Text
             End If
