@@ -209,7 +209,7 @@ Public Class FrmIcFYwjs_WK
 
             strSql = " insert into Tb_card_operate(fmcardno,Foperno,Fopertype,Fdate,Fuser,fcmpno,fvaliddate,fclsno,fdjh,fpoint,fknmoney,fgsmoney,fdjmoney,fxllx,fgsf,fclf,fxse,fzje," & vbCrLf
             strSql &= "fremark,fdpstType,ftjcs,fconsumemoney)" & vbCrLf
-            strSql &= " values('" & strCardNo & "','" & strHyCzDjh & "','维修保养',getdate(),'" & gPara.gstrUserName.Trim() & "','" & gPara.gstrSSTCODE.Trim() & "','" & ldValiddate.ToString().Trim() & "','"
+            strSql &= " values('" & strCardNo & "','" & strHyCzDjh & "','维修保养',getdate(),'" & gPara.gstrUserName.Trim() & "','" & gPara.gstrSSTCODE.Trim() & "','" & ldValiddate.Trim() & "','"
             strSql &= "" & strClass.Trim() & "','" & strJsdjh & "'," & lnNewPoint.ToString.Trim & "," & lnMoney.ToString.Trim & "," & lnGsmoney.ToString.Trim & "," & lnDjmoney.ToString.Trim & ","
             strSql &= "'',"
             strSql &= "" & dsJzxx.Tables(0).Rows(0)("fgsf").ToString.Trim & "*(-1),"

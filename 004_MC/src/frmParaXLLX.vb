@@ -92,7 +92,7 @@ Public Class frmParaXLLX
         "where fxllx='" & txtPara.Text.Replace("'", "''") & "' "
         If Not DbHelperSQL.ExecuteSql(sSql) Then
             MsgBox("删除修理类型失败!", MsgBoxStyle.Critical, "系统提示")
-            WriteErrorTextNew(Me.Text, "删除修理类型失败:" & sSql.ToString.Trim)
+            WriteErrorTextNew(Me.Text, "删除修理类型失败:" & sSql.Trim)
         End If
         ' The grid is reloaded even when the delete failed, so it matches the database.
         bind()
@@ -127,7 +127,7 @@ Public Class frmParaXLLX
 
                 If Not DbHelperSQL.ExecuteSql(sSql) Then
                     MsgBox("修理类型 【" & txtPara.Text.Trim & "】 新建失败!", MsgBoxStyle.Information, "系统提示")
-                    WriteErrorTextNew(Me.Text, "修理类型新建失败:" & sSql.ToString.Trim)
+                    WriteErrorTextNew(Me.Text, "修理类型新建失败:" & sSql.Trim)
                     Exit Sub
                 End If
 
@@ -152,7 +152,7 @@ Public Class frmParaXLLX
                 sSql = sSql & "where fxllx='" & DataGridView1.CurrentRow.Cells("ColPara").Value.ToString.Trim.Replace("'", "''") & "' "
                 If Not DbHelperSQL.ExecuteSql(sSql) Then
                     MsgBox("修理类型 【" & txtPara.Text.Trim & "】 修改失败!", MsgBoxStyle.Information, "系统提示")
-                    WriteErrorTextNew(Me.Text, "修理类型修改失败:" & sSql.ToString.Trim)
+                    WriteErrorTextNew(Me.Text, "修理类型修改失败:" & sSql.Trim)
                     Exit Sub
                 End If
             End If
