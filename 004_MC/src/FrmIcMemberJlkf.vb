@@ -43,7 +43,6 @@ Public Class FrmIcMemberJlkf
     '读卡
     Private Sub BtnRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnRead.Click
         Dim strIckh As String = ""
-        Dim strGetCmpno As String = gPara.gstrSSTCODE
         If PIcType = "T" Then
             '初始化接触式IC卡
             If IcDevice_Prepare() = False Then
@@ -337,7 +336,6 @@ Public Class FrmIcMemberJlkf
         Dim strSql As String
         Dim strCardNo As String = PIcStart.Trim & TxtIckh.Text.Trim
         Dim strPzh As String = TxtPzh.Text.Trim
-        Dim dblJfdhjf As Double = 0.0
 
         Dim strVacardno As String
         Dim strConType As String

@@ -614,7 +614,6 @@ Public Class FrmIcMemberTclq
 
     Private Sub BtnRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnRead.Click
         Dim strIckh As String = ""
-        Dim ffsd As String = gPara.gstrSSTCODE
         If PIcType = "T" Then
             If Not IcDevice_Prepare() Then
                 MsgBox("读取IC卡失败!请确认[接触式读卡器]是否正确连接到电脑!", MsgBoxStyle.Critical, "系统提示")

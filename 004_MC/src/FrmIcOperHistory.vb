@@ -159,8 +159,6 @@ Public Class FrmIcOperHistory
     End Sub
 
     Private Sub BtnXz_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnXz.Click
-        Dim InCompFrm As String = ""
-        Dim OutCompFrm As String = ""
         If TxtYwlx.Text Is Nothing Then TxtYwlx.Text = "''"
 
         Dim Frm As New frmIcLook("BKCL", TxtYwlx.Text.Trim, "")

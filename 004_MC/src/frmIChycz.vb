@@ -428,7 +428,6 @@ Public Class frmIChycz
 
     Private Sub BtnRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnRead.Click
 
-        Dim strGckh As String = gPara.gstrSSTCODE
 
         If PIcType = "T" Then
             '接触式IC卡

@@ -177,7 +177,6 @@ Public Class FrmIcOperateGS
             End If
         End If
 
-        Dim clNo As String = Me.TxtGspzh.Text.Trim()
         Reason = "会员卡号[" & Me.TxtGsickh.Text.Trim() & "];挂失人[" & gPara.gstrUserName.Trim() & "];挂失原因[" & Me.TxtLostReason.Text.Trim() & "];收费[" & intSxf.ToString() & "];挂失说明[" & Me.TxtLostRemark.Text.Trim() & "]"
         Try
             ' The bill number is taken before the transaction begins, so it is not part of the

@@ -156,7 +156,6 @@ Public Class FrmIcOperateJG
     End Function
 
     Private Sub BtnJgRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnJgRead.Click
-        Dim strCurrentProvider As String = gPara.gstrSSTCODE
         Dim ichao_card_no As String = ""
         ' Reset so a failure left over from an earlier lookup does not carry into this read.
         strSuccFlag = "T"
@@ -232,8 +231,7 @@ Public Class FrmIcOperateJG
     Private Sub BtnJg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnJg.Click
         Dim i As Integer = 0
         Dim strPZH As String
-        Dim strDjh As String = "", strSql As String = "", strCardno As String = "", strTime As String = ""
-        Dim strOpertype As String = "解挂"
+        Dim strDjh As String = "", strSql As String = "", strTime As String = ""
         Me.toolStrip1.Focus()
         If Me.TxtJgPzh.Text.Trim = "" And Me.TxtJgIckh.Text.Trim = "" Then
             MsgBox("解挂牌照号和会员卡号不能同时为空!", MsgBoxStyle.Exclamation, "系统提示")

@@ -46,10 +46,6 @@ Public Class frmLookCl_BRADETO
         Dim strPzh As String = ""
         Dim strDph As String = ""
         Dim strKhmc As String = ""
-        Dim strDhjrhjzt As String = ""
-        Dim strDhqszt As String = "0"
-        Dim dhfrom As String = ""
-        Dim dhto As String = ""
         ' A plate box holding only PStr_qspzhqz is treated as empty and does not filter.
         If txt_pzh.Text.Trim.Length > 0 And txt_pzh.Text.Trim <> PStr_qspzhqz Then strPzh = txt_pzh.Text.Trim
         If txt_dph.Text.Trim.Length > 0 Then strDph = txt_dph.Text.Trim

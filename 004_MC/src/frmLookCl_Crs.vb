@@ -55,10 +55,6 @@ Public Class frmLookCl_Crs
         Dim str_Pzh As String = ""
         Dim strDph As String = ""
         Dim str_Khmc As String = ""
-        Dim strFDJH As String = ""
-        Dim str_Cllx As String = "0"
-        Dim str_Ckdm As String = ""
-        Dim str_Ckmc As String = ""
 
         '牌照号
         If txt_pzh.Text.Trim().Length > 0 And txt_pzh.Text.Trim() <> PStr_qspzhqz Then

@@ -47,10 +47,7 @@ Public Class frmLookCl_GM
     '===================================================================================================================
     '查询车辆
     Private Sub btn_query_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_query.Click
-        Dim str_Pzh As String = "" : Dim str_Dph As String = "" : Dim str_fdjh As String = ""
-        Dim str_khmc As String = "" : Dim str_Cz As String = "0"
-        Dim str_wxlb As String = ""
-        Dim str_gzbm As String = ""
+        Dim str_Pzh As String = "" : Dim str_Dph As String = ""
         ' A plate equal to PStr_qspzhqz is treated as no plate.
         If txt_pzh.Text.Trim.Length > 0 And txt_pzh.Text.Trim() <> PStr_qspzhqz Then
             str_Pzh = txt_pzh.Text.Trim()

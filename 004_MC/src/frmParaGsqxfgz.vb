@@ -89,10 +89,6 @@ Public Class frmParaGsqxfgz
 
     Private Sub BtnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnOk.Click
         Dim strSql As String = ""
-        Dim strPubIn As String = "F"
-        Dim strClass As String = ""
-        Dim strFlag As String = ""
-        Dim strMdName As String = ""
 
         If Me.TxtItem.Text.Trim = "" Then
             MsgBox("规则名称!", MsgBoxStyle.Exclamation, "系统提示")

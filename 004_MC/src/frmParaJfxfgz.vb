@@ -115,11 +115,6 @@ Public Class frmParaJfxfgz
     Private Sub BtnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnOk.Click
         Dim ds As DataSet
         Dim strSql As String = ""
-        Dim strRangeSql As String
-        Dim strSelIcno As String = "F"
-        Dim strCode As String = ""
-        Dim strName As String = ""
-        Dim strGssy As String = ""
         If TxtItem.Text.Trim = "" Then
             MsgBox("规则名称!", MsgBoxStyle.Exclamation, "系统提示")
             TxtItem.Focus()
