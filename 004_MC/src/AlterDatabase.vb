@@ -227,7 +227,7 @@ Friend NotInheritable Class AlterDatabase
         ''' upgraded database changes nothing. The first failing step throws and skips the rest;
         ''' steps already run stay applied.
         ''' </summary>
-        Public Shared Sub a()
+        Public Shared Sub Altertb()
             Dim strSQL As String
 
             MakeProgress(0, "Upgrade")

@@ -6,7 +6,7 @@ Module modAlterDB
             ' Tables are created before they are altered, and the version mark is written only
             ' after every schema step has run.
             Call AlterDatabase.AddTable.Addtb()
-            Call AlterDatabase.AlterTable.a()
+            Call AlterDatabase.AlterTable.Altertb()
             Call AddICTable()
             Call AlterDatabase.UpdateVersion()    '设置数据库版本标记
             If funAddSecure() < 0 Then Return False
