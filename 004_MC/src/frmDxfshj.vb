@@ -292,17 +292,17 @@ Public Class frmDxfshj
             ' str(1) to str(3) are read without a length check. A value holding only "T" or "F"
             ' makes this throw IndexOutOfRangeException.
             Dim str() As String = fcsvalue.Split(":"c)
-            If str(0).ToString.Trim = "T" Then
+            If str(0).Trim = "T" Then
                 Me.cbJfdq.Checked = True
             Else
                 Me.cbJfdq.Checked = False
             End If
             ' A mode code other than 1, 2 or 3 leaves the combo showing whatever it showed before.
-            If str(1).ToString.Trim = "1" Then
+            If str(1).Trim = "1" Then
                 Me.cboJfdq.Text = "手动"
-            ElseIf str(1).ToString.Trim = "2" Then
+            ElseIf str(1).Trim = "2" Then
                 Me.cboJfdq.Text = "自动"
-            ElseIf str(1).ToString.Trim = "3" Then
+            ElseIf str(1).Trim = "3" Then
                 Me.cboJfdq.Text = "手动+自动"
             End If
             ' Both spinners have Minimum 8 and Maximum 20. A stored hour outside 8..20 makes the
@@ -317,16 +317,16 @@ Public Class frmDxfshj
         If ds.Tables(0).Rows.Count > 0 Then
             fcsvalue = ds.Tables(0).Rows(0).Item("fcsvalue").ToString.Trim
             Dim str() As String = fcsvalue.Split(":"c)
-            If str(0).ToString.Trim = "T" Then
+            If str(0).Trim = "T" Then
                 Me.cbGsqdq.Checked = True
             Else
                 Me.cbGsqdq.Checked = False
             End If
-            If str(1).ToString.Trim = "1" Then
+            If str(1).Trim = "1" Then
                 Me.cboGsqdq.Text = "手动"
-            ElseIf str(1).ToString.Trim = "2" Then
+            ElseIf str(1).Trim = "2" Then
                 Me.cboGsqdq.Text = "自动"
-            ElseIf str(1).ToString.Trim = "3" Then
+            ElseIf str(1).Trim = "3" Then
                 Me.cboGsqdq.Text = "手动+自动"
             End If
             Me.nudGsqdqB.Value = CDec(str(2))
@@ -338,16 +338,16 @@ Public Class frmDxfshj
         If ds.Tables(0).Rows.Count > 0 Then
             fcsvalue = ds.Tables(0).Rows(0).Item("fcsvalue").ToString.Trim
             Dim str() As String = fcsvalue.Split(":"c)
-            If str(0).ToString.Trim = "T" Then
+            If str(0).Trim = "T" Then
                 Me.cbDjqdq.Checked = True
             Else
                 Me.cbDjqdq.Checked = False
             End If
-            If str(1).ToString.Trim = "1" Then
+            If str(1).Trim = "1" Then
                 Me.cboDjqdq.Text = "手动"
-            ElseIf str(1).ToString.Trim = "2" Then
+            ElseIf str(1).Trim = "2" Then
                 Me.cboDjqdq.Text = "自动"
-            ElseIf str(1).ToString.Trim = "3" Then
+            ElseIf str(1).Trim = "3" Then
                 Me.cboDjqdq.Text = "手动+自动"
             End If
             Me.nudDjqdqB.Value = CDec(str(2))
@@ -359,16 +359,16 @@ Public Class frmDxfshj
         If ds.Tables(0).Rows.Count > 0 Then
             fcsvalue = ds.Tables(0).Rows(0).Item("fcsvalue").ToString.Trim
             Dim str() As String = fcsvalue.Split(":"c)
-            If str(0).ToString.Trim = "T" Then
+            If str(0).Trim = "T" Then
                 Me.cbSrzf.Checked = True
             Else
                 Me.cbSrzf.Checked = False
             End If
-            If str(1).ToString.Trim = "1" Then
+            If str(1).Trim = "1" Then
                 Me.cboSrzf.Text = "手动"
-            ElseIf str(1).ToString.Trim = "2" Then
+            ElseIf str(1).Trim = "2" Then
                 Me.cboSrzf.Text = "自动"
-            ElseIf str(1).ToString.Trim = "3" Then
+            ElseIf str(1).Trim = "3" Then
                 Me.cboSrzf.Text = "手动+自动"
             End If
             Me.nudSrzfB.Value = CDec(str(2))
@@ -380,16 +380,16 @@ Public Class frmDxfshj
         If ds.Tables(0).Rows.Count > 0 Then
             fcsvalue = ds.Tables(0).Rows(0).Item("fcsvalue").ToString.Trim
             Dim str() As String = fcsvalue.Split(":"c)
-            If str(0).ToString.Trim = "T" Then
+            If str(0).Trim = "T" Then
                 Me.cbDbns.Checked = True
             Else
                 Me.cbDbns.Checked = False
             End If
-            If str(1).ToString.Trim = "1" Then
+            If str(1).Trim = "1" Then
                 Me.cboDbns.Text = "手动"
-            ElseIf str(1).ToString.Trim = "2" Then
+            ElseIf str(1).Trim = "2" Then
                 Me.cboDbns.Text = "自动"
-            ElseIf str(1).ToString.Trim = "3" Then
+            ElseIf str(1).Trim = "3" Then
                 Me.cboDbns.Text = "手动+自动"
             End If
             Me.nudDbnsB.Value = CDec(str(2))
@@ -400,16 +400,16 @@ Public Class frmDxfshj
         If ds.Tables(0).Rows.Count > 0 Then
             fcsvalue = ds.Tables(0).Rows(0).Item("fcsvalue").ToString.Trim
             Dim str() As String = fcsvalue.Split(":"c)
-            If str(0).ToString.Trim = "T" Then
+            If str(0).Trim = "T" Then
                 Me.cbHysj.Checked = True
             Else
                 Me.cbHysj.Checked = False
             End If
-            If str(1).ToString.Trim = "1" Then
+            If str(1).Trim = "1" Then
                 Me.cboHysj.Text = "手动"
-            ElseIf str(1).ToString.Trim = "2" Then
+            ElseIf str(1).Trim = "2" Then
                 Me.cboHysj.Text = "自动"
-            ElseIf str(1).ToString.Trim = "3" Then
+            ElseIf str(1).Trim = "3" Then
                 Me.cboHysj.Text = "手动+自动"
             End If
             Me.nudHysjB.Value = CDec(str(2))
@@ -420,16 +420,16 @@ Public Class frmDxfshj
         If ds.Tables(0).Rows.Count > 0 Then
             fcsvalue = ds.Tables(0).Rows(0).Item("fcsvalue").ToString.Trim
             Dim str() As String = fcsvalue.Split(":"c)
-            If str(0).ToString.Trim = "T" Then
+            If str(0).Trim = "T" Then
                 Me.cbBxdq.Checked = True
             Else
                 Me.cbBxdq.Checked = False
             End If
-            If str(1).ToString.Trim = "1" Then
+            If str(1).Trim = "1" Then
                 Me.cboBxdq.Text = "手动"
-            ElseIf str(1).ToString.Trim = "2" Then
+            ElseIf str(1).Trim = "2" Then
                 Me.cboBxdq.Text = "自动"
-            ElseIf str(1).ToString.Trim = "3" Then
+            ElseIf str(1).Trim = "3" Then
                 Me.cboBxdq.Text = "手动+自动"
             End If
             Me.nudBxdqB.Value = CDec(str(2))
@@ -440,16 +440,16 @@ Public Class frmDxfshj
         If ds.Tables(0).Rows.Count > 0 Then
             fcsvalue = ds.Tables(0).Rows(0).Item("fcsvalue").ToString.Trim
             Dim str() As String = fcsvalue.Split(":"c)
-            If str(0).ToString.Trim = "T" Then
+            If str(0).Trim = "T" Then
                 Me.cbZbdq.Checked = True
             Else
                 Me.cbZbdq.Checked = False
             End If
-            If str(1).ToString.Trim = "1" Then
+            If str(1).Trim = "1" Then
                 Me.cboZbdq.Text = "手动"
-            ElseIf str(1).ToString.Trim = "2" Then
+            ElseIf str(1).Trim = "2" Then
                 Me.cboZbdq.Text = "自动"
-            ElseIf str(1).ToString.Trim = "3" Then
+            ElseIf str(1).Trim = "3" Then
                 Me.cboZbdq.Text = "手动+自动"
             End If
             Me.nudZbdqB.Value = CDec(str(2))

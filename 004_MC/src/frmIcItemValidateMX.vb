@@ -59,7 +59,7 @@ Public Class frmIcItemValidateMX
         Dim ds As DataSet = GetDataset("select * from " & gPara.gstrSvwName.Trim() & ".dbo.tb_ywcs with(nolock) where fcsmc='套餐到期提醒'")
         dqcs = ds.Tables(0).Rows(0).Item("fcsvalue").ToString().Trim()
         str_dqcs = dqcs.Split(CChar(":"))
-        Dim gs As String = str_dqcs(1).ToString().Trim()
+        Dim gs As String = str_dqcs(1).Trim()
         Dim datnowst As String = GetScalar("select convert(char(10),getdate(),120)")
         ' With "T:7" and a run date of 2024-03-01, the window is 2024-03-01 to 2024-03-08, both
         ' ends included. Both are yyyy-mm-dd text (style 120), so string comparison orders them
@@ -207,7 +207,7 @@ Public Class frmIcItemValidateMX
                 str_dqcs = dqcs.Split(CChar(":"))
                 ' Sending is blocked when the first part is "F" or the second part is "2". When no
                 ' setting row is found, this check is skipped and sending goes ahead.
-                If str_dqcs(0).ToString().Trim() = "F" Or str_dqcs(1).ToString().Trim() = "2" Then
+                If str_dqcs(0).Trim() = "F" Or str_dqcs(1).Trim() = "2" Then
                     MsgBox("未开通" + dxlb + "环节短信提醒(手动)，请和系统管理员联系！", MsgBoxStyle.Exclamation, "系统提示")
                     Exit Sub
                 End If

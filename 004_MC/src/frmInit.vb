@@ -355,7 +355,7 @@ a:
             If pDSUser.Tables(0).Rows.Count > 0 Then
                 Dim strTmp() As String
                 strTmp = pDSUser.Tables(0).Rows(0)("fcsvalue").ToString.Trim.Split(New Char() {":"c})
-                If strTmp(0).ToString.Trim = "T" Then
+                If strTmp(0).Trim = "T" Then
 
                     strSndMsg = pDSUser.Tables(0).Rows(0)("fsm").ToString.Trim
 

@@ -338,7 +338,7 @@ Public Class frmTree
                 ' Matches when the user name plus "|" occurs in fsm plus "|", e.g. fsm "u1|u2"
                 ' matches user "u2".
                 If (strUserID & "|").IndexOf(gPara.gstrUserName.Trim & "|") >= 0 Then
-                    strDay = ary(1).ToString.Trim
+                    strDay = ary(1).Trim
                     strStartDate = GetScalar("select convert(char(10),getdate(),120)")
                     ' The window runs from today to today plus strDay, taken from the server clock
                     ' as yyyy-mm-dd text. Style 120 text sorts like a date, so the string
@@ -368,7 +368,7 @@ Public Class frmTree
                 ary = rs.Tables(0).Rows(0)("fcsvalue").ToString.Trim.Split(":")
                 strUserID = rs.Tables(0).Rows(0)("fsm").ToString.Trim
                 If (strUserID & "|").IndexOf(gPara.gstrUserName.Trim & "|") >= 0 Then
-                    strDay = ary(1).ToString.Trim
+                    strDay = ary(1).Trim
                     strStartDate = GetScalar("select convert(char(10),getdate(),120)")
                     strEndDate = GetScalar("select convert(char(10),dateadd(day," & strDay & ",getdate()),120)")
                     If strSql <> "" Then strSql = strSql & " union " & vbNewLine
@@ -399,7 +399,7 @@ Public Class frmTree
                 ary = rs.Tables(0).Rows(0)("fcsvalue").ToString.Trim.Split(":")
                 strUserID = rs.Tables(0).Rows(0)("fsm").ToString.Trim
                 If (strUserID & "|").IndexOf(gPara.gstrUserName.Trim & "|") >= 0 Then
-                    strDay = ary(1).ToString.Trim
+                    strDay = ary(1).Trim
                     strStartDate = GetScalar("select convert(char(10),getdate(),120)")
                     strEndDate = GetScalar("select convert(char(10),dateadd(day," & strDay & ",getdate()),120)")
                     ' Dropped first so that SELECT INTO does not fail on a table left over from an
@@ -448,10 +448,10 @@ Public Class frmTree
                 ' every year. A 29 February date is shifted to 1 March and the count reduced by
                 ' one day, so years without that date still get a valid date string.
                 If (strUserID & "|").IndexOf(gPara.gstrUserName.Trim & "|") >= 0 And ary.Length = 5 Then
-                    strYears = ary(1).ToString.Trim
-                    strMaxTimes = ary(2).ToString.Trim
-                    strDay = ary(3).ToString.Trim
-                    strDays = ary(4).ToString.Trim
+                    strYears = ary(1).Trim
+                    strMaxTimes = ary(2).Trim
+                    strDay = ary(3).Trim
+                    strDays = ary(4).Trim
                     If strSql <> "" Then strSql = strSql & " union " & vbNewLine
                     strSql = strSql & "select fxh=4,frwlb='会员年检提醒  【' + ltrim(rtrim(str(count(*)))) +'】' " & vbNewLine
                     strSql = strSql & "from Tb_card_member a with(nolock) " & vbNewLine
@@ -487,10 +487,10 @@ Public Class frmTree
                 ary = rs.Tables(0).Rows(0)("fcsvalue").ToString.Trim.Split(":")
                 strUserID = rs.Tables(0).Rows(0)("fsm").ToString.Trim
                 If (strUserID & "|").IndexOf(gPara.gstrUserName.Trim & "|") >= 0 Then
-                    strZBNX = ary(1).ToString.Trim
-                    strZBGls = ary(2).ToString.Trim
-                    strDay = ary(3).ToString.Trim
-                    strMaxGls = ary(4).ToString.Trim
+                    strZBNX = ary(1).Trim
+                    strZBGls = ary(2).Trim
+                    strDay = ary(3).Trim
+                    strMaxGls = ary(4).Trim
                     If strSql <> "" Then strSql = strSql & " union " & vbNewLine
                     strSql = strSql & "select fxh=5,frwlb='会员质保期提醒【' + ltrim(rtrim(str(count(*)))) +'】' " & vbNewLine
                     strSql = strSql & "from Tb_card_member a with(nolock) " & vbNewLine
@@ -523,7 +523,7 @@ Public Class frmTree
                 ary = rs.Tables(0).Rows(0)("fcsvalue").ToString.Trim.Split(":")
                 strUserID = rs.Tables(0).Rows(0)("fsm").ToString.Trim
                 If (strUserID & "|").IndexOf(gPara.gstrUserName.Trim & "|") >= 0 Then
-                    strDay = ary(1).ToString.Trim
+                    strDay = ary(1).Trim
                     strStartDate = GetScalar("select convert(char(10),getdate(),120)")
                     strEndDate = GetScalar("select convert(char(10),dateadd(day," & strDay & ",getdate()),120)")
                     If strSql <> "" Then strSql = strSql & " union " & vbNewLine
@@ -581,7 +581,7 @@ Public Class frmTree
                 ary = rs.Tables(0).Rows(0)("fcsvalue").ToString.Trim.Split(":")
                 strUserID = rs.Tables(0).Rows(0)("fsm").ToString.Trim
                 If (strUserID & "|").IndexOf(gPara.gstrUserName.Trim & "|") >= 0 Then
-                    strDay = ary(1).ToString.Trim
+                    strDay = ary(1).Trim
                     ' Counts members whose fnewrq is strDay or more days ago. 1900-01-01 is
                     ' excluded as a no-visit value.
                     strStartDate = GetScalar("select convert(char(10),dateadd(day,-" & strDay & ",getdate()),120)")
@@ -612,9 +612,9 @@ Public Class frmTree
                     ' The window is flzrq between ary(2) and ary(1) days ago, e.g. "T:30:60"
                     ' selects 60 to 30 days ago. If ary(2) is smaller than ary(1), the window is
                     ' empty.
-                    strDay = ary(2).ToString.Trim
+                    strDay = ary(2).Trim
                     strStartDate = GetScalar("select convert(char(10),dateadd(day,-" & strDay & ",getdate()),120)")
-                    strDay = ary(1).ToString.Trim
+                    strDay = ary(1).Trim
                     strEndDate = GetScalar("select convert(char(10),dateadd(day,-" & strDay & ",getdate()),120)")
 
                     If strSql <> "" Then strSql = strSql & " union " & vbNewLine
@@ -647,7 +647,7 @@ Public Class frmTree
             ' The name is the text before 【. The cases below must match the labels built in
             ' DayHfTask, including "会员未进站提醒" for fxh 8.
             Dim ary() As String = ListView1.SelectedItems(0).Text.Trim.Split("【")
-            str = ary(0).ToString.Trim
+            str = ary(0).Trim
         Else
             Exit Sub
         End If
