@@ -471,7 +471,7 @@ Public Class frmIcDiscount
         Else
             ' The "|" list in the box becomes the quoted, comma-separated list the picker
             ' receives. For example, "A|B" becomes "'A','B'". An empty box sends "''".
-            Dim arrInfo() As String = TxtXllx.Text.Trim.Trim().Split("|")
+            Dim arrInfo() As String = TxtXllx.Text.Trim().Split("|")
             For H As Integer = 0 To arrInfo.Length - 1
                 sXl = sXl & "'" & arrInfo(H).Trim & "',"
             Next
@@ -503,7 +503,7 @@ Public Class frmIcDiscount
         If TxtSyjb.Text.Trim = "" Then
             strSel = "''"
         Else
-            Dim arrInfo() As String = TxtSyjb.Text.Trim.Trim().Split("|")
+            Dim arrInfo() As String = TxtSyjb.Text.Trim().Split("|")
             For H As Integer = 0 To arrInfo.Length - 1
                 sXl = sXl & "'" & arrInfo(H).Trim & "',"
             Next
@@ -531,7 +531,7 @@ Public Class frmIcDiscount
         If TxtCx.Text.Trim = "" Then
             strSel = "''"
         Else
-            Dim arrInfo() As String = TxtCx.Text.Trim.Trim().Split("|")
+            Dim arrInfo() As String = TxtCx.Text.Trim().Split("|")
             For H As Integer = 0 To arrInfo.Length - 1
                 sXl = sXl & "'" & arrInfo(H).Trim & "',"
             Next
