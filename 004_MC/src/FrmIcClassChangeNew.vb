@@ -88,12 +88,12 @@ Public Class FrmIcClassChangeNew
         strSql = strSql & "group by fcmpno,Fmcardno ) as f  on a.Fmcardno=f.Fmcardno and a.fcmpno=f.fcmpno " & vbCrLf
         strSql = strSql + strWhere & vbCrLf
 
-        If TxtJjIckh_start.Text.Trim <> "" Then
+        If ChkJjIckh.Checked AndAlso TxtJjIckh_start.Text.Trim <> "" Then
             ' The prefix is added because stored numbers include it. The range compares as text,
             ' so numbers of unequal length compare character by character.
             strSql = strSql & " and a.fmcardno>='" & Replace(PIcStart.Trim & TxtJjIckh_start.Text.Trim, "'", "''") & "'"
         End If
-        If TxtJjIckh_end.Text.Trim <> "" Then
+        If ChkJjIckh.Checked AndAlso TxtJjIckh_end.Text.Trim <> "" Then
             strSql = strSql & " and a.fmcardno<='" & Replace(PIcStart.Trim & TxtJjIckh_end.Text.Trim, "'", "''") & "'"
         End If
 
@@ -116,6 +116,8 @@ Public Class FrmIcClassChangeNew
             BtnJjOper.Enabled = True
             BtnJjCancel.Enabled = True
             ChkJjIckh.Enabled = False
+            TxtJjIckh_start.ReadOnly = True
+            TxtJjIckh_end.ReadOnly = True
             TxtJjpzh.ReadOnly = True
 
         End If
