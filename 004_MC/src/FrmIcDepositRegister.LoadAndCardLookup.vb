@@ -24,8 +24,8 @@ Partial Public Class FrmIcDepositRegister
         ' An empty fsuitablePerson is replaced by the "|"-joined list of every sys_user name, so
         ' an operation with no listed persons is offered to every user.
         strSql = " select fopername from tb_card_operation with(nolock) where fcmpno='" & gPara.gstrSSTCODE.Trim.Replace("'", "''") & "' " & vbCrLf
-        strSql = strSql & " and charindex('" & gPara.gstrUserName.Trim.Replace("'", "''") & "'," & vbCrLf
-        strSql = strSql & " case when fsuitablePerson='' then '" & strData.Replace("'", "''") & "' else fsuitablePerson end )>0 order by fno " & vbCrLf
+        strSql = strSql & " and charindex('|" & gPara.gstrUserName.Trim.Replace("'", "''") & "|'," & vbCrLf
+        strSql = strSql & " '|' + case when fsuitablePerson='' then '" & strData.Replace("'", "''") & "' else fsuitablePerson end + '|' )>0 order by fno " & vbCrLf
 
         subAddCmb(strSql, CmbYwType, False)
 
@@ -128,8 +128,9 @@ Partial Public Class FrmIcDepositRegister
             TxtPzh.Text = QuanJiaoConvert(TxtPzh.Text.Trim)
             strSql = "select fdph,ffdjh,fcllx,convert(char(10),flzrq,120) as flzrq,fkhmc,flxr,flxdz,flxdh,fdhqh,fmobile,fyb " & vbCrLf
             ' A LIKE with leading and trailing wildcards matches partial plates. This is why more
-            ' than one row can come back.
+            ' than one row can come back. When the exact plate exists, only that plate is returned.
             Me.strSql = strSql & "from " & gPara.gstrSvwName.Trim & ".dbo.tb_cl with(nolock) where fpzh like '%" & TxtPzh.Text.ToString.Trim.Replace("'", "''") & "%'"
+            Me.strSql = strSql & " and (fpzh='" & TxtPzh.Text.ToString.Trim.Replace("'", "''") & "' or not exists(select 1 from " & gPara.gstrSvwName.Trim & ".dbo.tb_cl with(nolock) where fpzh='" & TxtPzh.Text.ToString.Trim.Replace("'", "''") & "'))"
             ds = GetDataset(strSql)
             ' Only an exact single match fills the vehicle fields directly.
             If ds.Tables(0).Rows.Count = 1 Then
@@ -153,6 +154,8 @@ Partial Public Class FrmIcDepositRegister
                 MsgBox("系统中不存在牌照号为[" & TxtPzh.Text.ToString.Trim & "]的车辆!", MsgBoxStyle.Exclamation, "系统提示")
                 TxtPzh.Focus()
                 TxtPzh.Text = ""
+                TxtDph.Text = "" : TxtCllx.Text = "" : TxtKhmc.Text = ""
+                TxtLxr.Text = "" : TxtLxdh.Text = "" : Txtmobile.Text = ""
                 Exit Sub
             End If
         End If
@@ -166,6 +169,7 @@ Partial Public Class FrmIcDepositRegister
     Private Function get_cardInfo(ByVal strCardPara As String, ByVal strFlag As String) As Boolean
 
         Dim strValidDate As String
+        strSuccFlag = "T"
         If strFlag = "ICKH" Then
             Me.strSql = " select fmcardno,fcardnoold,a.Fclsno,convert(char(10),fissudate,120) as fissudate, " & vbCrLf
             Me.strSql = Me.strSql & "convert(char(10),fvaliddate,120) as fvaliddate,ffree,Fcardmoney,fdeposit,fdpstmoney,fprocess,fywy, " & vbCrLf
@@ -199,8 +203,8 @@ Partial Public Class FrmIcDepositRegister
             ' Only the first row is used when one plate belongs to several cards.
             strState = dstmp.Tables(0).Rows(0).Item("fstate").ToString.Trim
             If strState <> "正常" Then
-                TxtIckh.Text = ""
-                TxtIckh.Focus()
+                TxtPzh.Text = ""
+                TxtPzh.Focus()
                 strSuccFlag = "F"
                 ' The stored card number includes the PIcStart prefix. It is cut off for display.
                 MsgBox("该卡" & dstmp.Tables(0).Rows(0).Item("fmcardno").ToString.Trim.Substring(PIcStart.Trim.Length) _
@@ -244,6 +248,7 @@ Partial Public Class FrmIcDepositRegister
         ' matches date order. A card stays usable through its expiry day and is rejected from the
         ' next day on.
         If Format(CDate(strValidDate), "yyyy-MM-dd") < Format(GetDateTime(), "yyyy-MM-dd") Then
+            strSuccFlag = "F"
             MsgBox("该卡[" & dstmp.Tables(0).Rows(0).Item("fmcardno").ToString.Trim.Substring(PIcStart.Trim.Length) _
             & "]已于" & Format(CDate(strValidDate), "yyyy-MM-dd") & "过期!", MsgBoxStyle.Critical, "系统提示")
             Return False
@@ -303,6 +308,7 @@ Partial Public Class FrmIcDepositRegister
 
             If m1_getCarNo() = "-1" Then
                 MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
 
@@ -312,6 +318,7 @@ Partial Public Class FrmIcDepositRegister
             ' number.
             If strCardno = "-1" Or strCardno.Trim.Length < 11 Then
                 MsgBox("读取[IC卡]卡号失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             Else
                 strCardno = strCardno.Substring(0, 11).Trim
@@ -336,6 +343,7 @@ Partial Public Class FrmIcDepositRegister
 
 
         If Not get_cardInfo(strCardno, "ICKH") Then
+            rf_closeDevice()
             Exit Sub
 
         End If
@@ -385,8 +393,8 @@ Partial Public Class FrmIcDepositRegister
         End If
         If TxtPzh.Text.ToString.Trim <> "" Then
             get_cardInfo(TxtPzh.Text.ToString.Trim, "PZH")
-            ' This checks strSuccFlag, not the return value. The not-found and wrong-state
-            ' branches of get_cardInfo set it to "F".
+            ' This checks strSuccFlag, not the return value. The not-found, wrong-state and
+            ' expired branches of get_cardInfo set it to "F".
             If strSuccFlag = "F" Then
                 Exit Sub
             End If
