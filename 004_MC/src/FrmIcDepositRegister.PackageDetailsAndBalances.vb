@@ -18,10 +18,10 @@ Partial Public Class FrmIcDepositRegister
         strSql = strSql & "Fqty=(case when charindex(fitemtype,'礼品')>0 then fcalcrate else fqty end)," & vbCrLf
         strSql = strSql & "   Fbmoney, Fdiscrate,Fdiscmoney,Famoney,(case when fvalidlimit='F' then '否' else '是' end) as fvalidlimit," & vbCrLf
         ' For 可变日期 the shown expiry is today plus fvaliddays. For items with no limit it is blank.
-        strSql = strSql & "  Flimittype,Fvaliddays,convert(char(10),(case when fvalidlimit='F' then '' when flimittype='指定日期' then flimitdate " & vbCrLf
-        strSql = strSql & "when flimittype='可变日期' then dateadd(d,fvaliddays,getdate()) end),120) as flimitdate," & vbCrLf
-        strSql = strSql & "convert(char(10),(case when fvalidlimit='F' then '' when flimittype='指定日期' then flimitdate " & vbCrLf
-        strSql = strSql & "when flimittype='可变日期' then dateadd(d,fvaliddays,getdate()) end),120) as fyxq," & vbCrLf
+        strSql = strSql & "  Flimittype,Fvaliddays,(case when fvalidlimit='F' then '' when flimittype='指定日期' then convert(char(10),flimitdate,120) " & vbCrLf
+        strSql = strSql & "when flimittype='可变日期' then convert(char(10),dateadd(d,fvaliddays,getdate()),120) end) as flimitdate," & vbCrLf
+        strSql = strSql & "(case when fvalidlimit='F' then '' when flimittype='指定日期' then convert(char(10),flimitdate,120) " & vbCrLf
+        strSql = strSql & "when flimittype='可变日期' then convert(char(10),dateadd(d,fvaliddays,getdate()),120) end) as fyxq," & vbCrLf
         strSql = strSql & " Fremark,Fcalctype,fxgbz,fminmoney,fmaxmoney,fcalcmoney,fsetno,case when fIsTotalPoint='T' then '是' else '' end as fIsTotalPoint" & vbCrLf
         strSql = strSql & "  from tb_card_packagesetdetail with(nolock)  where Fpackno='" & Replace(strTcbh, "'", "''") & "' and " & vbCrLf
         strSql = strSql & "fcmpno='" & gPara.gstrSSTCODE.Trim.Replace("'", "''") & "' and fitemtype in('工时券','代金券') " & vbCrLf
@@ -77,7 +77,6 @@ Partial Public Class FrmIcDepositRegister
                 s1(20) = dr3(i).Item("fsetno").ToString.Trim
                 s1(21) = dr3(i).Item("fyxq").ToString.Trim
                 s1(22) = dr3(i).Item("fIsTotalPoint").ToString.Trim
-                s1(23) = dr3(i).Item("fno") '序号
                 dsBindGridItem.Tables(0).Rows.Add(s1) '添加到表
                 subBindGrid(DgvTcxs, dsBindGridItem.Tables(0))
 
@@ -116,7 +115,6 @@ Partial Public Class FrmIcDepositRegister
             s2(20) = dr4(i).Item("fsetno").ToString.Trim
             s2(21) = dr4(i).Item("fyxq").ToString.Trim
             s2(22) = dr4(i).Item("fIsTotalPoint").ToString.Trim
-            s2(23) = dr4(i).Item("fno") '序号
             dsBindGridItem.Tables(0).Rows.Add(s2) '添加到表
             subBindGrid(DgvTcxs, dsBindGridItem.Tables(0))
         Next
@@ -173,7 +171,6 @@ Partial Public Class FrmIcDepositRegister
             s3(20) = dr5(i).Item("fsetno").ToString.Trim
             s3(21) = dr5(i).Item("fyxq").ToString.Trim
             s3(22) = dr5(i).Item("fIsTotalPoint").ToString.Trim
-            s3(23) = dr5(i).Item("fno") '序号
             dsBindGridItem.Tables(0).Rows.Add(s3) '添加到表
             subBindGrid(DgvTcxs, dsBindGridItem.Tables(0))
         Next
@@ -222,7 +219,6 @@ Partial Public Class FrmIcDepositRegister
             s4(20) = dr1(i).Item("fsetno").ToString.Trim
             s4(21) = dr1(i).Item("fyxq").ToString.Trim
             s4(22) = dr1(i).Item("fIsTotalPoint").ToString.Trim
-            s4(23) = dr1(i).Item("fno") '序号
             dsBindGridItem.Tables(0).Rows.Add(s4) '添加到表
             subBindGrid(DgvTcxs, dsBindGridItem.Tables(0))
         Next
@@ -256,7 +252,6 @@ Partial Public Class FrmIcDepositRegister
             s5(20) = dr2(i).Item("fsetno").ToString.Trim
             s5(21) = dr2(i).Item("fyxq").ToString.Trim
             s5(22) = dr2(i).Item("fIsTotalPoint").ToString.Trim
-            s5(23) = dr2(i).Item("fno") '序号
             dsBindGridItem.Tables(0).Rows.Add(s5) '添加到表
             subBindGrid(DgvTcxs, dsBindGridItem.Tables(0))
         Next
@@ -415,10 +410,10 @@ Partial Public Class FrmIcDepositRegister
         ' flimitdate and fyxq use the same expression. No limit gives an empty value, 指定日期 gives
         ' the stored date, and 可变日期 gives today plus fvaliddays. Style 120 cut to 10 characters
         ' gives yyyy-mm-dd.
-        strSql &= "Flimittype,Fvaliddays,convert(char(10),(case when fvalidlimit='F' then '' when flimittype='指定日期' then flimitdate " & vbCrLf
-        strSql &= "when flimittype='可变日期' then dateadd(d,fvaliddays,getdate()) end),120) as flimitdate," & vbCrLf
-        strSql &= "convert(char(10),(case when fvalidlimit='F' then '' when flimittype='指定日期' then flimitdate " & vbCrLf
-        strSql &= "when flimittype='可变日期' then dateadd(d,fvaliddays,getdate()) end),120) as fyxq," & vbCrLf
+        strSql &= "Flimittype,Fvaliddays,(case when fvalidlimit='F' then '' when flimittype='指定日期' then convert(char(10),flimitdate,120) " & vbCrLf
+        strSql &= "when flimittype='可变日期' then convert(char(10),dateadd(d,fvaliddays,getdate()),120) end) as flimitdate," & vbCrLf
+        strSql &= "(case when fvalidlimit='F' then '' when flimittype='指定日期' then convert(char(10),flimitdate,120) " & vbCrLf
+        strSql &= "when flimittype='可变日期' then convert(char(10),dateadd(d,fvaliddays,getdate()),120) end) as fyxq," & vbCrLf
         strSql &= " Fremark,Fcalctype,fxgbz,fminmoney,fmaxmoney,fcalcmoney,fsetno,case when fIsTotalPoint='T' then '是' else '' end as fIsTotalPoint,fno,fsel='√' " & vbCrLf
         ' Single quotes are doubled so the values stay inside their SQL string literals.
         strSql &= "from tb_card_packagesetdetail with(nolock)  where Fpackno='" & Replace(strTcbh, "'", "''") & "' and fcmpno='" & Replace(gPara.gstrSSTCODE.Trim(), "'", "''") & "'  " & vbCrLf
