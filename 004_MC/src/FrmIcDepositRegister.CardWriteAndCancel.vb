@@ -89,7 +89,7 @@ Partial Public Class FrmIcDepositRegister
         strSql = "select fitemtype,convert(char(10),fconsumetime,120),cast(sum(fprice*fqty) as numeric(18,0)) as fsl "
         strSql = strSql & "from tb_card_itemdetail_flow with(nolock)"
         strSql = strSql & "where fcmpno='" & gPara.gstrSSTCODE.Trim & "' and fdjh like '%A%' and convert(char(10),fconsumetime,120)=convert(char(10),getdate(),120) "
-        strSql = strSql & "and fitemtype='工时券' and fconsumetype='储值' and fmcardno='" & PIcStart.Trim & TxtIckh.Text.ToString.Trim & "' "
+        strSql = strSql & "and fitemtype='工时券' and fconsumetype='储值' and fmcardno='" & PIcStart.Trim & TxtIckh.Text.ToString.Trim.Replace("'", "''") & "' "
         strSql = strSql & "group by fitemtype,convert(char(10),fconsumetime,120)"
         dsChk = GetDatasetNoSchema(strSql)
         If dsChk.Tables(0).Rows.Count > 0 Then
@@ -107,10 +107,10 @@ Partial Public Class FrmIcDepositRegister
         '插入会员操作流水
         strSql = " insert into Tb_card_operate(fmcardno, Foperno,Fopertype, Fdate, Fuser, fcmpno,fvaliddate,fclsno,fdjh,"
         strSql = strSql & "fmoney,fknmoney,fgsmoney,fdjmoney,fpoint,fconsumeMoney,ftjcs,fremark,fdpstType)"
-        strSql = strSql & " values('" & PIcStart.Trim & TxtIckh.Text.ToString.Trim & "','" & strHyCzDjh & "','" & CmbYwType.Text.ToString.Trim & "','" & Strdj_rq & "',"
+        strSql = strSql & " values('" & PIcStart.Trim & TxtIckh.Text.ToString.Trim.Replace("'", "''") & "','" & strHyCzDjh & "','" & CmbYwType.Text.ToString.Trim & "','" & Strdj_rq & "',"
         strSql = strSql & "  '" & strUser & "','" & gPara.gstrSSTCODE.Trim & "','" & strValidate.ToString.Trim & "'," & intClass & ",'" & TxtDjh.Text.ToString.Trim.Replace("'", "''") & "',"
         strSql = strSql & "  " & dblNowMoney - Me.dblMoney & "," & dblNowMoney & "," & dblNowGsMoney & "," & dblNowDjMoney & ","
-        strSql = strSql & " " & dblNowPoint & "," & TxtConsumeMoney.Text.Trim() & "," & NumericUpDown1.Text.ToString.Trim() & ",'" & TxtRemark.Text.Trim().Replace("'", "''") & "','储值')" & vbCrLf
+        strSql = strSql & " " & dblNowPoint & "," & Val(TxtConsumeMoney.Text.Trim()) & "," & NumericUpDown1.Text.ToString.Trim() & ",'" & TxtRemark.Text.Trim().Replace("'", "''") & "','储值')" & vbCrLf
 
         funExcuteSQL(strSql)
 
@@ -120,7 +120,7 @@ Partial Public Class FrmIcDepositRegister
                 '会员套餐消售明细表
                 strSql = " insert into tb_card_itemdetail(Fdjh,Fpackno,Fpackname,Fmcardno,Fitemno,Fitemtype,Fitemname,Fprice,Fqty,Fbmoney," & vbCrLf
                 strSql = strSql & " Fdiscrate,Fdiscmoney,Famoney,Fremark,Fcmpno,Fvalidlimit,Flimitdate,flimittype,fvaliddays,fopername,fxllx,fgwh,fpjdm,fcalctype,fsetno,fsetNum)" & vbCrLf
-                strSql = strSql & "select '" & strHyCzDjh.Trim & "',a.fpackno,a.Fpackname,'" & PIcStart.Trim & TxtIckh.Text.ToString.Trim & "',a.fitemno," & vbCrLf
+                strSql = strSql & "select '" & strHyCzDjh.Trim & "',a.fpackno,a.Fpackname,'" & PIcStart.Trim & TxtIckh.Text.ToString.Trim.Replace("'", "''") & "',a.fitemno," & vbCrLf
                 strSql = strSql & "a.fitemtype,a.fitemname," & DgvTcxs.Rows(j).Cells("coldj").Value.ToString.Trim() & "," & DgvTcxs.Rows(j).Cells("colxmsl").Value.ToString.Trim() & ",a.fbmoney," & vbCrLf
                 strSql = strSql & " a.fdiscrate,(case when charindex(a.fitemtype,'积分')>0 then 0.00 else a.fdiscmoney end),a.famoney," & vbCrLf
                 strSql = strSql & " '【" & CmbYwType.Text.Trim() & "】环节发放的套餐',a.fcmpno,a.fvalidlimit,'" & DgvTcxs.Rows(j).Cells("colyxq").Value.ToString.Trim() & "',a.flimittype,a.fvaliddays,a.fopername,a.fxllx," & vbCrLf
@@ -133,7 +133,7 @@ Partial Public Class FrmIcDepositRegister
                 '理发销售流水
                 strSql = "insert into tb_card_itemdetail_flow(Fdjh,Fpackno,Fpackname,Fmcardno,Fitemno,Fitemtype,Fitemname,Fprice,Fqty,Fbmoney,Fdiscrate,Fdiscmoney,Famoney,Fremark," & vbCrLf
                 strSql = strSql & "Fcmpno,Fvalidlimit,Flimitdate,flimittype,fvaliddays,fopername,fxllx,fconsumetime,fczy,fconsumetype,fgwh,fpjdm,fcalctype,fsetno)" & vbCrLf
-                strSql = strSql & "select '" & strHyCzDjh.Trim & "',a.fpackno,a.Fpackname,'" & PIcStart.Trim & TxtIckh.Text.ToString.Trim & "',a.fitemno,a.fitemtype,a.fitemname," & vbCrLf
+                strSql = strSql & "select '" & strHyCzDjh.Trim & "',a.fpackno,a.Fpackname,'" & PIcStart.Trim & TxtIckh.Text.ToString.Trim.Replace("'", "''") & "',a.fitemno,a.fitemtype,a.fitemname," & vbCrLf
                 strSql = strSql & DgvTcxs.Rows(j).Cells("coldj").Value.ToString.Trim() & "," & DgvTcxs.Rows(j).Cells("colxmsl").Value.ToString.Trim() & ",a.fbmoney," & vbCrLf
                 strSql = strSql & "a.fdiscrate,(case when charindex(a.fitemtype,'积分')>0 then 0.00 else a.fdiscmoney end)," & vbCrLf
                 strSql = strSql & "a.famoney,'【" & CmbYwType.Text.Trim() & "】环节发放的套餐', a.fcmpno,a.fvalidlimit,'" & DgvTcxs.Rows(j).Cells("colyxq").Value.ToString.Trim() & "',a.flimittype,a.fvaliddays,'" & CmbYwType.Text.Trim() & "',a.fxllx," & vbCrLf
@@ -149,11 +149,12 @@ Partial Public Class FrmIcDepositRegister
 
         '更新会员信息
         strSql = "update tb_card_member set fpoint=" & dblNowPoint & ",fgsmoney=" & dblNowGsMoney & ",fdjmoney=" & dblNowDjMoney & ",fmoney=" & dblNowMoney & ",fTotalPoint=" & dblNowTotalPoint & ""
-        strSql = strSql & " where fmcardno='" & PIcStart.Trim & TxtIckh.Text.ToString.Trim & "' and fcmpno='" & gPara.gstrSSTCODE.Trim & "' "
+        strSql = strSql & " where fmcardno='" & PIcStart.Trim & TxtIckh.Text.ToString.Trim.Replace("'", "''") & "' and fcmpno='" & gPara.gstrSSTCODE.Trim & "' "
 
         funExcuteSQL(strSql)
 
         subEndTransaction()
+        BtnWrite.Enabled = False
 
         If PIcType = "T" Then
             If IcDevice_Prepare() = False Then Exit Sub
@@ -171,6 +172,7 @@ Partial Public Class FrmIcDepositRegister
 
             If m1_getCarNo() = "-1" Then
                 MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
 
@@ -178,21 +180,25 @@ Partial Public Class FrmIcDepositRegister
 
             If rf_WriteText(45, dblNowPoint * 100) = False Then
                 MsgBox("IC卡积分写入失败!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
 
             If rf_WriteText(48, strWriteGSQ) = False Then
                 MsgBox("IC卡工时券写入失败!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
 
             If rf_WriteText(49, strWriteDJQ) = False Then
                 MsgBox("IC卡代金券写入失败!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
 
             If rf_WriteText(50, strWriteMoney) = False Then
                 MsgBox("IC卡储值金额写入失败!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
         ElseIf PIcType = "M" Then
