@@ -139,8 +139,8 @@ Partial Public Class FrmIcDepositRegister
                     strSql += "  where a.fpzh='" & TxtPzh.Text.ToString.Trim.Replace("'", "''") & "' and  a.fwtsh='" & strDjh.Replace("'", "''") & "' and a.ffjsbz<>'T' " & vbCrLf
 
                     ' This subquery also excludes a work order already registered under this
-                    ' business type. It has no company filter.
-                    strSql += "  and a.fwtsh not in (select fdjh from tb_card_operate with(nolock) where fopertype='" & CmbYwType.Text.Trim.Replace("'", "''") & "')"
+                    ' business type within the current company code.
+                    strSql += "  and a.fwtsh not in (select fdjh from tb_card_operate with(nolock) where fopertype='" & CmbYwType.Text.Trim.Replace("'", "''") & "' and fcmpno='" & gPara.gstrSSTCODE.Trim & "')"
 
                     dstmp = GetDataset(strSql)
                     ' Only the first matching row is used.
@@ -194,7 +194,7 @@ Partial Public Class FrmIcDepositRegister
         ' An empty type exits after resetting the label, before any editability changes.
         If CmbYwType.Text = "" Then Exit Sub
 
-        strQuery = "select * from tb_card_operation with(nolock) where fopername='" & CmbYwType.Text.Trim.Replace("'", "''") & "'"
+        strQuery = "select * from tb_card_operation with(nolock) where fopername='" & CmbYwType.Text.Trim.Replace("'", "''") & "' and fcmpno='" & strCmpno & "'"
         dsOperation = GetDataset(strQuery)
         ' strMyDataFrom drives the read-only rules below and both document handlers. With no row,
         ' it keeps its previous value.
