@@ -264,13 +264,14 @@ Public Class FrmIcDepositRegisterMx
         ds = GetDataset(strSql)
         If ds.Tables(0).Rows.Count > 0 Then strflag = "T" Else strflag = "F"
 
-        ' SELECT INTO fails if mytemp already exists, so any earlier copy is dropped first. The
-        ' early exits below leave mytemp in place, and this drop covers that on the next call.
+        ' A shared mytemp left over from an earlier run is dropped here. The item query below
+        ' keeps its own copy in the session table #mytemp and drops it in the same batch.
         strSql = "select name from sysobjects where name='mytemp'"
         ds = GetDataset(strSql)
         If ds.Tables(0).Rows.Count > 0 Then ExecuteSQLCommand("drop table mytemp")
         '获得单据中非空项目的明细
-        strSql = "select * into mytemp from tb_card_updown where fsqdh+fdjh in (select max(fsqdh)+fdjh from tb_card_updown with(nolock) group by fdjh)" & vbCrLf
+        strSql = "if object_id('tempdb..#mytemp') is not null drop table #mytemp" & vbCrLf
+        strSql &= "select * into #mytemp from tb_card_updown where fsqdh+fdjh in (select max(fsqdh)+fdjh from tb_card_updown with(nolock) group by fdjh)" & vbCrLf
         strSql &= "select a.*,b.fpackname  from (select a.*,isnull(b.fclshbz,'') as fclshbz,isnull(b.ffinish,'F') as ffinish, " & vbCrLf
         strSql &= " isnull(b.ftype,'') as ftype,b.fsqdh," & vbCrLf
         ' A '可变日期' row shows flimitdate moved forward by fvaliddays, so 30 days shows a date 30
@@ -278,7 +279,7 @@ Public Class FrmIcDepositRegisterMx
         strSql &= "case when flimittype='可变日期' then convert(char(10),dateadd(d,fvaliddays,flimitdate),120) " & vbCrLf
         strSql &= "else convert(char(10),flimitdate,120) end as fyxq " & vbCrLf '有效期
         strSql &= " from tb_card_itemdetail2 a with(nolock)  " & vbCrLf
-        strSql &= " left join mytemp b with(nolock)" & vbCrLf
+        strSql &= " left join #mytemp b with(nolock)" & vbCrLf
         strSql &= " on a.fdjh=b.fdjh) a" & vbCrLf
         strSql &= " left join tb_card_package b with(nolock)" & vbCrLf
         strSql &= " on a.fpackno=b.fpackno " & vbCrLf
@@ -287,6 +288,7 @@ Public Class FrmIcDepositRegisterMx
         ' Rows with an empty fpackno are left out, so only package items reach the grid and the
         ' totals.
         strSql &= " and a.fdjh='" + TxtFfdj.Text.Trim.Replace("'", "''") + "' and a.fpackno<>''" & vbCrLf
+        strSql &= "drop table #mytemp" & vbCrLf
         ds = GetDataset(strSql)
         ' calculate2 reads the item rows from this data set, not from the grid, so both must come
         ' from the same query.
