@@ -34,10 +34,10 @@ Partial Public Class FrmIcDepositRegister_CZ
         Next
 
         strSql = " select fopername from tb_card_operation with(nolock) where fcmpno='" & gPara.gstrSSTCODE.Trim.Replace("'", "''") & "' and fopername='会员储值' " & vbCrLf
-        strSql = strSql & " and charindex('" & gPara.gstrUserName.Trim.Replace("'", "''") & "'," & vbCrLf
+        strSql = strSql & " and charindex('|" & gPara.gstrUserName.Trim.Replace("'", "''") & "|'," & vbCrLf
         ' An empty fsuitablePerson falls back to the "|"-joined list of every user, so that
         ' operation is open to all staff; otherwise the login name must appear in fsuitablePerson.
-        strSql = strSql & " case when fsuitablePerson='' then '" & StrFuser.Replace("'", "''") & "' else fsuitablePerson end )>0 order by fno " & vbCrLf
+        strSql = strSql & " '|' + case when fsuitablePerson='' then '" & StrFuser.Replace("'", "''") & "' else fsuitablePerson end + '|' )>0 order by fno " & vbCrLf
         subAddCmb(strSql, CmbYwType, False)
         ' No row means the current user may not make deposits, so the form is disabled instead of
         ' closed.
@@ -118,7 +118,8 @@ Partial Public Class FrmIcDepositRegister_CZ
                     "flxr,flxdz,flxdh,fdhqh,fmobile,fyb "
 
             strSql = strSql & vbCrLf & "from " & gPara.gstrSvwName.Trim & ".dbo.tb_cl with(nolock) " & _
-                     "where fpzh like '%" & TxtPzh.Text.ToString.Trim.Replace("'", "''") & "%'"
+                     "where fpzh = '" & TxtPzh.Text.ToString.Trim.Replace("'", "''") & "' or (not exists (select 1 from " & gPara.gstrSvwName.Trim & ".dbo.tb_cl with(nolock) where fpzh = '" & TxtPzh.Text.ToString.Trim.Replace("'", "''") & "') " & _
+                     "and fpzh like '%" & TxtPzh.Text.ToString.Trim.Replace("'", "''") & "%')"
 
             dsPzh = GetDataset(strSql)
 
@@ -144,6 +145,8 @@ Partial Public Class FrmIcDepositRegister_CZ
                 TxtPzh.Focus()
                 ' Clears the unknown plate and returns before the business type combo is enabled.
                 TxtPzh.Text = ""
+                TxtDph.Text = "" : TxtCllx.Text = "" : TxtKhmc.Text = ""
+                TxtLxr.Text = "" : TxtLxdh.Text = "" : Txtmobile.Text = ""
                 Exit Sub
             End If
         End If
