@@ -4,6 +4,7 @@ Partial Public Class FrmIcDepositRegister_CZ
     Private Function get_cardInfo(ByVal strCardPara As String, ByVal strFlag As String) As Boolean
 
         Dim strValiddate As String
+        strSuccFlag = "T"
 
         '得到卡基本资料
         If strFlag = "ICKH" Then
@@ -42,8 +43,8 @@ Partial Public Class FrmIcDepositRegister_CZ
             '检查卡的状态(是否可读卡)
             strState = dstmp.Tables(0).Rows(0)("fstate").ToString.Trim()
             If strState <> "正常" Then
-                TxtIckh.Text = ""
-                TxtIckh.Focus()
+                TxtPzh.Text = ""
+                TxtPzh.Focus()
                 strSuccFlag = "F"
                 ' Stored card numbers carry the PIcStart prefix, which is cut off for display.
                 ' With a two-character prefix, a stored number of 13 characters shows as 11.
@@ -80,6 +81,7 @@ Partial Public Class FrmIcDepositRegister_CZ
         ' Both dates are formatted as yyyy-MM-dd strings, which sort in date order, so a card
         ' stays valid through its whole expiry day. An empty fvaliddate makes CDate throw.
         If Format(CDate(strValiddate), "yyyy-MM-dd") < Format(GetDateTime, "yyyy-MM-dd") Then
+            strSuccFlag = "F"
             MsgBox("该卡[" & dstmp.Tables(0).Rows(0)("fmcardno").ToString.Trim.Substring(PIcStart.Trim.Length) & "]已于" & Format(CDate(strValiddate), "yyyy-MM-dd") & "过期!", MsgBoxStyle.Critical, "系统提示")
             Return False
         Else
@@ -134,6 +136,7 @@ Partial Public Class FrmIcDepositRegister_CZ
 
             If m1_getCarNo() = "-1" Then
                 MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                Call rf_closeDevice()
                 Exit Sub
             End If
 
@@ -142,6 +145,7 @@ Partial Public Class FrmIcDepositRegister_CZ
             ' card number.
             If strCardno = "-1" Or strCardno.Trim.Length < 11 Then
                 MsgBox("读取[IC卡]卡号失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                Call rf_closeDevice()
                 Exit Sub
             End If
             ' Only the first 11 characters are kept. A 36-character read drops its last 25.
@@ -163,6 +167,7 @@ Partial Public Class FrmIcDepositRegister_CZ
         End If
 
         If get_cardInfo(strCardno, "ICKH") = False Then
+            Call rf_closeDevice()
             Exit Sub
         End If
 
@@ -236,6 +241,7 @@ Partial Public Class FrmIcDepositRegister_CZ
     End Sub
 
     Private Sub TxtIckh_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtIckh.LostFocus
+        If TxtIckh.ReadOnly = True Then Exit Sub
 
         If Not TxtIckh.Text.ToString.Trim.Trim = "" Then
             ' Typed numbers omit the prefix, so it is added back before matching fmcardno.
