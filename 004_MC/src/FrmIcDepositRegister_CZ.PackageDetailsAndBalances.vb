@@ -26,10 +26,10 @@ Partial Public Class FrmIcDepositRegister_CZ
         strSql = strSql & "   Fbmoney, Fdiscrate,Fdiscmoney,Famoney,(case when fvalidlimit='F' then '否' else '是' end) as fvalidlimit," & vbCrLf
         ' Expiry is empty when fvalidlimit is 'F'. For 指定日期 it is the fixed flimitdate, and for
         ' 可变日期 it is today plus fvaliddays. Style 120 cut to char(10) gives yyyy-mm-dd.
-        strSql = strSql & "  Flimittype,Fvaliddays,convert(char(10),(case when fvalidlimit='F' then '' when flimittype='指定日期' then flimitdate " & vbCrLf
-        strSql = strSql & "when flimittype='可变日期' then dateadd(d,fvaliddays,getdate()) end),120) as flimitdate," & vbCrLf
-        strSql = strSql & "convert(char(10),(case when fvalidlimit='F' then '' when flimittype='指定日期' then flimitdate " & vbCrLf
-        strSql = strSql & "when flimittype='可变日期' then dateadd(d,fvaliddays,getdate()) end),120) as fyxq," & vbCrLf
+        strSql = strSql & "  Flimittype,Fvaliddays,(case when fvalidlimit='F' then '' when flimittype='指定日期' then convert(char(10),flimitdate,120) " & vbCrLf
+        strSql = strSql & "when flimittype='可变日期' then convert(char(10),dateadd(d,fvaliddays,getdate()),120) end) as flimitdate," & vbCrLf
+        strSql = strSql & "(case when fvalidlimit='F' then '' when flimittype='指定日期' then convert(char(10),flimitdate,120) " & vbCrLf
+        strSql = strSql & "when flimittype='可变日期' then convert(char(10),dateadd(d,fvaliddays,getdate()),120) end) as fyxq," & vbCrLf
         strSql = strSql & " Fremark,Fcalctype,fxgbz,fminmoney,fmaxmoney,fcalcmoney,fsetno " & vbCrLf
         strSql = strSql & "  from tb_card_packagesetdetail with(nolock)  where Fpackno='" & strTcbh & "' and " & vbCrLf
         strSql = strSql & "fcmpno='" & gPara.gstrSSTCODE.Trim & "' and fitemtype in('工时券','代金券') " & vbCrLf
