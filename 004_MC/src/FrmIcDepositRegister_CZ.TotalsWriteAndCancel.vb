@@ -248,6 +248,7 @@ Partial Public Class FrmIcDepositRegister_CZ
         modPublic.funExcuteSQL(strSql)
 
         modPublic.subEndTransaction()
+        BtnWrite.Enabled = False
         ' PIcType picks the card kind. Any value other than T, F or M writes nothing to the card
         ' but still shows success.
         If modPublic.PIcType = "T" Then
@@ -267,13 +268,14 @@ Partial Public Class FrmIcDepositRegister_CZ
 
         ElseIf modPublic.PIcType = "F" Then
             ' Each Exit Sub in this branch also skips the success message and the lock-down below.
-            ' BtnWrite stays enabled although the database change is already committed.
+            ' BtnWrite is already disabled, since the database change is committed.
             If dev_init() = False Then
                 MsgBox("读取[IC卡]失败!请确认[非接触式读卡器]是否正确连接到电脑!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "系统提示")
                 Exit Sub
             End If
             If m1_getCarNo() = "-1" Then
                 MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
             dev_beep(CStr(10))
@@ -281,18 +283,22 @@ Partial Public Class FrmIcDepositRegister_CZ
             ' in order, so a failure leaves the later blocks unchanged on the card.
             If rf_WriteText(45, CStr(dblNowPoint * 100)) = False Then
                 MsgBox("IC卡积分写入失败!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
             If rf_WriteText(48, strWriteGSQ) = False Then
                 MsgBox("IC卡工时券写入失败!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
             If rf_WriteText(49, strWriteDJQ) = False Then
                 MsgBox("IC卡代金券写入失败!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
             If rf_WriteText(50, strWriteMoney) = False Then
                 MsgBox("IC卡储值金额写入失败!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
         ElseIf modPublic.PIcType = "M" Then
