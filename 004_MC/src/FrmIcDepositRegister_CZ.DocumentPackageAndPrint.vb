@@ -129,9 +129,9 @@ Partial Public Class FrmIcDepositRegister_CZ
                     strSql = strSql + " join " & gPara.gstrSvwName.Trim & ".dbo.tb_jswts b on a.fjsdjh=b.fjsdjh " & vbCrLf
                     strSql = strSql + " join " & gPara.gstrSvwName.Trim & ".dbo.tb_cllx c on b.fcllx=c.fcllx  " & vbCrLf
                     Me.strSql = strSql + "  where a.fpzh='" & TxtPzh.Text.ToString.Trim.Replace("'", "''") & "' and  a.fwtsh='" & Me.strDjh.Replace("'", "''") & "' and a.ffjsbz<>'T' " & vbCrLf
-                    ' This subquery excludes order numbers already used for this type without
-                    ' filtering on company code. The duplicate check above does filter on it.
-                    strSql = strSql + "  and a.fwtsh not in (select fdjh from tb_card_operate with(nolock) where fopertype='" & CmbYwType.Text.Trim.Replace("'", "''") & "')"
+                    ' This subquery excludes order numbers already used for this type within
+                    ' the current company code, as the duplicate check above does.
+                    strSql = strSql + "  and a.fwtsh not in (select fdjh from tb_card_operate with(nolock) where fopertype='" & CmbYwType.Text.Trim.Replace("'", "''") & "' and fcmpno='" & modPublic.gPara.gstrSSTCODE.Trim & "')"
                     Me.dstmp = modPublic.GetDataset(Me.strSql)
                     ' Only the first matching row is used.
                     If Me.dstmp.Tables(0).Rows.Count > 0 Then
@@ -191,7 +191,7 @@ Partial Public Class FrmIcDepositRegister_CZ
         If CmbYwType.Text = "" Then
             Exit Sub
         End If
-        strSql = "select * from tb_card_operation with(nolock) where fopername='" & CmbYwType.Text.Trim.Replace("'", "''") & "'"
+        strSql = "select * from tb_card_operation with(nolock) where fopername='" & CmbYwType.Text.Trim.Replace("'", "''") & "' and fcmpno='" & strCmpno & "'"
         dataset1 = modPublic.GetDataset(strSql)
         If dataset1.Tables(0).Rows.Count > 0 Then
             ' strMyDataFrom likewise keeps its previous value when no row is found for the type.
@@ -365,6 +365,7 @@ Partial Public Class FrmIcDepositRegister_CZ
             rpt.Load(sPath)
         Catch MyException As Exception
             MsgBox(MyException.ToString)
+            rpt.Dispose()
             Exit Sub
         End Try
         rpt.SetDataSource(ds)
@@ -426,6 +427,7 @@ Partial Public Class FrmIcDepositRegister_CZ
         frmPrint_Dialog.Text = "套餐发放打印"
         frmPrint_Dialog.ShowDialog()
         frmPrint_Dialog.Dispose()
+        rpt.Dispose()
     End Sub
 
     ''' <summary>The packages this stored-value bill may give (car series, member class, business type, user) into cmbPackage.</summary>
