@@ -44,6 +44,11 @@ Partial Public Class FrmIcDetail
             TxtLxdh.Focus()
             Exit Sub
         End If
+        If Txtmobile.Text.Trim <> "" And IsValidMobilePhoneNumber(Txtmobile.Text.Trim) = False Then
+            MsgBox("手机号码格式不对!", vbOKOnly + vbExclamation, "系统提示")
+            Txtmobile.Focus()
+            Exit Sub
+        End If
 
 
         ' The update for the member, the update for the vehicle and every tag delete and insert
@@ -243,11 +248,13 @@ Partial Public Class FrmIcDetail
             End If
             If m1_getCarNo() = "-1" Then
                 MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", vbCritical + vbOKOnly, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
             strValue = rf_ReadText(36)
             If strValue = "-1" Or strValue.Trim.Length < 11 Then
                 MsgBox("读取[IC卡]卡号失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", vbCritical + vbOKOnly, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
             ' The card number is the first 11 characters of the text that was read.
@@ -271,6 +278,7 @@ Partial Public Class FrmIcDetail
         objds = GetDataset("select * from tb_card_member with(nolock) where fmcardno='" & EscapeSql(strValue) & "' and fcmpno='" & gPara.gstrSSTCODE.Trim & "'")
         If objds.Tables(0).Rows.Count = 0 Then
             MsgBox("系统中不存在该卡的记录！", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "系统提示")
+            rf_closeDevice()
             Exit Sub
         End If
         Dim strState As String = objds.Tables(0).Rows(0).Item("fstate").ToString.Trim
@@ -278,10 +286,12 @@ Partial Public Class FrmIcDetail
         ' before the PIN pad is used.
         If strState <> "正常" Then
             MsgBox("该卡" & strValue.Substring(PIcStart.Trim.Length) & "是:[" & strState & "]状态,请查看！", vbOKOnly + vbCritical, "系统提示")
+            rf_closeDevice()
             Exit Sub
         End If
         If TxtIckh.Text <> objds.Tables(0).Rows(0).Item("fmcardno").ToString.Trim.Substring(PIcStart.Trim.Length) Then
             MsgBox("要修改的卡号和当前卡号不是同一会员,请确认!", vbCritical + vbOKOnly, "系统提示")
+            rf_closeDevice()
             Exit Sub
         End If
         rf_closeDevice()
@@ -295,6 +305,7 @@ Partial Public Class FrmIcDetail
             strComName = strRead.ReadLine
             If strComName.Trim.Length = 0 Then
                 MsgBox("密码录入器未连接或COM端口未设置!", vbCritical + vbOKOnly, "系统提示")
+                strRead.Close()
                 Exit Sub
             End If
             ' The first line of KeyBoard.ick holds the port. Its first three characters are
@@ -339,6 +350,7 @@ Partial Public Class FrmIcDetail
             txtCsxfPwd.Text = strOPwd.Trim
         Catch ex As Exception
             strRead.Close()
+            MsgBox(ex.Message, vbCritical + vbOKOnly, "系统提示")
         End Try
     End Sub
 
