@@ -12,6 +12,7 @@ Partial Public Class FrmIcDetail
         If strId.Length = 0 Then Return
         Dim strCsrq As Date
         TxtSfzh.Text = QuanJiaoConvert(TxtSfzh.Text.Trim)
+        strId = TxtSfzh.Text
         If strId.Length = 15 Or strId.Length = 18 Then
             Try
                 Dim strTime() As String
