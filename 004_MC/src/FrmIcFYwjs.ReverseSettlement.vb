@@ -53,11 +53,13 @@ Partial Public Class FrmIcFYwjs
                     tmp = m1_getCarNo()
                     If tmp = "-1" Then
                         MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                        rf_closeDevice()
                         Exit Sub
                     End If
                     tmp = rf_ReadText(36)
                     If tmp = "-1" Or (tmp.ToString.Trim.Length) < 11 Then
                         MsgBox("读取[IC卡]卡号失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                        rf_closeDevice()
                         Exit Sub
                     End If
                     strCardNo = tmp.Substring(0, 11).Trim
@@ -92,14 +94,20 @@ Partial Public Class FrmIcFYwjs
                 Case "T"
                     If rd_swr4428("PP", 120, 8, (lnNewPoint * 100).ToString.Trim, "积分") = False Then
                         MsgBox("IC卡积分写入失败!", MsgBoxStyle.Exclamation, "系统提示")
+                        rf_closeDevice()
+                        Exit Sub
                     End If
                 Case "F"
                     If rf_WriteText(45, (lnNewPoint * 100).ToString.Trim) = False Then
                         MsgBox("IC卡积分写入失败!", MsgBoxStyle.Exclamation, "系统提示")
+                        rf_closeDevice()
+                        Exit Sub
                     End If
                 Case "M"
                     If rd_swr4442("PP", 126, 8, (lnNewPoint * 100).ToString.Trim, "积分") = False Then
                         MsgBox("IC卡积分写入失败!", MsgBoxStyle.Exclamation, "系统提示")
+                        rf_closeDevice()
+                        Exit Sub
 
                     End If
             End Select
@@ -292,6 +300,9 @@ Partial Public Class FrmIcFYwjs
                 MsgBox("卡撤销结算失败!", MsgBoxStyle.Exclamation, "系统提示")
                 strErrText = ex.ToString.Trim
                 WriteErrorTextNew("会员维修结算", strErrText)
+                If Not PIcType = "C" Then
+                    rf_closeDevice()
+                End If
                 Exit Sub
             End Try
             If Not PIcType = "C" Then
