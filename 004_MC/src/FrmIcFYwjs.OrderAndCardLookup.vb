@@ -20,8 +20,9 @@ Partial Public Class FrmIcFYwjs
         ' lookup.
         If txtXkpzh.ReadOnly = True Then Exit Sub
         If Not txtXkpzh.Text.ToString.Trim = "" Then
-            Call get_cardInfo(txtXkpzh.Text.ToString.Trim, "PZH", "XK")  '得到会员卡基本信息
+            Dim blnCardOk As Boolean = get_cardInfo(txtXkpzh.Text.ToString.Trim, "PZH", "XK")  '得到会员卡基本信息
             If strSuccFlag = "F" Then txtXkpzh.Text = "" : Exit Sub
+            If Not blnCardOk Then Exit Sub
             Me.txtRemark.ReadOnly = False
             BtnJS.Enabled = True
             BtnXkCancel.Enabled = True
@@ -263,7 +264,7 @@ Partial Public Class FrmIcFYwjs
                 ' links this chassis to this card; otherwise the values from the card lookup stay.
                 If dsXkAct.Tables(0).Rows.Count = 1 Then
                     txtXkDph.Text = dsXkAct.Tables(0).Rows(0).Item("fdph").ToString.Trim : txtXkpzh.Text = dsXkAct.Tables(0).Rows(0).Item("fpzh").ToString.Trim : txtXkcllx.Text = dsXkAct.Tables(0).Rows(0).Item("fcllx").ToString.Trim
-                    TxtXklzrq.Text = Format(dsXkAct.Tables(0).Rows(0).Item("flzrq").ToString(), "yyyy-MM-dd")
+                    TxtXklzrq.Text = Format(dsXkAct.Tables(0).Rows(0).Item("flzrq"), "yyyy-MM-dd")
                     txtXklxr.Text = dsXkAct.Tables(0).Rows(0).Item("flxr").ToString.Trim : txtxkmobile.Text = dsXkAct.Tables(0).Rows(0).Item("fmobile").ToString.Trim : TxtXklxdh.Text = dsXkAct.Tables(0).Rows(0).Item("flxdh").ToString.Trim
                 End If
             End If
@@ -281,11 +282,17 @@ Partial Public Class FrmIcFYwjs
             BtnRead.Enabled() = False
         Else
             ' Reached when no settleable row matched. No order row gives the "does not exist"
-            ' message; any order row gives the second message, even when the match failed only on
-            ' the member card.
+            ' message; an order row gives the "reversed" message when its reversal flag is set, and
+            ' otherwise the missing-card message.
             strSql = "select fjsdjh,ffjsbz from " & gPara.gstrSvwName.Trim & ".dbo.tb_jswts with(nolock) where fwtsh='" & txtWtsh.Text.Trim.Replace("'", "''") & "'  "
             ds = GetDataset(strSql)
-            If ds.Tables(0).Rows.Count = 0 Then MsgBox("委托工单【" & txtWtsh.Text.Trim & "】不存在", MsgBoxStyle.Exclamation, "系统提示") Else MsgBox("委托工单【" & txtWtsh.Text.Trim & "】已被撤销结算", MsgBoxStyle.Exclamation, "系统提示")
+            If ds.Tables(0).Rows.Count = 0 Then
+                MsgBox("委托工单【" & txtWtsh.Text.Trim & "】不存在", MsgBoxStyle.Exclamation, "系统提示")
+            ElseIf ds.Tables(0).Rows(0)("ffjsbz").ToString.Trim = "T" Then
+                MsgBox("委托工单【" & txtWtsh.Text.Trim & "】已被撤销结算", MsgBoxStyle.Exclamation, "系统提示")
+            Else
+                MsgBox("委托工单【" & txtWtsh.Text.Trim & "】未找到对应的会员卡信息", MsgBoxStyle.Exclamation, "系统提示")
+            End If
             txtWtsh.Text = ""
             InitValue()
             txtWtsh.Focus()
