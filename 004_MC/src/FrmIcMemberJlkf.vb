@@ -64,12 +64,14 @@ Public Class FrmIcMemberJlkf
                 Exit Sub
             End If
             If m1_getCarNo() = "-1" Then
+                rf_closeDevice()
                 MsgBox("读取[IC]卡失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "系统提示")
                 Exit Sub
             End If
             '读IC卡卡号
             strIckh = rf_ReadText(36)
             If strIckh = "-1" Or strIckh.Trim.Length < 11 Then
+                rf_closeDevice()
                 MsgBox("读取[IC卡卡号]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "系统提示")
                 Exit Sub
             End If
@@ -380,26 +382,32 @@ Public Class FrmIcMemberJlkf
                 Exit Sub
             End If
             If m1_getCarNo() = "-1" Then
+                rf_closeDevice()
                 MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "系统提示")
                 Exit Sub
             End If
             dev_beep(10)
             If Not rf_WriteText(45, strWritePoint) Then
+                rf_closeDevice()
                 MsgBox("IC卡积分写入失败!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "系统提示")
                 Exit Sub
             End If
             If Not rf_WriteText(48, strWriteGSQ) Then
+                rf_closeDevice()
                 MsgBox("IC卡工时券写入失败!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "系统提示")
                 Exit Sub
             End If
             If Not rf_WriteText(49, strWriteDJQ) Then
+                rf_closeDevice()
                 MsgBox("IC卡代金券写入失败!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "系统提示")
                 Exit Sub
             End If
             If Not rf_WriteText(50, strWriteMoney) Then
+                rf_closeDevice()
                 MsgBox("IC卡储值金额写入失败!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "系统提示")
                 Exit Sub
             End If
+            rf_closeDevice()
         ElseIf PIcType = "M" Then
             ''初始化接触式IC卡
             If IcDevice_Prepare() = False Then
