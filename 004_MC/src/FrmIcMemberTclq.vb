@@ -169,10 +169,10 @@ Public Class FrmIcMemberTclq
 
     '计算累计折前金额,累计优惠金额
     Private Sub calculate2()
-        ' These are Integer variables, so each running sum is rounded to a whole number.
-        Dim dbl折后 As Integer = 0
-        Dim dbl优惠 As Integer = 0
-        Dim dbl折前 As Integer = 0
+        ' The running sums are Double variables, so cents are kept.
+        Dim dbl折后 As Double = 0
+        Dim dbl优惠 As Double = 0
+        Dim dbl折前 As Double = 0
         Dim dblX As Integer = 0
 
         Dim ROW As Integer = DgvLp.Rows.Count - 1
@@ -504,8 +504,8 @@ Public Class FrmIcMemberTclq
         dtInfo.Columns.Add("strXmbh", Type.GetType("System.String"))
         dtInfo.Columns.Add("strXmlb", Type.GetType("System.String"))
         dtInfo.Columns.Add("strXmmc", Type.GetType("System.String"))
-        dtInfo.Columns.Add("intDj", Type.GetType("System.Int32"))
-        dtInfo.Columns.Add("intXmsl", Type.GetType("System.Int32"))
+        dtInfo.Columns.Add("intDj", Type.GetType("System.Double"))
+        dtInfo.Columns.Add("intXmsl", Type.GetType("System.Double"))
         dtInfo.Columns.Add("strBzsm", Type.GetType("System.String"))
         For i As Integer = 0 To objList.Count - 1
             Dim dr As DataRow
@@ -567,7 +567,7 @@ Public Class FrmIcMemberTclq
         ' Column 0 is ColXz1. Unticking it resets the quantity to 0.00 and locks the cell; ticking
         ' it unlocks the cell.
         If e.ColumnIndex = 0 Then
-            dstmp.Tables(0).Columns("fsel").ReadOnly = False    'fsel
+            dslp.Tables(0).Columns("fsel").ReadOnly = False    'fsel
             If DgvLp.Rows(e.RowIndex).Cells("ColXz1").Value.ToString.Trim = "√" Then
                 DgvLp.Rows(e.RowIndex).Cells("ColXz1").Value = ""
                 DgvLp.Rows(e.RowIndex).Cells("ColDhsl1").Value = "0.00"
@@ -576,7 +576,7 @@ Public Class FrmIcMemberTclq
                 DgvLp.Rows(e.RowIndex).Cells("ColXz1").Value = "√"
                 DgvLp.Rows(e.RowIndex).Cells("ColDhsl1").ReadOnly = False
             End If
-            dstmp.Tables(0).Columns("fsel").ReadOnly = True     'fsel
+            dslp.Tables(0).Columns("fsel").ReadOnly = True     'fsel
         End If
     End Sub
 
@@ -634,12 +634,14 @@ Public Class FrmIcMemberTclq
             End If
             If m1_getCarNo() = "-1" Then
                 MsgBox("读取[IC]卡失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
             strIckh = rf_ReadText(36)
             ' Anything shorter than 11 characters is rejected; only the first 11 are kept.
             If strIckh = "-1" Or strIckh.Trim.Length < 11 Then
                 MsgBox("读取[IC卡卡号]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
             strIckh = strIckh.Substring(0, 11).Trim
