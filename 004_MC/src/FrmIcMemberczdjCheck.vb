@@ -48,7 +48,7 @@ Public Class FrmIcMemberczdjCheck
             btnHyjb.Enabled = True
             btnHyzt.Enabled = True
             btnFkhj.Enabled = True
-            btnYwlx.Enabled = True
+            btnYwlx.Enabled = (cmbfkr.Text = "储值" OrElse cmbfkr.Text.Trim() = "")
 
             txtPzh.ReadOnly = False
             ckbrk.Enabled = True
@@ -79,13 +79,13 @@ Public Class FrmIcMemberczdjCheck
             strSql &= "and substring(a.fmcardno," & (PIcStart.Length + 1).ToString() & "," & PIcLen.ToString().Trim() & "-" & (PIcStart.Length).ToString().Trim() & ") like '%" & txtXsdh.Text.Trim().Replace("'", "''") & "%' " & vbCrLf
         End If
         If txtHyjb.Text.Trim() <> "" Then
-            ' The level box is treated as a '|'-separated list. A '|' is appended to both the code
-            ' and the list, so for example "01|02" becomes "01|02|" and fclsno "01" is found as
-            ' "01|".
-            strSql &= "and charindex(rtrim(a.fclsno)+'|','" & txtHyjb.Text.Trim().Replace("'", "''") & "|')>0 " & vbCrLf
+            ' The level box is treated as a '|'-separated list. Both the code and the list are
+            ' wrapped in '|', so for example "01|02" becomes "|01|02|" and fclsno "01" is found as
+            ' "|01|".
+            strSql &= "and charindex('|'+rtrim(a.fclsno)+'|','|" & txtHyjb.Text.Trim().Replace("'", "''") & "|')>0 " & vbCrLf
         End If
         If txtHyzt.Text.Trim() <> "" Then
-            strSql &= "and charindex(b.fstate+'|','" & txtHyzt.Text.Trim().Replace("'", "''") & "|')>0 " & vbCrLf
+            strSql &= "and charindex('|'+b.fstate+'|','|" & txtHyzt.Text.Trim().Replace("'", "''") & "|')>0 " & vbCrLf
         End If
         If cmbfkr.Text.Trim() <> "" Then
             strSql &= "and a.fdpsttype='" & cmbfkr.Text.Trim() & "' " & vbCrLf
@@ -104,7 +104,7 @@ Public Class FrmIcMemberczdjCheck
         End If
         If txtYwlx.Text.Trim() <> "" Then
             ' Rows with an empty business type are always excluded once this filter is set.
-            strSql &= "and charindex(a.fopertype+'|','" & txtYwlx.Text.Trim().Replace("'", "''") & "|')>0 and a.fopertype<>'' "
+            strSql &= "and charindex('|'+a.fopertype+'|','|" & txtYwlx.Text.Trim().Replace("'", "''") & "|')>0 and a.fopertype<>'' "
         End If
         dsXstc = GetDataset(strSql)
         ' On zero rows the grid is left unbound. Cancel has already cleared any earlier result
