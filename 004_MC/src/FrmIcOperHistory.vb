@@ -93,10 +93,10 @@ Public Class FrmIcOperHistory
         End If
 
         If TxtYwlx.Text.Trim <> "" Then
-            ' A pipe is appended to both the stored type and the list, so only whole entries
-            ' match. For example, with "挂失|解挂" the search text is "挂失|解挂|", and a type of "挂失" is
-            ' found as "挂失|". Empty types are excluded because "|" alone would always match.
-            sql += "and charindex(a.Fopertype+'|','" & TxtYwlx.Text.Trim.Replace("'", "''") & "|')>0 and a.fopertype<>'' "
+            ' Both the stored type and the list are wrapped in pipes, so only whole entries
+            ' match. For example, with "挂失|解挂" the search text is "|挂失|解挂|", and a type of "挂失" is
+            ' found as "|挂失|". Empty types are excluded.
+            sql += "and charindex('|'+a.Fopertype+'|','|" & TxtYwlx.Text.Trim.Replace("'", "''") & "|')>0 and a.fopertype<>'' "
         Else
             ' With no type chosen, only these operation types are listed. Any other type stored in
             ' the log never appears here.
@@ -163,6 +163,7 @@ Public Class FrmIcOperHistory
 
         Dim Frm As New frmIcLook("BKCL", TxtYwlx.Text.Trim, "")
         Frm.ShowDialog()
+        Frm.Dispose()
 
         If PWTSH.Trim.Length < 2 Then
             TxtYwlx.Text = ""
@@ -184,7 +185,7 @@ Public Class FrmIcOperHistory
             rd_beep(10)
             cardno = Space(11)
             cardno = rd_GetDataRd4428(27, 11, cardno, "IC卡号")
-            If cardno = Nothing Then
+            If cardno = Nothing OrElse cardno.Trim.Length < 11 Then
                 MsgBox("无法读取IC卡卡号,请确认IC卡是否损坏!", MsgBoxStyle.Critical, "系统提示")
                 Exit Sub
             End If
@@ -196,6 +197,7 @@ Public Class FrmIcOperHistory
 
             If m1_getCarNo() = "-1" Then
                 MsgBox("读取[IC]卡失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
 
@@ -203,6 +205,7 @@ Public Class FrmIcOperHistory
 
             If cardno = "-1" Or cardno.Trim.Length < 11 Then
                 MsgBox("读取[IC卡卡号]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
         ElseIf PIcType = "M" Then
@@ -213,7 +216,7 @@ Public Class FrmIcOperHistory
             rd_beep(10)
             cardno = Space(11)
             cardno = rd_GetDataRd4442(33, 11, cardno, "IC卡号")
-            If cardno = Nothing Then
+            If cardno = Nothing OrElse cardno.Trim.Length < 11 Then
                 MsgBox("无法读取IC卡卡号,请确认IC卡是否损坏!", MsgBoxStyle.Critical, "系统提示")
                 Exit Sub
             End If
@@ -230,12 +233,14 @@ Public Class FrmIcOperHistory
         Ds = GetDataset("select * from tb_card_member with(nolock) where fmcardno='" & PIcStart.Trim & TxtHykh.Text.Replace("'", "''") & "' and fcmpno='" & gPara.gstrSSTCODE.Trim & "'")
         If Ds.Tables(0).Rows.Count = 0 Then
             MsgBox("系统中不存在该卡的记录！", MsgBoxStyle.Exclamation, "系统提示")
+            rf_closeDevice()
             Exit Sub
         End If
 
         Dim myState As String = Ds.Tables(0).Rows(0).Item("fstate").ToString.Trim
         If myState <> "正常" Then
             MsgBox("该卡" & cardno.Substring(PIcStart.Trim.Length) & "是:[" & myState & "]状态,请查看！", MsgBoxStyle.Critical, "系统提示")
+            rf_closeDevice()
             Exit Sub
         End If
 
@@ -266,6 +271,7 @@ Public Class FrmIcOperHistory
 
         If TxtHykh.Text.Trim.Length = 0 Then Exit Sub
 
+        TxtHykh.Text = QuanJiaoConvert(TxtHykh.Text.Trim)
         btnCheck_Click(Nothing, Nothing)
     End Sub
 
