@@ -125,7 +125,7 @@ Partial Public Class FrmIcOperateFK
             Exit Sub
         End If
         strSql = " select fpzh,fmcardno,fstate from tb_card_member with(nolock) where fcmpno='" & gPara.gstrSSTCODE.ToString.Trim & "' "
-        strSql = strSql & " and fpzh='" & Me.TxtFkPzh.Text.ToString.Trim & "' and fstate='正常'"
+        strSql = strSql & " and fpzh='" & Me.TxtFkPzh.Text.ToString.Trim.Replace("'", "''") & "' and fstate='正常'"
         cardcount = GetDataset(strSql)
         If cardcount.Tables(0).Rows.Count > 0 Then
             MsgBox("【" & Me.TxtFkPzh.Text.ToString.Trim & "】已经发过卡,对应的卡号：【" & cardcount.Tables(0).Rows(0).Item("fmcardno").ToString.Substring(PIcStart.Length) & "】", MsgBoxStyle.Exclamation, "系统提示")
@@ -134,14 +134,16 @@ Partial Public Class FrmIcOperateFK
             Exit Sub
         End If
 
-        strSql = " select fpzh,fmcardno,fstate from tb_card_member with(nolock) where fcmpno='" & gPara.gstrSSTCODE.ToString.Trim & "' "
-        strSql = strSql & " and fdph='" & Me.TxtFkDph.Text.ToString.Trim & "' and fstate='正常'"
-        cardcount = GetDataset(strSql)
-        If cardcount.Tables(0).Rows.Count > 0 Then
-            MsgBox("【" & Me.TxtFkDph.Text.ToString.Trim & "】已经发过卡,对应的卡号：【" & cardcount.Tables(0).Rows(0).Item("fmcardno").ToString.Substring(PIcStart.Length) & "】", MsgBoxStyle.Exclamation, "系统提示")
-            Me.TxtFkPzh.Text = ""
-            Me.TxtFkPzh.Focus()
-            Exit Sub
+        If Me.TxtFkDph.Text.ToString.Trim <> "" Then
+            strSql = " select fpzh,fmcardno,fstate from tb_card_member with(nolock) where fcmpno='" & gPara.gstrSSTCODE.ToString.Trim & "' "
+            strSql = strSql & " and fdph='" & Me.TxtFkDph.Text.ToString.Trim.Replace("'", "''") & "' and fstate='正常'"
+            cardcount = GetDataset(strSql)
+            If cardcount.Tables(0).Rows.Count > 0 Then
+                MsgBox("【" & Me.TxtFkDph.Text.ToString.Trim & "】已经发过卡,对应的卡号：【" & cardcount.Tables(0).Rows(0).Item("fmcardno").ToString.Substring(PIcStart.Length) & "】", MsgBoxStyle.Exclamation, "系统提示")
+                Me.TxtFkDph.Text = ""
+                Me.TxtFkDph.Focus()
+                Exit Sub
+            End If
         End If
 
         If strValidate <= strIssudate Then
@@ -201,6 +203,7 @@ Partial Public Class FrmIcOperateFK
 
             If Not rd_initIC(strPwd) Then
                 MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
 
@@ -227,6 +230,7 @@ Partial Public Class FrmIcOperateFK
             If Not m1_getCarNo() = "-1" Then
             Else
                 MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
 
@@ -239,11 +243,13 @@ Partial Public Class FrmIcOperateFK
 
                     If Not m1_init(False) Then
                         MsgBox("初始化[IC卡]失败!请确认[IC卡]是否正确!", MsgBoxStyle.Critical, "系统提示")
+                        rf_closeDevice()
                         Exit Sub
                     End If
                 Else
                     If Not m1_init(True) Then
                         MsgBox("初始化[IC卡]失败!请确认[IC卡]是否正确!", MsgBoxStyle.Critical, "系统提示")
+                        rf_closeDevice()
                         Exit Sub
                     End If
                 End If
@@ -252,61 +258,73 @@ Partial Public Class FrmIcOperateFK
 
             If Not rf_WriteText(36, strCardno) Then
                 MsgBox("IC卡号写入失败!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
 
             If Not rf_WriteText(37, strPzh) Then
                 MsgBox("IC卡牌照号写入失败!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
 
             If Not rf_WriteText(38, strCmpno) Then
                 MsgBox("IC卡维修站编号入失败!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
 
             If Not rf_WriteText(40, strKhmc) Then
                 MsgBox("IC卡客户名称写入失败!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
 
             If Not rf_WriteText(41, strIssudate) Then
                 MsgBox("IC卡发卡日期写入失败!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
 
             If Not rf_WriteText(42, intlsno.ToString.Trim) Then
                 MsgBox("IC卡会员级别写入失败!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
 
             If Not rf_WriteText(44, strState) Then
                 MsgBox("IC卡卡状态写入失败!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
 
             If Not rf_WriteText(45, "0") Then
                 MsgBox("IC卡积分写入失败!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
 
             If Not rf_WriteText(46, strValidate) Then
                 MsgBox("IC卡有效期写入失败!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
 
             If Not rf_WriteText(48, "0") Then
                 MsgBox("IC卡工时券写入失败!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
 
             If Not rf_WriteText(49, "0") Then
                 MsgBox("IC卡代金券写入失败!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
 
             If Not rf_WriteText(50, "0") Then
                 MsgBox("IC卡储值金额写入失败!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
         ElseIf PIcType = "M" Then
@@ -317,6 +335,7 @@ Partial Public Class FrmIcOperateFK
 
             If Not rd_initIC_4442(strPwd) Then
                 MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
 
@@ -361,14 +380,14 @@ Partial Public Class FrmIcOperateFK
             strSql = " insert into tb_card_member(fmcardno,Fclsno,fissudate,fvaliddate,ffree,fcardmoney,fdeposit,fdpstmoney,fstate,fuser,fpzh,fdph,fcllx,fclxz,flzrq,fkhmc,Flxr,Flxdh,Fmobile,fremark," & vbCrLf
             strSql += " fcmpno,fsfzh,fseller,fpassword,fPWDPerson,fPWDDateTime,ffwgw,fnjrq,fbxxb,fzy,fhobby,flxqq,Femail,fdz,fprocess," & vbCrLf
             strSql += "Fmarried,fconway,feducation,fmicroletter,fusefrequency,fwebpurpose,fjoinactivity,fjoinactivitytime,fpreferential)" & vbCrLf
-            strSql += " values('" & strCardno & "'," & intlsno & ",'" & dtmIssudate & "','" & dtmValidate & "',"
+            strSql += " values('" & strCardno.Replace("'", "''") & "'," & intlsno & ",'" & dtmIssudate & "','" & dtmValidate & "',"
             strSql += " '" & strFree & "'," & dblFkfy & ",'" & strDeposit & "'," & dblDpstmoney & ","
-            strSql += " '" & strState & "','" & strUser & "','" & strPzh & "','" & strDph & "','" & strCllx & "','" & cmbClxz.Text.Trim & "','" & dtmLzrq & "',"
-            strSql += " '" & TxtFkKhmc.Text.Trim & "','" & strLxr & "','" & strLxdh & "','" & strMobile & "','" & strRemark & "','" & strCmpno & "'," & vbCrLf
-            strSql += " '" & TxtSfzh.Text.Trim & "','" & CmbSeller.Text.Trim & "','" & StrCz & "','" & strUserczzs & "','" & strDatezs & "','" & cmbFwgw.Text.Trim & "','" & dtpNjrq.Text.Trim & "'," & vbCrLf
-            strSql += " '" & dtpBxdq.Text.Trim & "','" & cmbZy.Text.Trim & "','" & txtxqah.Text.Trim & "','" & txtQQ.Text.Trim & "','" & txtEmail.Text.Trim & "','" & txtAddress.Text.Trim & "','" & CmbFkhj.Text.Trim & "'," & vbCrLf
-            strSql += " '" & cmbHyzk.Text.Trim & "','" & txtlxfs.Text.Trim & "','" & cmbXl.Text.Trim & "','" & txtWxh.Text.Trim & "','" & cmbsypl.Text.Trim & "'," & vbCrLf
-            strSql += " '" & txtswxg.Text.Trim & "','" & txtcyhd.Text.Trim & "','" & txthdsj.Text.Trim & "','" & txtxsyd.Text.Trim & "')" & vbCrLf
+            strSql += " '" & strState & "','" & strUser & "','" & strPzh.Replace("'", "''") & "','" & strDph.Replace("'", "''") & "','" & strCllx.Replace("'", "''") & "','" & cmbClxz.Text.Trim.Replace("'", "''") & "','" & dtmLzrq & "',"
+            strSql += " '" & TxtFkKhmc.Text.Trim.Replace("'", "''") & "','" & strLxr.Replace("'", "''") & "','" & strLxdh.Replace("'", "''") & "','" & strMobile.Replace("'", "''") & "','" & strRemark.Replace("'", "''") & "','" & strCmpno & "'," & vbCrLf
+            strSql += " '" & TxtSfzh.Text.Trim.Replace("'", "''") & "','" & CmbSeller.Text.Trim.Replace("'", "''") & "','" & StrCz.Replace("'", "''") & "','" & strUserczzs & "','" & strDatezs & "','" & cmbFwgw.Text.Trim.Replace("'", "''") & "','" & dtpNjrq.Text.Trim & "'," & vbCrLf
+            strSql += " '" & dtpBxdq.Text.Trim & "','" & cmbZy.Text.Trim.Replace("'", "''") & "','" & txtxqah.Text.Trim.Replace("'", "''") & "','" & txtQQ.Text.Trim.Replace("'", "''") & "','" & txtEmail.Text.Trim.Replace("'", "''") & "','" & txtAddress.Text.Trim.Replace("'", "''") & "','" & CmbFkhj.Text.Trim.Replace("'", "''") & "'," & vbCrLf
+            strSql += " '" & cmbHyzk.Text.Trim.Replace("'", "''") & "','" & txtlxfs.Text.Trim.Replace("'", "''") & "','" & cmbXl.Text.Trim.Replace("'", "''") & "','" & txtWxh.Text.Trim.Replace("'", "''") & "','" & cmbsypl.Text.Trim.Replace("'", "''") & "'," & vbCrLf
+            strSql += " '" & txtswxg.Text.Trim.Replace("'", "''") & "','" & txtcyhd.Text.Trim.Replace("'", "''") & "','" & txthdsj.Text.Trim.Replace("'", "''") & "','" & txtxsyd.Text.Trim.Replace("'", "''") & "')" & vbCrLf
             '兴趣爱好
             If txtxqah.Text.Trim <> "" Then
                 Dim arr() As String = txtxqah.Text.Trim.Split("|")
@@ -554,6 +573,7 @@ Partial Public Class FrmIcOperateFK
         Catch ex As Exception
             MsgBox("发卡失败!", MsgBoxStyle.Exclamation, "系统提示")
             WriteErrorTextNew("发新卡", ex.ToString.Trim & vbCrLf & strSql)
+            If PIcType <> "C" Then rf_closeDevice()
             Exit Sub
         End Try
 
