@@ -118,9 +118,10 @@ Partial Public Class FrmIcOperateFK
         Dim strDate As String
         ' An empty ID number is accepted without a warning.
         If strSfzh.Length = 0 Then Exit Sub
-        ' The box is rewritten through QuanJiaoConvert, but the checks below use strSfzh, which
-        ' was read before that call.
+        ' The box is rewritten through QuanJiaoConvert, and strSfzh is read again after that
+        ' call so the checks below use the converted text.
         TxtSfzh.Text = QuanJiaoConvert(TxtSfzh.Text.Trim)
+        strSfzh = TxtSfzh.Text.Trim
 
         ' Only the embedded birth date is checked. For 15 characters, positions 7-12 are yymmdd
         ' and the century 19 is assumed. For 18 characters, positions 7-14 are yyyymmdd, so
@@ -282,6 +283,7 @@ Partial Public Class FrmIcOperateFK
             Me.lblMsg.Text = "等待用户输入密码,提醒用户按确认键..."
             str1 = fs.ReadLine
             If str1.Trim.Length = 0 Then
+                fs.Close()
                 MsgBox("密码录入器COM端口未设置!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "系统提示")
                 Exit Sub
             Else
@@ -346,6 +348,9 @@ Partial Public Class FrmIcOperateFK
         Catch ex As Exception
 
             fs.Close()
+            Me.txtCsxfPwd.Text = ""
+            Me.lblMsg.Text = ""
+            MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "系统提示")
 
             Exit Sub
         End Try
