@@ -75,6 +75,7 @@ Public Class FrmIcRecm_OperationCheck
         btnCancel.Enabled = False
         btnPrint.Enabled = False
         dgvdj.DataSource = Nothing
+        dgvhz.DataSource = Nothing
         Lblsl.Text = ""
         CbXsrq.Focus()
     End Sub
@@ -90,9 +91,9 @@ Public Class FrmIcRecm_OperationCheck
         ' Single quotes are doubled so the typed text stays inside the SQL string literal.
         If txtJsr.Text.Trim <> "" Then strWhere += "and frecmperson like '%" + txtJsr.Text.Trim.Replace("'", "''") + "%' " + vbCrLf
         If txtpzh.Text.Trim <> "" Then strWhere += "and frecmpzh like '%" + txtpzh.Text.Trim.Replace("'", "''") + "%' " + vbCrLf
-        ' The selected types are a '|'-separated list. Appending '|' to both sides matches each
-        ' type as a list item: "A|B" becomes "A|B|", and type "B" matches because "B|" is found.
-        If txtJsyw.Text.Trim <> "" Then strWhere += "and charindex(foperationtype +'|','" + txtJsyw.Text.Trim.Replace("'", "''") + "|')>0 " + vbCrLf
+        ' The selected types are a '|'-separated list. Wrapping both sides in '|' matches each
+        ' type as a whole list item: "A|B" becomes "|A|B|", and type "B" matches because "|B|" is found.
+        If txtJsyw.Text.Trim <> "" Then strWhere += "and charindex('|'+foperationtype +'|','|" + txtJsyw.Text.Trim.Replace("'", "''") + "|')>0 " + vbCrLf
 
         If CbXsrq.Checked = True Then
             ' Both ends are inclusive and compared as 'yyyy-MM-dd' text, which works because the
@@ -139,6 +140,7 @@ Public Class FrmIcRecm_OperationCheck
         Dim frmLook As New frmLookItemNew("JSYW", txtJsyw.Text, "")
         frmLook.ShowDialog()
         txtJsyw.Text = PWTSH
+        frmLook.Dispose()
     End Sub
 
     Private Sub btnHz_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHz.Click
@@ -162,11 +164,11 @@ Public Class FrmIcRecm_OperationCheck
     Private Sub dgvdj_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvdj.CellDoubleClick
         If dgvdj.Rows.Count = 0 Then
         Else
-            If e.ColumnIndex < 0 Then Exit Sub
+            If e.ColumnIndex < 0 OrElse e.RowIndex < 0 Then Exit Sub
             ' The remarks column is found by its header text, so renaming that header stops this
             ' popup.
             If Not dgvdj.Columns(e.ColumnIndex).HeaderText = "备注说明" Then Exit Sub
-            Dim frmSz As New frmLookBzsm("BZSM", dgvdj.CurrentCell.Value.ToString)
+            Dim frmSz As New frmLookBzsm("BZSM", dgvdj.Rows(e.RowIndex).Cells(e.ColumnIndex).Value.ToString)
             frmSz.ShowDialog()
             frmSz.Dispose()
         End If
