@@ -9,10 +9,10 @@ Partial Public Class FrmIcYwjs
                 Return 0
             End If
             For i As Integer = 0 To dgv.Rows.Count - 1
-                ' Any exception in the loop, such as a cell whose Value is Nothing, is caught
-                ' below and makes the whole sum 0 rather than a partial total.
-                Dim ceValue_Sel As String = IIf(dgv.Rows(i).Cells(strColumName_Sel) Is Nothing, "", dgv.Rows(i).Cells(strColumName_Sel).Value.ToString.Trim)
-                Dim ceValue As String = IIf(dgv.Rows(i).Cells(strColumnName) Is Nothing, "", dgv.Rows(i).Cells(strColumnName).Value.ToString.Trim)
+                ' A cell whose Value is Nothing or DBNull reads as "". Any other exception in the
+                ' loop is caught below and makes the whole sum 0 rather than a partial total.
+                Dim ceValue_Sel As String = IIf(dgv.Rows(i).Cells(strColumName_Sel) Is Nothing, "", Convert.ToString(dgv.Rows(i).Cells(strColumName_Sel).Value).Trim)
+                Dim ceValue As String = IIf(dgv.Rows(i).Cells(strColumnName) Is Nothing, "", Convert.ToString(dgv.Rows(i).Cells(strColumnName).Value).Trim)
                 ' Only the exact text "True" counts. A Boolean True also gives "True" from
                 ' ToString, while "true" or "1" is skipped.
                 If ceValue_Sel = "True" Then
