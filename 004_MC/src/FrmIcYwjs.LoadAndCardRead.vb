@@ -139,6 +139,7 @@ Partial Public Class FrmIcYwjs
             End If
             If m1_getCarNo() = "-1" Then
                 MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
             strIckh = rf_ReadText(36)
@@ -146,6 +147,7 @@ Partial Public Class FrmIcYwjs
             ' before taking the first 11 as the card number.
             If strIckh = "-1" Or strIckh.ToString.Trim.Length < 11 Then
                 MsgBox("读取[IC卡]卡号失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
             strIckh = strIckh.Substring(0, 11).Trim
@@ -164,6 +166,7 @@ Partial Public Class FrmIcYwjs
         End If
 
         If Not get_cardInfo(strIckh, "ICKH", "XK") Then
+            rf_closeDevice()
             Exit Sub
         End If
 
@@ -231,11 +234,14 @@ Partial Public Class FrmIcYwjs
             PNumCard_KYDJQ = Format(pnum2, "###0")
         End If
         If pNumCardJF_PRICE >= 1 Then
-            ' With a rate of 1 or more, the points line appears only when the percentage cap fits
-            ' inside the points' money value. Otherwise control falls through to the label at the
-            ' end, which omits points.
-            If pNumCardJF_Max <> 0 And pnum3 <= pNumCard_KYJF * pNumCardJF_PRICE Then
-                pNumCard_KYJF = Format(pnum3, "###0.00")
+            ' With a rate of 1 or more, points money is the smaller of the cap and the points'
+            ' money value.
+            If pNumCardJF_Max <> 0 Then
+                If pnum3 <= pNumCard_KYJF * pNumCardJF_PRICE Then
+                    pNumCard_KYJF = Format(pnum3, "###0.00")
+                Else
+                    pNumCard_KYJF = Format(pNumCard_KYJF * pNumCardJF_PRICE, "###0.00")
+                End If
                 lblKyed.Text = "本次工时券可用额度：" + pNumCard_KYPj.ToString.Trim + " 元 代金券可用额度：" + PNumCard_KYDJQ.ToString.Trim + " 元 积分可用额度：" + pNumCard_KYJF.ToString.Trim + " 元 需要抵扣积分数：" + Format(pNumCard_KYJF / pNumCardJF_PRICE, "###0.00").ToString.Trim + " 本次使用积分抵扣金额：" + pNumCardJF_JE.ToString.Trim + " 元"
                 Exit Sub
             End If
