@@ -143,6 +143,7 @@ Partial Public Class FrmIcYwjs
 
             If m1_getCarNo() = "-1" Then
                 MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
 
@@ -150,6 +151,7 @@ Partial Public Class FrmIcYwjs
 
             If CardNum = "-1" Or CardNum.ToString.Trim.Length < 11 Then
                 MsgBox("读取[IC卡]卡号失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             Else
                 CardNum = CardNum.Substring(0, 11).Trim
@@ -194,6 +196,7 @@ Partial Public Class FrmIcYwjs
                 frm.Dispose()
                 If PWTSH = "" Then
                     MsgBox("本次套餐发放中,涉及到现金领取,储值消费密码未输入!", MsgBoxStyle.Critical, "系统提示")
+                    rf_closeDevice()
                     Exit Sub
                 End If
                 Dim ReturnValue As String
@@ -201,6 +204,7 @@ Partial Public Class FrmIcYwjs
                 ReturnValue = GetScalar(SQLStr).ToString()
                 If ReturnValue <> PWTSH Then
                     MsgBox("储值消费密码输入错误,请重新确定输入!", MsgBoxStyle.Critical, "系统提示")
+                    rf_closeDevice()
                     Exit Sub
                 End If
                 Exit For
@@ -222,7 +226,7 @@ Partial Public Class FrmIcYwjs
 
         SQLStr = "select * from tempJf" & gPara.gstrSSTCODE.Trim & gPara.gstrUserID.Trim & " with(nolock) " & vbCrLf
         SQLStr = SQLStr & "where fstoredtype='积分' and fopername='维修保养' "
-        SQLStr = SQLStr + "and charindex('" + strClass + "',fclsno)>0 "
+        SQLStr = SQLStr + "and charindex('|" + strClass + "|','|'+fclsno+'|')>0 "
         If cmbxllx.Text.Trim <> "" Then
             SQLStr = SQLStr & " and (charindex('|" + cmbxllx.Text.Trim.Replace("'", "''") + "|','|'+fxllx+'|')>0 or fxllx='') "
         End If
@@ -250,7 +254,7 @@ Partial Public Class FrmIcYwjs
                     Select Case fyhtj
                         Case "按比率"
                             If Ed_bc_GsfxhHqsHy >= fminmoney And Ed_bc_GsfxhHqsHy <= fmaxmoney Then
-                                lnAddPoint = CLng(fjfsl / 100 * Ed_bc_GsfxhHqsHy) \ 1
+                                lnAddPoint = CLng(Fix(fjfsl / 100 * Ed_bc_GsfxhHqsHy))
                                 strAddQyType = "T"
                                 NeedJF = Ed_bc_GsfxhHqsHy
                                 GoTo gotoSave1111
@@ -267,7 +271,7 @@ Partial Public Class FrmIcYwjs
                         Case "按金额"
                             If Ed_bc_GsfxhHqsHy >= fminmoney And Ed_bc_GsfxhHqsHy <= fmaxmoney Then
                                 If Ed_bc_GsfxhHqsHy >= fcalcmoney Then
-                                    lnAddPoint = CLng(Ed_bc_GsfxhHqsHy / fcalcmoney * fjfsl) \ 1
+                                    lnAddPoint = CLng(Fix(Ed_bc_GsfxhHqsHy / fcalcmoney * fjfsl))
                                     strAddQyType = "T"
                                     NeedJF = Ed_bc_GsfxhHqsHy
                                     GoTo gotoSave1111
@@ -278,7 +282,7 @@ Partial Public Class FrmIcYwjs
                     Select Case fyhtj
                         Case "按比率"
                             If Ed_bc_GsClfxhHqsHy >= fminmoney And Ed_bc_GsClfxhHqsHy <= fmaxmoney Then
-                                lnAddPoint = CLng(fjfsl / 100 * Ed_bc_GsClfxhHqsHy) \ 1
+                                lnAddPoint = CLng(Fix(fjfsl / 100 * Ed_bc_GsClfxhHqsHy))
                                 strAddQyType = "T"
                                 NeedJF = Ed_bc_GsClfxhHqsHy
                                 GoTo gotoSave1111
@@ -296,7 +300,7 @@ Partial Public Class FrmIcYwjs
                         Case "按金额"
                             If Ed_bc_GsClfxhHqsHy >= fminmoney And Ed_bc_GsClfxhHqsHy <= fmaxmoney Then
                                 If Ed_bc_GsClfxhHqsHy >= fcalcmoney Then
-                                    lnAddPoint = CLng(Ed_bc_GsClfxhHqsHy / fcalcmoney * fjfsl) \ 1
+                                    lnAddPoint = CLng(Fix(Ed_bc_GsClfxhHqsHy / fcalcmoney * fjfsl))
                                     strAddQyType = "T"
                                     NeedJF = Ed_bc_GsClfxhHqsHy
                                     GoTo gotoSave1111
@@ -307,7 +311,7 @@ Partial Public Class FrmIcYwjs
                     Select Case fyhtj
                         Case "按比率"
                             If Ed_bc_XsfXhqs >= fminmoney And Ed_bc_XsfXhqs <= fmaxmoney Then
-                                lnAddPoint = CLng(fjfsl / 100 * Ed_bc_XsfXhqs) \ 1
+                                lnAddPoint = CLng(Fix(fjfsl / 100 * Ed_bc_XsfXhqs))
                                 strAddQyType = "T"
                                 NeedJF = Ed_bc_XsfXhqs
                                 GoTo gotoSave1111
@@ -325,7 +329,7 @@ Partial Public Class FrmIcYwjs
                         Case "按金额"
                             If Ed_bc_XsfXhqs >= fminmoney And Ed_bc_XsfXhqs <= fmaxmoney Then
                                 If Ed_bc_XsfXhqs >= fcalcmoney Then
-                                    lnAddPoint = CLng(Ed_bc_XsfXhqs / fcalcmoney * fjfsl) \ 1
+                                    lnAddPoint = CLng(Fix(Ed_bc_XsfXhqs / fcalcmoney * fjfsl))
                                     strAddQyType = "T"
                                     NeedJF = Ed_bc_XsfXhqs
                                     GoTo gotoSave1111
@@ -336,7 +340,7 @@ Partial Public Class FrmIcYwjs
                     Select Case fyhtj
                         Case "按比率"
                             If Ed_bc_ZjeJf >= fminmoney And Ed_bc_ZjeJf <= fmaxmoney Then
-                                lnAddPoint = CLng(fjfsl / 100 * Ed_bc_ZjeJf) \ 1
+                                lnAddPoint = CLng(Fix(fjfsl / 100 * Ed_bc_ZjeJf))
                                 strAddQyType = "T"
                                 NeedJF = Ed_bc_ZjeJf
                                 GoTo gotoSave1111
@@ -354,7 +358,7 @@ Partial Public Class FrmIcYwjs
                         Case "按金额"
                             If Ed_bc_ZjeJf >= fminmoney And Ed_bc_ZjeJf <= fmaxmoney Then
                                 If Ed_bc_ZjeJf >= fcalcmoney Then
-                                    lnAddPoint = CLng(Ed_bc_ZjeJf / fcalcmoney * fjfsl) \ 1
+                                    lnAddPoint = CLng(Fix(Ed_bc_ZjeJf / fcalcmoney * fjfsl))
                                     strAddQyType = "T"
                                     NeedJF = Ed_bc_ZjeJf
                                     GoTo gotoSave1111
@@ -456,12 +460,12 @@ gotoSave1111:
                             subExcuteSQL(SQLStr)
                             SQLStr = "  insert into tb_card_itemdetail_flow(fpackno,fpackname,fdjh,fmcardno,fopername,fitemtype,fitemno,fitemname,fprice,fqty,fcmpno,fconsumetype,fczy,flimittype,"
                             SQLStr = SQLStr + "Fvalidlimit,Flimitdate,fvaliddays,fremark,fxmid,fkjtc)" & vbCrLf
-                            SQLStr = SQLStr & "values('" & DgvCardPack.Rows(intRow).Cells("Colpackno").Value.ToString.Trim & "','" & DgvCardPack.Rows(intRow).Cells("ColTcmc").Value.ToString.Trim & "','"
+                            SQLStr = SQLStr & "values('" & DgvCardPack.Rows(intRow).Cells("Colpackno").Value.ToString.Trim & "','" & DgvCardPack.Rows(intRow).Cells("ColTcmc").Value.ToString.Trim.Replace("'", "''") & "','"
                             SQLStr = SQLStr & txtJsdjh.Text.Trim & "','" & CardNum.Replace("'", "''") & "','维修保养','" & DgvCardPack.Rows(intRow).Cells("ColXmlb").Value.ToString.Trim & "','" & DgvCardPack.Rows(intRow).Cells("Colitemno").Value.ToString.Trim & "','"
                             If PIcCarMemberGSUSE <> "T" Then
-                                SQLStr = SQLStr & DgvCardPack.Rows(intRow).Cells("Colxmmc").Value.ToString.Trim & "',1,(-1)*" & DgvCardPack.Rows(intRow).Cells("Colbcsysl").Value.ToString.Trim & ",'"
+                                SQLStr = SQLStr & DgvCardPack.Rows(intRow).Cells("Colxmmc").Value.ToString.Trim.Replace("'", "''") & "',1,(-1)*" & DgvCardPack.Rows(intRow).Cells("Colbcsysl").Value.ToString.Trim & ",'"
                             Else
-                                SQLStr = SQLStr & DgvCardPack.Rows(intRow).Cells("Colxmmc").Value.ToString.Trim & "',1,(-1)*" & DgvCardPack.Rows(intRow).Cells("Colxmsl").Value.ToString.Trim & ",'"
+                                SQLStr = SQLStr & DgvCardPack.Rows(intRow).Cells("Colxmmc").Value.ToString.Trim.Replace("'", "''") & "',1,(-1)*" & DgvCardPack.Rows(intRow).Cells("Colxmsl").Value.ToString.Trim & ",'"
                             End If
                             SQLStr = SQLStr & gPara.gstrSSTCODE.Trim & "','兑换','" & gPara.gstrUserName.Trim & "','" & DgvCardPack.Rows(intRow).Cells("collimittype").Value.ToString.Trim & "','"
                             SQLStr = SQLStr & DgvCardPack.Rows(intRow).Cells("Colvalidlimit").Value.ToString.Trim & "','" & DgvCardPack.Rows(intRow).Cells("colYxq").Value.ToString.Trim & "',"
@@ -486,12 +490,12 @@ gotoSave1111:
                             subExcuteSQL(SQLStr)
                             SQLStr = "  insert into tb_card_itemdetail_flow(fpackno,fpackname,fdjh,fmcardno,fopername,fitemtype,fitemno,fitemname,fprice,fqty,fcmpno,fconsumetype,fczy,flimittype,"
                             SQLStr = SQLStr + "Fvalidlimit,Flimitdate,fvaliddays,fremark,fxmid,fkjtc)" & vbCrLf
-                            SQLStr = SQLStr & "values('" & DgvCardPack.Rows(intRow).Cells("Colpackno").Value.ToString.Trim & "','" & DgvCardPack.Rows(intRow).Cells("ColTcmc").Value.ToString.Trim & "','"
+                            SQLStr = SQLStr & "values('" & DgvCardPack.Rows(intRow).Cells("Colpackno").Value.ToString.Trim & "','" & DgvCardPack.Rows(intRow).Cells("ColTcmc").Value.ToString.Trim.Replace("'", "''") & "','"
                             SQLStr = SQLStr & txtJsdjh.Text.Trim & "','" & CardNum.Replace("'", "''") & "','维修保养','" & DgvCardPack.Rows(intRow).Cells("ColXmlb").Value.ToString.Trim & "','" & DgvCardPack.Rows(intRow).Cells("Colitemno").Value.ToString.Trim & "','"
                             If PIcCarMemberDJUSE <> "T" Then
-                                SQLStr = SQLStr & DgvCardPack.Rows(intRow).Cells("Colxmmc").Value.ToString.Trim & "',1,(-1)*" & DgvCardPack.Rows(intRow).Cells("Colbcsysl").Value.ToString.Trim & ",'"
+                                SQLStr = SQLStr & DgvCardPack.Rows(intRow).Cells("Colxmmc").Value.ToString.Trim.Replace("'", "''") & "',1,(-1)*" & DgvCardPack.Rows(intRow).Cells("Colbcsysl").Value.ToString.Trim & ",'"
                             Else
-                                SQLStr = SQLStr & DgvCardPack.Rows(intRow).Cells("Colxmmc").Value.ToString.Trim & "',1,(-1)*" & DgvCardPack.Rows(intRow).Cells("Colxmsl").Value.ToString.Trim & ",'"
+                                SQLStr = SQLStr & DgvCardPack.Rows(intRow).Cells("Colxmmc").Value.ToString.Trim.Replace("'", "''") & "',1,(-1)*" & DgvCardPack.Rows(intRow).Cells("Colxmsl").Value.ToString.Trim & ",'"
                             End If
                             SQLStr = SQLStr & gPara.gstrSSTCODE.Trim & "','兑换','" & gPara.gstrUserName.Trim & "','" & DgvCardPack.Rows(intRow).Cells("collimittype").Value.ToString.Trim & "','"
                             SQLStr = SQLStr & DgvCardPack.Rows(intRow).Cells("Colvalidlimit").Value.ToString.Trim & "','" & DgvCardPack.Rows(intRow).Cells("colYxq").Value.ToString.Trim & "',"
@@ -511,9 +515,9 @@ gotoSave1111:
                             subExcuteSQL(SQLStr)
                             SQLStr = "  insert into tb_card_itemdetail_flow(fpackno,fpackname,fdjh,fmcardno,fopername,fitemtype,fitemno,fitemname,fprice,fqty,fcmpno,fconsumetype,fczy,flimittype,"
                             SQLStr = SQLStr + "Fvalidlimit,Flimitdate,fvaliddays,fremark,fxmid,fkjtc)"
-                            SQLStr = SQLStr & "values('" & DgvCardPack.Rows(intRow).Cells("Colpackno").Value.ToString.Trim & "','" & DgvCardPack.Rows(intRow).Cells("ColTcmc").Value.ToString.Trim & "','"
+                            SQLStr = SQLStr & "values('" & DgvCardPack.Rows(intRow).Cells("Colpackno").Value.ToString.Trim & "','" & DgvCardPack.Rows(intRow).Cells("ColTcmc").Value.ToString.Trim.Replace("'", "''") & "','"
                             SQLStr = SQLStr & txtJsdjh.Text.Trim & "','" & CardNum.Replace("'", "''") & "','维修保养','" & DgvCardPack.Rows(intRow).Cells("ColXmlb").Value.ToString.Trim & "','"
-                            SQLStr = SQLStr & DgvCardPack.Rows(intRow).Cells("Colitemno").Value.ToString.Trim & "','" & DgvCardPack.Rows(intRow).Cells("Colxmmc").Value.ToString.Trim & "',1,(-1)*"
+                            SQLStr = SQLStr & DgvCardPack.Rows(intRow).Cells("Colitemno").Value.ToString.Trim & "','" & DgvCardPack.Rows(intRow).Cells("Colxmmc").Value.ToString.Trim.Replace("'", "''") & "',1,(-1)*"
                             SQLStr = SQLStr & DgvCardPack.Rows(intRow).Cells("Colbcsysl").Value.ToString.Trim & ",'" & gPara.gstrSSTCODE.Trim & "','消费','" & gPara.gstrUserName.Trim & "','" & DgvCardPack.Rows(intRow).Cells("collimittype").Value.ToString.Trim & "','"
                             SQLStr = SQLStr & DgvCardPack.Rows(intRow).Cells("Colvalidlimit").Value.ToString.Trim & "','" & DgvCardPack.Rows(intRow).Cells("colYxq").Value.ToString.Trim & "',"
                             SQLStr = SQLStr & DgvCardPack.Rows(intRow).Cells("Colvaliddays").Value.ToString.Trim & ",'" & "单据结算,储值消费:" & DgvCardPack.Rows(intRow).Cells("Colbcsysl").Value.ToString.Trim & IIf(Pstr_CarMemberYkdc = "T", "【" & txtXkpzh.Text.Trim.Replace("'", "''") & "】", "") & "'," & DgvCardPack.Rows(intRow).Cells("ColNo").Value.ToString.Trim & "," & DgvCardPack.Rows(intRow).Cells("ColKjtc").Value.ToString.Trim & ")"
@@ -528,9 +532,9 @@ gotoSave1111:
                             subExcuteSQL(SQLStr)
                             SQLStr = "  insert into tb_card_itemdetail_flow(fpackno,fpackname,fdjh,fmcardno,fopername,fitemtype,fitemno,fitemname,fprice,fqty,fcmpno,fconsumetype,fczy,flimittype,"
                             SQLStr = SQLStr + "Fvalidlimit,Flimitdate,fvaliddays,fremark,fxmid,fkjtc)" & vbCrLf
-                            SQLStr = SQLStr & "values('" & DgvCardPack.Rows(intRow).Cells("Colpackno").Value.ToString.Trim & "','" & DgvCardPack.Rows(intRow).Cells("ColTcmc").Value.ToString.Trim & "','"
+                            SQLStr = SQLStr & "values('" & DgvCardPack.Rows(intRow).Cells("Colpackno").Value.ToString.Trim & "','" & DgvCardPack.Rows(intRow).Cells("ColTcmc").Value.ToString.Trim.Replace("'", "''") & "','"
                             SQLStr = SQLStr & txtJsdjh.Text.Trim & "','" & CardNum.Replace("'", "''") & "','维修保养','" & DgvCardPack.Rows(intRow).Cells("ColXmlb").Value.ToString.Trim & "','" & DgvCardPack.Rows(intRow).Cells("Colitemno").Value.ToString.Trim & "','"
-                            SQLStr = SQLStr & DgvCardPack.Rows(intRow).Cells("Colxmmc").Value.ToString.Trim & "',1,(-1)*" & DgvCardPack.Rows(intRow).Cells("Colbcsysl").Value.ToString.Trim & ",'"
+                            SQLStr = SQLStr & DgvCardPack.Rows(intRow).Cells("Colxmmc").Value.ToString.Trim.Replace("'", "''") & "',1,(-1)*" & DgvCardPack.Rows(intRow).Cells("Colbcsysl").Value.ToString.Trim & ",'"
                             SQLStr = SQLStr & gPara.gstrSSTCODE.Trim & "','兑换','" & gPara.gstrUserName.Trim & "','" & DgvCardPack.Rows(intRow).Cells("collimittype").Value.ToString.Trim & "','"
                             SQLStr = SQLStr & DgvCardPack.Rows(intRow).Cells("Colvalidlimit").Value.ToString.Trim & "','" & DgvCardPack.Rows(intRow).Cells("colYxq").Value.ToString.Trim & "',"
                             SQLStr = SQLStr & DgvCardPack.Rows(intRow).Cells("Colvaliddays").Value.ToString.Trim & ",'" & "单据结算,积分券消费,实抵扣金额:" & (CDbl(DgvCardPack.Rows(intRow).Cells("Colbcsysl").Value.ToString.Trim) * CDbl(DgvCardPack.Rows(intRow).Cells("Colxmdj").Value.ToString.Trim)).ToString.Trim & IIf(Pstr_CarMemberYkdc = "T", "【" & txtXkpzh.Text.Trim.Replace("'", "''") & "】", "") & "'," & DgvCardPack.Rows(intRow).Cells("ColNo").Value.ToString.Trim & "," & DgvCardPack.Rows(intRow).Cells("ColKjtc").Value.ToString.Trim & ")"
@@ -545,9 +549,9 @@ gotoSave1111:
                             subExcuteSQL(SQLStr)
                             SQLStr = "  insert into tb_card_itemdetail_flow(fpackno,fpackname,fdjh,fmcardno,fopername,fitemtype,fitemno,fitemname,fprice,fqty,fcmpno,fconsumetype,fczy,flimittype,"
                             SQLStr = SQLStr + "Fvalidlimit,Flimitdate,fvaliddays,fremark,fxmid,fkjtc)"
-                            SQLStr = SQLStr & "values('" & DgvCardPack.Rows(intRow).Cells("Colpackno").Value.ToString.Trim & "','" & DgvCardPack.Rows(intRow).Cells("ColTcmc").Value.ToString.Trim & "','"
+                            SQLStr = SQLStr & "values('" & DgvCardPack.Rows(intRow).Cells("Colpackno").Value.ToString.Trim & "','" & DgvCardPack.Rows(intRow).Cells("ColTcmc").Value.ToString.Trim.Replace("'", "''") & "','"
                             SQLStr = SQLStr & txtJsdjh.Text.Trim & "','" & CardNum.Replace("'", "''") & "','维修保养','" & DgvCardPack.Rows(intRow).Cells("ColXmlb").Value.ToString.Trim & "','"
-                            SQLStr = SQLStr & DgvCardPack.Rows(intRow).Cells("Colitemno").Value.ToString.Trim & "','" & DgvCardPack.Rows(intRow).Cells("Colxmmc").Value.ToString.Trim & "',0,(-1)*"
+                            SQLStr = SQLStr & DgvCardPack.Rows(intRow).Cells("Colitemno").Value.ToString.Trim & "','" & DgvCardPack.Rows(intRow).Cells("Colxmmc").Value.ToString.Trim.Replace("'", "''") & "',0,(-1)*"
                             SQLStr = SQLStr & DgvCardPack.Rows(intRow).Cells("Colbcsysl").Value.ToString.Trim & ",'" & gPara.gstrSSTCODE.Trim & "','套餐项目领取','" & gPara.gstrUserName.Trim & "','" & DgvCardPack.Rows(intRow).Cells("collimittype").Value.ToString.Trim & "','"
                             SQLStr = SQLStr & DgvCardPack.Rows(intRow).Cells("Colvalidlimit").Value.ToString.Trim & "','" & DgvCardPack.Rows(intRow).Cells("colYxq").Value.ToString.Trim & "',"
                             SQLStr = SQLStr & DgvCardPack.Rows(intRow).Cells("Colvaliddays").Value.ToString.Trim & ",'" & "单据结算,套餐项目领取:" & DgvCardPack.Rows(intRow).Cells("Colbcsysl").Value.ToString.Trim & IIf(Pstr_CarMemberYkdc = "T", "【" & txtXkpzh.Text.Trim.Replace("'", "''") & "】", "") & "'," & DgvCardPack.Rows(intRow).Cells("ColNo").Value.ToString.Trim & "," & DgvCardPack.Rows(intRow).Cells("ColKjtc").Value.ToString.Trim & ")"
@@ -613,18 +617,18 @@ gotoSave1111:
 
             subEndTransaction()
             If PIcType = "T" Then
-                If Not rd_swr4428("PP", 120, 8, (lnNewPoint * 100).ToString.Trim, "积分") Then
+                If Not rd_swr4428("PP", 120, 8, ((lnNewPoint - sglcallji) * 100).ToString.Trim, "积分") Then
                     MsgBox("IC卡积分写入失败!", MsgBoxStyle.Exclamation, "系统提示")
                 End If
             ElseIf PIcType = "M" Then
 
-                If Not rd_swr4442("PP", 126, 8, (lnNewPoint * 100).ToString.Trim, "积分") Then
+                If Not rd_swr4442("PP", 126, 8, ((lnNewPoint - sglcallji) * 100).ToString.Trim, "积分") Then
                     MsgBox("IC卡积分写入失败!", MsgBoxStyle.Exclamation, "系统提示")
 
                 End If
 
             ElseIf PIcType = "F" Then
-                If rf_WriteText(45, (lnNewPoint * 100).ToString.Trim) = False Then
+                If rf_WriteText(45, ((lnNewPoint - sglcallji) * 100).ToString.Trim) = False Then
                     MsgBox("IC卡积分写入失败!", MsgBoxStyle.Exclamation, "系统提示")
                 End If
             End If
