@@ -66,6 +66,7 @@ Partial Public Class FrmIcYwjs
         ' After a card loads, both lookup boxes are read-only, so leaving the box does not repeat
         ' the lookup until the screen is reset.
         If txtXkpzh.ReadOnly = True Then Exit Sub
+        strSuccFlag = "T"
 
         If txtXkpzh.Text.ToString.Trim <> "" Then
             '如果校验失败,则不执行如下语句
