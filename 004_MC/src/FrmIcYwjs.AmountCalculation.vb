@@ -7,7 +7,7 @@ Partial Public Class FrmIcYwjs
     ''' <summary>
     ''' Validates the edited row, re-totals the card deductions over all rows, then recomputes the
     ''' bill. A failed check resets that row's amount and stops. Any conversion error ends the
-    ''' method silently, leaving the fields as they were.
+    ''' method with a message.
     ''' </summary>
     Public Sub Caculate_Je(ByVal row As Integer)
         Try
@@ -149,7 +149,7 @@ Partial Public Class FrmIcYwjs
             Caculate_Je1()
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, 48, "系统提示")
         End Try
     End Sub
 
@@ -192,10 +192,10 @@ Partial Public Class FrmIcYwjs
         Ed_bcyszk.Text = Format((CDbl(ED_GSF.Text.ToString.Trim) + CDbl(ED_XLPJJE.Text.ToString.Trim) + CDbl(ED_XSPJJE.Text.ToString.Trim) + CDbl(tx_ssqthj.Text.ToString.Trim) - pNumCardGSQ - pNumCardDJQ - pNumCardJE - pNumCardJF_JE), "###0.00").ToString.Trim
         If PIcCarMemberJsmx = "T" And Pstr_Icream = "T" And (Pstr_Icream_Name = "ICREAM" Or Pstr_Icream_Name = "上海通用") Then
             ' The total discount must use the same bases as ED_GSF and ED_XLPJJE above. Vouchers
-            ' leave the labour base only when PIcCarMemberGSZK is not "T".
-            ED_YHJE.Text = Format((mCardGsyh + mCardClyh) + (IIf((Dms_Cy_Wxgsf - IIf(PIcCarMemberGSZK = "T", 0.0, pNumCardGSQ) - mCardGsyh) <= 0, 0, (Dms_Cy_Wxgsf - IIf(PIcCarMemberGSZK = "T", 0.0, pNumCardGSQ) - mCardGsyh) * mCardGsqyh)) + (IIf(Dms_Cy_Wxclf - mCardClyh <= 0, 0, (Dms_Cy_Wxclf - mCardClyh) * mCardPjyhl)) + (CDbl(Me.tx_xsclhj.Text.ToString.Trim) * mCardXsyhl), "###0.00")
+            ' and the fixed labour discount leave the labour base only when PIcCarMemberGSZK is not "T".
+            ED_YHJE.Text = Format((mCardGsyh + mCardClyh) + (IIf((Dms_Cy_Wxgsf - IIf(PIcCarMemberGSZK = "T", 0.0, pNumCardGSQ + mCardGsyh)) <= 0, 0, (Dms_Cy_Wxgsf - IIf(PIcCarMemberGSZK = "T", 0.0, pNumCardGSQ + mCardGsyh)) * mCardGsqyh)) + (IIf(Dms_Cy_Wxclf - mCardClyh <= 0, 0, (Dms_Cy_Wxclf - mCardClyh) * mCardPjyhl)) + (CDbl(Me.tx_xsclhj.Text.ToString.Trim) * mCardXsyhl), "###0.00")
         Else
-            ED_YHJE.Text = Format((mCardGsyh + mCardClyh) + (CDbl(Me.tx_gshj.Text.ToUpper.Trim) - IIf(PIcCarMemberGSZK = "T", 0.0, pNumCardGSQ) - mCardGsyh) * mCardGsqyh + (CDbl(Me.tx_xlclhj.Text.ToString.Trim) - mCardClyh) * mCardPjyhl + (CDbl(Me.tx_xsclhj.Text.ToString.Trim) * mCardXsyhl), "###0.00")
+            ED_YHJE.Text = Format((mCardGsyh + mCardClyh) + (CDbl(Me.tx_gshj.Text.ToUpper.Trim) - IIf(PIcCarMemberGSZK = "T", 0.0, pNumCardGSQ + mCardGsyh)) * mCardGsqyh + (CDbl(Me.tx_xlclhj.Text.ToString.Trim) - mCardClyh) * mCardPjyhl + (CDbl(Me.tx_xsclhj.Text.ToString.Trim) * mCardXsyhl), "###0.00")
         End If
         ' txtql is the rounding difference and is negative when the amount rounds up. For example
         ' 123.56 gives 123.56 - 124 = -0.44, so 124.00 is collected, while 123.44 gives 0.44 and
