@@ -7,7 +7,7 @@ Partial Public Class FrmIcYwjs
 
     ''' <summary>
     ''' Rebuilds the card totals from every grid row. The boxes are set to 0.00 first. An empty or
-    ''' non-numeric cell throws, and the exception is swallowed, so the boxes stay at 0.00.
+    ''' non-numeric cell throws; a message is shown and the boxes and the deduction total stay at 0.00.
     ''' </summary>
     Public Sub Caculate_Je2()
         Dim orderItem As Integer
@@ -55,7 +55,13 @@ Partial Public Class FrmIcYwjs
             Me.txtDkhj.Text = Format(pNumCardGSQ + pNumCardDJQ + pNumCardJE + pNumCardJF_JE, "###0.00")
 
         Catch ERR As Exception
-
+            pNumCardGSQ = 0.0
+            pNumCardDJQ = 0.0
+            pNumCardJE = 0.0
+            pNumCardJF_JE = 0.0
+            pNumCardJF = 0.0
+            Me.txtDkhj.Text = "0.00"
+            MsgBox("卡内项目数据格式不正确,请校正!", MsgBoxStyle.Exclamation, "系统提示")
         End Try
 
     End Sub
