@@ -216,9 +216,9 @@ Partial Public Class FrmIcYwjs
             blnValue = VALRABEX.GMCls.AddWxlx()
             If blnValue = True Then
                 MessageBox.Show("获取成功！", "系统提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                strCurrentText = cmdXllx.Text.Trim
+                strCurrentText = cmbxllx.Text.Trim
                 GetXllx()
-                cmdXllx.Text = strCurrentText
+                cmbxllx.Text = strCurrentText
             Else
                 MessageBox.Show("获取失败！", "系统提示", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             End If
@@ -227,9 +227,9 @@ Partial Public Class FrmIcYwjs
             blnValue = BRADETO.BRADETOCls.AddWxlx()
             If blnValue = True Then
                 MessageBox.Show("获取成功！", "系统提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                strCurrentText = cmdXllx.Text.Trim
+                strCurrentText = cmbxllx.Text.Trim
                 GetXllx()
-                cmdXllx.Text = strCurrentText
+                cmbxllx.Text = strCurrentText
             Else
                 MessageBox.Show("获取失败！", "系统提示", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             End If
@@ -240,9 +240,9 @@ Partial Public Class FrmIcYwjs
             blnValue = Crs.CrsCls.AddWxlx()
             If blnValue = True Then
                 MessageBox.Show("获取成功！", "系统提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                strCurrentText = cmdXllx.Text.Trim
+                strCurrentText = cmbxllx.Text.Trim
                 GetXllx()
-                cmdXllx.Text = strCurrentText
+                cmbxllx.Text = strCurrentText
             Else
                 MessageBox.Show("获取失败！", "系统提示", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             End If
@@ -269,9 +269,9 @@ Partial Public Class FrmIcYwjs
                 blnValue = Crs.CrsCls.AddWxlx()
                 If blnValue = True Then
                     MessageBox.Show("获取成功！", "系统提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    strCurrentText = cmdXllx.Text.Trim
+                    strCurrentText = cmbxllx.Text.Trim
                     GetXllx()
-                    cmdXllx.Text = strCurrentText
+                    cmbxllx.Text = strCurrentText
                 Else
                     MessageBox.Show("获取失败！", "系统提示", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End If
@@ -500,6 +500,7 @@ Partial Public Class FrmIcYwjs
         PWTSH = ""
         Dim frm As New frmInpwd()
         frm.ShowDialog()
+        frm.Dispose()
         If PWTSH = "GSZK" Then
             txtGsyhl.ReadOnly = False
         Else
