@@ -127,6 +127,7 @@ Partial Public Class FrmIcYwjs_WK
             End If
             If m1_getCarNo() = "-1" Then
                 MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
             strIcKH = rf_ReadText(36)
@@ -134,6 +135,7 @@ Partial Public Class FrmIcYwjs_WK
             ' rejected before the first 11 characters are kept.
             If strIcKH = "-1" Or strIcKH.ToString.Trim.Length < 11 Then
                 MsgBox("读取[IC卡]卡号失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
             strIcKH = strIcKH.Substring(0, 11).Trim
@@ -153,7 +155,10 @@ Partial Public Class FrmIcYwjs_WK
 
         ' Limits load only after get_cardInfo succeeds. GetJfMax filters on txtXkcllx and txtClxz,
         ' so those must already show this card's vehicle.
-        If Not get_cardInfo(strIcKH, "ICKH", "XK") Then Exit Sub
+        If Not get_cardInfo(strIcKH, "ICKH", "XK") Then
+            rf_closeDevice()
+            Exit Sub
+        End If
         Call GetGsqMax()
         Call GetDjqMax()
         Call GetJfMax()
@@ -217,11 +222,14 @@ Partial Public Class FrmIcYwjs_WK
         If pNumCardDJQ_Max <> 0 And d_Djq <= b_Dkqkyed Then b_Dkqkyed = Format(d_Djq, "###0")
 
         If pNumCardJF_PRICE >= 1 Then
-            ' With a point value of 1 or more, the points line appears only when the percentage
-            ' cap fits inside the balance's cash value. Otherwise control falls to the last
-            ' assignment and points are left out of the label entirely.
-            If pNumCardJF_Max <> 0 And d_Jf <= b_Jfkyed * pNumCardJF_PRICE Then
-                b_Jfkyed = Format(d_Jf, "###0.00")
+            ' With a point value of 1 or more, the cap is the smaller of the percentage amount
+            ' and the balance's cash value.
+            If pNumCardJF_Max <> 0 Then
+                If d_Jf <= b_Jfkyed * pNumCardJF_PRICE Then
+                    b_Jfkyed = Format(d_Jf, "###0.00")
+                Else
+                    b_Jfkyed = Format(b_Jfkyed * pNumCardJF_PRICE, "###0.00")
+                End If
                 lblKyed.Text = "本次工时券可用额度：" & b_Bckyed.ToString.Trim & " 元 " & _
                                "代金券可用额度：" & b_Dkqkyed.ToString.Trim & " 元 " & _
                                "积分可用额度：" & b_Jfkyed.ToString.Trim & " 元 " & _
