@@ -16,9 +16,13 @@ Partial Public Class FrmIcYwjs_WK
             pNumCardJE = 0
             pNumCardJF_JE = 0
             pNumCardJF = 0
-            ' Each quantity string is converted to Double implicitly. A blank or non-numeric cell
-            ' throws, so the loop stops and the boxes keep the 0.00 set above.
+            ' Each quantity string is converted to Double implicitly. Rows with a blank category or
+            ' quantity are skipped. A non-numeric cell throws, so the loop stops and the boxes keep
+            ' the 0.00 set above.
             For i As Integer = 0 To DgvCardPack.Rows.Count - 1
+                If Convert.ToString(DgvCardPack.Rows(i).Cells("ColXmlb").Value).Trim() = "" OrElse Convert.ToString(DgvCardPack.Rows(i).Cells("Colbcsysl").Value).Trim() = "" Then
+                    Continue For
+                End If
                 If DgvCardPack.Rows(i).Cells("ColXmlb").Value.ToString().Trim() = "工时券" Then
                     pNumCardGSQ = pNumCardGSQ + DgvCardPack.Rows(i).Cells("Colbcsysl").Value.ToString().Trim()
                 End If
