@@ -213,9 +213,9 @@ Partial Public Class FrmIcYwjs_WK
             Case "上海通用"
                 If VALRABEX.GMCls.AddWxlx = True Then
                     MessageBox.Show("获取成功！", "系统提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Dim strxllx As String = cmdXllx.Text.Trim
+                    Dim strxllx As String = cmbxllx.Text.Trim
                     Call GetXllx()
-                    cmdXllx.Text = strxllx
+                    cmbxllx.Text = strxllx
                 Else
                     MessageBox.Show("获取失败！", "系统提示", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub
@@ -223,9 +223,9 @@ Partial Public Class FrmIcYwjs_WK
             Case "一汽大众"
                 If BRADETO.BRADETOCls.AddWxlx = True Then
                     MessageBox.Show("获取成功！", "系统提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Dim strxllx As String = cmdXllx.Text.Trim
+                    Dim strxllx As String = cmbxllx.Text.Trim
                     Call GetXllx()
-                    cmdXllx.Text = strxllx
+                    cmbxllx.Text = strxllx
                 Else
                     MessageBox.Show("获取失败！", "系统提示", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub
@@ -234,9 +234,9 @@ Partial Public Class FrmIcYwjs_WK
             Case "Crs"
                 If Crs.CrsCls.AddWxlx = True Then
                     MessageBox.Show("获取成功！", "系统提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Dim strxllx As String = cmdXllx.Text.Trim
+                    Dim strxllx As String = cmbxllx.Text.Trim
                     Call GetXllx()
-                    cmdXllx.Text = strxllx
+                    cmbxllx.Text = strxllx
                 Else
                     MessageBox.Show("获取失败！", "系统提示", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub
@@ -268,9 +268,9 @@ Partial Public Class FrmIcYwjs_WK
 
                         If Crs.CrsCls.AddWxlx = True Then
                             MessageBox.Show("获取成功！", "系统提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                            strxllx = cmdXllx.Text.Trim
+                            strxllx = cmbxllx.Text.Trim
                             Call GetXllx()
-                            cmdXllx.Text = strxllx
+                            cmbxllx.Text = strxllx
                         Else
                             MessageBox.Show("获取失败！", "系统提示", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                             Exit Sub
@@ -432,6 +432,15 @@ Partial Public Class FrmIcYwjs_WK
         If DbHelperSQL.Query(strSQl).Tables(0).Rows.Count > 0 Then
             MsgBox("委托工单【" & txtWtsh.Text.Trim & "】已做过结算!", MsgBoxStyle.Exclamation, "系统提示")
             txtWtsh.Text = ""
+            dtWts = Nothing
+            dtXlgw = Nothing
+            dtWxpj = Nothing
+            dgvXlgw.DataSource = Nothing
+            dgvWxpj.DataSource = Nothing
+            Dms_Cy_Wxgsf = 0
+            Dms_Cy_Wxclf = 0
+            tpWxxm.Text = "维修项目(参与折扣:" & Format(Dms_Cy_Wxgsf, "###0.00") & ")"
+            tpWxpj.Text = "维修配件(参与折扣:" & Format(Dms_Cy_Wxclf, "###0.00") & ")"
             Exit Sub
         End If
         dtWts = dtWts_Sel.Copy
@@ -494,6 +503,7 @@ Partial Public Class FrmIcYwjs_WK
         PWTSH = ""
         Dim frmInpwd As New frmInpwd
         frmInpwd.ShowDialog()
+        frmInpwd.Dispose()
         ' Only the value "GSZK" unlocks the labour rate.
         If PWTSH = "GSZK" Then
             txtGsyhl.ReadOnly = False
