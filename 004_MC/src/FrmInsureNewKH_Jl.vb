@@ -30,6 +30,17 @@ Public Class FrmInsureNewKH_Jl
         Return value.Replace("'", "''")
     End Function
 
+    ''' <summary>
+    ''' Selects the stored tb_kh category of the customer number in txtKhh, if that customer exists.
+    ''' </summary>
+    Private Sub subLoadKhlb()
+        Dim obj As Object = GetScalar("select flb from " & gPara.gstrSvwName.Trim & ".dbo.tb_kh with(nolock) where fkhh='" & SqlText(txtKhh.Text.Trim) & "'")
+        Dim lb As Integer
+        If obj IsNot Nothing AndAlso Integer.TryParse(obj.ToString.Trim, lb) AndAlso lb >= 1 AndAlso lb <= cmbKhlb.Items.Count Then
+            cmbKhlb.SelectedIndex = lb - 1
+        End If
+    End Sub
+
     Protected Overrides Sub OnKeyPress(ByVal e As System.Windows.Forms.KeyPressEventArgs)
         If e.KeyChar = Chr(13) Then
             ' Enter moves focus to the next control in tab order. KeyPreview is on, so the form
@@ -54,6 +65,7 @@ Public Class FrmInsureNewKH_Jl
             Else
                 txtKhh.Text = GetMaxDjh("客户号").Trim
             End If
+            subLoadKhlb()
         Else
             Dim sql As String = ""
             Dim ds As DataSet
@@ -63,6 +75,7 @@ Public Class FrmInsureNewKH_Jl
             ds = GetDataset(sql)
             cmbCllx.Text = ds.Tables(0).Rows(0).Item("fcllx").ToString.Trim
             txtKhh.Text = ds.Tables(0).Rows(0).Item("fkhh").ToString.Trim
+            subLoadKhlb()
             txtKHMC.Text = ds.Tables(0).Rows(0).Item("fkhmc").ToString.Trim
             TxtFDJH.Text = ds.Tables(0).Rows(0).Item("ffdjh").ToString.Trim
             cmb_clxz.Text = ds.Tables(0).Rows(0).Item("fclxz").ToString.Trim
