@@ -35,7 +35,9 @@ Public Class FrmLookExchangItem
         ' Cleared first so a failed read leaves no stale choice.
         PWTSH = ""
         ' The caller receives "item name|redeem method" in PWTSH.
-        PWTSH = Me.dgvExchangeItem.CurrentRow.Cells("ColExchangeItem").Value.ToString().Trim() & "|" & Me.dgvExchangeItem.CurrentRow.Cells("ColDhfs").Value.ToString().Trim()
+        If Me.dgvExchangeItem.CurrentRow IsNot Nothing Then
+            PWTSH = Me.dgvExchangeItem.CurrentRow.Cells("ColExchangeItem").Value.ToString().Trim() & "|" & Me.dgvExchangeItem.CurrentRow.Cells("ColDhfs").Value.ToString().Trim()
+        End If
         Me.Close()
     End Sub
     Private Sub dgvExchangeItem_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvExchangeItem.CellDoubleClick
@@ -93,17 +95,17 @@ Public Class FrmLookExchangItem
         If strUser.Trim() <> "" Then
             ' An empty fsuitablePerson means every user qualifies; the list of all user names is
             ' searched in its place.
-            CommSel = CommSel + " and charindex('" & strUser.Replace("'", "''") & "',case when fsuitablePerson='' then '" & strSuitableTemp.Replace("'", "''") & "' else fsuitablePerson end )>0" & vbCrLf
+            CommSel = CommSel + " and charindex('|" & strUser.Replace("'", "''") & "|','|'+case when fsuitablePerson='' then '" & strSuitableTemp.Replace("'", "''") & "' else fsuitablePerson end+'|')>0" & vbCrLf
         End If
         '---------------------------------------------------------------------------------------
 
         If strXllx.Trim() <> "" Then
             ' Same rule for repair type: an empty fxllx matches every type in tb_xllx.
-            CommSel = CommSel + " and charindex('" & strXllx.Replace("'", "''") & "',case when fxllx='' then '" & strXlTemp.Replace("'", "''") & "' else fxllx end)>0 " & vbCrLf
+            CommSel = CommSel + " and charindex('|" & strXllx.Replace("'", "''") & "|','|'+case when fxllx='' then '" & strXlTemp.Replace("'", "''") & "' else fxllx end+'|')>0 " & vbCrLf
         End If
         ' An empty fclsno means the item applies to every card class: the "|"-joined list of all
         ' classes built above is searched instead, so the class filter is always applied.
-        CommSel = CommSel + "and charindex('" & intClsno & "',case when fclsno='' then '" & strCardTemp.Replace("'", "''") & "' else fclsno end )>0 and fvalidlimit='F'" & vbCrLf
+        CommSel = CommSel + "and charindex('|" & intClsno & "|','|'+case when fclsno='' then '" & strCardTemp.Replace("'", "''") & "' else fclsno end+'|')>0 and fvalidlimit='F'" & vbCrLf
         ' The maintenance payment item is shown only when the caller asks for exactly that item;
         ' every other lookup hides it.
         If strItemName = "维修保养付费" Then
@@ -127,13 +129,13 @@ Public Class FrmLookExchangItem
         CommSel = CommSel + "select fitem,fpydm,fcmpno,ftype,fvalidlimit,fprice,finventory,fpercent,convert(char(10),flimitdate,120) as flimitdate,fclsno," & vbCrLf
         CommSel = CommSel + " fMaxBy,fxllx,fSuitablePerson from tb_card_exchangeitem with(nolock) where 1=1  " & vbCrLf
         If strUser.Trim() <> "" Then
-            CommSel = CommSel + " and charindex('" & strUser.Replace("'", "''") & "',case when fsuitablePerson='' then '" & strSuitableTemp.Replace("'", "''") & "' else fsuitablePerson end )>0" & vbCrLf
+            CommSel = CommSel + " and charindex('|" & strUser.Replace("'", "''") & "|','|'+case when fsuitablePerson='' then '" & strSuitableTemp.Replace("'", "''") & "' else fsuitablePerson end+'|')>0" & vbCrLf
         End If
         '-------------------------------------------------------------------------------------------------
         If strXllx.Trim() <> "" Then
-            CommSel = CommSel + " and charindex('" & strXllx.Replace("'", "''") & "',case when fxllx='' then '" & strXlTemp.Replace("'", "''") & "' else fxllx end)>0 " & vbCrLf
+            CommSel = CommSel + " and charindex('|" & strXllx.Replace("'", "''") & "|','|'+case when fxllx='' then '" & strXlTemp.Replace("'", "''") & "' else fxllx end+'|')>0 " & vbCrLf
         End If
-        CommSel = CommSel + " and charindex('" & intClsno & "',case when fclsno='' then '" & strCardTemp.Replace("'", "''") & "' else fclsno end )>0 and fvalidlimit='T' " & vbCrLf
+        CommSel = CommSel + " and charindex('|" & intClsno & "|','|'+case when fclsno='' then '" & strCardTemp.Replace("'", "''") & "' else fclsno end+'|')>0 and fvalidlimit='T' " & vbCrLf
         '----------------------------------------------------------------------------------------------------------
         CommSel = CommSel + " and dateadd(d,1,convert(char(10),flimitdate,120))>=getdate()  " & vbCrLf
         ' The begin date is cut to its day and then compared with the current time, so the start
