@@ -599,11 +599,12 @@ Partial Public Class frmCustomerCarManage_Edit
 
     Private Sub txtYb_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtYb.Validating
         ' An empty postal code is allowed. Otherwise, after conversion, it must be exactly 6
-        ' characters long.
+        ' digits.
         If Me.txtYb.Text.Trim = "" Then Exit Sub
         Me.txtYb.Text = QuanJiaoConvert(Me.txtYb.Text.Trim)
-        If Me.txtYb.Text.Trim.Length <> 6 Then
+        If Not System.Text.RegularExpressions.Regex.IsMatch(Me.txtYb.Text.Trim, "^[0-9]{6}$") Then
             MsgBox("邮编格式不对，必须输入6位数字!", vbExclamation, "系统提示")
+            e.Cancel = Not Me.txtYb.ReadOnly
             Me.txtYb.Focus()
         End If
     End Sub
