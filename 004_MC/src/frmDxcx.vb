@@ -30,9 +30,9 @@ Public Class frmDxcx
             MsgBox("开始日期不能大于结束日期!", MsgBoxStyle.Exclamation, "系统提示")
             Exit Sub
         Else
-            ' The upper bound is the end picker's value plus one day and is exclusive, so rows
+            ' The upper bound is the day after the end picker's date and is exclusive, so rows
             ' sent on the end day are included.
-            strSQL = strSQL + (" and a.fsendtime>='" + datBegin + "' and a.fsendtime<'" + dtpEnd.Value.AddDays(1).ToString() + "'")
+            strSQL = strSQL + (" and a.fsendtime>='" + datBegin + "' and a.fsendtime<'" + dtpEnd.Value.Date.AddDays(1).ToString("yyyy-MM-dd") + "'")
         End If
 
         If String.IsNullOrEmpty(stsendtype) = False Then
