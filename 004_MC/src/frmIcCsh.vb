@@ -37,7 +37,7 @@ Public Class frmIcCsh
         Me.lblIckh.Visible = True
         Me.TxtIckh.Visible = True
         Me.TxtIckh.Text = ""
-        Me.BtnRead.Visible = True
+        Me.BtnRead.Visible = (PIcType <> "C")
         Me.lblysmm.Visible = False
         Me.txtYsmm.Visible = False
     End Sub
@@ -65,15 +65,15 @@ Public Class frmIcCsh
             strCardno = Space(11)
             strCardno = rd_GetDataRd4428(27, 11, strCardno, "IC卡号")
             ' Nothing means the read failed. A blank number means the card was never issued.
-            If strCardno = Nothing Then MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示") : Exit Sub
-            If strCardno.Trim() = "" Then MsgBox("该IC卡还未进行发卡操作!", MsgBoxStyle.Critical, "系统提示") : Exit Sub
+            If strCardno = Nothing Then rf_closeDevice() : MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示") : Exit Sub
+            If strCardno.Trim() = "" Then rf_closeDevice() : MsgBox("该IC卡还未进行发卡操作!", MsgBoxStyle.Critical, "系统提示") : Exit Sub
         ElseIf PIcType = "F" Then '非接触式读卡
             ret = dev_init()
             If Not ret Then MsgBox("读取[IC卡]失败!请确认[非接触式读卡器]是否正确连接到电脑!", MsgBoxStyle.Critical, "系统提示") : Exit Sub
-            If m1_getCarNo() = "-1" Then MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示") : Exit Sub
+            If m1_getCarNo() = "-1" Then rf_closeDevice() : MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示") : Exit Sub
             strCardno = rf_ReadText(36) '16进制-----
-            If strCardno = "-1" Or strCardno.Trim.Length < 11 Then MsgBox("读取[IC卡]卡号失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示") : Exit Sub
-            If strCardno.Trim() = "" Then MsgBox("该IC卡还未进行发卡操作!", MsgBoxStyle.Critical, "系统提示") : Exit Sub
+            If strCardno = "-1" Or strCardno.Trim.Length < 11 Then rf_closeDevice() : MsgBox("读取[IC卡]卡号失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示") : Exit Sub
+            If strCardno.Trim() = "" Then rf_closeDevice() : MsgBox("该IC卡还未进行发卡操作!", MsgBoxStyle.Critical, "系统提示") : Exit Sub
             ' Only the first 11 characters of the text read from the card form the card number.
             strCardno = strCardno.Substring(0, 11).Trim()
         ElseIf PIcType = "M" Then '接触式读卡
@@ -82,11 +82,11 @@ Public Class frmIcCsh
             rd_beep(10)
             strCardno = Space(11)
             strCardno = rd_GetDataRd4442(33, 11, strCardno, "IC卡号")
-            If strCardno = Nothing Then MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示") : Exit Sub
-            If strCardno.Trim() = "" Then MsgBox("该IC卡还未进行发卡操作!", MsgBoxStyle.Critical, "系统提示") : Exit Sub
+            If strCardno = Nothing Then rf_closeDevice() : MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示") : Exit Sub
+            If strCardno.Trim() = "" Then rf_closeDevice() : MsgBox("该IC卡还未进行发卡操作!", MsgBoxStyle.Critical, "系统提示") : Exit Sub
         End If
         '获取卡信息
-        If get_cardInfo(strCardno) = False Then Exit Sub
+        If get_cardInfo(strCardno) = False Then rf_closeDevice() : Exit Sub
         '将IC卡内信息绑定DAGRID中
         BindCardNew(strCardno)
         ' The number is locked and reset enabled only after the lookup has succeeded, so the reset
@@ -141,8 +141,9 @@ Public Class frmIcCsh
         ElseIf PIcType = "F" Then '非接触式读卡
             ret = dev_init()
             If Not ret Then MsgBox("读取[IC卡]失败!请确认[非接触式读卡器]是否正确连接到电脑!", MsgBoxStyle.Critical, "系统提示") : Exit Sub
-            If m1_getCarNo() = "-1" Then MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示") : Exit Sub
+            If m1_getCarNo() = "-1" Then rf_closeDevice() : MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示") : Exit Sub
             strCardno = rf_ReadText(36) '16进制-----
+            rf_closeDevice()
             If strCardno = "-1" Or strCardno.Trim.Length < 11 Then MsgBox("读取[IC卡]卡号失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示") : Exit Sub
             strCardno = strCardno.Substring(0, 11).Trim()
         ElseIf PIcType = "M" Then '接触式读卡
@@ -194,9 +195,10 @@ Public Class frmIcCsh
             ' before writing.
             ret = dev_init()
             If Not ret Then MsgBox("读取[IC卡]失败!请确认[非接触式读卡器]是否正确连接到电脑!", MsgBoxStyle.Critical, "系统提示") : Exit Sub
-            If m1_getCarNo() = "-1" Then MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示") : Exit Sub
+            If m1_getCarNo() = "-1" Then rf_closeDevice() : MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示") : Exit Sub
             dev_beep(10)
             ret = m1_init_CSH()
+            rf_closeDevice()
             If Not ret Then MsgBox("IC卡初始化失败!", MsgBoxStyle.Critical, "系统提示") : Exit Sub
         ElseIf PIcType = "M" Then '接触式读卡
             ret = rd_initIC_CSH4442("FFFFFF")
@@ -275,7 +277,7 @@ Public Class frmIcCsh
         BindCardNew(strCardno)
         Me.TxtIckh.ReadOnly = True
         Me.BtnRead.Enabled = False
-        Me.BtnCancel.Enabled = False
+        Me.BtnCancel.Enabled = True
         Me.BtnCsh.Enabled = True
     End Sub
     Public Sub BindCardNew(ByVal Cardno As String)
