@@ -132,6 +132,11 @@ Public Class frmIcDiscount
         Else
             mAgeE = Me.txtAgeE.Text.Trim
         End If
+        If mAgeE < mAgeB Then
+            MsgBox("结束车龄必须大于起始车龄", MsgBoxStyle.Critical, "系统提示")
+            txtAgeE.Focus()
+            Exit Sub
+        End If
 
         If MFlag = "New" Then
 
@@ -339,12 +344,11 @@ Public Class frmIcDiscount
 
         Dgv.Enabled = False
         ChkValidDate.Enabled = True
-        ' This enables the date pickers only if the loaded rule has a validity period. Because
-        ' MFlag is not yet "Edit" at this point, the loaded dates can be replaced with the current
-        ' date.
+        ' This enables the date pickers only if the loaded rule has a validity period. MFlag is
+        ' set to "Edit" first, so the loaded dates are kept.
+        MFlag = "Edit"
         ChkValidDate_CheckedChanged(Nothing, Nothing)
 
-        MFlag = "Edit"
         btnJb.Focus()
     End Sub
 
@@ -615,7 +619,7 @@ Public Class frmIcDiscount
         End If
 
         ' The end age must not be below the start age. Equal values are allowed.
-        If CInt(txtAgeE.Text.Trim) < CInt(txtAgeB.Text.Trim) Then
+        If txtAgeB.Text.Trim <> "" AndAlso CInt(txtAgeE.Text.Trim) < CInt(txtAgeB.Text.Trim) Then
             MsgBox("结束车龄必须大于起始车龄", MsgBoxStyle.Critical, "系统提示")
             txtAgeE.Focus()
             Exit Sub
