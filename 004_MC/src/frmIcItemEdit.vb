@@ -45,20 +45,19 @@ Public Class frmIcItemEdit
             Me.ckbItemType.Focus()
             Exit Sub
         End If
-        If Me.txtItemName.Text = "" Then
+        If Me.txtItemName.Text.Trim = "" Then
             MsgBox("项目名称不能为空!", MsgBoxStyle.Exclamation, "系统提示")
             Me.txtItemName.Focus()
             Exit Sub
         End If
-        ' This must run before the prefix check, because that check's Substring needs the item
-        ' number to be at least as long as the category name.
+        ' This runs before the prefix check, so an empty item number gets its own message.
         If Me.txtItemNo.Text.Trim = "" Then
             MsgBox("项目编号不能为空!", MsgBoxStyle.Exclamation, "系统提示")
             Me.txtItemNo.Focus()
             Exit Sub
         End If
         '判断项目编号是否以项目类别的拼音代码开始,否则给用户提示
-        If fun_getPY(Me.ckbItemType.Text.Trim).Trim <> Me.txtItemNo.Text.Trim.Substring(0, Me.ckbItemType.Text.Trim.Length) Then
+        If Me.txtItemNo.Text.Trim.Length < Me.ckbItemType.Text.Trim.Length OrElse fun_getPY(Me.ckbItemType.Text.Trim).Trim <> Me.txtItemNo.Text.Trim.Substring(0, Me.ckbItemType.Text.Trim.Length) Then
             MsgBox("类别为【" & Me.ckbItemType.Text.Trim & "】的项目编号必须以【" & fun_getPY(Me.ckbItemType.Text.Trim).Trim & "】开始!", MsgBoxStyle.Exclamation, "系统提示")
             Me.txtItemNo.Focus()
             Exit Sub
@@ -205,6 +204,7 @@ Public Class frmIcItemEdit
         End If
         Dim f As frmIcLook = New frmIcLook("XLGW", Me.txtdygw.Text, "True")
         f.ShowDialog()
+        f.Dispose()
         ' The dialog's result is read from PWTSH. Anything shorter than 2 characters counts as no
         ' selection, and commas are stored as "|".
         If PWTSH.Trim.Length < 2 Then
@@ -220,6 +220,7 @@ Public Class frmIcItemEdit
         End If
         Dim f As frmIcLook = New frmIcLook("SYPJ", Me.txtDypj.Text, "True")
         f.ShowDialog()
+        f.Dispose()
         If PWTSH.Trim.Length < 2 Then
             Me.txtDypj.Text = ""
         Else
@@ -302,9 +303,9 @@ Public Class frmIcItemEdit
     End Function
 
     Private Sub txtItemName_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtItemName.TextChanged
-        ' Assigning Text here raises TextChanged again, until the text no longer changes. Trailing
-        ' spaces are trimmed while typing, and the pinyin code always follows the name.
-        Me.txtItemName.Text = QuanJiaoConvert(Me.txtItemName.Text.Trim)
+        ' Assigning Text here raises TextChanged again, until the text no longer changes. Spaces
+        ' are kept while typing, and the pinyin code always follows the name.
+        Me.txtItemName.Text = QuanJiaoConvert(Me.txtItemName.Text)
         Me.txtpydm.Text = fun_getPY(Me.txtItemName.Text.Trim)
     End Sub
 End Class
