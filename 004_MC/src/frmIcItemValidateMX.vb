@@ -155,7 +155,13 @@ Public Class frmIcItemValidateMX
             Me.Cursor = Cursors.WaitCursor
             btnPrint.Enabled = False
             btnExit.Enabled = False
-            ExportToExcel(dgvGsq, Nothing, True, False)
+            If tbtc.SelectedTab.Tag = "2" Then
+                ExportToExcel(dgvDjq, Nothing, True, False)
+            ElseIf tbtc.SelectedTab.Tag = "3" Then
+                ExportToExcel(dgvJf, Nothing, True, False)
+            Else
+                ExportToExcel(dgvGsq, Nothing, True, False)
+            End If
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "系统提示")
         Finally
