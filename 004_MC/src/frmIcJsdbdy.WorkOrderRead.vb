@@ -166,12 +166,14 @@ Partial Public Class frmIcJsdbdy
             strSql = "select fjsdjh,ffjsbz from " & gPara.gstrSvwName.Trim & ".dbo.tb_jswts with(nolock) where fwtsh='" & txtWtsh.Text.Trim.Replace("'", "''") & "'  "
             ds = GetDataset(strSql)
             ' No row at all means the order number is unknown. A row means the order exists but
-            ' the joined query returned nothing, and that case is reported as a reversed
-            ' settlement.
+            ' the joined query returned nothing. That case is reported as a reversed settlement
+            ' only when the reversal flag is set, and otherwise as a missing card.
             If ds.Tables(0).Rows.Count = 0 Then
                 MsgBox("委托工单【" & txtWtsh.Text.Trim & "】不存在", MsgBoxStyle.Exclamation, "系统提示")
-            Else
+            ElseIf ds.Tables(0).Rows(0)("ffjsbz").ToString.Trim = "T" Then
                 MsgBox("委托工单【" & txtWtsh.Text.Trim & "】已被撤销结算", MsgBoxStyle.Exclamation, "系统提示")
+            Else
+                MsgBox("委托工单【" & txtWtsh.Text.Trim & "】未找到对应的会员卡信息", MsgBoxStyle.Exclamation, "系统提示")
             End If
             txtWtsh.Text = ""
             InitValue()
