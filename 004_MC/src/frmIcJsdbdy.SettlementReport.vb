@@ -30,9 +30,9 @@ Partial Public Class frmIcJsdbdy
         sqlCommand = sqlCommand & " (a.fgsf+a.fclf+a.fqtf) as fzje,f.fgsf as fgsf_ss,f.fclf as fclf_ss,a.fzje as fzje_ss,g.icsjjf as fsjjf, " & vbCrLf
         sqlCommand = sqlCommand & " g.icdqjf as fljjf,a.fcardje as fczje,a.fcardDjq as fdjq_dk,a.fcardGsq as fgsq_dk,a.fcardje as fcz_dk," & vbCrLf
         ' Remaining balances are computed in SQL: the balance in Tb_card_operate minus what this
-        ' settlement used. If any term comes back NULL from a left join, the result is NULL and
-        ' prints as 0.00.
-        sqlCommand = sqlCommand & "f.fgsmoney-k.fcardGsq as fsyGsq,f.fdjmoney-m.fcardDjq as fsyDjq,f.fknmoney-a.fcardje as fsyJe,a.fjslx, " & vbCrLf
+        ' settlement used. No voucher flow rows count as zero used; with no Tb_card_operate row
+        ' the result is NULL and prints as 0.00.
+        sqlCommand = sqlCommand & "f.fgsmoney-isnull(k.fcardGsq,0) as fsyGsq,f.fdjmoney-isnull(m.fcardDjq,0) as fsyDjq,f.fknmoney-a.fcardje as fsyJe,a.fjslx, " & vbCrLf
         sqlCommand = sqlCommand & "convert(char(10),e.fbxdqsj,120) as fbxdqsj,f.fremark,a.fjsyh,convert(char(19),a.fjsrq,120) as fjsrq,a.fyhje " & vbCrLf
         ' Tables prefixed with gstrSvwName are read from that database. The card tables without a
         ' prefix come from the connection's current database.
