@@ -12,6 +12,7 @@ Partial Public Class frmIcJsdbdy
             IO.Directory.CreateDirectory("c:\fastreport")
         End If
         Dim Report As New Report
+        Try
         Report.Load(Application.StartupPath & "\fastreport\" & reportName.Trim)
 
         ' Reads the one settlement row for txtJsdjh. The aliases here are the column names read
@@ -25,9 +26,8 @@ Partial Public Class frmIcJsdbdy
         strSql += " g.icdqjf as fljjf,a.fcardje as fczje,a.fcardDjq as fdjq_dk,a.fcardGsq as fgsq_dk,a.fcardje as fcz_dk," _
             & vbCrLf
         ' Remaining balances are the card operation's totals minus what this settlement used. With
-        ' no matching voucher rows, the left join gives null, so the balance is null and prints as
-        ' 0.00.
-        strSql += "f.fgsmoney-k.fcardGsq as fsyGsq,f.fdjmoney-m.fcardDjq as fsyDjq,f.fknmoney-a.fcardje as fsyJe," _
+        ' no matching voucher rows, the left join gives null, which is counted as zero used.
+        strSql += "f.fgsmoney-isnull(k.fcardGsq,0) as fsyGsq,f.fdjmoney-isnull(m.fcardDjq,0) as fsyDjq,f.fknmoney-a.fcardje as fsyJe," _
             & "a.fjslx, convert(char(10),e.fbxdqsj,120) as fbxdqsj," & vbCrLf
         strSql += "f.fremark,a.fjsyh,convert(char(19),a.fjsrq,120) as fjsrq,a.fyhje " & vbCrLf
         strSql += " from " & gPara.gstrSvwName.Trim & ".dbo.tb_jszxx a with(nolock) left join Tb_card_member b with(nolock) on a.fpzh=b.fpzh  " & vbCrLf
@@ -147,10 +147,10 @@ Partial Public Class frmIcJsdbdy
             Report.SetParameterValue("strkhdz", "")
         End Try
 
-        ' This read is outside any Try, so the settlement row must exist; with no row the method
-        ' ends here with an exception. When fjslx is "0", the plain parameters are filled and the
-        ' "1"-suffixed set is zeroed; any other value does the reverse. The previous-visit query
-        ' labels "0" as 维修保养 and anything else as 钣金油漆.
+        ' This read has no Catch of its own, so the settlement row must exist; with no row the
+        ' method ends here with an exception. When fjslx is "0", the plain parameters are filled
+        ' and the "1"-suffixed set is zeroed; any other value does the reverse. The previous-visit
+        ' query labels "0" as 维修保养 and anything else as 钣金油漆.
         If dsJs.Tables(0).Rows(0).Item("fjslx").ToString.Trim = "0" Then
             Try
                 Report.SetParameterValue("strGsfy", Format(CDbl(tx_gshj.Text.Trim), "###0.00"))
@@ -486,7 +486,9 @@ Partial Public Class frmIcJsdbdy
         ' Show(True) blocks until the preview is closed, so Dispose runs only after the user has
         ' finished with the report.
         Report.Show(True)
-        Report.Dispose()
+        Finally
+            Report.Dispose()
+        End Try
     End Sub
 
 #End Region
