@@ -155,7 +155,7 @@ Partial Public Class frmIcJsdbdy
         ' lookup.
         If txtXkpzh.ReadOnly = True Then Exit Sub
         If txtXkpzh.Text.ToString.Trim <> "" Then
-            Call get_cardInfo(txtXkpzh.Text.ToString.Trim, "PZH", "XK")
+            If get_cardInfo(txtXkpzh.Text.ToString.Trim, "PZH", "XK") = False Then strSuccFlag = "F"
 
             If strSuccFlag = "F" Then
                 txtXkpzh.Text = ""
@@ -216,6 +216,7 @@ Partial Public Class frmIcJsdbdy
         Dim dsYHZ As DataSet
         Dim strfstate As String
         Dim strCardState As String = ""
+        strSuccFlag = ""
         If strFlag = "ICKH" Then
             ' Style 120 with char(10) yields yyyy-mm-dd, which CDate parses for the expiry check
             ' below.
