@@ -16,6 +16,10 @@ Public Partial Class frmIcMemberHygxFX
     ''' Number of period rows in dsTotal, not counting the 合计 row.
     ''' </summary>
     Dim IntYf As Integer
+    ''' <summary>
+    ''' Analysis period used by the last successful query.
+    ''' </summary>
+    Dim strFxzq As String
 
 #Region "单据载入"
     Private Sub frmIcMemberHygxFX_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -101,6 +105,7 @@ Public Partial Class frmIcMemberHygxFX
 
         ' 获取数据
         If GetAllData(Me.CmbFxzq.Text) = False Then Exit Sub
+        strFxzq = Me.CmbFxzq.Text
 
         If Me.CmbFxzq.Text = "日" Then
             ' 趋势图
@@ -449,17 +454,17 @@ Public Partial Class frmIcMemberHygxFX
             dsMx.Tables(0).DefaultView.RowFilter = "1=1"
             Me.dgvdj.DataSource = dsMx.Tables(0)
         Else
-            ' The filter column follows the combo's current value. It must name the same period
-            ' that built the summary rows, or the keys will not match.
-            If Me.CmbFxzq.Text = "日" Then
+            ' The filter column follows the period of the last successful query, the same period
+            ' that built the summary rows, so the keys match.
+            If strFxzq = "日" Then
                 dsMx.Tables(0).DefaultView.RowFilter = "ffxzqDay='" & Me.dgvztc.SelectedRows.Item(0).Cells("Colfxzq").Value.ToString.Trim & "'"
                 Me.dgvdj.DataSource = dsMx.Tables(0)
             End If
-            If Me.CmbFxzq.Text = "周" Then
+            If strFxzq = "周" Then
                 dsMx.Tables(0).DefaultView.RowFilter = "ffxzqWeek='" & Me.dgvztc.SelectedRows.Item(0).Cells("Colfxzq").Value.ToString.Trim & "'"
                 Me.dgvdj.DataSource = dsMx.Tables(0)
             End If
-            If Me.CmbFxzq.Text = "月" Then
+            If strFxzq = "月" Then
                 dsMx.Tables(0).DefaultView.RowFilter = "ffxzqmonth='" & Me.dgvztc.SelectedRows.Item(0).Cells("Colfxzq").Value.ToString.Trim & "'"
                 Me.dgvdj.DataSource = dsMx.Tables(0)
             End If
