@@ -6,6 +6,7 @@ Public Class frmIcMemberYwjsFX
     Dim dsTotal, dsMx As DataSet '存储总业务介绍数量数据集
     Dim strTableName As String
     Dim IntYf As Integer
+    Dim strFxzq As String
 
     Private Sub frmIcMemberYwjsFX_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         CmbFxzq.Text = "月"
@@ -58,6 +59,7 @@ Public Class frmIcMemberYwjsFX
         If Not GetAllData(CmbFxzq.Text) Then
             Exit Sub
         End If
+        strFxzq = CmbFxzq.Text
 
         If CmbFxzq.Text = "日" Then
             ZtcLineDay()
@@ -295,19 +297,19 @@ Public Class frmIcMemberYwjsFX
             dgvdj.DataSource = dsMx.Tables(0)
         Else
 
-            If CmbFxzq.Text = "日" Then
+            If strFxzq = "日" Then
                 ' The ffxzq* columns exist in dsMx because the detail query selects * from the
                 ' temp table.
                 dsMx.Tables(0).DefaultView.RowFilter = "ffxzqDay='" & dgvztc.SelectedRows(0).Cells("Colfxzq").Value.ToString.Trim & "'"
                 dgvdj.DataSource = dsMx.Tables(0)
             End If
 
-            If CmbFxzq.Text = "周" Then
+            If strFxzq = "周" Then
                 dsMx.Tables(0).DefaultView.RowFilter = "ffxzqWeek='" & dgvztc.SelectedRows(0).Cells("Colfxzq").Value.ToString.Trim & "'"
                 dgvdj.DataSource = dsMx.Tables(0)
             End If
 
-            If CmbFxzq.Text = "月" Then
+            If strFxzq = "月" Then
                 dsMx.Tables(0).DefaultView.RowFilter = "ffxzqmonth='" & dgvztc.SelectedRows(0).Cells("Colfxzq").Value.ToString.Trim & "'"
                 dgvdj.DataSource = dsMx.Tables(0)
             End If
