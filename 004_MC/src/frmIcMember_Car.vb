@@ -121,9 +121,9 @@ Public Class frmIcMember_Car
         ' DefaultButton2 makes No the default, so pressing Enter does not revoke.
         If MsgBox("确定取消车辆【" + strDph + "】的会员资格吗?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "系统提示") = vbNo Then Exit Sub
 
-        ' This removes only the card-vehicle link in Tb_card_car. It matches on the prefixed card
-        ' number and the chassis number.
-        strSql = "delete from Tb_card_car where fmcardno='" & SqlQuote(Cardno) & "' and fdph='" & SqlQuote(strDph) & "' "
+        ' This removes only the card-vehicle link in Tb_card_car. It matches on the current company,
+        ' the prefixed card number and the chassis number.
+        strSql = "delete from Tb_card_car where fcmpno='" & gPara.gstrSSTCODE.Trim & "' and fmcardno='" & SqlQuote(Cardno) & "' and fdph='" & SqlQuote(strDph) & "' "
         If Not ExecuteSQLCommand(strSql) Then
             MsgBox("取消会员所属车辆资格失败!", MsgBoxStyle.Exclamation, "系统提示")
             Exit Sub
@@ -252,7 +252,7 @@ Public Class frmIcMember_Car
 
         If Pstr_Icream = "" Or Pstr_Icream = "F" Then
             ' convert(char(10),x,120) yields yyyy-mm-dd text for each date column.
-            strSql = "select a.fpzh,a.fdph,a.fcllx,a.fclxz,a.fclyt,convert(char(10),a.flzrq,120) as flzrq,a.fkhmc,a.flxr,a.flxdz,a.flxdh,a.fmobile,a.fsfzh," & vbCrLf
+            strSql = "select a.fpzh,a.fdph,a.fcllx,a.fclxz,a.fclyt,convert(char(10),a.flzrq,120) as flzrq,a.fkhmc,a.flxr,a.flxdz,a.flxdh,a.fmobile,a.fsfzh,a.ffdjh," & vbCrLf
             strSql += "convert(char(10),a.fbxdqsj,120)as fbxdqsj,convert(char(10),a.fjqzzrq,120)as fjqzzrq,convert(char(10),a.fgcrq,120)as fgcrq,b.fcxmc " & vbCrLf
             strSql += "from " & gPara.gstrSvwName.Trim & ".dbo.tb_cl a with(nolock) " & vbCrLf
             strSql += "left join " & gPara.gstrSvwName.Trim & ".dbo.tb_cllx b with(nolock) on a.fcllx=b.fcllx " & vbCrLf
@@ -289,7 +289,7 @@ Public Class frmIcMember_Car
                         txtpzh.Focus()
                         Exit Sub
                     End If
-                    strSql = "select a.fpzh,a.fdph,a.fcllx,a.fclxz,a.fclyt,convert(char(10),a.flzrq,120) as flzrq,a.fkhmc,a.flxr,a.flxdz,a.flxdh,a.fmobile,a.fsfzh," & vbCrLf
+                    strSql = "select a.fpzh,a.fdph,a.fcllx,a.fclxz,a.fclyt,convert(char(10),a.flzrq,120) as flzrq,a.fkhmc,a.flxr,a.flxdz,a.flxdh,a.fmobile,a.fsfzh,a.ffdjh," & vbCrLf
                     strSql += "convert(char(10),a.fbxdqsj,120)as fbxdqsj,convert(char(10),a.fjqzzrq,120)as fjqzzrq,convert(char(10),a.fgcrq,120)as fgcrq,b.fcxmc " & vbCrLf
                     strSql += "from " & gPara.gstrSvwName.Trim & ".dbo.tb_cl a with(nolock) " & vbCrLf
                     strSql += "left join " & gPara.gstrSvwName.Trim & ".dbo.tb_cllx b with(nolock) on a.fcllx=b.fcllx " & vbCrLf
