@@ -182,6 +182,7 @@ Public Class FrmIcOperateJG
             End If
             If m1_getCarNo() = "-1" Then
                 MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
             ichao_card_no = rf_ReadText(36)
@@ -189,6 +190,7 @@ Public Class FrmIcOperateJG
             ' Substring(0, 11), which would throw.
             If ichao_card_no = "-1" Or ichao_card_no.Trim.Length < 11 Then
                 MsgBox("读取[IC卡]卡号失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
             ichao_card_no = ichao_card_no.Substring(0, 11).Trim
@@ -209,6 +211,7 @@ Public Class FrmIcOperateJG
         ' The value read from the card is used as the full fmcardno. The typed path adds the
         ' PIcStart prefix itself.
         If Not get_cardInfo(ichao_card_no, "ICKH", "JG") Then
+            rf_closeDevice()
             Exit Sub
         End If
 
@@ -333,8 +336,9 @@ Public Class FrmIcOperateJG
         Me.BtnJgCancel.Enabled = False
         Me.TxtJgSxf.ReadOnly = True
         Me.CmbJgSxf.Enabled = False
-        ' Without a reader, the manual entry boxes and the clear button are made available again
-        ' for the next card.
+        Me.TxtJgIckh.ReadOnly = False
+        Me.TxtJgPzh.ReadOnly = False
+        ' Without a reader, the clear button is made available again for the next card.
         If PIcType = "C" Then
             Me.BtnJg.Enabled = True
             Me.TxtJgIckh.ReadOnly = False
