@@ -254,12 +254,12 @@ Partial Public Class frmIcPackageEdit
         Dim subsql As String = ""
         Dim strsql As String = ""
         subsql = setno
-        strsql = "select sum(fbmoney)fbmoney,sum(famoney)famoney,"
+        strsql = "select isnull(sum(fbmoney),0)fbmoney,isnull(sum(famoney),0)famoney,"
         ' This is the discount rate in percent over the whole set. It is zero when the base total
         ' is zero, to avoid dividing by zero. Example: fbmoney 200 and famoney 150 give fyhbl 25
         ' and fyhje 50.
-        strsql += vbCrLf & "case when sum(fbmoney)=0 then 0 else sum(fbmoney-famoney)/sum(fbmoney)*100 end as fyhbl,"
-        strsql += vbCrLf & "sum(fbmoney-famoney) as fyhje from tb_card_itemset where fcmpno='" & gPara.gstrSSTCODE.Trim.Replace("'", "''") & "' and "
+        strsql += vbCrLf & "case when isnull(sum(fbmoney),0)=0 then 0 else sum(fbmoney-famoney)/sum(fbmoney)*100 end as fyhbl,"
+        strsql += vbCrLf & "isnull(sum(fbmoney-famoney),0) as fyhje from tb_card_itemset where fcmpno='" & gPara.gstrSSTCODE.Trim.Replace("'", "''") & "' and "
         strsql += vbCrLf & "fsetno='" & subsql.Trim.Replace("'", "''") & "' "
         ds = GetDataset(strsql)
         ' "##0.00" always shows at least one integer digit and two decimals, e.g. 5 becomes "5.00"
@@ -309,6 +309,7 @@ Partial Public Class frmIcPackageEdit
         Dim strsql As String = ""
         Dim sTag As String = ""
         Dim xmbh As String = ""
+        Dim strSetno As String = ""
         txtxmbh.Text = QuanJiaoConvert(txtxmbh.Text)
         ' A leading "-" switches the search from exact item number to pinyin code. The pinyin
         ' search only returns 积分 or 项目集 items.
@@ -335,7 +336,8 @@ Partial Public Class frmIcPackageEdit
                     ' A non-empty fsetbz marks the item as a set, whose totals come from
                     ' tb_card_itemset.
                     If ds.Tables(0).Rows(0).Item("fsetbz").ToString.Trim <> "" Then
-                        GetItemSet(ds.Tables(0).Rows(0).Item("fitemno").ToString.Trim)
+                        strSetno = ds.Tables(0).Rows(0).Item("fitemno").ToString.Trim
+                        GetItemSet(strSetno)
                     End If
                 ElseIf ds.Tables(0).Rows.Count <> 1 Then
                     Dim frm As New frmLookItem(xmbh, "", "", mpackno, "Package", "")
@@ -343,8 +345,9 @@ Partial Public Class frmIcPackageEdit
                     frm.Dispose()
                     txtxmbh.Text = PWTSH.ToString
                     ' Re-running validation with the picked code fills the name, type and set
-                    ' prices from tb_card_item. If nothing was picked, the text is empty, so the
-                    ' nested call runs InitValue and the check below exits.
+                    ' prices from tb_card_item and does the rest of this handler, so this call
+                    ' exits after it. If nothing was picked, the text is empty, so the nested call
+                    ' runs InitValue.
                     txtxmbh_Validating(Nothing, Nothing)
                     PWTSH = ""
                     xmbh = txtxmbh.Text
@@ -354,6 +357,7 @@ Partial Public Class frmIcPackageEdit
                         InitValue()
                         Exit Sub
                     End If
+                    Exit Sub
                 End If
             Else
                 strsql = "select fitemno,fitemname,fitemtype,fsetbz,fgwh,fpjdm from tb_card_item with(nolock) " & vbCrLf
@@ -364,10 +368,12 @@ Partial Public Class frmIcPackageEdit
                     txtxmbh.Text = ds.Tables(0).Rows(0).Item("fitemno").ToString.Trim
                     txtxmmc.Text = ds.Tables(0).Rows(0).Item("fitemname").ToString.Trim
                     mItemtype = ds.Tables(0).Rows(0).Item("fitemtype").ToString.Trim
+                    txtxmlb.Text = ds.Tables(0).Rows(0).Item("fitemtype").ToString.Trim
                     mstrgwh = ds.Tables(0).Rows(0).Item("fgwh").ToString.Trim
                     mstrpjdm = ds.Tables(0).Rows(0).Item("fpjdm").ToString.Trim
                     If ds.Tables(0).Rows(0).Item("fsetbz").ToString.Trim <> "" Then
-                        GetItemSet(ds.Tables(0).Rows(0).Item("fitemno").ToString.Trim)
+                        strSetno = ds.Tables(0).Rows(0).Item("fitemno").ToString.Trim
+                        GetItemSet(strSetno)
                     End If
                 ElseIf ds.Tables(0).Rows.Count <> 1 Then
                     Dim frm As New frmLookItem(xmbh, "PY", "", txtxmbh.Text.Trim, "Package", "")
@@ -384,6 +390,7 @@ Partial Public Class frmIcPackageEdit
                         InitValue()
                         Exit Sub
                     End If
+                    Exit Sub
                 End If
             End If
             ' Adding a line is allowed only once an item code is present.
@@ -432,6 +439,7 @@ Partial Public Class frmIcPackageEdit
                 txtxmhyjb.Text = ""
                 txtxllx.Text = ""
                 rbtC.Checked = True
+                If strSetno <> "" Then GetItemSet(strSetno)
             End If
             ' Cash items always use a fixed end date that cannot be changed.
             If txtxmlb.Text.Trim = "现金" Then
