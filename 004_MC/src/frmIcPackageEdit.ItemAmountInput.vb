@@ -58,12 +58,12 @@ Partial Public Class frmIcPackageEdit
 	End Sub
 
 	Private Sub Caculate_je()
-		' Discount is price times txtdcsl times rate over 100, e.g. 12.50 × 4 × 10 / 100 = 5.00.
+		' Discount is price times txtsl times rate over 100, e.g. 12.50 × 4 × 10 / 100 = 5.00.
 		' Every box read here must already hold a number, or CDbl throws.
-		txtyhje.Text = (CDbl(txtdj.Text.Trim()) * CDbl(txtdcsl.Text.Trim()) * CDbl(txtyhbl.Text.Trim()) / 100).ToString("##0.00").Trim()
+		txtyhje.Text = (CDbl(txtdj.Text.Trim()) * CDbl(txtsl.Text.Trim()) * CDbl(txtyhbl.Text.Trim()) / 100).ToString("##0.00").Trim()
 		' The total subtracts the discount after it was rounded to two places above, e.g. 12.50 ×
 		' 4 − 5.00 = 45.00.
-		txtzhje.Text = (CDbl(txtdj.Text.Trim()) * CDbl(txtdcsl.Text.Trim()) - CDbl(txtyhje.Text.Trim())).ToString("##0.00").Trim()
+		txtzhje.Text = (CDbl(txtdj.Text.Trim()) * CDbl(txtsl.Text.Trim()) - CDbl(txtyhje.Text.Trim())).ToString("##0.00").Trim()
 	End Sub
 
 	Private Sub txtsl_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtsl.Validating
@@ -95,12 +95,13 @@ Partial Public Class frmIcPackageEdit
 				txtyhbl.Focus()
 			End If
 
-			' A rate above 100 is reset to zero, and the amounts are not recalculated in that
-			' branch.
+			' A rate above 100 is reset to zero, and the amounts are recalculated from that
+			' rate.
 			If CDbl(txtyhbl.Text.Trim()) > 100 Then
 
 				MsgBox("优惠比率不能大于100!", MsgBoxStyle.Exclamation, "系统提示")
 				txtyhbl.Text = "0.00"
+				Caculate_je()
 				txtyhbl.Focus()
 
 			Else
@@ -129,7 +130,7 @@ Partial Public Class frmIcPackageEdit
 				' × 25) = 10.00. A zero product sets the rate to 0 instead of dividing by zero.
 				txtyhbl.Text = (CDbl(txtyhje.Text.Trim()) * 100 / (CDbl(txtsl.Text.Trim()) * CDbl(txtdj.Text.Trim()))).ToString("##0.00").Trim()
 			End If
-			' Caculate_je then rewrites txtyhje from the derived rate and txtdcsl.
+			' Caculate_je then rewrites txtyhje from the derived rate and txtsl.
 			Caculate_je()
 		End If
 	End Sub
@@ -184,8 +185,8 @@ Partial Public Class frmIcPackageEdit
 				txtJesx.Text = "0"
 				txtJesx.Focus()
 			End If
-			' CInt rounds any decimal input to a whole number before the limits are compared.
-			If CInt(txtJesx.Text.Trim()) < CInt(txtjexx.Text.Trim()) Then
+			' The limits are compared as entered, decimals included.
+			If CDbl(txtJesx.Text.Trim()) < CDbl(txtjexx.Text.Trim()) Then
 				MsgBox("金额下限高于金额上限!", MsgBoxStyle.Exclamation, "系统提示")
 				txtJesx.Focus()
 			Else
@@ -204,7 +205,7 @@ Partial Public Class frmIcPackageEdit
 				txtjexx.Text = "0"
 				txtjexx.Focus()
 			End If
-			If CInt(txtJesx.Text.Trim()) < CInt(txtjexx.Text.Trim()) Then
+			If CDbl(txtJesx.Text.Trim()) < CDbl(txtjexx.Text.Trim()) Then
 				MsgBox("金额下限高于金额上限!", MsgBoxStyle.Exclamation, "系统提示")
 				txtjexx.Focus()
 			Else
