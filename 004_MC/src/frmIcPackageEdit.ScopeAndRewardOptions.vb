@@ -35,6 +35,12 @@ Partial Public Class frmIcPackageEdit
         txtJesx.ReadOnly = True
         txtjexx.ReadOnly = True
 
+        txtminBl.ReadOnly = True
+        txtMaxBl.ReadOnly = True
+        txtdcslbl.ReadOnly = True
+        txtdcslFw.ReadOnly = True
+        txtDcslJe.ReadOnly = True
+
         ckbxmyxqxz.Enabled = False
         NumericUpDown1.ReadOnly = True
         cmbxzfs.Enabled = False
@@ -81,6 +87,7 @@ Partial Public Class frmIcPackageEdit
 
         frm = New frmIcLook("SYRY", Me.txtsyry.Text.ToString.Trim, "")
         frm.ShowDialog()
+        frm.Dispose()
         If (PWTSH.Trim.Length < 2) Then
             Me.txtsyry.Text = ""
         Else
@@ -103,6 +110,7 @@ Partial Public Class frmIcPackageEdit
 
         frm = New frmIcLook("HYJB", Me.txthyjb.Text.ToString.Trim, "")
         frm.ShowDialog()
+        frm.Dispose()
         If (PWTSH.Trim.Length < 2) Then
             Me.txthyjb.Text = ""
         Else
@@ -125,6 +133,7 @@ Partial Public Class frmIcPackageEdit
 
         frm = New frmIcLook("CXDL", Me.txtcxdl.Text.ToString.Trim, "")
         frm.ShowDialog()
+        frm.Dispose()
         If (PWTSH.Trim.Length < 2) Then
             Me.txtcxdl.Text = ""
         Else
@@ -147,6 +156,7 @@ Partial Public Class frmIcPackageEdit
 
         frm = New frmIcLook("SYYW", Me.txtsyyw.Text.ToString.Trim, "")
         frm.ShowDialog()
+        frm.Dispose()
         If (PWTSH.Trim.Length < 2) Then
             Me.txtsyyw.Text = ""
         Else
@@ -169,6 +179,7 @@ Partial Public Class frmIcPackageEdit
 
         frm = New frmIcLook("SYYW", Me.txtxmsyyw.Text.ToString.Trim, "")
         frm.ShowDialog()
+        frm.Dispose()
         If (PWTSH.Trim.Length < 2) Then
             Me.txtxmsyyw.Text = ""
         Else
@@ -191,6 +202,7 @@ Partial Public Class frmIcPackageEdit
 
         frm = New frmIcLook("XLLX", Me.txtxllx.Text.ToString.Trim, "")
         frm.ShowDialog()
+        frm.Dispose()
         If (PWTSH.Trim.Length < 2) Then
             Me.txtxllx.Text = ""
         Else
@@ -213,6 +225,7 @@ Partial Public Class frmIcPackageEdit
 
         frm = New frmIcLook("HYJB", Me.txtxmhyjb.Text.ToString.Trim, "")
         frm.ShowDialog()
+        frm.Dispose()
         If (PWTSH.Trim.Length < 2) Then
             Me.txtxmhyjb.Text = ""
         Else
@@ -641,6 +654,7 @@ Partial Public Class frmIcPackageEdit
 
         frm = New frmIcLook("XLLX", Me.txtXllxTC.Text.ToString.Trim, "")
         frm.ShowDialog()
+        frm.Dispose()
         If (PWTSH.Trim.Length < 2) Then
             Me.txtXllxTC.Text = ""
         Else
