@@ -160,13 +160,13 @@ Public Class frmIcPackageEdit_New
             txtQty.Focus()
             Exit Sub
         End If
-        If txtQty.Text <= 0 Then
+        If Not IsNumeric(txtQty.Text.Trim) OrElse CDbl(txtQty.Text.Trim) <= 0 Then
             MsgBox("项目数量不能小于等于0！", MsgBoxStyle.Information, "系统提示")
             txtQty.Focus()
             Exit Sub
         End If
 
-        If dtPackagedetail.Select("fitemtype='" & cmbItemType.Text.Trim & "' and  FitemName='" & txtItemName.Text.Trim & "'").Length > 0 Then
+        If dtPackagedetail.Select("fitemtype='" & cmbItemType.Text.Trim.Replace("'", "''") & "' and  FitemName='" & txtItemName.Text.Trim.Replace("'", "''") & "'").Length > 0 Then
             If MsgBox("项目【" & cmbItemType.Text.Trim & "】名称【" & txtItemName.Text.Trim & "】已经存在,是否继续增加?", _
                 MsgBoxStyle.Question + MsgBoxStyle.YesNo, "系统提示") = MsgBoxResult.No Then
                 Exit Sub
@@ -223,7 +223,7 @@ Public Class frmIcPackageEdit_New
         If dgvPackagedetail_New.Rows.Count <= 0 Then Exit Sub
         If dgvPackagedetail_New.SelectedRows.Count <= 0 Then Exit Sub
         If e.RowIndex < 0 Then Exit Sub
-        intIndex = e.RowIndex
+        intIndex = dtPackagedetail.Rows.IndexOf(CType(dgvPackagedetail_New.Rows(e.RowIndex).DataBoundItem, DataRowView).Row)
         cmbItemType.Text = dgvPackagedetail_New.SelectedRows(0).Cells("colItemtype").Value.ToString.Trim          '项目类别
         txtItemName.Text = dgvPackagedetail_New.SelectedRows(0).Cells("colItemName").Value.ToString.Trim          '项目名称
         txtQty.Text = dgvPackagedetail_New.SelectedRows(0).Cells("colQty").Value.ToString.Trim                    '数量
