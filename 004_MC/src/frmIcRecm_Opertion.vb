@@ -55,9 +55,9 @@ Public Class frmIcRecm_Opertion
             str = str & "|" & ds.Tables(0).Rows(i)("fname").ToString.Trim
         Next
         strSql = " select fopername from tb_card_operation with(nolock)  where fcmpno='" & gPara.gstrSSTCODE.Trim & "'"
-        ' CHARINDEX tests containment, not equality with a whole name. Types come back in fno
-        ' order.
-        strSql = strSql & " and charindex('" & SqlText(gPara.gstrUserName.Trim) & "',case when fsuitablePerson='' then '" & SqlText(str) & "' else fsuitablePerson end )>0 order by fno" & vbCrLf
+        ' CHARINDEX looks for the whole name between "|" delimiters, so a name inside another
+        ' name does not match. Types come back in fno order.
+        strSql = strSql & " and charindex('|" & SqlText(gPara.gstrUserName.Trim) & "|','|'+case when fsuitablePerson='' then '" & SqlText(str) & "' else fsuitablePerson end+'|' )>0 order by fno" & vbCrLf
         subAddCmb(strSql, CmbYwType, False)
 
         cmdnew.Enabled = True
