@@ -84,9 +84,9 @@ Partial Public Class FrmIcYwjs_WK
         End If
         sqlWhere = " where 1=1"
         ' Unlike the vehicle-group and repair-type filters, the class filter is always applied.
-        sqlWhere = sqlWhere & " and charindex('" & Replace(strClass.ToString.Trim, "'", "''") & "',fclsno)>0"
-        If strMyCxdl <> "" Then sqlWhere = sqlWhere & " and charindex('" & Replace(strMyCxdl.ToString.Trim, "'", "''") & "',fcllx)>0"
-        If strMyXllx <> "" Then sqlWhere = sqlWhere & " and charindex('" & Replace(strMyXllx.ToString.Trim, "'", "''") & "',fxllx)>0"
+        sqlWhere = sqlWhere & " and charindex('|" & Replace(strClass.ToString.Trim, "'", "''") & "|','|'+fclsno+'|')>0"
+        If strMyCxdl <> "" Then sqlWhere = sqlWhere & " and charindex('|" & Replace(strMyCxdl.ToString.Trim, "'", "''") & "|','|'+fcllx+'|')>0"
+        If strMyXllx <> "" Then sqlWhere = sqlWhere & " and charindex('|" & Replace(strMyXllx.ToString.Trim, "'", "''") & "|','|'+fxllx+'|')>0"
         ' Card age is counted in whole calendar months. fageB is inclusive and fageE exclusive, so
         ' a 12-month-old card matches a 12–24 rule but not a 0–12 rule.
         sqlWhere = sqlWhere & " and datediff(m,'" & Replace(TxtXklzrq.Text.Trim, "'", "''") & "',getdate())>=fageB and datediff(m,'" & Replace(TxtXklzrq.Text.Trim, "'", "''") & "',getdate())<fageE "
