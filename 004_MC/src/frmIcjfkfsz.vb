@@ -62,6 +62,7 @@ Public Class frmIcjfkfsz
 
         frmLook = New frmIcLook("HYJB", TxtClass.Text.Trim, "")
         frmLook.ShowDialog()
+        frmLook.Dispose()
         ' PWTSH is read after the lookup dialog closes. Under 2 characters counts as no selection.
         ' Otherwise quotes are dropped and commas become "|", so "'A','B'" is stored as "A|B".
         If PWTSH.Trim.Length < 2 Then
@@ -80,6 +81,7 @@ Public Class frmIcjfkfsz
 
         frmLook = New frmIcLook("SYRY", TxtUser.Text.Trim, "")
         frmLook.ShowDialog()
+        frmLook.Dispose()
         If PWTSH.Trim.Length < 2 Then
             TxtUser.Text = ""
         Else
@@ -133,9 +135,9 @@ Public Class frmIcjfkfsz
         If dgvExchangeItem.SelectedRows.Count = 0 Then
             Exit Sub
         End If
-        ' The range in the prompt comes from the fields that CellClick filled. The fid that is
-        ' deleted comes from the selected grid row. DefaultButton2 makes No the default answer.
-        If (MsgBox("是否确定删除积分兑换方式【" & txtjfB.Text.Trim & "~" & txtjfE.Text.Trim & "】?", CType(MsgBoxStyle.YesNo + MsgBoxStyle.Information + MsgBoxStyle.DefaultButton2, MsgBoxStyle), "系统提示") = MsgBoxResult.No) Then Exit Sub
+        ' The range in the prompt and the fid that is deleted both come from the selected grid
+        ' row. DefaultButton2 makes No the default answer.
+        If (MsgBox("是否确定删除积分兑换方式【" & dgvExchangeItem.SelectedRows(0).Cells("ColJfB").Value.ToString.Trim & "~" & dgvExchangeItem.SelectedRows(0).Cells("ColJfE").Value.ToString.Trim & "】?", CType(MsgBoxStyle.YesNo + MsgBoxStyle.Information + MsgBoxStyle.DefaultButton2, MsgBoxStyle), "系统提示") = MsgBoxResult.No) Then Exit Sub
 
         strSql = "delete from Tb_card_jfdhfs where fid=" & dgvExchangeItem.SelectedRows(0).Cells("colFid").Value.ToString.Trim
         If (ExecuteSQLCommand(strSql) = False) Then
