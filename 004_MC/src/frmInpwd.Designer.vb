@@ -66,6 +66,7 @@ Partial Class frmInpwd
         '
         Me.txtPwd.Location = New System.Drawing.Point(112, 29)
         Me.txtPwd.Name = "txtPwd"
+        Me.txtPwd.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
         Me.txtPwd.Size = New System.Drawing.Size(120, 21)
         Me.txtPwd.TabIndex = 4
         '
