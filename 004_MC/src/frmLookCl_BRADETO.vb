@@ -50,9 +50,10 @@ Public Class frmLookCl_BRADETO
         If txt_pzh.Text.Trim.Length > 0 And txt_pzh.Text.Trim <> PStr_qspzhqz Then strPzh = txt_pzh.Text.Trim
         If txt_dph.Text.Trim.Length > 0 Then strDph = txt_dph.Text.Trim
         If txt_Khmc.Text.Trim.Length > 0 Then strKhmc = txt_Khmc.Text().Trim
-        dt_Cl = BRADETO.BRADETOCls.GetCl(strPzh, strDph, strKhmc)
+        Dim dtResult As DataTable = BRADETO.BRADETOCls.GetCl(strPzh, strDph, strKhmc)
         ' A Nothing result leaves the grid as it was.
-        If dt_Cl Is Nothing Then Exit Sub
+        If dtResult Is Nothing Then Exit Sub
+        dt_Cl = dtResult
         modPublic.subBindGrid(dgv_CL, dt_Cl)
     End Sub
     Private Sub dgv_CL_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgv_CL.CellDoubleClick
@@ -64,7 +65,7 @@ Public Class frmLookCl_BRADETO
             dt_Cl_Sel.Clear()
             ' Takes the first row whose fdph matches, with single quotes doubled for the DataTable
             ' filter; if several rows share a chassis number, only the first is returned.
-            dt_Cl_Sel.Rows.Add(dt_Cl.Select("fdph='" & PWTSH.Replace("'", "''") & "'")(0).ItemArray)
+            dt_Cl_Sel.Rows.Add(dt_Cl.Select("ISNULL(fdph,'')='" & PWTSH.Replace("'", "''") & "'")(0).ItemArray)
         Else
             If strFlag = "T" And chkClbz.Checked Then
                 PWTSH = "NEW"
@@ -90,9 +91,8 @@ Public Class frmLookCl_BRADETO
         txt_Khmc.SelectionStart = txt_Khmc.Text.Length
     End Sub
     Private Sub frmLookCl_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        ' When a row is selected, PWTSH is left as set by the handler that closed the form. Since
-        ' the grid usually selects a row after binding, this exit is the common path.
-        If dgv_CL.SelectedRows.Count > 0 Then Exit Sub
+        ' After a row was double-clicked, PWTSH is left as set by that handler.
+        If dt_Cl_Sel IsNot Nothing Then Exit Sub
         If strFlag = "T" And chkClbz.Checked Then
             PWTSH = "NEW"
         Else
