@@ -68,9 +68,10 @@ Public Class frmLookCl_Crs
         If txt_Khmc.Text.Trim().Length > 0 Then str_Khmc = txt_Khmc.Text.Trim()
 
         '查询
-        dt_Cl = CrsCls.GetCl(str_Pzh, strDph, str_Khmc)
+        Dim dt_Result As DataTable = CrsCls.GetCl(str_Pzh, strDph, str_Khmc)
         ' On Nothing the grid keeps its previous rows.
-        If dt_Cl Is Nothing Then Exit Sub
+        If dt_Result Is Nothing Then Exit Sub
+        dt_Cl = dt_Result
 
         '绑定
         subBindGrid(dgv_CL, dt_Cl)
@@ -87,7 +88,7 @@ Public Class frmLookCl_Crs
             dt_Cl_Sel.Clear()
             ' Apostrophes are doubled so a plate containing one still forms a valid filter. With
             ' duplicate plates, the first matching row is copied.
-            dt_Cl_Sel.Rows.Add(dt_Cl.Select("fpzh='" & PWTSH.Replace("'", "''") & "'")(0).ItemArray)
+            dt_Cl_Sel.Rows.Add(dt_Cl.Select("ISNULL(TRIM(fpzh),'')='" & PWTSH.Replace("'", "''") & "'")(0).ItemArray)
         Else
             If strFlag = "T" And chkClbz.Checked Then
                 PWTSH = "NEW"
@@ -119,9 +120,9 @@ Public Class frmLookCl_Crs
     End Sub
 
     Private Sub frmLookCl_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        ' A selected row leaves PWTSH as it was already set. Otherwise the not-on-file checkbox
-        ' decides between "NEW" and empty.
-        If dgv_CL.SelectedRows.Count > 0 Then
+        ' A double-clicked row leaves PWTSH as it was already set. Otherwise the not-on-file
+        ' checkbox decides between "NEW" and empty.
+        If dt_Cl_Sel IsNot Nothing Then
             Exit Sub
         Else
             If strFlag = "T" And chkClbz.Checked Then
