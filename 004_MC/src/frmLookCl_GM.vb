@@ -56,11 +56,12 @@ Public Class frmLookCl_GM
         If txt_dph.Text.Trim.Length > 0 Then
             str_Dph = txt_dph.Text.Trim()
         End If
-        dt_Cl = GMCls.GetCl(str_Pzh, str_Dph)
+        Dim dt_New As DataTable = GMCls.GetCl(str_Pzh, str_Dph)
         ' On Nothing the grid keeps its previous rows.
-        If dt_Cl Is Nothing Then
+        If dt_New Is Nothing Then
             Exit Sub
         Else
+            dt_Cl = dt_New
             subBindGrid(dgv_CL, dt_Cl)
         End If
 
@@ -72,9 +73,9 @@ Public Class frmLookCl_GM
             dt_Cl_Sel = dt_Cl.Copy
             dt_Cl_Sel.Clear()
             ' Copy keeps the schema, and Clear empties it, so dt_Cl_Sel holds only the
-            ' double-clicked row. Quotes are doubled so a chassis number containing ' does not
-            ' break the filter expression.
-            dt_Cl_Sel.Rows.Add(dt_Cl.Select("fdph='" & PWTSH.Replace("'", "''") & "'")(0).ItemArray)
+            ' double-clicked row. The row is taken from the grid's bound item, so the chassis
+            ' number needs no filter expression.
+            dt_Cl_Sel.Rows.Add(DirectCast(dgv_CL.SelectedRows(0).DataBoundItem, DataRowView).Row.ItemArray)
         Else
             If strFlag = "T" And chkClbz.Checked = True Then
                 PWTSH = "NEW"
@@ -98,9 +99,9 @@ Public Class frmLookCl_GM
     End Sub
 
     Private Sub frmLookCl_GM_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        ' This also runs after the double-click and the close button. With a row selected, it
-        ' exits so the value they set in PWTSH is kept.
-        If dgv_CL.SelectedRows.Count > 0 Then
+        ' This also runs after the double-click and the close button. After a row was
+        ' double-clicked, it exits so the value set in PWTSH is kept.
+        If dt_Cl_Sel IsNot Nothing Then
             Exit Sub
         End If
         If strFlag = "T" And chkClbz.Checked = True Then
