@@ -4,6 +4,7 @@ Public Class frmLookCl_Icream
     Dim str_Pzh, strDph As String
     Dim strFlag As String
     Dim strVisibleFlag As String
+    Dim blnRowPicked As Boolean = False
     Public dt_Cl_Sel As DataTable
 
     Public Sub New(ByVal MyPZH As String, Optional ByVal flag As String = "F", Optional ByVal VisibleFlag As String = "T", Optional ByVal MyDPH As String = "")
@@ -92,12 +93,13 @@ Public Class frmLookCl_Icream
             Exit Sub
         End If
 
-        dt_Cl = MiteFen.MiteFen.GetCl(whereClause, Count, CustomWhere)
+        Dim dt_New As DataTable = MiteFen.MiteFen.GetCl(whereClause, Count, CustomWhere)
 
-        If dt_Cl Is Nothing Then
+        If dt_New Is Nothing Then
             Exit Sub
         End If
 
+        dt_Cl = dt_New
         subBindGrid(dgv_CL, dt_Cl)
     End Sub
 
@@ -107,8 +109,9 @@ Public Class frmLookCl_Icream
             ' Copy then Clear keeps the schema, so dt_Cl_Sel ends up holding only the chosen row.
             dt_Cl_Sel = dt_Cl.Copy
             dt_Cl_Sel.Clear()
-            ' Looks the row up by plate. With duplicate plates, the first match wins.
-            dt_Cl_Sel.Rows.Add(dt_Cl.Select("fpzh='" & PWTSH & "'")(0).ItemArray)
+            ' Takes the data row bound to the selected grid row.
+            dt_Cl_Sel.Rows.Add(DirectCast(dgv_CL.SelectedRows(0).DataBoundItem, DataRowView).Row.ItemArray)
+            blnRowPicked = True
         Else
             If strFlag = "T" And chkClbz.Checked Then
                 PWTSH = "NEW"
@@ -138,8 +141,8 @@ Public Class frmLookCl_Icream
     End Sub
 
     Private Sub frmLookCl_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        ' A selected row means the double-click already set PWTSH and dt_Cl_Sel. Leave them alone.
-        If dgv_CL.SelectedRows.Count > 0 Then Exit Sub
+        ' A row picked by double-click already set PWTSH and dt_Cl_Sel. Leave them alone.
+        If blnRowPicked Then Exit Sub
         If strFlag = "T" And chkClbz.Checked Then
             PWTSH = "NEW"
         Else
