@@ -324,9 +324,9 @@ Partial Public Class frmLookDjh
         str_sql += "from tb_carxsd a with(nolock) "
         str_sql += "join tb_carclsp b with(nolock) on a.fcmpno=b.fcmpno and a.fxsdh=b.fxsdh " & vbCrLf
         str_sql += "where a.fcmpno='" + gPara.gstrSSTCODE.Trim() + "' and a.fyspbz='F' and a.fhxbz='F' and a.ftype='整车销售' and "
-        ' This subquery has no fcmpno test, so a matching fdjh under any company excludes the
-        ' order. It matches on fshxm rather than fywlx.
-        str_sql += "a.fxsdh not in (select fdjh from tb_carsqshxm with(nolock) where fclshbz='F' and fshxm='订单审核') "
+        ' This subquery only looks at items of the current company. It matches on fshxm rather
+        ' than fywlx.
+        str_sql += "a.fxsdh not in (select fdjh from tb_carsqshxm with(nolock) where fcmpno='" + gPara.gstrSSTCODE.Trim() + "' and fclshbz='F' and fshxm='订单审核') "
         ds_djh = GetDataset(str_sql)
         If ds_djh.Tables(0).Rows.Count = 0 Then : Exit Sub : End If
         ListView1.Items.Clear()
