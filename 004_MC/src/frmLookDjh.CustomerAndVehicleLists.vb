@@ -323,7 +323,7 @@ Partial Public Class frmLookDjh
         ' show blank.
         str_sql = "select a.fxsdh,convert(char(10),a.fqdrq,120) as fqdrq, a.fxsgw,isnull(b.fkhmc,'') fkhmc," & vbCrLf
         str_sql += "isnull(b.fdph,'')fdph from tb_carxsd a with(nolock) left join tb_carkhxx b with(nolock) on a.fcmpno=b.fcmpno and  " & vbCrLf
-        str_sql += "a.fxsdh=b.fxsdh where a.fhxbz='T' and a.ftype='整车销售' and "
+        str_sql += "a.fxsdh=b.fxsdh where a.fcmpno='" & gPara.gstrSSTCODE.Trim & "' and a.fhxbz='T' and a.ftype='整车销售' and "
         str_sql += "b.fdph not in (select fdph from tb_cargdzl with(nolock) where fcmpno='" & gPara.gstrSSTCODE.Trim & "')"
 
         ds_djh = GetDataset(str_sql)
