@@ -324,7 +324,7 @@ Partial Public Class frmLookDjh
 
         ' The date text is built before the query and compared against yyyy-mm-dd strings in the
         ' SQL below.
-        Dim daytime As String = GetDateTime().ToString.Substring(0, 9)
+        Dim daytime As String = GetDateTime().ToString("yyyy-MM-dd")
 
         Dim columnHeader1 As New ColumnHeader()
         columnHeader1.Text = "套餐编号"
