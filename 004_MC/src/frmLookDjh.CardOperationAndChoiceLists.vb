@@ -305,7 +305,7 @@ Partial Public Class frmLookDjh
         txthead.Width = 180
         ListView1.Columns.Add(txthead) ' 添加列
 
-        str_sql = " select ffwbh,ffwmc,convert(char(10),fjlrq,120) as fjlrq from tb_fwhd with(nolock) where 1=1 " + vbCrLf
+        str_sql = " select ffwbh,ffwmc,fjlr,convert(char(10),fjlrq,120) as fjlrq from tb_fwhd with(nolock) where 1=1 " + vbCrLf
         If str_filter.Trim() <> "" Then
             ' Any non-empty str_filter limits the list to campaigns published by the current user,
             ' still marked 'T' and not past their deadline. Comparing two yyyy-mm-dd strings
@@ -325,7 +325,7 @@ Partial Public Class frmLookDjh
         For i = 0 To ds_djh.Tables(0).Rows.Count - 1
             myCustomer = New ListViewItem
             myCustomer.Text = ds_djh.Tables(0).Rows(i).Item("ffwbh").ToString.Trim()
-            d = New ListViewItem.ListViewSubItem(myCustomer, ds_djh.Tables(0).Rows(i).Item("ffwmc").ToString.Trim())
+            d = New ListViewItem.ListViewSubItem(myCustomer, ds_djh.Tables(0).Rows(i).Item("fjlr").ToString.Trim())
             myCustomer.SubItems.Add(d)
             d = New ListViewItem.ListViewSubItem(myCustomer, ds_djh.Tables(0).Rows(i).Item("fjlrq").ToString.Trim())
             myCustomer.SubItems.Add(d)
