@@ -65,15 +65,16 @@ Public Class frmMain
 
         If System.IO.File.Exists(Application.StartupPath + "\LoginUser.ini") Then
 
-            Dim sr As New StreamReader(Application.StartupPath + "\LoginUser.ini")
-            Dim strClass As String = ""
-            ' Only the first line of the file is used, as the default user name.
-            strClass = sr.ReadLine().ToString().Trim()
-            frmInit.cmbUser.Text = strClass.Trim
-            sr.Close()
+            Using sr As New StreamReader(Application.StartupPath + "\LoginUser.ini")
+                Dim strClass As String = ""
+                ' Only the first line of the file is used, as the default user name.
+                strClass = (sr.ReadLine() & "").Trim()
+                frmInit.cmbUser.Text = strClass.Trim
+            End Using
             frmInit.Show()
 
         Else
+            frmInit.Show()
             frmInit.cmbUser.Focus()
             frmInit.cmbUser.Text = String.Empty
         End If
