@@ -293,7 +293,7 @@ Public Class frmParaCllx
                     Call MakeProgress((i - 2) Mod 100, "IMPORT")
                     i = i + 1
                 Loop
-                If strSQL = "" Then
+                If i = 2 Then
                     MsgBox("无需要导入的数据!", MsgBoxStyle.Exclamation, "系统提示")
                     Return
                 End If
