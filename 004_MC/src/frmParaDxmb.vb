@@ -54,7 +54,7 @@ Public Class frmParaDxmb
         Dim dxlb As Object = cboType.Text.Trim
         Dim subject As Object = txtSubject.Text.Trim
         Dim content As Object = txtContent.Text.Trim
-        Dim czr As Object = gPara.gstrSSTCODE.Trim
+        Dim czr As Object = gPara.gstrUserName.Trim
         ' The table stores the default flag as "T" or "F".
         Dim status As Object = IIf(cbStatus.Checked, "T", "F")
         Try
@@ -131,7 +131,7 @@ Public Class frmParaDxmb
             End If
         Else
             dgvmb.DataSource = Nothing
-            cboType.Text = ""
+            cboType.SelectedItem = strtype
             txtSubject.Text = ""
             txtContent.Text = ""
             cbStatus.Checked = False
