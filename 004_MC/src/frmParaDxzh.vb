@@ -11,7 +11,7 @@ Public Class frmParaDxzh
     End Sub
 
     Sub bind1()
-        ds = GetDataset("select fparaname,fremark,forder from dbo.tb_card_para where fcmpno='" & Replace(gPara.gstrSSTCODE, "'", "''") & "' and fparatype='短信'")
+        ds = GetDataset("select fparaname,fremark,forder from dbo.tb_card_para where fcmpno='" & Replace(gPara.gstrSSTCODE, "'", "''") & "' and fparatype='短信' order by forder")
         DataGridView1.DataSource = ds.Tables(0)
 
         If ds.Tables(0).Rows.Count > 0 Then
@@ -92,7 +92,9 @@ Public Class frmParaDxzh
                 MsgBox("短信帐号 【" & txtPara.Text.Trim & "】 新建失败!", MsgBoxStyle.Exclamation, "系统提示") : Exit Sub
             End If
         Else
-            Dim tsql As String = "update tb_card_para set forder='" & Replace(txtXh.Text.Trim, "'", "''") & "',fparaname='" & Replace(txtPara.Text.Trim, "'", "''") & "',fremark='" & Replace(txtBzsm.Text.Trim, "'", "''") & "' "
+            Dim strPwd As String = txtBzsm.Text.Trim
+            If strPwd <> DataGridView1.CurrentRow.Cells("colBzsm").Value.ToString.Trim Then strPwd = DBUtility.DESEncrypt.Encrypt(strPwd)
+            Dim tsql As String = "update tb_card_para set forder='" & Replace(txtXh.Text.Trim, "'", "''") & "',fparaname='" & Replace(txtPara.Text.Trim, "'", "''") & "',fremark='" & Replace(strPwd, "'", "''") & "' "
             tsql = tsql & "where fcmpno='" & Replace(gPara.gstrSSTCODE.Trim, "'", "''") & "' and fparatype='短信' and fparaname='" & Replace(DataGridView1.CurrentRow.Cells("colpara").Value.ToString.Trim, "'", "''") & "' "
             If Not ExecuteSQLCommand(tsql) Then
                 MsgBox("短信帐号 【" & txtPara.Text.Trim & "】 修改失败!", MsgBoxStyle.Exclamation, "系统提示") : Exit Sub
