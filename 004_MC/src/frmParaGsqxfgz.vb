@@ -5,6 +5,7 @@ Public Class frmParaGsqxfgz
     ''' update.
     ''' </summary>
     Private strEditFlag As String = ""
+    Private strFid As String = ""
 
     Private Sub frmParaGsqxfgz_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' With auto generation off, only the four designer columns appear, each bound to a query
@@ -48,6 +49,7 @@ Public Class frmParaGsqxfgz
         If TxtClass.Text Is Nothing Then TxtClass.Text = "''"
         Dim frm As New frmIcLook("HYJB", TxtClass.Text.Trim, "")
         frm.ShowDialog()
+        frm.Dispose()
         If PWTSH.Trim.Length < 2 Then
             TxtClass.Text = ""
         Else
@@ -62,12 +64,13 @@ Public Class frmParaGsqxfgz
             TxtItem.Text = dgvGzmc.CurrentRow.Cells("ColGzmc").Value.ToString
             txtBl.Text = dgvGzmc.CurrentRow.Cells("ColDhbl").Value.ToString
             TxtClass.Text = dgvGzmc.CurrentRow.Cells("ColClass").Value.ToString
+            strFid = dgvGzmc.CurrentRow.Cells("colfid").Value.ToString.Trim
         End If
     End Sub
     Private Sub BtnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAdd.Click
         strEditFlag = "N"
-        ' Disabling the grid stops the selection from moving during editing, which BtnOk_Click
-        ' relies on when it reads the fid for an update.
+        ' Disabling the grid stops the selection from moving during editing, so the boxes and the
+        ' stored fid stay on the same rule.
         dgvGzmc.Enabled = False
         TxtItem.ReadOnly = False
         txtBl.ReadOnly = False
@@ -124,10 +127,9 @@ Public Class frmParaGsqxfgz
             End If
 
         Else
-            ' Updates the row under CurrentRow; the grid is disabled while editing, so this is
-            ' still the row whose values were loaded into the boxes.
+            ' Updates the row whose values were loaded into the boxes by the last cell click.
             strSql = "update Tb_card_GsqXf set fgzmc ='" & TxtItem.Text.Trim.Replace("'", "''") & "',fbl=" & strBl & ",fhyjb='" & TxtClass.Text.Trim.Replace("'", "''") & "' " & vbCrLf & _
-            "where fid=" & dgvGzmc.CurrentRow.Cells("colfid").Value.ToString.Trim
+            "where fid=" & strFid
             If Not ExecuteSQLCommand(strSql) Then
                 MsgBox("修改消费规则失败!", MsgBoxStyle.Critical, "系统提示")
                 Exit Sub
@@ -179,9 +181,8 @@ Public Class frmParaGsqxfgz
                 Exit Sub
             End If
 
-            ' The fid comes from the selected grid row, while TxtItem only shows the name from the
-            ' last cell click.
-            If ExecuteSQLCommand("delete from Tb_card_GsqXf where fid=" & dgvGzmc.SelectedRows(0).Cells("colfid").Value.ToString.Trim) = False Then
+            ' The fid and the name in TxtItem both come from the last cell click.
+            If ExecuteSQLCommand("delete from Tb_card_GsqXf where fid=" & strFid) = False Then
                 MsgBox("删除失败！", MsgBoxStyle.Exclamation, "系统提示")
                 Exit Sub
             Else
