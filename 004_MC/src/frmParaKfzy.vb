@@ -24,7 +24,7 @@ Public Class frmParaKfzy:Inherits MC.FormBasePage
         Return Replace(value, "'", "''")
     End Function
     Public Sub bind1()
-        ds = GetDataset("select fparaname,fremark,forder from dbo.tb_card_para where fcmpno='" & SqlStr(MC.modPublic.gPara.gstrSSTCODE) & "' and fparatype='职业'")
+        ds = GetDataset("select fparaname,fremark,forder from dbo.tb_card_para where fcmpno='" & SqlStr(MC.modPublic.gPara.gstrSSTCODE) & "' and fparatype='职业' order by forder")
         DataGridView1.DataSource = ds.Tables(0)
         If ds.Tables(0).Rows.Count > 0 Then
             Try
@@ -62,7 +62,7 @@ Public Class frmParaKfzy:Inherits MC.FormBasePage
         cmdDone.Enabled = True
 
         cmdAddNew.Enabled = False
-        cmdAddNew.Enabled = False
+        cmdModify.Enabled = False
         cmdDelete.Enabled = False
         cmdCancel.Enabled = True
         IsNew = True
@@ -75,7 +75,7 @@ Public Class frmParaKfzy:Inherits MC.FormBasePage
         txtXh.Text = ""
         txtBzsm.Text = ""
         cmdAddNew.Enabled = True
-        cmdAddNew.Enabled = True
+        cmdModify.Enabled = True
         cmdDelete.Enabled = True
         cmdCancel.Enabled = False
 
@@ -101,7 +101,7 @@ Public Class frmParaKfzy:Inherits MC.FormBasePage
         cmdCancel.Enabled = True
 
         cmdAddNew.Enabled = False
-        cmdAddNew.Enabled = False
+        cmdModify.Enabled = False
         cmdDelete.Enabled = False
         IsNew = False
         txtPara.SelectAll()
@@ -146,7 +146,7 @@ Public Class frmParaKfzy:Inherits MC.FormBasePage
             ' only when adding.
             sql = "select * from tb_card_para where fcmpno='" & SqlStr(gPara.gstrSSTCODE.Trim) & "' and fparaname='" & SqlStr(txtPara.Text.Trim) & "' and fparatype='职业'"
             ds = GetDataset(sql)
-            If ds.Tables(0).Rows.Count = 1 Then
+            If ds.Tables(0).Rows.Count >= 1 Then
                 MsgBox("职业名称 【" & txtPara.Text.Trim & "】 已经存在!", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, "系统提示")
                 Exit Sub
             End If
@@ -157,10 +157,9 @@ Public Class frmParaKfzy:Inherits MC.FormBasePage
             End If
         Else
             sql = "update tb_card_para set forder='" & SqlStr(txtXh.Text.Trim) & "',fparaname='" & SqlStr(txtPara.Text.Trim) & "',fremark='" & SqlStr(txtBzsm.Text.Trim) & "' "
-            ' The row to update is found by the name in the grid's current row, so the grid
-            ' selection must still be the record that was loaded into the text boxes when Modify
-            ' was pressed. A rename replaces that name.
-            sql = sql & "where fcmpno='" & SqlStr(gPara.gstrSSTCODE.Trim) & "' and fparatype='职业' and fparaname='" & SqlStr(DataGridView1.CurrentRow.Cells("colpara").Value.ToString.Trim) & "' "
+            ' The row to update is found by the name that was loaded into the text boxes when
+            ' Modify was pressed. A rename replaces that name.
+            sql = sql & "where fcmpno='" & SqlStr(gPara.gstrSSTCODE.Trim) & "' and fparatype='职业' and fparaname='" & SqlStr(str_mod) & "' "
             If ExecuteSQLCommand(sql) = False Then
                 MsgBox("职业名称 【" & txtPara.Text.Trim & "】 修改失败!", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, "系统提示")
                 Exit Sub
@@ -176,6 +175,7 @@ Public Class frmParaKfzy:Inherits MC.FormBasePage
         txtBzsm.ReadOnly = True
         cmdDone.Enabled = False
         cmdAddNew.Enabled = True
+        cmdModify.Enabled = True
         cmdDelete.Enabled = True
         cmdCancel.Enabled = False
     End Sub
@@ -196,7 +196,7 @@ Public Class frmParaKfzy:Inherits MC.FormBasePage
                 txtXh.ReadOnly = True
                 txtBzsm.ReadOnly = True
                 cmdAddNew.Enabled = True
-                cmdAddNew.Enabled = True
+                cmdModify.Enabled = True
                 cmdDelete.Enabled = True
                 cmdCancel.Enabled = False
                 cmdDone.Enabled = False
@@ -232,7 +232,7 @@ Public Class frmParaKfzy:Inherits MC.FormBasePage
                 txtBzsm.ReadOnly = True
                 txtXh.ReadOnly = True
                 cmdAddNew.Enabled = True
-                cmdAddNew.Enabled = True
+                cmdModify.Enabled = True
                 cmdDelete.Enabled = True
                 cmdDone.Enabled = False
                 cmdCancel.Enabled = False
