@@ -196,9 +196,7 @@ Public Class frmParaSet
         strIcream = ""
         If Me.chkIcream.Checked Then
             strIcream = "T"
-            ' The in-memory link settings are set here, before the database writes that follow.
-            Pstr_Icream = "T"
-            Pstr_Icream_Name = Me.cmbIcream.Text.Trim
+            ' The in-memory link settings are set after the transaction ends.
 
             ' The brand strings compared here must equal the designer's cmbIcream items exactly. A
             ' new item with no branch leaves the menu flags as they were. ICREAM shows C8055, 上海通用
@@ -278,8 +276,6 @@ Public Class frmParaSet
         Else
             ' With the link off, every brand menu is hidden whatever brand is selected.
             strIcream = "F"
-            Pstr_Icream = "F"
-            Pstr_Icream_Name = ""
 
             strSQL = "update sys_right set fdisplay='F' where frightcode='C8055' " & vbCrLf
             subExcuteSQL(strSQL)
@@ -385,9 +381,8 @@ Public Class frmParaSet
         subExcuteSQL(strSQL)
 
         ' The year count is stored as text, so 3 years is written as '3' and read back by init
-        ' through CInt. PInt_ValidYear takes the same value here, before the transaction ends.
+        ' through CInt. PInt_ValidYear takes the same value after the transaction ends.
         strJf = Me.numFkyxq.Value.ToString.Trim
-        PInt_ValidYear = Me.numFkyxq.Value
         strSQL = "update " & gPara.gstrSvwName.Trim & ".dbo.tb_ywcs set fcsvalue='" & strJf & "'  where fcsmc='默认发卡有效期'" & vbCrLf
         subExcuteSQL(strSQL)
 
@@ -422,6 +417,14 @@ Public Class frmParaSet
         subExcuteSQL(strSQL)
 
         subEndTransaction()
+
+        Pstr_Icream = strIcream
+        If Me.chkIcream.Checked Then
+            Pstr_Icream_Name = Me.cmbIcream.Text.Trim
+        Else
+            Pstr_Icream_Name = ""
+        End If
+        PInt_ValidYear = Me.numFkyxq.Value
 
     End Sub
 
