@@ -47,7 +47,7 @@ Public Class frmParaXLLX
         txtPara.ReadOnly = False
         cmdDone.Enabled = True
         cmdAddNew.Enabled = False
-        cmdAddNew.Enabled = False
+        cmdModify.Enabled = False
         cmdDelete.Enabled = False
         cmdCancel.Enabled = True
 
@@ -67,7 +67,7 @@ Public Class frmParaXLLX
 
             cmdCancel.Enabled = True
             cmdAddNew.Enabled = False
-            cmdAddNew.Enabled = False
+            cmdModify.Enabled = False
             cmdDelete.Enabled = False
 
             IsNew = False
@@ -146,10 +146,9 @@ Public Class frmParaXLLX
 
                 sSql = ""
                 sSql = sSql & "update " & gPara.gstrSvwName.Trim & ".dbo.tb_xllx set fxllx='" & txtPara.Text.Trim.Replace("'", "''") & "' "
-                ' The WHERE clause takes the old name from the grid's current row, not from
-                ' str_mod. That row must still be the one being edited. Grid clicks and key
-                ' presses ask before abandoning an edit, which keeps it so.
-                sSql = sSql & "where fxllx='" & DataGridView1.CurrentRow.Cells("ColPara").Value.ToString.Trim.Replace("'", "''") & "' "
+                ' The WHERE clause takes the old name from str_mod, the name saved when the
+                ' edit began, so moving the grid's current row does not change the target.
+                sSql = sSql & "where fxllx='" & str_mod.Trim.Replace("'", "''") & "' "
                 If Not DbHelperSQL.ExecuteSql(sSql) Then
                     MsgBox("修理类型 【" & txtPara.Text.Trim & "】 修改失败!", MsgBoxStyle.Information, "系统提示")
                     WriteErrorTextNew(Me.Text, "修理类型修改失败:" & sSql.Trim)
@@ -167,7 +166,7 @@ Public Class frmParaXLLX
             cmdDone.Enabled = False
 
             cmdAddNew.Enabled = True
-            cmdAddNew.Enabled = True
+            cmdModify.Enabled = True
 
             cmdDelete.Enabled = True
 
@@ -196,7 +195,7 @@ Public Class frmParaXLLX
                 txtPara.Text = ""
 
                 cmdAddNew.Enabled = True
-                cmdAddNew.Enabled = True
+                cmdModify.Enabled = True
                 cmdDelete.Enabled = True
 
                 cmdDone.Enabled = False
@@ -235,7 +234,7 @@ Public Class frmParaXLLX
                 txtPara.Text = ""
 
                 cmdAddNew.Enabled = True
-                cmdAddNew.Enabled = True
+                cmdModify.Enabled = True
                 cmdDelete.Enabled = True
 
                 cmdCancel.Enabled = False
@@ -263,7 +262,7 @@ Public Class frmParaXLLX
         txtPara.Text = ""
 
         cmdAddNew.Enabled = True
-        cmdAddNew.Enabled = True
+        cmdModify.Enabled = True
         cmdDelete.Enabled = True
 
         cmdCancel.Enabled = False
