@@ -25,7 +25,7 @@ Public Class frmParaXqah
     ''' </summary>
     Sub bind1()
         '查询记录
-        ds = GetDataset("select fparaname,fremark,forder from dbo.tb_card_para where fcmpno='" & gPara.gstrSSTCODE & "' and fparatype='兴趣爱好'")
+        ds = GetDataset("select fparaname,fremark,forder from dbo.tb_card_para where fcmpno='" & gPara.gstrSSTCODE & "' and fparatype='兴趣爱好' order by forder")
 
         '通过查询记录
         DataGridView1.DataSource = ds.Tables(0)
@@ -76,7 +76,7 @@ Public Class frmParaXqah
 
         cmdDone.Enabled = True
         cmdAddNew.Enabled = False
-        cmdAddNew.Enabled = False
+        cmdModify.Enabled = False
         cmdDelete.Enabled = False
         cmdCancel.Enabled = True
 
@@ -92,7 +92,7 @@ Public Class frmParaXqah
         txtXh.Text = ""
         txtBzsm.Text = ""
         cmdAddNew.Enabled = True
-        cmdAddNew.Enabled = True
+        cmdModify.Enabled = True
         cmdDelete.Enabled = True
         cmdCancel.Enabled = False
         txtXh.ReadOnly = True
@@ -118,7 +118,7 @@ Public Class frmParaXqah
         cmdDone.Enabled = True
         cmdCancel.Enabled = True
         cmdAddNew.Enabled = False
-        cmdAddNew.Enabled = False
+        cmdModify.Enabled = False
         cmdDelete.Enabled = False
         IsNew = False
         txtPara.SelectAll()
@@ -173,7 +173,7 @@ Public Class frmParaXqah
             ds = GetDataset(Str_Sql)
             ' A new entry is refused when this company already has the trimmed name. Edits do not
             ' go through this check.
-            If ds.Tables(0).Rows.Count = 1 Then
+            If ds.Tables(0).Rows.Count >= 1 Then
                 MsgBox("兴趣爱好 【" & txtPara.Text.Trim & "】 已经存在!", MsgBoxStyle.Exclamation, "系统提示")
                 Exit Sub
             End If
@@ -189,9 +189,9 @@ Public Class frmParaXqah
         Else
 
             Str_Sql = "update tb_card_para set forder='" & SqlStr(txtXh.Text.Trim) & "',fparaname='" & SqlStr(txtPara.Text.Trim) & "',fremark='" & SqlStr(txtBzsm.Text.Trim) & "' "
-            ' Matches on the name shown in the grid's current row rather than the text box,
+            ' Matches on the name saved when Modify was pressed rather than the text box,
             ' because the name itself may be the field being edited.
-            Str_Sql = Str_Sql & "where fcmpno='" & gPara.gstrSSTCODE.Trim & "' and fparatype='兴趣爱好' and fparaname='" & SqlStr(DataGridView1.CurrentRow.Cells("colpara").Value.ToString.Trim) & "' "
+            Str_Sql = Str_Sql & "where fcmpno='" & gPara.gstrSSTCODE.Trim & "' and fparatype='兴趣爱好' and fparaname='" & SqlStr(str_mod) & "' "
 
             If ExecuteSQLCommand(Str_Sql) = False Then
                 MsgBox("兴趣爱好 【" & txtPara.Text.Trim & "】 修改失败!", MsgBoxStyle.Exclamation, "系统提示")
@@ -209,6 +209,7 @@ Public Class frmParaXqah
         txtBzsm.ReadOnly = True
         cmdDone.Enabled = False
         cmdAddNew.Enabled = True
+        cmdModify.Enabled = True
         cmdDelete.Enabled = True
         cmdCancel.Enabled = False
     End Sub
@@ -231,7 +232,7 @@ Public Class frmParaXqah
                 txtXh.ReadOnly = True
                 txtBzsm.ReadOnly = True
                 cmdAddNew.Enabled = True
-                cmdAddNew.Enabled = True
+                cmdModify.Enabled = True
                 cmdDelete.Enabled = True
                 cmdCancel.Enabled = False
                 cmdDone.Enabled = False
@@ -271,7 +272,7 @@ Public Class frmParaXqah
                 txtBzsm.ReadOnly = True
                 txtXh.ReadOnly = True
                 cmdAddNew.Enabled = True
-                cmdAddNew.Enabled = True
+                cmdModify.Enabled = True
                 cmdDelete.Enabled = True
                 cmdDone.Enabled = False
                 cmdCancel.Enabled = False
