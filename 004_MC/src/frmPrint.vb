@@ -1,7 +1,7 @@
 Imports CrystalDecisions.CrystalReports.Engine
 Public Class frmPrint
-    Dim document As New CrystalDecisions.CrystalReports.Engine.ReportDocument()
-    Dim document1 As New CrystalDecisions.CrystalReports.Engine.ReportDocument()
+    Dim document As CrystalDecisions.CrystalReports.Engine.ReportDocument
+    Dim document1 As CrystalDecisions.CrystalReports.Engine.ReportDocument
     ''' <summary>
     ''' Without a report the direct-print button stays hidden, so its click handler never runs with
     ''' Nothing.
