@@ -75,6 +75,7 @@ Public Class frmSelCard
         If dgv_CL.Rows.Count < 0 Then Return
         If dgv_CL.SelectedRows.Count < 1 Then Return
         strCardNo = dgv_CL.SelectedRows(0).Cells("colCardno").Value.ToString()
+        Me.Close()
     End Sub
 
     Private Sub btn_back_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_back.Click
