@@ -40,9 +40,9 @@ Public Class frmSmsReissue
             MsgBox("开始日期不能大于结束日期!", MsgBoxStyle.Exclamation, "系统提示")
             Exit Sub
         Else
-            ' The upper bound is one day past the end picker's value and is exclusive, so messages
+            ' The upper bound is one day past the end picker's date and is exclusive, so messages
             ' sent on the end date are included.
-            str += " and a.fsendtime>='" + dtpStart + "' and a.fsendtime<'" + dtpEnd.Value.AddDays(1).ToString + "'"
+            str += " and a.fsendtime>='" + dtpStart + "' and a.fsendtime<'" + dtpEnd.Value.Date.AddDays(1).ToString("yyyy-MM-dd") + "'"
         End If
 
         ' An empty type selection applies no type filter.
@@ -229,6 +229,7 @@ Public Class frmSmsReissue
 
             frm = New SendMessage.MessageSend_Reissue(messageTable, cn, gPara.gstrSvwName)
             frm.ShowDialog()
+            frm.Dispose()
         End If
     End Sub
 End Class
