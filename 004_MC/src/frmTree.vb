@@ -402,20 +402,18 @@ Public Class frmTree
                     strDay = ary(1).Trim
                     strStartDate = GetScalar("select convert(char(10),getdate(),120)")
                     strEndDate = GetScalar("select convert(char(10),dateadd(day," & strDay & ",getdate()),120)")
-                    ' Dropped first so that SELECT INTO does not fail on a table left over from an
-                    ' earlier run. The birthday is taken from fsfzh: a 15-character value gives
+                    ' The birthdays are read through a derived table that belongs to this query
+                    ' alone. The birthday is taken from fsfzh: a 15-character value gives
                     ' "19"+yy-mm-dd from characters 7 to 12, and an 18-character value gives
                     ' yyyy-mm-dd from characters 7 to 14.
-                    DropTable("tempBzwx")
                     strTmpSql = "select fpzh,isnull(case "
                     strTmpSql = strTmpSql & "when len(fsfzh)=15 then '19'+substring(rtrim(fsfzh),7,2) + '-'+ substring(rtrim(fsfzh),9,2) +'-' +substring(rtrim(fsfzh),11,2) "
                     strTmpSql = strTmpSql & "when len(fsfzh)=18 then substring(rtrim(fsfzh),7,4) + '-'+ substring(rtrim(fsfzh),11,2) +'-' +substring(rtrim(fsfzh),13,2) end,'')as fsr " & vbNewLine
-                    strTmpSql = strTmpSql & "into tempBzwx from Tb_card_member with(nolock) " & vbNewLine
+                    strTmpSql = strTmpSql & "from Tb_card_member with(nolock) " & vbNewLine
                     strTmpSql = strTmpSql & "where fsfzh<>'' and (len(fsfzh)=18 or len(fsfzh)=15) and fcmpno='" & gPara.gstrSSTCODE.Trim & "' and fstate='正常'"
-                    ExecuteSQLCommand(strTmpSql)
                     If strSql <> "" Then strSql = strSql & " union " & vbNewLine
                     strSql = strSql & "select fxh=3,frwlb='会员生日提醒  【' + ltrim(rtrim(str(count(*)))) +'】' " & vbNewLine
-                    strSql = strSql & "from tempBzwx with(nolock) " & vbNewLine
+                    strSql = strSql & "from (" & strTmpSql & ") as tempBzwx " & vbNewLine
                     ' substring(fsr,5,10) leaves "-mm-dd". Trying both this year and next year
                     ' catches windows that run past the end of the year: near year end, a birthday
                     ' early in January matches through year+1.
@@ -628,8 +626,8 @@ Public Class frmTree
             Catch ex As Exception
             End Try
         End If
-        ' One "order by" covers the whole union. tempBzwx can only be dropped after GetDataset,
-        ' because the birthday select reads it.
+        ' One "order by" covers the whole union. A tempBzwx table left in the database is dropped
+        ' after GetDataset.
         If strSql.Trim <> "" Then
             strSql = strSql & "order by fxh"
             rs = GetDataset(strSql)
