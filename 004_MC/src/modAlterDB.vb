@@ -15,6 +15,7 @@ Module modAlterDB
             MsgBox(oAlterDatabaseException.Message, MsgBoxStyle.Critical, "系统提示")
             Return False
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "系统提示")
             Return False
         End Try
     End Function
