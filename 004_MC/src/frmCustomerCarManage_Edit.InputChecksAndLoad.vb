@@ -18,10 +18,9 @@ Partial Public Class frmCustomerCarManage_Edit
         End If
 
         TxtSFZH.Text = QuanJiaoConvert(TxtSFZH.Text.Trim)
+        strCardID = TxtSFZH.Text
 
         ' Only 15- or 18-character numbers are accepted, and the embedded birth date must parse.
-        ' The length and date checks use the trimmed text as typed, not the converted text written
-        ' back above.
         If strCardID.Length = 15 Or strCardID.Length = 18 Then
             Try
                 If strCardID.Length = 15 Then
@@ -407,6 +406,7 @@ Partial Public Class frmCustomerCarManage_Edit
         End If
 
         txtSfzh_CL.Text = QuanJiaoConvert(txtSfzh_CL.Text.Trim)
+        strCardID = txtSfzh_CL.Text
 
         If strCardID.Length = 15 Or strCardID.Length = 18 Then
             Try
@@ -477,9 +477,11 @@ Partial Public Class frmCustomerCarManage_Edit
         End If
         txtYb_CL.Text = QuanJiaoConvert(txtYb_CL.Text.Trim)
 
-        ' Only the length is checked here. KeyPress limits typed characters to digits.
-        If txtYb_CL.Text.Trim.Length <> 6 Then
+        ' KeyPress limits typed characters to digits, but pasted text passes it, so the digits
+        ' are checked here too.
+        If Not System.Text.RegularExpressions.Regex.IsMatch(txtYb_CL.Text.Trim, "^[0-9]{6}$") Then
             MsgBox("邮编格式不对，必须输入6位数字!", vbExclamation + vbOKOnly, "系统提示")
+            e.Cancel = True
             txtYb_CL.Focus()
         Else
 
