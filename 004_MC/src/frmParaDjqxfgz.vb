@@ -12,6 +12,7 @@ Public Class frmParaDjqxfgz
     ''' the update branch for any value other than "N".
     ''' </summary>
     Dim strEditFlag As String = ""
+    Dim strFid As String = ""
     ''' <summary>
     ''' With AutoGenerateColumns off, only the four mapped columns appear. The fid column is hidden
     ''' but is the key used for update and delete.
@@ -61,6 +62,7 @@ Public Class frmParaDjqxfgz
         If TxtClass.Text Is Nothing Then TxtClass.Text = "''"
         frmAdd = New frmIcLook("HYJB", TxtClass.Text.Trim, "")
         frmAdd.ShowDialog()
+        frmAdd.Dispose()
         If PWTSH.Trim.Length < 2 Then
             TxtClass.Text = ""
         Else
@@ -80,6 +82,7 @@ Public Class frmParaDjqxfgz
             Me.TxtItem.Text = Me.dgvGzmc.CurrentRow.Cells("ColGzmc").Value.ToString
             Me.txtBl.Text = Me.dgvGzmc.CurrentRow.Cells("ColDhbl").Value.ToString
             Me.TxtClass.Text = Me.dgvGzmc.CurrentRow.Cells("ColClass").Value.ToString
+            strFid = Me.dgvGzmc.CurrentRow.Cells("colfid").Value.ToString.Trim
         End If
     End Sub
 
@@ -161,9 +164,8 @@ Public Class frmParaDjqxfgz
                      " set fgzmc ='" & Me.TxtItem.Text.Trim.Replace("'", "''") & "'," & _
                      "fbl=" & strBl & "," & _
                      "fhyjb='" & Me.TxtClass.Text.Trim.Replace("'", "''") & "' " & vbCrLf
-            ' The grid is disabled while editing, so CurrentRow is still the row that was loaded
-            ' into the text boxes when Modify was pressed.
-            strsql = strsql + "where fid=" & Me.dgvGzmc.CurrentRow.Cells("colfid").Value.ToString.Trim
+            ' The fid is that of the row loaded into the text boxes by the last cell click.
+            strsql = strsql + "where fid=" & strFid
             If ExecuteSQLCommand(strsql) = False Then
                 MsgBox("修改消费规则失败!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "系统提示")
                 Exit Sub
@@ -208,8 +210,7 @@ Public Class frmParaDjqxfgz
 
     Private Sub BtnDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDel.Click
         strEditFlag = ""
-        ' The row is deleted by the fid of the first selected row. The name shown in the
-        ' confirmation comes from TxtItem.
+        ' The row is deleted by the fid loaded with TxtItem, the name shown in the confirmation.
         If Me.dgvGzmc.SelectedRows.Count = 0 Then
             Exit Sub
         End If
@@ -224,7 +225,7 @@ Public Class frmParaDjqxfgz
         End If
 
         '在此删除数据库
-        If ExecuteSQLCommand("delete from Tb_card_DjqXf where fid=" & Me.dgvGzmc.SelectedRows(0).Cells("colfid").Value.ToString.Trim) = False Then
+        If ExecuteSQLCommand("delete from Tb_card_DjqXf where fid=" & strFid) = False Then
             MsgBox("删除失败！", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "系统提示")
         Else
             MsgBox("删除成功！", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "系统提示")
