@@ -6,6 +6,7 @@ Imports System.Data.SqlClient
 ''' </summary>
 Public Class frmParaJfxfgz
     Dim strEditFlag As String = ""
+    Dim strFid As String = ""
     Private Sub frmParaJfxfgz_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Columns are bound by DataPropertyName, so each name set below must match a column alias
         ' in the BindGrid select.
@@ -56,6 +57,7 @@ Public Class frmParaJfxfgz
 
         SpkLook = New frmIcLook("HYJB", TxtClass.Text.Trim, "")
         SpkLook.ShowDialog()
+        SpkLook.Dispose()
 
         ' PWTSH is read after the lookup closes. Anything shorter than two characters counts as no
         ' selection. A value like 'A','B' is stored as A|B.
@@ -77,6 +79,7 @@ Public Class frmParaJfxfgz
             ' Only a stored 'T' ticks the box. Any other value, including blank, leaves it
             ' unticked.
             chkUse.Checked = IIf(dgvGzmc.CurrentRow.Cells("colGssy").Value.ToString.Trim = "T", True, False)
+            strFid = dgvGzmc.CurrentRow.Cells("colfid").Value.ToString.Trim
         End If
     End Sub
 
@@ -85,8 +88,7 @@ Public Class frmParaJfxfgz
         ' BtnOk inserts only when the flag is "N" and treats every other value as an update. OK
         ' therefore stays disabled outside add and edit mode.
         strEditFlag = "N"
-        ' The grid is locked while editing so CurrentRow cannot move. The update in BtnOk takes
-        ' its fid from CurrentRow.
+        ' The grid is locked while editing so the boxes stay on one rule.
         dgvGzmc.Enabled = False
         TxtItem.ReadOnly = False
         TxtPrice.ReadOnly = False
@@ -167,9 +169,8 @@ Public Class frmParaJfxfgz
         Else
             strSql = "update Tb_card_JFXf set fgzmc ='" & TxtItem.Text.Trim.Replace("'", "''") & "',fdhdj=" & SqlNumber(TxtPrice.Text) & _
                 ",fbl=" & SqlNumber(txtBl.Text) & "," & vbCrLf & "fgssy='" & IIf(chkUse.Checked, "T", "F") & "',fhyjb='" & TxtClass.Text.Trim.Replace("'", "''") & "',fcllx='" & txtCllx.Text.Trim.Replace("'", "''") & "',fclxz='" & txtClxz.Text.Trim.Replace("'", "''") & "' " & vbCrLf
-            ' This is the row that was current when editing began, because the grid stays disabled
-            ' until OK or Cancel.
-            strSql = strSql & "where fid=" & dgvGzmc.CurrentRow.Cells("colfid").Value.ToString.Trim
+            ' This is the row that was loaded into the boxes by the last cell click.
+            strSql = strSql & "where fid=" & strFid
             If ExecuteSQLCommand(strSql) = False Then
                 MsgBox("修改项目失败!", MsgBoxStyle.Critical, "系统提示")
                 Exit Sub
@@ -249,9 +250,8 @@ Public Class frmParaJfxfgz
             Exit Sub
         End If
 
-        ' The row is deleted by fid from the selected grid row. The name in the prompt comes from
-        ' the boxes filled by the last cell click.
-        If (ExecuteSQLCommand("delete from Tb_card_JFXf where fid=" & dgvGzmc.SelectedRows(0).Cells("colfid").Value.ToString.Trim) = False) Then
+        ' The fid and the name in the prompt both come from the last cell click.
+        If (ExecuteSQLCommand("delete from Tb_card_JFXf where fid=" & strFid) = False) Then
 
             MsgBox("删除失败！", MsgBoxStyle.Exclamation, "系统提示")
             Exit Sub
@@ -369,6 +369,7 @@ Public Class frmParaJfxfgz
         ' shorter than two characters clears the box.
         SpkLook = New frmIcLook("Cllx", txtCllx.Text.Trim, "")
         SpkLook.ShowDialog()
+        SpkLook.Dispose()
 
         If PWTSH.Trim.Length < 2 Then
             txtCllx.Text = ""
@@ -386,6 +387,7 @@ Public Class frmParaJfxfgz
 
         SpkLook = New frmIcLook("ConCLXZ", txtClxz.Text.Trim, "")
         SpkLook.ShowDialog()
+        SpkLook.Dispose()
 
         If PWTSH.Trim.Length < 2 Then
             txtClxz.Text = ""
