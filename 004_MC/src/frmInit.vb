@@ -173,7 +173,7 @@ a:
         If System.IO.File.Exists(System.Windows.Forms.Application.StartupPath + "\LoginUser.ini") Then
             rwinit = New System.IO.StreamReader(System.Windows.Forms.Application.StartupPath + "\LoginUser.ini")
             strFileName = ""
-            strFileName = rwinit.ReadLine().ToString.Trim
+            strFileName = (rwinit.ReadLine() & "").Trim
             Me.cmbUser.Text = strFileName.Trim
 
             Me.ActiveControl = Me.txtPass
@@ -330,7 +330,7 @@ a:
         If ds.Tables(0).Rows.Count > 0 Then
             SendMessage.SendMessage.sn = ds.Tables(0).Rows(0)("fparaname").ToString.Trim
             SendMessage.SendMessage.password = ds.Tables(0).Rows(0)("fremark").ToString.Trim
-            ' 短信帐号维护 keeps a new account's password encrypted (新建) and a changed one as typed (修改).
+            ' 短信帐号维护 keeps the password encrypted; a value that does not decrypt is used as stored.
             Try
                 SendMessage.SendMessage.password = DBUtility.DESEncrypt.Decrypt(SendMessage.SendMessage.password)
             Catch ex As Exception
