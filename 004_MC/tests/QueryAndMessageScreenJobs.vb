@@ -250,6 +250,22 @@ Public Class QueryAndMessageScreenJobs
     End Sub
 
     <Fact>
+    Public Sub ARenameStaysOnTheRepairTypeBeingEdited()
+        Dim frm As frmParaXLLX = Opened(New frmParaXLLX)
+        Dim grid As DataGridView = C(frm, "DataGridView1")
+        Dim pick As Func(Of String, String) = Function(name)
+                                                  grid.CurrentCell = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("colPara").Value.ToString.Trim = name).Cells("colPara")
+                                                  Return Answered(DialogResult.No, Sub() Press(frm, "DataGridView1_CellClick", New DataGridViewCellEventArgs(grid.CurrentCell.ColumnIndex, grid.CurrentCell.RowIndex)))
+                                              End Function
+        pick("保养")
+        Press(frm, "cmdModify_Click")
+        C(frm, "txtPara").Text = "首次保养"
+        Assert.Contains("是否取消修改?", pick("钣喷"))
+        Answered(DialogResult.OK, Sub() Press(frm, "cmdDone_Click"))
+        Assert.Equal("0|1|1", Scalar("select cast(sum(case when fxllx='保养' then 1 else 0 end) as varchar)+'|'+cast(sum(case when fxllx='首次保养' then 1 else 0 end) as varchar)+'|'+cast(sum(case when fxllx='钣喷' then 1 else 0 end) as varchar) from tb_xllx"))
+    End Sub
+
+    <Fact>
     Public Sub CarTypesAreAddedByHandAndImportedFromAWorkbook()
         Dim frm As frmParaCllx = Opened(New frmParaCllx)
         C(frm, "cmbPp").Text = "大众"
@@ -322,6 +338,18 @@ Public Class QueryAndMessageScreenJobs
             Answered(DialogResult.OK, Sub() Press(frm, "BtnOk_Click"))
         Next
         Assert.Equal("30.00|1|30.00|1", Scalar("select cast(cast(a.fbl as decimal(9,2)) as varchar)+'|'+a.fhyjb+'|'+cast(cast(b.fbl as decimal(9,2)) as varchar)+'|'+b.fhyjb from tb_card_gsqxf a, tb_card_djqxf b where a.fcmpno='10001' and b.fcmpno='10001'"))
+    End Sub
+
+    <Fact>
+    Public Sub TheCouponRuleNamedInTheQuestionIsTheOneDeleted()
+        subExcuteSQL("insert into tb_card_gsqxf(fcmpno,fgzmc,fbl,fhyjb) values('10001','券抵扣',30,'1'); insert into tb_card_gsqxf(fcmpno,fgzmc,fbl,fhyjb) values('10001','券全抵',100,'2')")
+        Dim frm As frmParaGsqxfgz = Opened(New frmParaGsqxfgz)
+        Dim grid As DataGridView = C(frm, "dgvGzmc")
+        grid.CurrentCell = grid.Rows(0).Cells("ColGzmc")
+        Press(frm, "dgvExchangeItem_CellClick", New DataGridViewCellEventArgs(grid.CurrentCell.ColumnIndex, 0))
+        grid.CurrentCell = grid.Rows(1).Cells("ColGzmc")
+        Assert.Contains("确认删除【券抵扣】吗?", Answered(DialogResult.Yes, Sub() Press(frm, "BtnDel_Click")))
+        Assert.Equal("券全抵", Scalar("select fgzmc from tb_card_gsqxf where fcmpno='10001'"))
     End Sub
 
     <Fact>
