@@ -169,7 +169,7 @@ Partial Public Class frmLookDjh
             str_sql = str_sql + "join tb_carclsp b with(nolock) on a.fcmpno=b.fcmpno and a.fxsdh=b.fxsdh " & vbCrLf
             str_sql = str_sql + "join tb_carkhxx c with(nolock) on a.fcmpno=c.fcmpno and a.fxsdh=c.fxsdh " & vbCrLf
             str_sql = str_sql + "where a.fcmpno='" & gPara.gstrSSTCODE.Trim.Replace("'", "''") & "' and a.fyspbz='F' and a.fcjbz='2' and a.fhxbz='F' and a.ftype='整车销售' and "
-            str_sql = str_sql + "a.fxsdh not in (select fdjh from tb_carsqshxm with(nolock) where fclshbz='F' and fthbz='F' and fshxm='订单审核') "
+            str_sql = str_sql + "a.fxsdh not in (select fdjh from tb_carsqshxm with(nolock) where fcmpno='" & gPara.gstrSSTCODE.Trim.Replace("'", "''") & "' and fclshbz='F' and fthbz='F' and fshxm='订单审核') "
         End If
 
         '车辆装潢
