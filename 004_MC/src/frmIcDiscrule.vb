@@ -624,6 +624,7 @@ Public Class frmIcDiscrule
         If txtcxdl.Text Is Nothing Then txtcxdl.Text = "''"
         frm = New frmIcLook("CXDL", txtcxdl.Text.Trim, "")
         frm.ShowDialog()
+        frm.Dispose()
         If PWTSH.Trim().Length < 2 Then
             txtcxdl.Text = ""
         Else
@@ -636,6 +637,7 @@ Public Class frmIcDiscrule
         If txtxllx.Text Is Nothing Then txtxllx.Text = "''"
         frm = New frmIcLook("XLLX", txtxllx.Text.Trim, "")
         frm.ShowDialog()
+        frm.Dispose()
         If PWTSH.Trim().Length < 2 Then
             txtxllx.Text = ""
         Else
@@ -648,6 +650,7 @@ Public Class frmIcDiscrule
         If txthyjb.Text Is Nothing Then txthyjb.Text = "''"
         frm = New frmIcLook("HYJB", txthyjb.Text.Trim, "")
         frm.ShowDialog()
+        frm.Dispose()
         If PWTSH.Trim().Length < 2 Then
             txthyjb.Text = ""
         Else
