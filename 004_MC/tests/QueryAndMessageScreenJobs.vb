@@ -477,6 +477,39 @@ Public Class QueryAndMessageScreenJobs
     End Sub
 
     <Fact>
+    Public Sub APackageLineIsDiscountedAndTotalledByItsQuantity()
+        Dim frm As frmIcPackageEdit = Opened(New frmIcPackageEdit(""))
+        C(frm, "txttcmc").Text = "保养套餐"
+        C(frm, "txtxmbh").Text = "GSQ00002"
+        Press(frm, "txtxmbh_Validating")
+        C(frm, "txtdj").Text = "100"
+        Press(frm, "txtdj_Validating")
+        C(frm, "txtsl").Text = "3"
+        Press(frm, "txtsl_Validating")
+        C(frm, "txtyhbl").Text = "10"
+        Press(frm, "txtyhbl_Validating")
+        C(frm, "txtdcsl").Text = "1"
+        Answered(DialogResult.Yes, Sub() Press(frm, "btnZhIn_Click"))
+        Assert.Contains("保存套餐信息成功!", Answered(DialogResult.OK, Sub() Press(frm, "BtnOk_Click")))
+        Assert.Equal("300.00|30.00|270.00", Scalar("select cast(cast(fbmoney as decimal(9,2)) as varchar)+'|'+cast(cast(fdiscmoney as decimal(9,2)) as varchar)+'|'+cast(cast(famoney as decimal(9,2)) as varchar) from tb_card_packagedetail where fcmpno='10001'"))
+    End Sub
+
+    <Fact>
+    Public Sub ASetItemKeepsThePriceAndDiscountOfItsMembers()
+        subExcuteSQL("insert into tb_card_item(fitemno,fitemname,fitemtype,fcmpno,fitempydm,fsetbz) values('XMJ00001','保养项目集','项目集','10001','BYXMJ','T')")
+        subExcuteSQL("insert into tb_card_itemset(fsetno,fsetname,fitemno,fitemtype,fitemname,fprice,fqty,fbmoney,famoney,fcmpno) values('XMJ00001','保养项目集','GSQ00001','工时券','工时券',120,1,120,100,'10001')")
+        subExcuteSQL("insert into tb_card_itemset(fsetno,fsetname,fitemno,fitemtype,fitemname,fprice,fqty,fbmoney,famoney,fcmpno) values('XMJ00001','保养项目集','GSQ00002','工时券','保养工时',80,1,80,50,'10001')")
+        Dim frm As frmIcPackageEdit = Opened(New frmIcPackageEdit(""))
+        C(frm, "txttcmc").Text = "保养套餐"
+        C(frm, "txtxmbh").Text = "XMJ00001"
+        Press(frm, "txtxmbh_Validating")
+        C(frm, "txtdcsl").Text = "1"
+        Answered(DialogResult.Yes, Sub() Press(frm, "btnZhIn_Click"))
+        Assert.Contains("保存套餐信息成功!", Answered(DialogResult.OK, Sub() Press(frm, "BtnOk_Click")))
+        Assert.Equal("200.00|25.00|50.00", Scalar("select cast(cast(fbmoney as decimal(9,2)) as varchar)+'|'+cast(cast(fdiscrate as decimal(9,2)) as varchar)+'|'+cast(cast(fdiscmoney as decimal(9,2)) as varchar) from tb_card_packagedetail where fcmpno='10001' and fitemno='XMJ00001'"))
+    End Sub
+
+    <Fact>
     Public Sub ThePackageMenuListsThePackagesOpensTheChosenOneAndDeletesIt()
         subExcuteSQL("insert into tb_card_package(fpackno,fpackname,fuser,fcmpno) values('TC1601','保养套餐','张三','10001')")
         subExcuteSQL("insert into tb_card_packagedetail(fpackno,fpackname,fitemno,fitemtype,fitemname,fcmpno) values('TC1601','保养套餐','GSQ00001','工时券','工时券','10001')")

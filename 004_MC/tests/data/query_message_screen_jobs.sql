@@ -62,6 +62,7 @@ delete from tb_card_jfxf where fcmpno='10001'
 delete from tb_card_gsqxf where fcmpno='10001'
 delete from tb_card_djqxf where fcmpno='10001'
 delete from tb_card_item where fcmpno='10001'
+delete from tb_card_itemset where fcmpno='10001'
 delete from tb_card_itemtype where fcmpno='10001'
 insert into tb_card_itemtype(fitemtype,fcmpno,fpxh) values('礼品','10001','1')
 insert into tb_card_itemtype(fitemtype,fcmpno,fpxh) values('工时券','10001','2')
