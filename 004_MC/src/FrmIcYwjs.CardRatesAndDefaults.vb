@@ -104,12 +104,12 @@ Partial Public Class FrmIcYwjs
             sWhere = " where 1=1"
             ' The card class is always filtered, even when empty. Vehicle class and repair type
             ' are filtered only when set.
-            sWhere = sWhere & " and charindex('" & Replace(strClass.ToString.Trim, "'", "''") & "',fclsno)>0"
+            sWhere = sWhere & " and charindex('|" & Replace(strClass.ToString.Trim, "'", "''") & "|','|'+fclsno+'|')>0"
             If Not strMyCxdl = "" Then
-                sWhere = sWhere & " and charindex('" & Replace(strMyCxdl.ToString.Trim, "'", "''") & "',fcllx)>0"
+                sWhere = sWhere & " and charindex('|" & Replace(strMyCxdl.ToString.Trim, "'", "''") & "|','|'+fcllx+'|')>0"
             End If
             If Not strMyXllx = "" Then
-                sWhere = sWhere & " and charindex('" & Replace(strMyXllx.ToString.Trim, "'", "''") & "',fxllx)>0"
+                sWhere = sWhere & " and charindex('|" & Replace(strMyXllx.ToString.Trim, "'", "''") & "|','|'+fxllx+'|')>0"
             End If
             ' Vehicle age in whole months from TxtXklzrq: fageB is inclusive and fageE exclusive.
             ' A car registered 30 months ago matches fageB=24, fageE=36, but not fageB=36.
