@@ -18,8 +18,8 @@ Partial Public Class FrmIcYwjs_WK
             Dim xuanzhong, m_return As String
             If dgv Is Nothing Or strColumnName = "" Or strColumName_Sel = "" Then Return 0
             For i = 0 To dgv.Rows.Count - 1
-                xuanzhong = IIf(dgv.Rows(i).Cells(strColumName_Sel) Is Nothing, "", dgv.Rows(i).Cells(strColumName_Sel).Value.ToString.Trim)
-                m_return = IIf(dgv.Rows(i).Cells(strColumnName) Is Nothing, "", dgv.Rows(i).Cells(strColumnName).Value.ToString.Trim)
+                xuanzhong = IIf(dgv.Rows(i).Cells(strColumName_Sel) Is Nothing, "", Convert.ToString(dgv.Rows(i).Cells(strColumName_Sel).Value).Trim)
+                m_return = IIf(dgv.Rows(i).Cells(strColumnName) Is Nothing, "", Convert.ToString(dgv.Rows(i).Cells(strColumnName).Value).Trim)
                 If xuanzhong = "True" Then m_fjehj += StringToDouble(m_return, len)
             Next
             Return m_fjehj
@@ -296,7 +296,7 @@ Partial Public Class FrmIcYwjs_WK
 
 
         Catch er As Exception
-
+            MsgBox(er.Message, MsgBoxStyle.Exclamation, "系统提示")
         End Try
     End Sub
 
@@ -359,10 +359,11 @@ Partial Public Class FrmIcYwjs_WK
 
         If PIcCarMemberJsmx = "T" And Pstr_Icream = "T" And (Pstr_Icream_Name = "ICREAM" Or Pstr_Icream_Name = "上海通用") Then
             ' Total discount mirrors the labour and parts formulas above; when the labour discount
-            ' applies to the whole amount, coupons are not removed from its base.
-            Me.ED_YHJE.Text = Format(Dbl_gsyh + Dbl_clyh + IIf(Dms_Cy_Wxgsf - IIf(PIcCarMemberGSZK = "T", 0, Me.pNumCardGSQ) - Dbl_gsyh <= 0, 0, (Dms_Cy_Wxgsf - IIf(PIcCarMemberGSZK = "T", 0, Me.pNumCardGSQ) - Dbl_gsyh) * Dbl_gsyhl) + IIf(Dms_Cy_Wxclf - Dbl_clyh <= 0, 0, (Dms_Cy_Wxclf - Dbl_clyh) * Dbl_Pjyhl) + CDbl(Me.tx_xsclhj.Text.ToString.Trim()) * Dbl_xsyhl, "###0.00")
+            ' applies to the whole amount, coupons and the fixed labour discount are not removed
+            ' from its base.
+            Me.ED_YHJE.Text = Format(Dbl_gsyh + Dbl_clyh + IIf(Dms_Cy_Wxgsf - IIf(PIcCarMemberGSZK = "T", 0, Me.pNumCardGSQ + Dbl_gsyh) <= 0, 0, (Dms_Cy_Wxgsf - IIf(PIcCarMemberGSZK = "T", 0, Me.pNumCardGSQ + Dbl_gsyh)) * Dbl_gsyhl) + IIf(Dms_Cy_Wxclf - Dbl_clyh <= 0, 0, (Dms_Cy_Wxclf - Dbl_clyh) * Dbl_Pjyhl) + CDbl(Me.tx_xsclhj.Text.ToString.Trim()) * Dbl_xsyhl, "###0.00")
         Else
-            Me.ED_YHJE.Text = Format(Dbl_gsyh + Dbl_clyh + (CDbl(Me.tx_gshj.Text.ToUpper.Trim()) - IIf(PIcCarMemberGSZK = "T", 0, Me.pNumCardGSQ) - Dbl_gsyh) * Dbl_gsyhl + (CDbl(Me.tx_xlclhj.Text.ToString.Trim()) - Dbl_clyh) * Dbl_Pjyhl + CDbl(Me.tx_xsclhj.Text.ToString.Trim()) * Dbl_xsyhl, "###0.00")
+            Me.ED_YHJE.Text = Format(Dbl_gsyh + Dbl_clyh + (CDbl(Me.tx_gshj.Text.ToUpper.Trim()) - IIf(PIcCarMemberGSZK = "T", 0, Me.pNumCardGSQ + Dbl_gsyh)) * Dbl_gsyhl + (CDbl(Me.tx_xlclhj.Text.ToString.Trim()) - Dbl_clyh) * Dbl_Pjyhl + CDbl(Me.tx_xsclhj.Text.ToString.Trim()) * Dbl_xsyhl, "###0.00")
         End If
 
 
