@@ -186,7 +186,7 @@ Partial Public Class FrmIcYwjs_WK
 
         strsql = "select * from tempJf" & gPara.gstrSSTCODE.Trim() & gPara.gstrUserID.Trim() & " with(nolock) " & vbCrLf
         strsql = strsql & "where fstoredtype='积分' and fopername='维修保养' "
-        strsql = strsql & "and charindex('" & strClass & "',fclsno)>0 "
+        strsql = strsql & "and charindex('|" & strClass & "|','|'+fclsno+'|')>0 "
         If Not cmbxllx.Text.Trim = "" Then
             strsql = strsql & " and (charindex('|" & QuoteSqlLiteral(cmbxllx.Text.Trim) & "|','|'+fxllx+'|')>0 or fxllx='') " & vbCrLf
         End If
@@ -213,7 +213,7 @@ Partial Public Class FrmIcYwjs_WK
                     Select Case strYhtj
                         Case "按比率"
                             If (j1 >= m) And (j1 <= c) Then
-                                lnAddPoint = CLng(strH / 100 * j1) \ 1
+                                lnAddPoint = CLng(Fix(strH / 100 * j1))
                                 colIsPtjf = "T"
                                 valPtjf = j1
                                 Exit For
@@ -230,7 +230,7 @@ Partial Public Class FrmIcYwjs_WK
                         Case "按金额"
                             If (j1 >= m) And (j1 <= c) Then
                                 If (j1 >= j) Then
-                                    lnAddPoint = CLng(j1 / j * strH) \ 1
+                                    lnAddPoint = CLng(Fix(j1 / j * strH))
                                     colIsPtjf = "T"
                                     valPtjf = j1
                                     Exit For
@@ -241,7 +241,7 @@ Partial Public Class FrmIcYwjs_WK
                     Select Case strYhtj
                         Case "按比率"
                             If (k1 >= m) And (k1 <= c) Then
-                                lnAddPoint = CLng(strH / 100 * k1) \ 1
+                                lnAddPoint = CLng(Fix(strH / 100 * k1))
                                 colIsPtjf = "T"
                                 valPtjf = k1
                                 Exit For
@@ -258,7 +258,7 @@ Partial Public Class FrmIcYwjs_WK
                         Case "按金额"
                             If (k1 >= m) And (k1 <= c) Then
                                 If (k1 >= j) Then
-                                    lnAddPoint = CLng(k1 / j * strH) \ 1
+                                    lnAddPoint = CLng(Fix(k1 / j * strH))
                                     colIsPtjf = "T"
                                     valPtjf = k1
                                     Exit For
@@ -269,7 +269,7 @@ Partial Public Class FrmIcYwjs_WK
                     Select Case strYhtj
                         Case "按比率"
                             If (m1 >= m) And (m1 <= c) Then
-                                lnAddPoint = CLng(strH / 100 * m1) \ 1
+                                lnAddPoint = CLng(Fix(strH / 100 * m1))
                                 colIsPtjf = "T"
                                 valPtjf = m1
                                 Exit For
@@ -286,7 +286,7 @@ Partial Public Class FrmIcYwjs_WK
                         Case "按金额"
                             If (m1 >= m) And (m1 <= c) Then
                                 If (m1 >= j) Then
-                                    lnAddPoint = CLng(m1 / j * strH) \ 1
+                                    lnAddPoint = CLng(Fix(m1 / j * strH))
                                     colIsPtjf = "T"
                                     valPtjf = m1
                                     Exit For
@@ -297,7 +297,7 @@ Partial Public Class FrmIcYwjs_WK
                     Select Case strYhtj
                         Case "按比率"
                             If (yls >= m) And (yls <= c) Then
-                                lnAddPoint = CLng(strH / 100 * yls) \ 1
+                                lnAddPoint = CLng(Fix(strH / 100 * yls))
                                 colIsPtjf = "T"
                                 valPtjf = yls
                                 Exit For
@@ -314,7 +314,7 @@ Partial Public Class FrmIcYwjs_WK
                         Case "按金额"
                             If (yls >= m) And (yls <= c) Then
                                 If (yls >= j) Then
-                                    lnAddPoint = CLng(yls / j * strH) \ 1
+                                    lnAddPoint = CLng(Fix(yls / j * strH))
                                     colIsPtjf = "T"
                                     valPtjf = yls
                                     Exit For
@@ -419,12 +419,12 @@ Partial Public Class FrmIcYwjs_WK
                         '记录消费流水
                         strsql = "  insert into tb_card_itemdetail_flow(fpackno,fpackname,fdjh,fmcardno,fopername,fitemtype,fitemno,fitemname,fprice,fqty,fcmpno,fconsumetype,fczy,flimittype," _
                                     & "Fvalidlimit,Flimitdate,fvaliddays,fremark,fxmid,fkjtc)" & vbCrLf
-                        strsql = strsql & "values('" & DgvCardPack.Rows(i1).Cells("Colpackno").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("ColTcmc").Value.ToString.Trim & "','"
+                        strsql = strsql & "values('" & DgvCardPack.Rows(i1).Cells("Colpackno").Value.ToString.Trim & "','" & QuoteSqlLiteral(DgvCardPack.Rows(i1).Cells("ColTcmc").Value.ToString.Trim) & "','"
                         strsql = strsql & QuoteSqlLiteral(txtJsdjh.Text.Trim) & "','" & QuoteSqlLiteral(CardNum) & "','维修保养','" & DgvCardPack.Rows(i1).Cells("ColXmlb").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("Colitemno").Value.ToString.Trim & "','"
                         If Not PIcCarMemberGSUSE = "T" Then
-                            strsql = strsql & DgvCardPack.Rows(i1).Cells("Colxmmc").Value.ToString.Trim & "',1,(-1)*" & CDbl(DgvCardPack.Rows(i1).Cells("Colbcsysl").Value.ToString.Trim).ToString & ",'"
+                            strsql = strsql & QuoteSqlLiteral(DgvCardPack.Rows(i1).Cells("Colxmmc").Value.ToString.Trim) & "',1,(-1)*" & CDbl(DgvCardPack.Rows(i1).Cells("Colbcsysl").Value.ToString.Trim).ToString & ",'"
                         Else
-                            strsql = strsql & DgvCardPack.Rows(i1).Cells("Colxmmc").Value.ToString.Trim & "',1,(-1)*" & DgvCardPack.Rows(i1).Cells("Colxmsl").Value.ToString.Trim & ",'"
+                            strsql = strsql & QuoteSqlLiteral(DgvCardPack.Rows(i1).Cells("Colxmmc").Value.ToString.Trim) & "',1,(-1)*" & DgvCardPack.Rows(i1).Cells("Colxmsl").Value.ToString.Trim & ",'"
                         End If
 
                         strsql = strsql & gPara.gstrSSTCODE.Trim & "','兑换','" & gPara.gstrUserName.Trim & "','" & DgvCardPack.Rows(i1).Cells("collimittype").Value.ToString.Trim & "','"
@@ -456,12 +456,12 @@ Partial Public Class FrmIcYwjs_WK
                         ' 记录消费流水
                         strsql = "  insert into tb_card_itemdetail_flow(fpackno,fpackname,fdjh,fmcardno,fopername,fitemtype,fitemno,fitemname,fprice,fqty,fcmpno,fconsumetype,fczy,flimittype," _
                                     & "Fvalidlimit,Flimitdate,fvaliddays,fremark,fxmid,fkjtc)" & vbCrLf
-                        strsql = strsql & "values('" & DgvCardPack.Rows(i1).Cells("Colpackno").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("ColTcmc").Value.ToString.Trim & "','"
+                        strsql = strsql & "values('" & DgvCardPack.Rows(i1).Cells("Colpackno").Value.ToString.Trim & "','" & QuoteSqlLiteral(DgvCardPack.Rows(i1).Cells("ColTcmc").Value.ToString.Trim) & "','"
                         strsql = strsql & QuoteSqlLiteral(txtJsdjh.Text.Trim) & "','" & QuoteSqlLiteral(CardNum) & "','维修保养','" & DgvCardPack.Rows(i1).Cells("ColXmlb").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("Colitemno").Value.ToString.Trim & "','"
                         If Not PIcCarMemberDJUSE = "T" Then
-                            strsql = strsql & DgvCardPack.Rows(i1).Cells("Colxmmc").Value.ToString.Trim & "',1,(-1)*" & CDbl(DgvCardPack.Rows(i1).Cells("Colbcsysl").Value.ToString.Trim).ToString & ",'"
+                            strsql = strsql & QuoteSqlLiteral(DgvCardPack.Rows(i1).Cells("Colxmmc").Value.ToString.Trim) & "',1,(-1)*" & CDbl(DgvCardPack.Rows(i1).Cells("Colbcsysl").Value.ToString.Trim).ToString & ",'"
                         Else
-                            strsql = strsql & DgvCardPack.Rows(i1).Cells("Colxmmc").Value.ToString.Trim & "',1,(-1)*" & DgvCardPack.Rows(i1).Cells("Colxmsl").Value.ToString.Trim & ",'"
+                            strsql = strsql & QuoteSqlLiteral(DgvCardPack.Rows(i1).Cells("Colxmmc").Value.ToString.Trim) & "',1,(-1)*" & DgvCardPack.Rows(i1).Cells("Colxmsl").Value.ToString.Trim & ",'"
                         End If
 
                         strsql = strsql & gPara.gstrSSTCODE.Trim & "','兑换','" & gPara.gstrUserName.Trim & "','" & DgvCardPack.Rows(i1).Cells("collimittype").Value.ToString.Trim & "','"
@@ -488,9 +488,9 @@ Partial Public Class FrmIcYwjs_WK
                         ''记录消费流水
                         strsql = "  insert into tb_card_itemdetail_flow(fpackno,fpackname,fdjh,fmcardno,fopername,fitemtype,fitemno,fitemname,fprice,fqty,fcmpno,fconsumetype,fczy,flimittype," _
                                     & "Fvalidlimit,Flimitdate,fvaliddays,fremark,fxmid,fkjtc)"
-                        strsql = strsql & "values('" & DgvCardPack.Rows(i1).Cells("Colpackno").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("ColTcmc").Value.ToString.Trim & "','"
+                        strsql = strsql & "values('" & DgvCardPack.Rows(i1).Cells("Colpackno").Value.ToString.Trim & "','" & QuoteSqlLiteral(DgvCardPack.Rows(i1).Cells("ColTcmc").Value.ToString.Trim) & "','"
                         strsql = strsql & QuoteSqlLiteral(txtJsdjh.Text.Trim) & "','" & QuoteSqlLiteral(CardNum) & "','维修保养','" & DgvCardPack.Rows(i1).Cells("ColXmlb").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("Colitemno").Value.ToString.Trim & "','"
-                        strsql = strsql & DgvCardPack.Rows(i1).Cells("Colxmmc").Value.ToString.Trim & "',1,(-1)*" & CDbl(DgvCardPack.Rows(i1).Cells("Colbcsysl").Value.ToString.Trim).ToString & ",'"
+                        strsql = strsql & QuoteSqlLiteral(DgvCardPack.Rows(i1).Cells("Colxmmc").Value.ToString.Trim) & "',1,(-1)*" & CDbl(DgvCardPack.Rows(i1).Cells("Colbcsysl").Value.ToString.Trim).ToString & ",'"
                         strsql = strsql & gPara.gstrSSTCODE.Trim & "','消费','" & gPara.gstrUserName.Trim & "','" & DgvCardPack.Rows(i1).Cells("collimittype").Value.ToString.Trim & "','"
                         strsql = strsql & DgvCardPack.Rows(i1).Cells("Colvalidlimit").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("colYxq").Value.ToString.Trim & "',"
                         strsql = strsql & DgvCardPack.Rows(i1).Cells("Colvaliddays").Value.ToString.Trim & ",'单据结算,储值消费:" & QuoteSqlLiteral(DgvCardPack.Rows(i1).Cells("Colbcsysl").Value.ToString.Trim) & IIf(Pstr_CarMemberYkdc = "T", "【" & QuoteSqlLiteral(txtXkpzh.Text.Trim) & "】", "") & "',"
@@ -511,9 +511,9 @@ Partial Public Class FrmIcYwjs_WK
                         ''记录消费流水
                         strsql = "  insert into tb_card_itemdetail_flow(fpackno,fpackname,fdjh,fmcardno,fopername,fitemtype,fitemno,fitemname,fprice,fqty,fcmpno,fconsumetype,fczy,flimittype," _
                                         & "Fvalidlimit,Flimitdate,fvaliddays,fremark,fxmid,fkjtc)" & vbCrLf
-                        strsql = strsql & "values('" & DgvCardPack.Rows(i1).Cells("Colpackno").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("ColTcmc").Value.ToString.Trim & "','"
+                        strsql = strsql & "values('" & DgvCardPack.Rows(i1).Cells("Colpackno").Value.ToString.Trim & "','" & QuoteSqlLiteral(DgvCardPack.Rows(i1).Cells("ColTcmc").Value.ToString.Trim) & "','"
                         strsql = strsql & QuoteSqlLiteral(txtJsdjh.Text.Trim) & "','" & QuoteSqlLiteral(CardNum) & "','维修保养','" & DgvCardPack.Rows(i1).Cells("ColXmlb").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("Colitemno").Value.ToString.Trim & "','"
-                        strsql = strsql & DgvCardPack.Rows(i1).Cells("Colxmmc").Value.ToString.Trim & "',1,(-1)*" & CDbl(DgvCardPack.Rows(i1).Cells("Colbcsysl").Value.ToString.Trim).ToString & ",'"
+                        strsql = strsql & QuoteSqlLiteral(DgvCardPack.Rows(i1).Cells("Colxmmc").Value.ToString.Trim) & "',1,(-1)*" & CDbl(DgvCardPack.Rows(i1).Cells("Colbcsysl").Value.ToString.Trim).ToString & ",'"
                         strsql = strsql & gPara.gstrSSTCODE.Trim & "','兑换','" & gPara.gstrUserName.Trim & "','" & DgvCardPack.Rows(i1).Cells("collimittype").Value.ToString.Trim & "','"
                         strsql = strsql & DgvCardPack.Rows(i1).Cells("Colvalidlimit").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("colYxq").Value.ToString.Trim & "',"
                         strsql = strsql & DgvCardPack.Rows(i1).Cells("Colvaliddays").Value.ToString.Trim & ",'单据结算,积分券消费,实抵扣金额:" & (CDbl(DgvCardPack.Rows(i1).Cells("Colbcsysl").Value.ToString.Trim) * CDbl(DgvCardPack.Rows(i1).Cells("Colxmdj").Value.ToString.Trim)).ToString.Trim & IIf(Pstr_CarMemberYkdc = "T", "【" & QuoteSqlLiteral(txtXkpzh.Text.Trim) & "】", "") & "',"
@@ -534,9 +534,9 @@ Partial Public Class FrmIcYwjs_WK
                         ''记录消费流水
                         strsql = "  insert into tb_card_itemdetail_flow(fpackno,fpackname,fdjh,fmcardno,fopername,fitemtype,fitemno,fitemname,fprice,fqty,fcmpno,fconsumetype,fczy,flimittype," _
                                     & "Fvalidlimit,Flimitdate,fvaliddays,fremark,fxmid,fkjtc)"
-                        strsql = strsql & "values('" & DgvCardPack.Rows(i1).Cells("Colpackno").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("ColTcmc").Value.ToString.Trim & "','"
+                        strsql = strsql & "values('" & DgvCardPack.Rows(i1).Cells("Colpackno").Value.ToString.Trim & "','" & QuoteSqlLiteral(DgvCardPack.Rows(i1).Cells("ColTcmc").Value.ToString.Trim) & "','"
                         strsql = strsql & QuoteSqlLiteral(txtJsdjh.Text.Trim) & "','" & QuoteSqlLiteral(CardNum) & "','维修保养','" & DgvCardPack.Rows(i1).Cells("ColXmlb").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("Colitemno").Value.ToString.Trim & "','"
-                        strsql = strsql & DgvCardPack.Rows(i1).Cells("Colxmmc").Value.ToString.Trim & "',0,(-1)*" & CDbl(DgvCardPack.Rows(i1).Cells("Colbcsysl").Value.ToString.Trim).ToString & ",'"
+                        strsql = strsql & QuoteSqlLiteral(DgvCardPack.Rows(i1).Cells("Colxmmc").Value.ToString.Trim) & "',0,(-1)*" & CDbl(DgvCardPack.Rows(i1).Cells("Colbcsysl").Value.ToString.Trim).ToString & ",'"
                         strsql = strsql & gPara.gstrSSTCODE.Trim & "','套餐项目领取','" & gPara.gstrUserName.Trim & "','" & DgvCardPack.Rows(i1).Cells("collimittype").Value.ToString.Trim & "','"
                         strsql = strsql & DgvCardPack.Rows(i1).Cells("Colvalidlimit").Value.ToString.Trim & "','" & DgvCardPack.Rows(i1).Cells("colYxq").Value.ToString.Trim & "',"
                         strsql = strsql & DgvCardPack.Rows(i1).Cells("Colvaliddays").Value.ToString.Trim & ",'单据结算,套餐项目领取:" & QuoteSqlLiteral(DgvCardPack.Rows(i1).Cells("Colbcsysl").Value.ToString.Trim) & IIf(Pstr_CarMemberYkdc = "T", "【" & QuoteSqlLiteral(txtXkpzh.Text.Trim) & "】", "") & "',"
