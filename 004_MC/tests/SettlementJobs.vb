@@ -61,6 +61,15 @@ Public Class SettlementJobs
     End Sub
 
     <Fact>
+    Public Sub ASettlementAddsOnlyTheWholePointsItEarns()
+        Dim frm As FrmIcYwjs = CardOrder()
+        Spend(frm, "代金券", 20)
+        Assert.Equal("166.00", C(frm, "Ed_bcyszk").Text)
+        Assert.Contains("当前会员结算成功!", Answered(DialogResult.Yes, Sub() Press(frm, "BtnJS_Click")))
+        Assert.Equal("1016|16", Scalar("select cast(cast(a.fpoint as int) as varchar)+'|'+cast(cast(b.icsjjf as int) as varchar) from tb_card_member a join tb_icjsxx b on b.ickh=a.fmcardno where a.fmcardno='15000000001'"))
+    End Sub
+
+    <Fact>
     Public Sub UndoingASettlementGivesBackTheVoucherAndThePointsSpentAndTakesBackThePointsEarned()
         Dim pay As FrmIcYwjs = CardOrder()
         Spend(pay, "工时券", 50)
