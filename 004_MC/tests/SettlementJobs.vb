@@ -70,6 +70,17 @@ Public Class SettlementJobs
     End Sub
 
     <Fact>
+    Public Sub WithTheRateOnTheWholeLabourTheDiscountStoredIsTheOneTakenOffTheBill()
+        PIcCarMemberGSZK = "T"
+        Dim frm As FrmIcYwjs = CardOrder()
+        Type(frm, "txtGsyh", "10")
+        C(frm, "txtRemark").Text = "老客户"
+        Assert.Equal("62.00|114.00|176.00|24.00", C(frm, "ED_GSF").Text & "|" & C(frm, "ED_XLPJJE").Text & "|" & C(frm, "Ed_bcyszk").Text & "|" & C(frm, "ED_YHJE").Text)
+        Assert.Contains("当前会员结算成功!", Answered(DialogResult.Yes, Sub() Press(frm, "BtnJS_Click")))
+        Assert.Equal("176.00|24.00", Scalar("select cast(fzje as varchar)+'|'+cast(fyhje as varchar) from tb_jszxx where fwtsh='W2026001'"))
+    End Sub
+
+    <Fact>
     Public Sub UndoingASettlementGivesBackTheVoucherAndThePointsSpentAndTakesBackThePointsEarned()
         Dim pay As FrmIcYwjs = CardOrder()
         Spend(pay, "工时券", 50)
