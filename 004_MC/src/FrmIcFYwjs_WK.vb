@@ -404,11 +404,12 @@ Public Class FrmIcFYwjs_WK
     Private Sub txtXkpzh_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtXkpzh.Validating
         If txtXkpzh.ReadOnly = True Then Return
         If txtXkpzh.Text.Trim() <> "" Then
-            get_cardInfo(txtXkpzh.Text.Trim(), "PZH", "XK")
+            Dim blnCardOk As Boolean = get_cardInfo(txtXkpzh.Text.Trim(), "PZH", "XK")
             If Me.strSuccFlag = "F" Then
                 txtXkpzh.Text = ""
                 Return
             End If
+            If Not blnCardOk Then Return
             txtRemark.ReadOnly = False
             BtnJS.Enabled = True
             BtnXkCancel.Enabled = True
@@ -701,7 +702,7 @@ Public Class FrmIcFYwjs_WK
                     txtXkDph.Text = dsXkXx.Tables(0).Rows(0)("fdph").ToString.Trim
                     txtXkpzh.Text = dsXkXx.Tables(0).Rows(0)("fpzh").ToString.Trim
                     txtXkcllx.Text = dsXkXx.Tables(0).Rows(0)("fcllx").ToString.Trim
-                    TxtXklzrq.Text = Format(dsXkXx.Tables(0).Rows(0)("flzrq").ToString(), "yyyy-MM-dd")
+                    TxtXklzrq.Text = Format(dsXkXx.Tables(0).Rows(0)("flzrq"), "yyyy-MM-dd")
 
                     txtXklxr.Text = dsXkXx.Tables(0).Rows(0)("flxr").ToString.Trim
                     txtxkmobile.Text = dsXkXx.Tables(0).Rows(0)("fmobile").ToString.Trim
@@ -724,8 +725,10 @@ Public Class FrmIcFYwjs_WK
             ds = GetDataset(strSql)
             If ds.Tables(0).Rows.Count = 0 Then
                 MsgBox("委托工单【" & txtWtsh.Text.Trim & "】不存在", vbOKOnly + vbExclamation, "系统提示")
-            Else
+            ElseIf ds.Tables(0).Rows(0)("ffjsbz").ToString.Trim = "T" Then
                 MsgBox("委托工单【" & txtWtsh.Text.Trim & "】已被撤销结算", vbOKOnly + vbExclamation, "系统提示")
+            Else
+                MsgBox("委托工单【" & txtWtsh.Text.Trim & "】未找到对应的会员卡信息", vbOKOnly + vbExclamation, "系统提示")
             End If
             txtWtsh.Text = ""
             InitValue()
