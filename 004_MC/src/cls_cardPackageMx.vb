@@ -7,8 +7,8 @@ Public Class cls_cardPackageMx
     Public Property strXfjzrq As String = ""
     Public Property strYxqxz As String = ""
     Public Property strBzsm As String = ""
-    Public Property intDj As Integer
-    Public Property intXmsl As Integer
+    Public Property intDj As Double
+    Public Property intXmsl As Double
     Public Property intYhbl As Integer
     Public Property intYhje As Integer
     Public Property intZhje As Integer
