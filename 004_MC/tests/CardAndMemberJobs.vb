@@ -130,6 +130,15 @@ Public Class CardAndMemberJobs
     End Sub
 
     <Fact>
+    Public Sub MemberDetailDoesNotSaveAMalformedMobileNumber()
+        Dim frm As Form = Opened(New FrmIcDetail("13000000002", "EDIT"))
+        C(frm, "cmbClxz").Text = "私家车"
+        C(frm, "Txtmobile").Text = "1390000132"
+        Assert.Contains("手机号码格式不对!", Answered(DialogResult.OK, Sub() Press(frm, "BtnOk_Click")))
+        Assert.Equal("13900001302", Scalar("select fmobile from tb_card_member where fmcardno='13000000002'"))
+    End Sub
+
+    <Fact>
     Public Sub ANewCustomerCarIsSavedWithItsCustomer()
         Dim frm As Form = Opened(New FrmInsureNewKH_Jl("苏A13009", "", ""))
         C(frm, "cmb_clxz").Text = "私家车"
