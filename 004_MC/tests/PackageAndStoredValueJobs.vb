@@ -120,6 +120,18 @@ Public Class PackageAndStoredValueJobs
     End Sub
 
     <Fact>
+    Public Sub TickingAndUntickingAPackageItemOpensAndLocksItsQuantity()
+        Dim frm As FrmIcMemberTclq = Opened(New FrmIcMemberTclq)
+        C(frm, "TxtIckh").Text = "14000000001"
+        Assert.Equal("", Pressed(frm, "TxtIckh_Validating"))
+        Dim grid As DataGridView = C(frm, "DgvLp")
+        Press(frm, "DgvLp_CellClick", New DataGridViewCellEventArgs(0, 0))
+        Assert.Equal("√|False", grid.Rows(0).Cells("ColXz1").Value.ToString & "|" & grid.Rows(0).Cells("ColDhsl1").ReadOnly)
+        Press(frm, "DgvLp_CellClick", New DataGridViewCellEventArgs(0, 0))
+        Assert.Equal("|0.00|True", grid.Rows(0).Cells("ColXz1").Value.ToString & "|" & grid.Rows(0).Cells("ColDhsl1").Value.ToString & "|" & grid.Rows(0).Cells("ColDhsl1").ReadOnly)
+    End Sub
+
+    <Fact>
     Public Sub PointsAreExchangedForVouchersByTheRuleButNotMoreThanTheCardHas()
         Dim frm As FrmIcMemberJlkf = Opened(New FrmIcMemberJlkf)
         C(frm, "TxtIckh").Text = "14000000001"
