@@ -75,8 +75,8 @@ Public Class frmIChycz
         Next
 
         strSql = " select fopername from tb_card_operation with(nolock) where fcmpno='" & gPara.gstrSSTCODE.Trim & "' and fopername='会员储值' " & vbCrLf
-        strSql &= " and charindex('" + gPara.gstrUserName.Trim + "'," & vbCrLf
-        strSql &= " case when fsuitablePerson='' then '" & strUserName & "' else fsuitablePerson end )>0 order by fno " & vbCrLf
+        strSql &= " and charindex('|" + gPara.gstrUserName.Trim + "|'," & vbCrLf
+        strSql &= " '|' + case when fsuitablePerson='' then '" & strUserName & "' else fsuitablePerson end + '|' )>0 order by fno " & vbCrLf
         dstmp = GetDataset(strSql)
         If dstmp.Tables(0).Rows.Count = 0 Then
             MsgBox("您没有储值登记的权限,请联系管理人员!", 48 + 0, "系统提示")
@@ -263,6 +263,7 @@ Public Class frmIChycz
         FunExcuteSQL(strSql)
 
         subEndTransaction()
+        BtnWrite.Enabled = False
 
         '1.卡改写 (the cash after this deposit, in cents as the other card writes keep it)
         strWriteMoney = CStr(CDbl(TxtJe2.Text) * 100)
@@ -279,11 +280,13 @@ Public Class frmIChycz
                 Exit Sub
             ElseIf m1_getCarNo() = "-1" Then
                 MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", 16 + 0, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             Else
                 dev_beep(10)
                 If Not rf_WriteText(50, strWriteMoney) Then
                     MsgBox("IC卡储值金额写入失败!", 16 + 0, "系统提示")
+                    rf_closeDevice()
                     Exit Sub
                 End If
             End If
@@ -452,6 +455,7 @@ Public Class frmIChycz
 
             If m1_getCarNo() = "-1" Then
                 MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", 16 + 0, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
 
@@ -459,6 +463,7 @@ Public Class frmIChycz
 
             If strCardno = "-1" Or strCardno.Trim.Length < 11 Then
                 MsgBox("读取[IC卡]卡号失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", 16 + 0, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             Else
                 strCardno = strCardno.Substring(0, 11).Trim
