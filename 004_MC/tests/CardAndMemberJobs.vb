@@ -139,6 +139,25 @@ Public Class CardAndMemberJobs
     End Sub
 
     <Fact>
+    Public Sub AMembersCarIsFilledFromALocalPlate()
+        Dim cars As Form = Opened(New frmIcMember_Car("13000000002"))
+        C(cars, "txtpzh").Text = "苏A13001"
+        Press(cars, "txtpzh_Validating")
+        Assert.Equal("LSV13000000000001|帕萨特|张一|13900001301", C(cars, "txtDph").Text & "|" & C(cars, "cmbCllx").Text & "|" & C(cars, "txtlxr").Text & "|" & C(cars, "txtMobile").Text)
+    End Sub
+
+    <Fact>
+    Public Sub RevokingAMembersCarLeavesTheSameLinkAtAnotherStation()
+        subExcuteSQL("delete from tb_card_car where fcmpno='10002'; insert into tb_card_car(fmcardno,fdph,fpzh,fcmpno) select '13000000002','LSV13000000000022','苏A13022','10001' union all " & _
+                     "select '13000000002','LSV13000000000022','苏A13022','10002'")
+        Dim cars As Form = Opened(New frmIcMember_Car("13000000002"))
+        CType(C(cars, "dgvCl"), DataGridView).Rows(0).Selected = True
+        Answered(DialogResult.Yes, Sub() Press(cars, "btnCancel_Click"))
+        Assert.Equal("10002", Scalar("select fcmpno from tb_card_car where fmcardno='13000000002'"))
+        subExcuteSQL("delete from tb_card_car where fcmpno='10002'")
+    End Sub
+
+    <Fact>
     Public Sub ANewCustomerCarIsSavedWithItsCustomer()
         Dim frm As Form = Opened(New FrmInsureNewKH_Jl("苏A13009", "", ""))
         C(frm, "cmb_clxz").Text = "私家车"
