@@ -161,6 +161,14 @@ Public Class PackageAndStoredValueJobs
     End Sub
 
     <Fact>
+    Public Sub TheExchangeListLeavesOutTheItemsOfAClassWhoseNumberHoldsTheCardsClass()
+        subExcuteSQL("insert into tb_card_exchangeitem(fitem,fpydm,fcmpno,ftype,fvalidlimit,fprice,fpercent,flimitdate,flimitbegin,fclsno,fmaxby,fxllx,fsuitableperson,finventory) values('十号卡打蜡','SHDL','10001','积分','F',30,100,'2026-01-01','2026-01-01','10','','','',5)")
+        Dim frm As FrmLookExchangItem = Opened(New FrmLookExchangItem("郑十四", "", 1, ""))
+        Dim grid As DataGridView = C(frm, "dgvExchangeItem")
+        Assert.Equal("洗车一次|冬季检测", String.Join("|", grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("ColExchangeItem").Value.ToString.Trim).ToArray))
+    End Sub
+
+    <Fact>
     Public Sub StoredValueBillsAreListedAndShowTheirItems()
         Dim frm As FrmIcMemberczdjCheck = Opened(New FrmIcMemberczdjCheck)
         C(frm, "txtXsdh").Text = "14000000001"
