@@ -54,6 +54,39 @@ Public Class CardAndMemberJobs
         Assert.Equal("LGBH12E01AY100001|张伟|13800001111", C(cars, "txtDph").Text & "|" & C(cars, "txtlxr").Text & "|" & C(cars, "txtMobile").Text)
     End Sub
 
+    ''' <summary>
+    ''' In the Crs car look-up a search that fails (the Crs DMS refuses the login) leaves the listed
+    ''' cars, and a double-click still picks the listed car.
+    ''' </summary>
+    <Fact>
+    Public Sub TheCrsCarLookUpPicksAListedCarAfterAFailedSearch()
+        subExcuteSQL("delete from tb_ywcs where fcsmc like 'Crs%'; insert into tb_ywcs(fcstype,fcsmc,fcsvalue,fsm) select 'CLUB','Crs用户名','dms','' union all " & _
+                     "select 'CLUB','Crs密码','Dms2026','' union all select 'CLUB','Crs服务器地址','127.0.0.1','' union all select 'CLUB','Crs数据库名称','CrsDMS',''")
+        Dim frm As frmLookCl_Crs = Opened(New frmLookCl_Crs("沪A12345", "T", "T", ""))
+        Dim grid As DataGridView = C(frm, "dgv_CL")
+        Assert.Equal(1, grid.Rows.Count)
+        subExcuteSQL("update tb_ywcs set fcsvalue='Dms0000' where fcsmc='Crs密码'")
+        Answered(DialogResult.Cancel, Sub() Press(frm, "btn_query_Click"))
+        grid.Rows(0).Selected = True
+        Press(frm, "dgv_CL_CellDoubleClick", New DataGridViewCellEventArgs(0, 0))
+        Assert.Equal("沪A12345|LGBH12E01AY100001", PWTSH & "|" & CType(C(frm, "dt_Cl_Sel"), DataTable).Rows(0)("fdph").ToString)
+    End Sub
+
+    ''' <summary>
+    ''' The car look-up closed by its window with the not-on-file box ticked answers NEW, though the
+    ''' grid selected its first car.
+    ''' </summary>
+    <Fact>
+    Public Sub TheCrsCarLookUpClosedWithNotOnFileTickedAnswersNew()
+        subExcuteSQL("delete from tb_ywcs where fcsmc like 'Crs%'; insert into tb_ywcs(fcstype,fcsmc,fcsvalue,fsm) select 'CLUB','Crs用户名','dms','' union all " & _
+                     "select 'CLUB','Crs密码','Dms2026','' union all select 'CLUB','Crs服务器地址','127.0.0.1','' union all select 'CLUB','Crs数据库名称','CrsDMS',''")
+        Dim frm As frmLookCl_Crs = Opened(New frmLookCl_Crs("沪A12345", "T", "T", ""))
+        CType(C(frm, "dgv_CL"), DataGridView).Rows(0).Selected = True
+        C(frm, "chkClbz").Checked = True
+        Press(frm, "frmLookCl_FormClosed", New FormClosedEventArgs(CloseReason.UserClosing))
+        Assert.Equal("NEW", PWTSH)
+    End Sub
+
     <Fact>
     Public Sub ACardReportedLostIsRefusedUntilUnlocked()
         Dim gs As Form = Opened(New FrmIcOperateGS)
