@@ -86,8 +86,10 @@ Partial Public Class FrmIcDepositRegister_Handle              '普通卡，钱�
             TxtPzh.Text = QuanJiaoConvert(Me.TxtPzh.Text.Trim)
             strSql = "select fdph,ffdjh,fcllx,convert(char(10),flzrq,120) as flzrq,fkhmc,flxr,flxdz,flxdh,fdhqh,fmobile,fyb " & vbCrLf
             ' The plate is matched with LIKE '%...%', so a partial plate can match several
-            ' vehicles. Several matches open the picker below.
+            ' vehicles. Several matches open the picker below. When the exact plate exists, only
+            ' that plate is returned.
             strSql &= "from " & gPara.gstrSvwName.Trim & ".dbo.tb_cl with(nolock) where fpzh like '%" & Me.TxtPzh.Text.ToString.Trim.Replace("'", "''") & "%'"
+            strSql &= " and (fpzh='" & Me.TxtPzh.Text.ToString.Trim.Replace("'", "''") & "' or not exists(select 1 from " & gPara.gstrSvwName.Trim & ".dbo.tb_cl with(nolock) where fpzh='" & Me.TxtPzh.Text.ToString.Trim.Replace("'", "''") & "'))"
             Dim dtset As DataSet = DBUtility.DbHelperSQL.Query(strSql)
             ' Only an exact single match fills the fields directly.
             If dtset.Tables(0).Rows.Count = 1 Then
@@ -111,6 +113,8 @@ Partial Public Class FrmIcDepositRegister_Handle              '普通卡，钱�
                     MsgBox("系统中不存在牌照号为[" & Me.TxtPzh.Text.ToString.Trim & "]的车辆!", MsgBoxStyle.Exclamation, "系统提示")
                     Me.TxtPzh.Focus()
                     Me.TxtPzh.Text = ""
+                    TxtDph.Text = "" : TxtCllx.Text = "" : TxtKhmc.Text = ""
+                    TxtLxr.Text = "" : TxtLxdh.Text = "" : Txtmobile.Text = ""
                     ' An unknown plate returns before the controls are enabled, so editing stays
                     ' locked until a plate is found.
                     Exit Sub
@@ -160,8 +164,8 @@ Partial Public Class FrmIcDepositRegister_Handle              '普通卡，钱�
                 ' returned decides the state check and the fields filled below.
                 strState = dstmp.Tables(0).Rows(0).Item("fstate").ToString.Trim
                 If strState <> "正常" Then
-                    TxtIckh.Text = ""
-                    Me.TxtIckh.Focus()
+                    TxtPzh.Text = ""
+                    Me.TxtPzh.Focus()
                     strSuccFlag = "F"
                     MsgBox("该卡" & dstmp.Tables(0).Rows(0).Item("fmcardno").ToString.Trim.Substring(PIcStart.Trim.Length) & "是:[" & strState & "]状态,请查看！", MsgBoxStyle.Critical, "系统提示")
                     Return False
@@ -506,11 +510,13 @@ Partial Public Class FrmIcDepositRegister_Handle              '普通卡，钱�
             End If
             If m1_getCarNo() = "-1" Then
                 MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
             strCardno = rf_ReadText(36)
             If strCardno = "-1" Or strCardno.Trim.Length < 11 Then
                 MsgBox("读取[IC卡]卡号失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
             strCardno = strCardno.Substring(0, 11).Trim
@@ -526,7 +532,10 @@ Partial Public Class FrmIcDepositRegister_Handle              '普通卡，钱�
                 Exit Sub
             End If
         End If
-        If Not get_cardInfo(strCardno, "ICKH") Then Exit Sub
+        If Not get_cardInfo(strCardno, "ICKH") Then
+            rf_closeDevice()
+            Exit Sub
+        End If
         ShowCardBalance()
         rf_closeDevice()
     End Sub
@@ -707,6 +716,7 @@ Partial Public Class FrmIcDepositRegister_Handle              '普通卡，钱�
             Next
             subExcuteSQL("update tb_card_member set fpoint=@p0,fgsmoney=@p1,fdjmoney=@p2,fmoney=@p3,fTotalPoint=@p4 where fmcardno=@p5 and fcmpno=@p6", dblNowPoint, dblNowGsMoney, dblNowDjMoney, dblNowMoney, dblNowTotalPoint, strIc, strCmpno)
             subEndTransaction()
+            BtnWrite.Enabled = False
         Catch ex As Exception
             MsgBox("套餐发放失败!" & ex.Message, MsgBoxStyle.Critical, "系统提示")
             Exit Sub
@@ -726,11 +736,13 @@ Partial Public Class FrmIcDepositRegister_Handle              '普通卡，钱�
         ElseIf PIcType = "F" Then
             If dev_init() = False Or m1_getCarNo() = "-1" Then
                 MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
             dev_beep(10)
             If Not (rf_WriteText(45, strWritePoint) And rf_WriteText(48, strWriteGSQ) And rf_WriteText(49, strWriteDJQ) And rf_WriteText(50, strWriteMoney)) Then
                 MsgBox("IC卡写入失败!", MsgBoxStyle.Critical, "系统提示")
+                rf_closeDevice()
                 Exit Sub
             End If
         ElseIf PIcType = "M" Then
