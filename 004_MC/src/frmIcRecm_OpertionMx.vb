@@ -35,19 +35,15 @@ Public Class frmIcRecm_OpertionMx
         Dim mydataset As DataSet
         Dim tmpsql As String = ""
         If (strFlag = "") Then
-            ' SELECT INTO fails if mytemp already exists, so any earlier copy is dropped first.
-            strSql = "select name from sysobjects where name='mytemp'"
-            mydataset = GetDataset(strSql)
-            If mydataset.Tables(0).Rows.Count > 0 Then
-                Call modPublic.ExecuteSQLCommand("drop table mytemp")
-            End If
+            ' SELECT INTO fails if #mytemp already exists, so any earlier copy is dropped first.
+            DropTable("#mytemp")
             ' Keeps, for each fdjh, the tb_card_updown row with the highest fsqdh, so the left
             ' join below adds at most one card row per operation.
-            tmpsql = "select * into mytemp from tb_card_updown where fsqdh+fdjh in (select max(fsqdh)+fdjh from tb_card_updown with(nolock) group by fdjh)"
+            tmpsql = "select * into #mytemp from tb_card_updown where fsqdh+fdjh in (select max(fsqdh)+fdjh from tb_card_updown with(nolock) group by fdjh)"
             tmpsql = tmpsql & "select a.*,isnull(b.fclshbz,'') as fclshbz,isnull(b.ffinish,'F') as ffinish,"
             tmpsql = tmpsql & " isnull(b.ftype,'') as ftype,fsqdh"
             tmpsql = tmpsql & " from Tb_card_Recm_Operation2 a with(nolock) "
-            tmpsql = tmpsql & " left join  mytemp b with(nolock) "
+            tmpsql = tmpsql & " left join  #mytemp b with(nolock) "
             ' Single quotes are doubled so the value stays inside the SQL literal.
             tmpsql = tmpsql & " on a.foperationid=b.fdjh where a.fcmpno='" & gPara.gstrSSTCODE.Trim.Replace("'", "''") & "'"
             ' A missing card row counts as unfinished, so operations with no card record still
