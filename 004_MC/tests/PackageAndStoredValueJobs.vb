@@ -81,6 +81,38 @@ Public Class PackageAndStoredValueJobs
     End Sub
 
     <Fact>
+    Public Sub ADepositWhoseCardWriteFailsIsNotSavedAgain()
+        ' The card read (a contactless one) is taken off the reader and a new card put on before
+        ' the deposit is saved, so the card write fails after the deposit is in the database.
+        Dim before As String = Environment.GetEnvironmentVariable("MC_CARD_FILE")
+        Dim card As String = IO.Path.Combine(IO.Path.GetTempPath(), "mc-card-" & Guid.NewGuid().ToString("N") & ".txt")
+        Try
+            Environment.SetEnvironmentVariable("MC_CARD_FILE", card)
+            Assert.True(dev_init())
+            Assert.NotEqual("-1", m1_getCarNo())
+            Assert.True(m1_init(True))
+            Assert.True(rf_WriteText(36, "14000000002"))
+            rf_closeDevice()
+            PIcType = "F"
+            Dim frm As FrmIcDepositRegister_CZ = Opened(New FrmIcDepositRegister_CZ)
+            Assert.Equal("", Pressed(frm, "BtnRead_Click"))
+            C(frm, "CmbYwType").Text = "会员储值"
+            C(frm, "TxtConsumeMoney").Text = "300"
+            Press(frm, "TxtConsumeMoney_Validated")
+            Environment.SetEnvironmentVariable("MC_CARD_FILE", card & ".new")
+            Dim write As ToolStripButton = C(frm, "BtnWrite")
+            Assert.Contains("IC卡积分写入失败!", Answered(DialogResult.Yes, Sub() write.PerformClick()))
+            Assert.False(write.Enabled)
+            Assert.Equal("300", Scalar("select cast(fmoney as int) from tb_card_member where fmcardno='14000000002'"))
+            Assert.Equal("1", Scalar("select count(*) from tb_card_operate where fmcardno='14000000002'"))
+        Finally
+            Environment.SetEnvironmentVariable("MC_CARD_FILE", before)
+            IO.File.Delete(card)
+            IO.File.Delete(card & ".new")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AReturnedDepositLeavesTheCardAndItsBalance()
         Dim frm As FrmIcMemberTcth = Opened(New FrmIcMemberTcth)
         C(frm, "TxtHykh").Text = "14000000001"
