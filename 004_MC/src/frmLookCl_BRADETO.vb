@@ -63,9 +63,8 @@ Public Class frmLookCl_BRADETO
             ' the same schema as the grid source.
             dt_Cl_Sel = dt_Cl.Copy
             dt_Cl_Sel.Clear()
-            ' Takes the first row whose fdph matches, with single quotes doubled for the DataTable
-            ' filter; if several rows share a chassis number, only the first is returned.
-            dt_Cl_Sel.Rows.Add(dt_Cl.Select("ISNULL(fdph,'')='" & PWTSH.Replace("'", "''") & "'")(0).ItemArray)
+            ' Takes the data row bound to the selected grid row.
+            dt_Cl_Sel.Rows.Add(DirectCast(dgv_CL.SelectedRows(0).DataBoundItem, DataRowView).Row.ItemArray)
         Else
             If strFlag = "T" And chkClbz.Checked Then
                 PWTSH = "NEW"

@@ -86,9 +86,8 @@ Public Class frmLookCl_Crs
             ' schema.
             dt_Cl_Sel = dt_Cl.Copy()
             dt_Cl_Sel.Clear()
-            ' Apostrophes are doubled so a plate containing one still forms a valid filter. With
-            ' duplicate plates, the first matching row is copied.
-            dt_Cl_Sel.Rows.Add(dt_Cl.Select("ISNULL(TRIM(fpzh),'')='" & PWTSH.Replace("'", "''") & "'")(0).ItemArray)
+            ' Takes the data row bound to the selected grid row.
+            dt_Cl_Sel.Rows.Add(DirectCast(dgv_CL.SelectedRows(0).DataBoundItem, DataRowView).Row.ItemArray)
         Else
             If strFlag = "T" And chkClbz.Checked Then
                 PWTSH = "NEW"

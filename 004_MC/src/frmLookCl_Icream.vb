@@ -4,7 +4,6 @@ Public Class frmLookCl_Icream
     Dim str_Pzh, strDph As String
     Dim strFlag As String
     Dim strVisibleFlag As String
-    Dim blnRowPicked As Boolean = False
     Public dt_Cl_Sel As DataTable
 
     Public Sub New(ByVal MyPZH As String, Optional ByVal flag As String = "F", Optional ByVal VisibleFlag As String = "T", Optional ByVal MyDPH As String = "")
@@ -111,7 +110,6 @@ Public Class frmLookCl_Icream
             dt_Cl_Sel.Clear()
             ' Takes the data row bound to the selected grid row.
             dt_Cl_Sel.Rows.Add(DirectCast(dgv_CL.SelectedRows(0).DataBoundItem, DataRowView).Row.ItemArray)
-            blnRowPicked = True
         Else
             If strFlag = "T" And chkClbz.Checked Then
                 PWTSH = "NEW"
@@ -142,7 +140,7 @@ Public Class frmLookCl_Icream
 
     Private Sub frmLookCl_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         ' A row picked by double-click already set PWTSH and dt_Cl_Sel. Leave them alone.
-        If blnRowPicked Then Exit Sub
+        If dt_Cl_Sel IsNot Nothing Then Exit Sub
         If strFlag = "T" And chkClbz.Checked Then
             PWTSH = "NEW"
         Else
