@@ -1,4 +1,4 @@
-Imports System.Data.SqlClient
+﻿Imports System.Data.SqlClient
 Imports System.Text
 Imports ZedGraph
 
@@ -140,9 +140,9 @@ Module modPublic
     End Function
 
     ''' <summary>1 when the statement ran, -1 when it failed.</summary>
-    Public Function funExcuteSQL(ByVal sql As String) As Integer
+    Public Function funExcuteSQL(ByVal sql As String, ByVal ParamArray values() As Object) As Integer
         Try
-            subExcuteSQL(sql)
+            subExcuteSQL(sql, values)
             Return 1
         Catch ex As Exception
             WriteErrorTextNew("funExcuteSQL", ex.Message & vbCrLf & sql)
@@ -150,8 +150,8 @@ Module modPublic
         End Try
     End Function
 
-    Public Function ExecuteSQLCommand(ByVal sql As String) As Boolean
-        Return funExcuteSQL(sql) > 0
+    Public Function ExecuteSQLCommand(ByVal sql As String, ByVal ParamArray values() As Object) As Boolean
+        Return funExcuteSQL(sql, values) > 0
     End Function
 
     ''' <summary>Runs the statement and shows the error when it fails.</summary>
