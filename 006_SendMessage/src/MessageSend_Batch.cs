@@ -108,6 +108,7 @@ namespace SendMessage
         private void btnCancel_Click(object sender, EventArgs e)
         {
             dgvMessage.DataSource = null;
+            dataTable.Clear();
             txtDxnr.Text = "";
         }
 
