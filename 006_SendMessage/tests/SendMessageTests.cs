@@ -187,6 +187,25 @@ if object_id('tb_cl') is null create table tb_cl (fpzh varchar(20) not null defa
             Assert.Equal("√", dt.Rows[0]["fchoice"]);
         }
 
+        [Fact]
+        public void BatchSendAfterCancelSendsNothing()
+        {
+            int before = Balance();
+            DataTable dt = Rows(new[] { "张三", "A1", "13800000001", "C1" });
+            List<string> shown = Click(() =>
+            {
+                MessageSend_Batch f = new MessageSend_Batch(dt, Conn, "工时券到期", "sms_test", 0);
+                f.Shown += (s, e) =>
+                {
+                    f.GetType().GetMethod("btnCancel_Click", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(f, new object[] { null, EventArgs.Empty });
+                    f.Controls.Find("txtDxnr", true)[0].Text = "本月保养八折";
+                };
+                return f;
+            }, "btnOk_Click");
+            Assert.Equal("没有需要发送短信的客户！", shown[shown.Count - 1]);
+            Assert.Equal(before, Balance());
+        }
+
         // A form whose handler sends one text to every number in groups of 10000.
         class OneTextForm : Form
         {
