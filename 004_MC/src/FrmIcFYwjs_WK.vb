@@ -255,7 +255,7 @@ Public Class FrmIcFYwjs_WK
                 strSql += " group by fmcardno,fcmpno " & vbCrLf
                 strSql += ") as b on a.fcmpno=b.fcmpno and a.fmcardno=b.fmcardno " & vbCrLf
                 strSql += " where a.fmcardno='" & strCardNo & "' and a.fcmpno='" & gPara.gstrSSTCODE.Trim & "' "
-
+                subExcuteSQL(strSql)
 
             End If
 
