@@ -139,6 +139,20 @@ Public Class SettlementJobs
         Assert.Equal("T|-380.00", Scalar("select max(ffjsbz)+'|'+cast(min(fzje) as varchar) from tb_jszxx where fwtsh='B26030001'"))
     End Sub
 
+    <Fact>
+    Public Sub UndoingASettlementWithoutCardGivesBackThePointsSpent()
+        Dim pay As FrmIcYwjs = CardOrder()
+        Spend(pay, "积分", 100)
+        Assert.Contains("当前会员结算成功!", Answered(DialogResult.Yes, Sub() Press(pay, "BtnJS_Click")))
+        Assert.Equal("917", Scalar("select cast(cast(fpoint as int) as varchar) from tb_card_member where fmcardno='15000000001'"))
+        Dim frm As FrmIcFYwjs_WK = Opened(New FrmIcFYwjs_WK)
+        Type(frm, "txtWtsh", "W2026001")
+        C(frm, "txtRemark").Text = "客户取消"
+        Assert.Contains("卡已经负撤销结算了!", Answered(DialogResult.Yes, Sub() Press(frm, "BtnJS_Click")))
+        Assert.Equal("1000|1000", Scalar("select cast(cast(fpoint as int) as varchar)+'|'+cast(cast(ftotalpoint as int) as varchar) from tb_card_member where fmcardno='15000000001'"))
+        Assert.Equal(1000.0, GetICMoney("15000000001", "积分"))
+    End Sub
+
     ''' <summary>In the order look-up frmLookWts_PZH: types plate 吉A88888, queries and takes the first order.</summary>
     Private Shared Sub PickByPlate(ByVal f As Form)
         C(f, "txt_pzh").Text = "吉A88888"
