@@ -6,6 +6,13 @@ Partial Public Class frmIcPackageEdit
         Dim sSql As String = ""
         Dim sSqlS As String = ""
         Dim sSqlSetDetail As String = ""
+        Dim sSqlPara As New List(Of Object)
+        Dim sSqlSetDetailPara As List(Of Object)
+        ' Each text value goes into its statement as the next parameter (@p0, @p1, ...) of the list.
+        Dim AddPara As Func(Of List(Of Object), Object, String) = Function(lst, value)
+                                                                      lst.Add(value)
+                                                                      Return "@p" & (lst.Count - 1)
+                                                                  End Function
 
         Dim _dataTemp As DataSet
         If txttcmc.Text.Trim = "" Then
@@ -41,24 +48,24 @@ Partial Public Class frmIcPackageEdit
                         sSql += "insert into tb_card_packagesetdetail (fpackno,fpackname,fitemno,fitemtype,fitemname,fprice,fqty,fbmoney," & vbCrLf
                         sSql += "fdiscrate,fdiscmoney,famoney,fcalctype,fcalcmoney,fcalcrate,fremark,fcmpno,fvalidlimit," & vbCrLf
                         sSql += "flimittype,fvaliddays,flimitdate,fopername,fxllx,fclsno,fminmoney,fmaxmoney,fjesx,fjexx,fsetno,fgwh,fpjdm,fxgbz,fIsTotalPoint) values(" & vbCrLf
-                        sSql += "'" & Txttcbh.Text.Trim.Replace("'", "''") & "','" & txttcmc.Text.Trim.Replace("'", "''") & "','" & _dataTemp.Tables(0).Rows(j)("fitemno").ToString.Trim & "'," & vbCrLf
-                        sSql += "'" & _dataTemp.Tables(0).Rows(j)("fitemtype").ToString.Trim & "','" & _dataTemp.Tables(0).Rows(j)("fitemname").ToString.Trim & "'," & vbCrLf
+                        sSql += "'" & Txttcbh.Text.Trim.Replace("'", "''") & "','" & txttcmc.Text.Trim.Replace("'", "''") & "'," & AddPara(sSqlPara, _dataTemp.Tables(0).Rows(j)("fitemno").ToString.Trim) & "," & vbCrLf
+                        sSql += AddPara(sSqlPara, _dataTemp.Tables(0).Rows(j)("fitemtype").ToString.Trim) & "," & AddPara(sSqlPara, _dataTemp.Tables(0).Rows(j)("fitemname").ToString.Trim) & "," & vbCrLf
                         sSql += _dataTemp.Tables(0).Rows(j)("fprice").ToString.Trim & ","
                         sSql += CDbl(DGViewQuery.Rows(i).Cells("colcalcrate").Value.ToString.Trim) * CDbl(_dataTemp.Tables(0).Rows(j)("fqty").ToString.Trim) & "," & vbCrLf
                         sSql += CDbl(DGViewQuery.Rows(i).Cells("colcalcrate").Value.ToString.Trim) * CDbl(_dataTemp.Tables(0).Rows(j)("fbmoney").ToString.Trim) & "," & vbCrLf
                         sSql += _dataTemp.Tables(0).Rows(j)("fdiscrate").ToString.Trim & "," & vbCrLf
                         sSql += CDbl(DGViewQuery.Rows(i).Cells("colcalcrate").Value.ToString.Trim) * CDbl(_dataTemp.Tables(0).Rows(j)("fdiscmoney").ToString.Trim) & ","
                         sSql += CDbl(DGViewQuery.Rows(i).Cells("colcalcrate").Value.ToString.Trim) * CDbl(_dataTemp.Tables(0).Rows(j)("famoney").ToString.Trim) & "," & vbCrLf
-                        sSql += "'" & DGViewQuery.Rows(i).Cells("colcalctype").Value.ToString.Trim & "'," & DGViewQuery.Rows(i).Cells("colcalcmoney").Value.ToString.Trim & "," & vbCrLf
+                        sSql += AddPara(sSqlPara, DGViewQuery.Rows(i).Cells("colcalctype").Value.ToString.Trim) & "," & DGViewQuery.Rows(i).Cells("colcalcmoney").Value.ToString.Trim & "," & vbCrLf
                         sSql += CDbl(DGViewQuery.Rows(i).Cells("colcalcrate").Value.ToString.Trim) & ",'" & DGViewQuery.Rows(i).Cells("colremark").Value.ToString.Trim.Replace("'", "''") & "'," & vbCrLf
                         sSql += "'" & gPara.gstrSSTCODE.Trim & "','" & IIf(DGViewQuery.Rows(i).Cells("colvalidlimit").Value.ToString.Trim = "是", "T", "F") & "'," & vbCrLf
-                        sSql += "'" & DGViewQuery.Rows(i).Cells("collimittype").Value.ToString.Trim & "'," & DGViewQuery.Rows(i).Cells("colvaliddays").Value.ToString.Trim & "," & vbCrLf
-                        sSql += "'" & DGViewQuery.Rows(i).Cells("collimitdate").Value.ToString.Trim & "','" & DGViewQuery.Rows(i).Cells("colopername").Value.ToString.Trim & "'," & vbCrLf
-                        sSql += "'" & DGViewQuery.Rows(i).Cells("colxllx").Value.ToString.Trim & "','" & DGViewQuery.Rows(i).Cells("colclsno").Value.ToString.Trim & "'," & vbCrLf
+                        sSql += AddPara(sSqlPara, DGViewQuery.Rows(i).Cells("collimittype").Value.ToString.Trim) & "," & DGViewQuery.Rows(i).Cells("colvaliddays").Value.ToString.Trim & "," & vbCrLf
+                        sSql += AddPara(sSqlPara, DGViewQuery.Rows(i).Cells("collimitdate").Value.ToString.Trim) & "," & AddPara(sSqlPara, DGViewQuery.Rows(i).Cells("colopername").Value.ToString.Trim) & "," & vbCrLf
+                        sSql += AddPara(sSqlPara, DGViewQuery.Rows(i).Cells("colxllx").Value.ToString.Trim) & "," & AddPara(sSqlPara, DGViewQuery.Rows(i).Cells("colclsno").Value.ToString.Trim) & "," & vbCrLf
                         sSql += DGViewQuery.Rows(i).Cells("colminmoney").Value.ToString.Trim & "," & DGViewQuery.Rows(i).Cells("colmaxmoney").Value.ToString.Trim & ","
                         sSql += DGViewQuery.Rows(i).Cells("coljesx").Value.ToString.Trim & "," & DGViewQuery.Rows(i).Cells("coljexx").Value.ToString.Trim & ","
-                        sSql += "'" & DGViewQuery.Rows(i).Cells("colitemno").Value.ToString.Trim & "','" & _dataTemp.Tables(0).Rows(j)("fgwh").ToString.Trim & "',"
-                        sSql += "'" & _dataTemp.Tables(0).Rows(j)("fpjdm").ToString & "','" & _dataTemp.Tables(0).Rows(j)("fxgbz").ToString.Trim & "','" & IIf(DGViewQuery.Rows(i).Cells("colCyjflj").Value.ToString.Trim = "是", "T", "F") & "')" & vbCrLf
+                        sSql += AddPara(sSqlPara, DGViewQuery.Rows(i).Cells("colitemno").Value.ToString.Trim) & "," & AddPara(sSqlPara, _dataTemp.Tables(0).Rows(j)("fgwh").ToString.Trim) & ","
+                        sSql += AddPara(sSqlPara, _dataTemp.Tables(0).Rows(j)("fpjdm").ToString) & "," & AddPara(sSqlPara, _dataTemp.Tables(0).Rows(j)("fxgbz").ToString.Trim) & ",'" & IIf(DGViewQuery.Rows(i).Cells("colCyjflj").Value.ToString.Trim = "是", "T", "F") & "')" & vbCrLf
                     Next
                 End If
 
@@ -66,17 +73,17 @@ Partial Public Class frmIcPackageEdit
                 sSql += "insert into tb_card_packagesetdetail(fpackno,fpackname,fitemno,fitemtype,fitemname,fprice,fqty,fbmoney," & vbCrLf
                 sSql += "fdiscrate,fdiscmoney,famoney,fcalctype,fcalcmoney,fcalcrate,fremark,fcmpno,fvalidlimit," & vbCrLf
                 sSql += "flimittype,fvaliddays,flimitdate,fopername,fxllx,fclsno,fminmoney,fmaxmoney,fjesx,fjexx,fsetno,fgwh,fpjdm,fIsTotalPoint) values(" & vbCrLf
-                sSql += "'" & Txttcbh.Text.Trim.Replace("'", "''") & "','" & txttcmc.Text.Trim.Replace("'", "''") & "','" & DGViewQuery.Rows(i).Cells("colitemno").Value.ToString.Trim & "'," & vbCrLf
-                sSql += "'" & DGViewQuery.Rows(i).Cells("colitemtype").Value.ToString.Trim & "','" & DGViewQuery.Rows(i).Cells("colitemname").Value.ToString.Trim & "'," & vbCrLf
+                sSql += "'" & Txttcbh.Text.Trim.Replace("'", "''") & "','" & txttcmc.Text.Trim.Replace("'", "''") & "'," & AddPara(sSqlPara, DGViewQuery.Rows(i).Cells("colitemno").Value.ToString.Trim) & "," & vbCrLf
+                sSql += AddPara(sSqlPara, DGViewQuery.Rows(i).Cells("colitemtype").Value.ToString.Trim) & "," & AddPara(sSqlPara, DGViewQuery.Rows(i).Cells("colitemname").Value.ToString.Trim) & "," & vbCrLf
                 sSql += DGViewQuery.Rows(i).Cells("colprice").Value.ToString.Trim & "," & DGViewQuery.Rows(i).Cells("colqty").Value.ToString.Trim & "," & vbCrLf
                 sSql += DGViewQuery.Rows(i).Cells("colbmoney").Value.ToString.Trim & "," & DGViewQuery.Rows(i).Cells("coldiscrate").Value.ToString.Trim & "," & vbCrLf
                 sSql += DGViewQuery.Rows(i).Cells("coldiscmoney").Value.ToString.Trim & "," & DGViewQuery.Rows(i).Cells("colamoney").Value.ToString.Trim & "," & vbCrLf
-                sSql += "'" & DGViewQuery.Rows(i).Cells("colcalctype").Value.ToString.Trim & "'," & DGViewQuery.Rows(i).Cells("colcalcmoney").Value.ToString.Trim & "," & vbCrLf
+                sSql += AddPara(sSqlPara, DGViewQuery.Rows(i).Cells("colcalctype").Value.ToString.Trim) & "," & DGViewQuery.Rows(i).Cells("colcalcmoney").Value.ToString.Trim & "," & vbCrLf
                 sSql += DGViewQuery.Rows(i).Cells("colcalcrate").Value.ToString.Trim & ",'" & DGViewQuery.Rows(i).Cells("colremark").Value.ToString.Trim.Replace("'", "''") & "'," & vbCrLf
                 sSql += "'" & gPara.gstrSSTCODE.Trim & "','" & IIf(DGViewQuery.Rows(i).Cells("colvalidlimit").Value.ToString.Trim = "是", "T", "F") & "'," & vbCrLf
-                sSql += "'" & DGViewQuery.Rows(i).Cells("collimittype").Value.ToString.Trim & "'," & DGViewQuery.Rows(i).Cells("colvaliddays").Value.ToString.Trim & "," & vbCrLf
-                sSql += "'" & DGViewQuery.Rows(i).Cells("collimitdate").Value.ToString.Trim & "','" & DGViewQuery.Rows(i).Cells("colopername").Value.ToString.Trim & "'," & vbCrLf
-                sSql += "'" & DGViewQuery.Rows(i).Cells("colxllx").Value.ToString.Trim & "','" & DGViewQuery.Rows(i).Cells("colclsno").Value.ToString.Trim & "'," & vbCrLf
+                sSql += AddPara(sSqlPara, DGViewQuery.Rows(i).Cells("collimittype").Value.ToString.Trim) & "," & DGViewQuery.Rows(i).Cells("colvaliddays").Value.ToString.Trim & "," & vbCrLf
+                sSql += AddPara(sSqlPara, DGViewQuery.Rows(i).Cells("collimitdate").Value.ToString.Trim) & "," & AddPara(sSqlPara, DGViewQuery.Rows(i).Cells("colopername").Value.ToString.Trim) & "," & vbCrLf
+                sSql += AddPara(sSqlPara, DGViewQuery.Rows(i).Cells("colxllx").Value.ToString.Trim) & "," & AddPara(sSqlPara, DGViewQuery.Rows(i).Cells("colclsno").Value.ToString.Trim) & "," & vbCrLf
                 sSql += DGViewQuery.Rows(i).Cells("colminmoney").Value.ToString.Trim & "," & DGViewQuery.Rows(i).Cells("colmaxmoney").Value.ToString.Trim & "," & vbCrLf
                 sSql += DGViewQuery.Rows(i).Cells("coljesx").Value.ToString.Trim & "," & DGViewQuery.Rows(i).Cells("coljexx").Value.ToString.Trim & ",'','','','" & IIf(DGViewQuery.Rows(i).Cells("colCyjflj").Value.ToString.Trim = "是", "T", "F") & "')" & vbCrLf
             End If
@@ -114,30 +121,31 @@ Partial Public Class frmIcPackageEdit
         Else
             For i = 0 To Me.DGViewQuery.RowCount - 1
 
+                sSqlSetDetailPara = New List(Of Object)
                 sSqlSetDetail = "insert into tb_card_packagedetail(fpackno,fpackname,fitemno,fitemtype,fitemname,fprice,fqty,fbmoney," & vbCrLf
                 sSqlSetDetail += "fdiscrate,fdiscmoney,famoney,fcalctype,fcalcmoney,fcalcrate,fremark,fcmpno,fvalidlimit," & vbCrLf
                 sSqlSetDetail += "flimittype,fvaliddays,flimitdate,fopername,fxllx,fclsno,fminmoney,fmaxmoney,fjesx,fjexx,fIsTotalPoint) values(" & vbCrLf
-                sSqlSetDetail += "'" & Txttcbh.Text.Trim.Replace("'", "''") & "','" & txttcmc.Text.Trim.Replace("'", "''") & "','" & DGViewQuery.Rows(i).Cells("colitemno").Value.ToString.Trim & "'," & vbCrLf
-                sSqlSetDetail += "'" & DGViewQuery.Rows(i).Cells("colitemtype").Value.ToString.Trim & "','" & DGViewQuery.Rows(i).Cells("colitemname").Value.ToString.Trim & "'," & vbCrLf
+                sSqlSetDetail += "'" & Txttcbh.Text.Trim.Replace("'", "''") & "','" & txttcmc.Text.Trim.Replace("'", "''") & "'," & AddPara(sSqlSetDetailPara, DGViewQuery.Rows(i).Cells("colitemno").Value.ToString.Trim) & "," & vbCrLf
+                sSqlSetDetail += AddPara(sSqlSetDetailPara, DGViewQuery.Rows(i).Cells("colitemtype").Value.ToString.Trim) & "," & AddPara(sSqlSetDetailPara, DGViewQuery.Rows(i).Cells("colitemname").Value.ToString.Trim) & "," & vbCrLf
                 sSqlSetDetail += DGViewQuery.Rows(i).Cells("colprice").Value.ToString.Trim & "," & DGViewQuery.Rows(i).Cells("colqty").Value.ToString.Trim & "," & vbCrLf
                 sSqlSetDetail += DGViewQuery.Rows(i).Cells("colbmoney").Value.ToString.Trim & "," & DGViewQuery.Rows(i).Cells("coldiscrate").Value.ToString.Trim & "," & vbCrLf
                 sSqlSetDetail += DGViewQuery.Rows(i).Cells("coldiscmoney").Value.ToString.Trim & "," & DGViewQuery.Rows(i).Cells("colamoney").Value.ToString.Trim & "," & vbCrLf
-                sSqlSetDetail += "'" & DGViewQuery.Rows(i).Cells("colcalctype").Value.ToString.Trim & "'," & DGViewQuery.Rows(i).Cells("colcalcmoney").Value.ToString.Trim & "," & vbCrLf
+                sSqlSetDetail += AddPara(sSqlSetDetailPara, DGViewQuery.Rows(i).Cells("colcalctype").Value.ToString.Trim) & "," & DGViewQuery.Rows(i).Cells("colcalcmoney").Value.ToString.Trim & "," & vbCrLf
                 sSqlSetDetail += DGViewQuery.Rows(i).Cells("colcalcrate").Value.ToString.Trim & ",'" & DGViewQuery.Rows(i).Cells("colremark").Value.ToString.Trim.Replace("'", "''") & "'," & vbCrLf
                 sSqlSetDetail += "'" & gPara.gstrSSTCODE.Trim & "','" & IIf(DGViewQuery.Rows(i).Cells("colvalidlimit").Value.ToString.Trim = "是", "T", "F") & "'," & vbCrLf
-                sSqlSetDetail += "'" & DGViewQuery.Rows(i).Cells("collimittype").Value.ToString.Trim & "'," & DGViewQuery.Rows(i).Cells("colvaliddays").Value.ToString.Trim & "," & vbCrLf
-                sSqlSetDetail += "'" & DGViewQuery.Rows(i).Cells("collimitdate").Value.ToString.Trim & "','" & DGViewQuery.Rows(i).Cells("colopername").Value.ToString.Trim & "'," & vbCrLf
-                sSqlSetDetail += "'" & DGViewQuery.Rows(i).Cells("colxllx").Value.ToString.Trim & "','" & DGViewQuery.Rows(i).Cells("colclsno").Value.ToString.Trim & "'," & vbCrLf
+                sSqlSetDetail += AddPara(sSqlSetDetailPara, DGViewQuery.Rows(i).Cells("collimittype").Value.ToString.Trim) & "," & DGViewQuery.Rows(i).Cells("colvaliddays").Value.ToString.Trim & "," & vbCrLf
+                sSqlSetDetail += AddPara(sSqlSetDetailPara, DGViewQuery.Rows(i).Cells("collimitdate").Value.ToString.Trim) & "," & AddPara(sSqlSetDetailPara, DGViewQuery.Rows(i).Cells("colopername").Value.ToString.Trim) & "," & vbCrLf
+                sSqlSetDetail += AddPara(sSqlSetDetailPara, DGViewQuery.Rows(i).Cells("colxllx").Value.ToString.Trim) & "," & AddPara(sSqlSetDetailPara, DGViewQuery.Rows(i).Cells("colclsno").Value.ToString.Trim) & "," & vbCrLf
                 sSqlSetDetail += DGViewQuery.Rows(i).Cells("colminmoney").Value.ToString.Trim & "," & DGViewQuery.Rows(i).Cells("colmaxmoney").Value.ToString.Trim & "," & vbCrLf
                 sSqlSetDetail += DGViewQuery.Rows(i).Cells("coljesx").Value.ToString.Trim & "," & DGViewQuery.Rows(i).Cells("coljexx").Value.ToString.Trim & ",'" & IIf(DGViewQuery.Rows(i).Cells("colCyjflj").Value.ToString.Trim = "是", "T", "F") & "')" & vbCrLf
 
-                If funExcuteSQL(sSqlSetDetail) < 0 Then
+                If funExcuteSQL(sSqlSetDetail, sSqlSetDetailPara.ToArray()) < 0 Then
                     MsgBox("保存套餐详细信息失败!", MsgBoxStyle.Critical, "系统提示")
                     WriteErrorTextNew("套餐信息定义", sSqlSetDetail.ToString.Trim)
                     Exit Sub
                 End If
             Next
-            If funExcuteSQL(sSql) < 0 Then
+            If funExcuteSQL(sSql, sSqlPara.ToArray()) < 0 Then
                 MsgBox("保存套餐项目集详细信息失败!", MsgBoxStyle.Critical, "系统提示")
                 Exit Sub
             Else
