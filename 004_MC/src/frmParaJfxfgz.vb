@@ -123,15 +123,16 @@ Public Class frmParaJfxfgz
             Exit Sub
         End If
 
-        ' A blank box counts as 0, so an empty cap or price is rejected the same way as zero. This
-        ' also guarantees SqlNumber never receives blank text.
+        ' A blank box counts as 0, so an empty cap or price is rejected the same way as zero; so is
+        ' a price that is no number, such as 1.2.3. This also guarantees SqlNumber never receives
+        ' blank text.
         If CDbl(IIf(txtBl.Text.Trim = "", 0, txtBl.Text.Trim)) = 0 Then
             MsgBox("抵扣比例不可以为0!", MsgBoxStyle.Exclamation, "系统提示")
             txtBl.Focus()
             Exit Sub
         End If
 
-        If CDbl(IIf(TxtPrice.Text.Trim = "", 0, TxtPrice.Text.Trim)) = 0 Then
+        If Not IsNumeric(TxtPrice.Text.Trim) OrElse CDbl(TxtPrice.Text.Trim) = 0 Then
             MsgBox("兑换单价不可以为0!", MsgBoxStyle.Exclamation, "系统提示")
             TxtPrice.Focus()
             Exit Sub
