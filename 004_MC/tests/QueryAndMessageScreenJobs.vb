@@ -341,6 +341,17 @@ Public Class QueryAndMessageScreenJobs
     End Sub
 
     <Fact>
+    Public Sub APointRuleWithAPriceOfTwoDecimalPointsIsRefused()
+        Dim jf As frmParaJfxfgz = Opened(New frmParaJfxfgz)
+        Press(jf, "BtnAdd_Click")
+        C(jf, "TxtItem").Text = "积分抵现"
+        C(jf, "txtBl").Text = "50"
+        C(jf, "TxtPrice").Text = "0.0.1"
+        Assert.Contains("兑换单价不可以为0!", Answered(DialogResult.OK, Sub() Press(jf, "BtnOk_Click")))
+        Assert.Equal("0", Scalar("select count(*) from tb_card_jfxf where fcmpno='10001'"))
+    End Sub
+
+    <Fact>
     Public Sub TheCouponRuleNamedInTheQuestionIsTheOneDeleted()
         subExcuteSQL("insert into tb_card_gsqxf(fcmpno,fgzmc,fbl,fhyjb) values('10001','券抵扣',30,'1'); insert into tb_card_gsqxf(fcmpno,fgzmc,fbl,fhyjb) values('10001','券全抵',100,'2')")
         Dim frm As frmParaGsqxfgz = Opened(New frmParaGsqxfgz)
