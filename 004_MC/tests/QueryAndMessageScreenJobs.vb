@@ -521,6 +521,33 @@ Public Class QueryAndMessageScreenJobs
     End Sub
 
     <Fact>
+    Public Sub APackageOfAnItemNamedWithAnApostropheIsSaved()
+        subExcuteSQL("insert into tb_card_item(fitemno,fitemname,fitemtype,fcmpno,fitempydm) values('GSQ00003','O''Brien工时','工时券','10001','OBGS')")
+        Dim frm As frmIcPackageEdit = Opened(New frmIcPackageEdit(""))
+        C(frm, "txttcmc").Text = "保养套餐"
+        C(frm, "txtxmbh").Text = "GSQ00003"
+        Press(frm, "txtxmbh_Validating")
+        C(frm, "txtdcsl").Text = "1"
+        Answered(DialogResult.Yes, Sub() Press(frm, "btnZhIn_Click"))
+        Assert.Contains("保存套餐信息成功!", Answered(DialogResult.OK, Sub() Press(frm, "BtnOk_Click")))
+        Assert.Equal("O'Brien工时|O'Brien工时", Scalar("select a.fitemname+'|'+b.fitemname from tb_card_packagedetail a join tb_card_packagesetdetail b on a.fpackno=b.fpackno where a.fcmpno='10001'"))
+    End Sub
+
+    <Fact>
+    Public Sub ASetItemWithAMemberNamedWithAnApostropheIsSaved()
+        subExcuteSQL("insert into tb_card_item(fitemno,fitemname,fitemtype,fcmpno,fitempydm,fsetbz) values('XMJ00001','保养项目集','项目集','10001','BYXMJ','T')")
+        subExcuteSQL("insert into tb_card_itemset(fsetno,fsetname,fitemno,fitemtype,fitemname,fprice,fqty,fbmoney,famoney,fcmpno) values('XMJ00001','保养项目集','GSQ00002','工时券','O''Brien工时',80,1,80,50,'10001')")
+        Dim frm As frmIcPackageEdit = Opened(New frmIcPackageEdit(""))
+        C(frm, "txttcmc").Text = "保养套餐"
+        C(frm, "txtxmbh").Text = "XMJ00001"
+        Press(frm, "txtxmbh_Validating")
+        C(frm, "txtdcsl").Text = "1"
+        Answered(DialogResult.Yes, Sub() Press(frm, "btnZhIn_Click"))
+        Assert.Contains("保存套餐信息成功!", Answered(DialogResult.OK, Sub() Press(frm, "BtnOk_Click")))
+        Assert.Equal("XMJ00001|O'Brien工时", Scalar("select fsetno+'|'+fitemname from tb_card_packagesetdetail where fcmpno='10001'"))
+    End Sub
+
+    <Fact>
     Public Sub ThePackageMenuListsThePackagesOpensTheChosenOneAndDeletesIt()
         subExcuteSQL("insert into tb_card_package(fpackno,fpackname,fuser,fcmpno) values('TC1601','保养套餐','张三','10001')")
         subExcuteSQL("insert into tb_card_packagedetail(fpackno,fpackname,fitemno,fitemtype,fitemname,fcmpno) values('TC1601','保养套餐','GSQ00001','工时券','工时券','10001')")
