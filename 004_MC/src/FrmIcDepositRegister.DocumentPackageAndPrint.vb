@@ -178,13 +178,23 @@ Partial Public Class FrmIcDepositRegister
         CmbYwType.Enabled = False
     End Sub
 
+    ' The type last taken up by the handler below; declining a change puts the combo back to it.
+    Dim intYwType As Integer = -1
+
     Private Sub CmbYwType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbYwType.SelectedIndexChanged
         Dim strQuery As String, dsOperation As DataSet
-        ' Declining leaves the selected packages and all other settings untouched.
+        ' Putting the type back after a No raises this event again, with nothing left to do.
+        If Not sender Is Nothing And CmbYwType.SelectedIndex = intYwType Then Exit Sub
+        ' Declining puts the previous type back and leaves the selected packages and all other
+        ' settings untouched.
         If DgvTcxs.RowCount > 0 And CmbYwType.Enabled = True Then
-            If MsgBox("更换业务类型将清空已经选择的套餐,是否继续?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, "系统提示") = vbNo Then Exit Sub
+            If MsgBox("更换业务类型将清空已经选择的套餐,是否继续?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, "系统提示") = vbNo Then
+                CmbYwType.SelectedIndex = intYwType
+                Exit Sub
+            End If
             DgvTcxs.DataSource = Nothing
         End If
+        intYwType = CmbYwType.SelectedIndex
         strQuery = ""
         dstmp = GetDataset("select fIsNeedDjh from tb_card_operation with(nolock) where fopername='" & CmbYwType.Text.Trim.Replace("'", "''") & "' and fcmpno='" & strCmpno & "'")
         ' If no row matches, strNeedDjh keeps the value from the previously selected type.
