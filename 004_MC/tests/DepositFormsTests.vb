@@ -100,6 +100,29 @@ Public Class DepositFormsTests
     End Sub
 
     <Fact>
+    Public Sub DecliningAnotherTypeKeepsTheTypeItsPackagesAndTheAmount()
+        Dim sql As String = "insert into tb_card_packagesetdetail(fpackno,fpackname,fitemtype,fitemname,fqty,fcalcrate,fcalctype,fminmoney,fmaxmoney,fcmpno) values('P1','保养套餐',@p0,@p0,@p1,@p2,@p3,@p4,@p5,'I001')"
+        subExcuteSQL(sql, "工时券", 50, 2, "", 0, 0)
+        subExcuteSQL(sql, "代金券", 30, 1, "范围", 100, 1000)
+        subExcuteSQL("insert into tb_card_package(fpackno,fpackname,fisvalid,fcmpno) values('P1','保养套餐','F','I001')")
+        Dim frm As Form = LoadCard(New FrmIcDepositRegister)
+        Dim kind As ComboBox = C(frm, "CmbYwType")
+        kind.SelectedItem = "回馈活动"
+        C(frm, "TxtConsumeMoney").Text = "500"
+        Answered(DialogResult.Yes, Sub() Press(frm, "TxtConsumeMoney_Validated"))
+        C(frm, "cmbPackage").SelectedIndex = 0
+        Dim lines As Integer = C(frm, "DgvTcxs").Rows.Count
+        Assert.NotEqual(0, lines)
+
+        Answered(DialogResult.No, Sub() kind.SelectedItem = "维修保养")
+
+        Assert.Equal(1, Asked)
+        Assert.Equal("回馈活动", kind.Text)
+        Assert.Equal(lines, C(frm, "DgvTcxs").Rows.Count)
+        Assert.Equal("500", C(frm, "TxtConsumeMoney").Text)
+    End Sub
+
+    <Fact>
     Public Sub AnExpiredCardIsNotTakenUpButTheNextCardIs()
         subExcuteSQL("insert into tb_card_member(fmcardno,fclsno,fstate,fvaliddate,fpzh,fcmpno) values('20000000002',1,'正常','2020-12-31','苏A20002','I001')")
         Dim frm As Form = Opened(New FrmIcDepositRegister_CZ)
