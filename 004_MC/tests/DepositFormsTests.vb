@@ -123,6 +123,41 @@ Public Class DepositFormsTests
     End Sub
 
     <Fact>
+    Public Sub APackageWhoseCardWriteFailsIsNotIssuedAgain()
+        ' The card is read from a contactless reader, then taken off and another put on before
+        ' the packages are issued, so the card write fails after they are in the database.
+        Dim sql As String = "insert into tb_card_packagesetdetail(fpackno,fpackname,fitemtype,fitemname,fqty,fcalcrate,fcalctype,fminmoney,fmaxmoney,fcmpno) values('P1','保养套餐',@p0,@p0,@p1,@p2,@p3,@p4,@p5,'I001')"
+        subExcuteSQL(sql, "工时券", 50, 2, "", 0, 0)
+        subExcuteSQL("insert into tb_card_package(fpackno,fpackname,fisvalid,fcmpno) values('P1','保养套餐','F','I001')")
+        Dim before As String = Environment.GetEnvironmentVariable("MC_CARD_FILE")
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "mc-card-" & Guid.NewGuid().ToString("N") & ".txt")
+        Try
+            Environment.SetEnvironmentVariable("MC_CARD_FILE", file)
+            Assert.True(dev_init())
+            Assert.NotEqual("-1", m1_getCarNo())
+            Assert.True(m1_init(True))
+            Assert.True(rf_WriteText(36, Card))
+            rf_closeDevice()
+            PIcType = "F"
+            Dim frm As Form = Opened(New FrmIcDepositRegister)
+            Assert.Equal("", Pressed(frm, "BtnRead_Click"))
+            C(frm, "CmbYwType").SelectedItem = "回馈活动"
+            C(frm, "TxtConsumeMoney").Text = "500"
+            Answered(DialogResult.Yes, Sub() Press(frm, "TxtConsumeMoney_Validated"))
+            C(frm, "cmbPackage").SelectedIndex = 0
+            Environment.SetEnvironmentVariable("MC_CARD_FILE", file & ".new")
+            Dim write As ToolStripButton = C(frm, "BtnWrite")
+            Assert.Contains("IC卡积分写入失败!", Answered(DialogResult.Yes, Sub() write.PerformClick()))
+            Assert.False(write.Enabled)
+            Assert.Equal("1", Scalar("select count(*) from tb_card_operate where fmcardno='" & Card & "'"))
+        Finally
+            Environment.SetEnvironmentVariable("MC_CARD_FILE", before)
+            IO.File.Delete(file)
+            IO.File.Delete(file & ".new")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AnExpiredCardIsNotTakenUpButTheNextCardIs()
         subExcuteSQL("insert into tb_card_member(fmcardno,fclsno,fstate,fvaliddate,fpzh,fcmpno) values('20000000002',1,'正常','2020-12-31','苏A20002','I001')")
         Dim frm As Form = Opened(New FrmIcDepositRegister_CZ)
