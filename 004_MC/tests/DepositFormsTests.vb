@@ -173,6 +173,16 @@ Public Class DepositFormsTests
     End Sub
 
     <Fact>
+    Public Sub AnExpiredCardIsNotTakenUpByThePackageFormEither()
+        subExcuteSQL("insert into tb_card_member(fmcardno,fclsno,fstate,fvaliddate,fpzh,fcmpno) values('20000000002',1,'正常','2020-12-31','苏A20002','I001')")
+        Dim frm As Form = Opened(New FrmIcDepositRegister)
+        Dim box As TextBox = C(frm, "TxtIckh")
+        box.Text = "20000000002"
+        Assert.Contains("]已于2020-12-31过期!", Pressed(frm, "TxtIckh_LostFocus"))
+        Assert.False(box.ReadOnly)
+    End Sub
+
+    <Fact>
     Public Sub ADepositAddsItsBonusToTheCashAndCannotTakeBackMoreThanTheCardHolds()
         Dim frm As Form = LoadCard(New FrmIcDepositRegister_CZ)
         Dim money As TextBox = C(frm, "TxtConsumeMoney")
