@@ -101,16 +101,16 @@ Partial Public Class frmCustomerCarManage_Edit
             strJtbh = cmbJtxx.Text.Trim().Split("|"c)(0).ToString.Trim
         End If
 
-        strsql = "select * from tb_cl with(nolock) where fpzh ='" & txtPzh.Text.Trim & "' or (fdph ='" & txtVin.Text.Trim & "' and fpzh<>'" & txtPzh.Text.Trim & "')"
+        strsql = "select * from tb_cl with(nolock) where fpzh =@p0 or (fdph =@p1 and fpzh<>@p0)"
 
-        _mdst = GetDataset(strsql)
-        dr = _mdst.Tables(0).Select("fpzh='" & txtPzh.Text.Trim & "' and fkhh<>'" & txtKhh.Text.Trim & "'")
+        _mdst = GetDataset(strsql, txtPzh.Text.Trim, txtVin.Text.Trim)
+        dr = _mdst.Tables(0).Select("fpzh='" & txtPzh.Text.Trim.Replace("'", "''") & "' and fkhh<>'" & txtKhh.Text.Trim.Replace("'", "''") & "'")
         If dr.Length > 0 Then
             MsgBox("牌照号[" & txtPzh.Text.Trim & "] 已经对应客户[" & dr(0)("fkhh").ToString.Trim & "]!", MsgBoxStyle.Exclamation, "系统提示")
             Exit Sub
         Else
             If Not (txtPzh.Text.Trim() = "") Then
-                dr = _mdst.Tables(0).Select("fpzh<>'" & txtPzh.Text.Trim & "' and fdph='" & txtVin.Text.Trim & "'")
+                dr = _mdst.Tables(0).Select("fpzh<>'" & txtPzh.Text.Trim.Replace("'", "''") & "' and fdph='" & txtVin.Text.Trim.Replace("'", "''") & "'")
                 If dr.Length > 0 Then
                     MsgBox("底盘号[" & txtVin.Text.Trim & "] 已经对应车辆 [" & dr(0)("fpzh").ToString.Trim & "],请核对!", MsgBoxStyle.Exclamation, "系统提示")
                     Exit Sub
@@ -140,7 +140,7 @@ Partial Public Class frmCustomerCarManage_Edit
 
             Case "CL"
 
-                dr = _mdst.Tables(0).Select("fpzh='" & txtPzh.Text.Trim() & "'")
+                dr = _mdst.Tables(0).Select("fpzh='" & txtPzh.Text.Trim().Replace("'", "''") & "'")
                 If dr.Length = 0 Then
                     MsgBox("要修改的车辆[" & txtPzh.Text.Trim() & "]不存在!", MsgBoxStyle.Exclamation, "系统提示")
                     Exit Sub
@@ -202,7 +202,7 @@ Partial Public Class frmCustomerCarManage_Edit
                     MsgBox("牌照号不能为空!", MsgBoxStyle.Exclamation, "系统提示")
                     Exit Sub
                 Else
-                    dr = _mdst.Tables(0).Select("fpzh='" & txtPzh.Text.Trim() & "'")
+                    dr = _mdst.Tables(0).Select("fpzh='" & txtPzh.Text.Trim().Replace("'", "''") & "'")
                     If dr.Length > 0 Then
                         MsgBox("要新加的车辆[" & txtPzh.Text.Trim() & "] 已经存在!", MsgBoxStyle.Exclamation, "系统提示")
                         Exit Sub
