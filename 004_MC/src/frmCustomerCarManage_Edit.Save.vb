@@ -121,17 +121,20 @@ Partial Public Class frmCustomerCarManage_Edit
         Select Case strtype
             Case "KH"
 
-                strsql = "update tb_kh set fkhmc='" & txtKhmc.Text.Trim() & "',fpydm='" & txtKhpy.Text.Trim() & "',fprovince='" & cmbProvince.Text.Trim() & "',"
-                strsql = strsql & "farea='" & cmbArea.Text.Trim() & "',fcity='" & cmbCity.Text & "',fyb='" & txtYb.Text.Trim() & "',fdz='" & txtDz.Text.Trim() & "',"
-                strsql = strsql & "flxr='" & txtLxr.Text.Trim() & "',fdhqh='" & txtDhqh.Text.Trim() & "',fdh='" & txtLxdh.Text.Trim() & "',fsfzh='" & TxtSFZH.Text & "',"
+                strsql = "update tb_kh set fkhmc=@p1,fpydm=@p2,fprovince=@p3,"
+                strsql = strsql & "farea=@p4,fcity=@p5,fyb=@p6,fdz=@p7,"
+                strsql = strsql & "flxr=@p8,fdhqh=@p9,fdh=@p10,fsfzh=@p11,"
                 strsql = strsql & vbCrLf
-                strsql = strsql & "fkhlx='" & cmbKhlx.Text.Trim() & "',flb='" & cmbKhlb.Text.Substring(0, 1).ToString.Trim & "',fsh='" & txtsh.Text & "',fzh='" & txtZh.Text & "',"
-                strsql = strsql & "fremind ='" & IIf(chkFwtx.Checked = True, "Y", "N") & "',fxsj='" & cmbxsj.Text.Trim() & "',frate=" & txtRate.Text.ToString.Trim & ","
-                strsql = strsql & "fwxfljj='" & cmbwxfljj.Text.Trim & "',fwxfljjl=" & txtwxfljjl.Text.ToString.Trim & "," & vbCrLf
-                strsql = strsql & "fjtbh='" & strJtbh.Trim & "',fjtmc='" & strJtmc.Trim & "' " & vbCrLf
-                strsql = strsql & " where fkhh='" & txtKhh.Text.Trim() & "' " & vbCrLf
+                strsql = strsql & "fkhlx=@p12,flb=@p13,fsh=@p14,fzh=@p15,"
+                strsql = strsql & "fremind ='" & IIf(chkFwtx.Checked = True, "Y", "N") & "',fxsj=@p16,frate=@p17,"
+                strsql = strsql & "fwxfljj=@p18,fwxfljjl=@p19," & vbCrLf
+                strsql = strsql & "fjtbh=@p20,fjtmc=@p21 " & vbCrLf
+                strsql = strsql & " where fkhh=@p0 " & vbCrLf
 
-                If Not ExecuteSQLCommand(strsql) Then
+                If Not ExecuteSQLCommand(strsql, txtKhh.Text.Trim(), txtKhmc.Text.Trim(), txtKhpy.Text.Trim(), cmbProvince.Text.Trim(), _
+                    cmbArea.Text.Trim(), cmbCity.Text, txtYb.Text.Trim(), txtDz.Text.Trim(), txtLxr.Text.Trim(), txtDhqh.Text.Trim(), txtLxdh.Text.Trim(), TxtSFZH.Text, _
+                    cmbKhlx.Text.Trim(), cmbKhlb.Text.Substring(0, 1).ToString.Trim, txtsh.Text, txtZh.Text, cmbxsj.Text.Trim(), txtRate.Text.ToString.Trim, _
+                    cmbwxfljj.Text.Trim, txtwxfljjl.Text.ToString.Trim, strJtbh.Trim, strJtmc.Trim) Then
                     MsgBox("编辑客户信息失败!", MsgBoxStyle.Exclamation, "系统提示")
                     Exit Sub
                 Else
