@@ -148,30 +148,37 @@ Partial Public Class frmCustomerCarManage_Edit
                     MsgBox("要修改的车辆[" & txtPzh.Text.Trim() & "]不存在!", MsgBoxStyle.Exclamation, "系统提示")
                     Exit Sub
                 Else
-                    strsql = "update tb_kh set fkhmc='" & txtKhmc.Text.Trim() & "',fpydm='" & txtKhpy.Text.Trim() & "',fprovince='" & cmbProvince.Text.Trim() & "',"
-                    strsql = strsql & "farea='" & cmbArea.Text.Trim() & "',fcity='" & cmbCity.Text & "',fyb='" & txtYb.Text.Trim() & "',fdz='" & txtDz.Text.Trim() & "',"
-                    strsql = strsql & "flxr='" & txtLxr.Text.Trim() & "',fdhqh='" & txtDhqh.Text.Trim() & "',fdh='" & txtLxdh.Text.Trim() & "',fsfzh='" & TxtSFZH.Text & "',"
+                    strsql = "update tb_kh set fkhmc=@p1,fpydm=@p2,fprovince=@p3,"
+                    strsql = strsql & "farea=@p4,fcity=@p5,fyb=@p6,fdz=@p7,"
+                    strsql = strsql & "flxr=@p8,fdhqh=@p9,fdh=@p10,fsfzh=@p11,"
                     strsql = strsql & vbCrLf
-                    strsql = strsql & "fkhlx='" & cmbKhlx.Text.Trim() & "',flb='" & cmbKhlb.Text.Substring(0, 1).ToString.Trim & "',fsh='" & txtsh.Text & "',fzh='" & txtZh.Text & "',"
-                    strsql = strsql & "fremind ='" & IIf(chkFwtx.Checked = True, "Y", "N") & "',fxsj='" & cmbxsj.Text.Trim() & "',frate=" & txtRate.Text.ToString.Trim & ","
-                    strsql = strsql & "fwxfljj='" & cmbwxfljj.Text.Trim & "',fwxfljjl=" & txtwxfljjl.Text.ToString.Trim & "," & vbCrLf
-                    strsql = strsql & "fjtbh='" & strJtbh.Trim & "',fjtmc='" & strJtmc.Trim & "' " & vbCrLf
-                    strsql = strsql & " where fkhh='" & txtKhh.Text.Trim() & "' " & vbCrLf
-                    strsql = strsql & "update tb_cl set fkhmc='" & txtKhmc.Text.Trim() & "',fdph='" & txtVin.Text & "',fcllx='" & cmbCllx.Text.Trim.Split("|"c)(0).Trim & "',"
-                    strsql = strsql & "ffdjh='" & TxtFDJH.Text.Trim & "',fclxz='" & cmb_clxz.Text.Trim & "',fclyt='" & cmbClyt.Text.Trim & "',"
-                    strsql = strsql & "flzrq='" & dtpGcrq.Text.Trim() & "',fgcrq='" & dtpSprq.Text.Trim() & "',fgls=" & txtGls.Text.ToString.Trim() & ","
-                    strsql = strsql & "fhbgl=" & txtHbgls.Text.ToString.Trim & ",fxsgls=" & txtXslc.Text.Trim & ",fbxkh='" & txtBxkh.Text.Trim() & "',"
-                    strsql = strsql & "fbygls=" & txt_txbygls.Text.ToString.Trim & ",fbytxrq='" & txt_txbyrq.Text.Trim & "',"
+                    strsql = strsql & "fkhlx=@p12,flb=@p13,fsh=@p14,fzh=@p15,"
+                    strsql = strsql & "fremind ='" & IIf(chkFwtx.Checked = True, "Y", "N") & "',fxsj=@p16,frate=@p17,"
+                    strsql = strsql & "fwxfljj=@p18,fwxfljjl=@p19," & vbCrLf
+                    strsql = strsql & "fjtbh=@p20,fjtmc=@p21 " & vbCrLf
+                    strsql = strsql & " where fkhh=@p0 " & vbCrLf
+                    strsql = strsql & "update tb_cl set fkhmc=@p1,fdph=@p22,fcllx=@p23,"
+                    strsql = strsql & "ffdjh=@p24,fclxz=@p25,fclyt=@p26,"
+                    strsql = strsql & "flzrq=@p27,fgcrq=@p28,fgls=@p29,"
+                    strsql = strsql & "fhbgl=@p30,fxsgls=@p31,fbxkh=@p32,"
+                    strsql = strsql & "fbygls=@p33,fbytxrq=@p34,"
                     strsql = strsql & "fesc=" & IIf(chkEsc.Checked = True, 1, 0).ToString.Trim & ","
-                    strsql = strsql & "fys='" & cmbYs.Text.Trim & "',fbzxsbz=" & IIf(chkBzxs.Checked = True, 1, 0).ToString.Trim & ","
+                    strsql = strsql & "fys=@p35,fbzxsbz=" & IIf(chkBzxs.Checked = True, 1, 0).ToString.Trim & ","
                     strsql = strsql & "fsbbz=" & IIf(chkSbbz.Checked = True, 1, 0).ToString.Trim & ",fxlbz=" & IIf(chkxlbz.Checked = True, 1, 0).ToString.Trim & ","
-                    strsql = strsql & "fspbz=" & IIf(chkSp.Checked = True, 1, 0).ToString.Trim & ",flxr='" & txtLxr_CL.Text.Trim & "',fsfzh='" & txtSfzh_CL.Text.Trim & "',"
-                    strsql = strsql & "fmobile='" & txtMobile_CL.Text.Trim & "',fdhqh='" & txtDhqh_cl.Text.Trim & "',flxdh='" & txtLxdh_Cl.Text.Trim & "',fprovince='" & cmbProvince_CL.Text.Trim() & "',"
-                    strsql = strsql & "farea='" & cmbArea_CL.Text.Trim() & "',fcity='" & cmbCity_CL.Text.Trim() & "',fyb='" & txtYb_CL.Text.Trim() & "',"
-                    strsql = strsql & "flxdz='" & txtLxdz_cl.Text.Trim() & "',femail='" & txtEmail_CL.Text.Trim() & "',fcfdphbz='F' "
-                    strsql = strsql & "where fpzh='" & txtPzh.Text.Trim() & "' " & vbCrLf
+                    strsql = strsql & "fspbz=" & IIf(chkSp.Checked = True, 1, 0).ToString.Trim & ",flxr=@p36,fsfzh=@p37,"
+                    strsql = strsql & "fmobile=@p38,fdhqh=@p39,flxdh=@p40,fprovince=@p41,"
+                    strsql = strsql & "farea=@p42,fcity=@p43,fyb=@p44,"
+                    strsql = strsql & "flxdz=@p45,femail=@p46,fcfdphbz='F' "
+                    strsql = strsql & "where fpzh=@p47 " & vbCrLf
 
-                    If Not ExecuteSQLCommand(strsql) Then
+                    If Not ExecuteSQLCommand(strsql, txtKhh.Text.Trim(), txtKhmc.Text.Trim(), txtKhpy.Text.Trim(), cmbProvince.Text.Trim(), _
+                        cmbArea.Text.Trim(), cmbCity.Text, txtYb.Text.Trim(), txtDz.Text.Trim(), txtLxr.Text.Trim(), txtDhqh.Text.Trim(), txtLxdh.Text.Trim(), TxtSFZH.Text, _
+                        cmbKhlx.Text.Trim(), cmbKhlb.Text.Substring(0, 1).ToString.Trim, txtsh.Text, txtZh.Text, cmbxsj.Text.Trim(), txtRate.Text.ToString.Trim, _
+                        cmbwxfljj.Text.Trim, txtwxfljjl.Text.ToString.Trim, strJtbh.Trim, strJtmc.Trim, _
+                        txtVin.Text, cmbCllx.Text.Trim.Split("|"c)(0).Trim, TxtFDJH.Text.Trim, cmb_clxz.Text.Trim, cmbClyt.Text.Trim, dtpGcrq.Text.Trim(), dtpSprq.Text.Trim(), _
+                        txtGls.Text.ToString.Trim(), txtHbgls.Text.ToString.Trim, txtXslc.Text.Trim, txtBxkh.Text.Trim(), txt_txbygls.Text.ToString.Trim, txt_txbyrq.Text.Trim, cmbYs.Text.Trim, _
+                        txtLxr_CL.Text.Trim, txtSfzh_CL.Text.Trim, txtMobile_CL.Text.Trim, txtDhqh_cl.Text.Trim, txtLxdh_Cl.Text.Trim, cmbProvince_CL.Text.Trim(), _
+                        cmbArea_CL.Text.Trim(), cmbCity_CL.Text.Trim(), txtYb_CL.Text.Trim(), txtLxdz_cl.Text.Trim(), txtEmail_CL.Text.Trim(), txtPzh.Text.Trim()) Then
                         MsgBox("编辑车辆信息失败!", MsgBoxStyle.Exclamation, "系统提示")
                         Exit Sub
                     Else
