@@ -188,17 +188,20 @@ Partial Public Class frmCustomerCarManage_Edit
                 End If
             Case "NK"
                 strsql = "insert into tb_kh (fkhh,fkhmc,fpydm,fprovince,farea,fcity,fyb,fdz,flxr,fdhqh,fdh,fsfzh,fkhlx,flb,fsh,fzh,"
-                strsql = strsql & "fremind,fxsj,frate,fwxfljj,fwxfljjl,fjtbh,fjtmc)values('"
-                strsql = strsql & txtKhh.Text.Trim() & "','" & txtKhmc.Text.Trim() & "','" & txtKhpy.Text.Trim() & "','" & cmbProvince.Text.Trim() & "',"
-                strsql = strsql & "'" & cmbArea.Text.Trim() & "','" & cmbCity.Text & "','" & txtYb.Text.Trim() & "','" & txtDz.Text.Trim() & "',"
-                strsql = strsql & "'" & txtLxr.Text.Trim() & "','" & txtDhqh.Text.Trim() & "','" & txtLxdh.Text.Trim() & "','" & TxtSFZH.Text & "',"
-                strsql = strsql & "'" & cmbKhlx.Text.Trim() & "','" & cmbKhlb.Text.Substring(0, 1).ToString.Trim & "','" & txtsh.Text & "','" & txtZh.Text & "',"
-                strsql = strsql & "'" & IIf(chkFwtx.Checked = True, "Y", "N") & "','" & cmbxsj.Text.Trim() & "'," & txtRate.Text.ToString.Trim & ","
-                strsql = strsql & "'" & cmbwxfljj.Text.Trim & "'," & txtwxfljjl.Text.ToString.Trim & ","
+                strsql = strsql & "fremind,fxsj,frate,fwxfljj,fwxfljjl,fjtbh,fjtmc)values("
+                strsql = strsql & "@p0,@p1,@p2,@p3,"
+                strsql = strsql & "@p4,@p5,@p6,@p7,"
+                strsql = strsql & "@p8,@p9,@p10,@p11,"
+                strsql = strsql & "@p12,@p13,@p14,@p15,"
+                strsql = strsql & "'" & IIf(chkFwtx.Checked = True, "Y", "N") & "',@p16,@p17,"
+                strsql = strsql & "@p18,@p19,"
 
-                strsql = strsql & "'" & strJtbh.Trim & "','" & strJtmc.Trim & "') " & vbCrLf
+                strsql = strsql & "@p20,@p21) " & vbCrLf
 
-                If Not ExecuteSQLCommand(strsql) Then
+                If Not ExecuteSQLCommand(strsql, txtKhh.Text.Trim(), txtKhmc.Text.Trim(), txtKhpy.Text.Trim(), cmbProvince.Text.Trim(), _
+                    cmbArea.Text.Trim(), cmbCity.Text, txtYb.Text.Trim(), txtDz.Text.Trim(), txtLxr.Text.Trim(), txtDhqh.Text.Trim(), txtLxdh.Text.Trim(), TxtSFZH.Text, _
+                    cmbKhlx.Text.Trim(), cmbKhlb.Text.Substring(0, 1).ToString.Trim, txtsh.Text, txtZh.Text, cmbxsj.Text.Trim(), txtRate.Text.ToString.Trim, _
+                    cmbwxfljj.Text.Trim, txtwxfljjl.Text.ToString.Trim, strJtbh.Trim, strJtmc.Trim) Then
                     MsgBox("新建客户信息失败!", MsgBoxStyle.Exclamation, "系统提示")
                     Exit Sub
                 Else
@@ -218,44 +221,52 @@ Partial Public Class frmCustomerCarManage_Edit
                         Exit Sub
                     ElseIf btnNewKh.Enabled = False Then
                         strsql = "insert into tb_kh (fkhh,fkhmc,fpydm,fprovince,farea,fcity,fyb,fdz,flxr,fdhqh,fdh,fsfzh,fkhlx,flb,fsh,fzh,"
-                        strsql = strsql & "fremind,fxsj,frate,fwxfljj,fwxfljjl,fjtbh,fjtmc)values('"
-                        strsql = strsql & txtKhh.Text.Trim() & "','" & txtKhmc.Text.Trim() & "','" & txtKhpy.Text.Trim() & "','" & cmbProvince.Text.Trim() & "',"
-                        strsql = strsql & "'" & cmbArea.Text.Trim() & "','" & cmbCity.Text & "','" & txtYb.Text.Trim() & "','" & txtDz.Text.Trim() & "',"
-                        strsql = strsql & "'" & txtLxr.Text.Trim() & "','" & txtDhqh.Text.Trim() & "','" & txtLxdh.Text.Trim() & "','" & TxtSFZH.Text & "',"
-                        strsql = strsql & "'" & cmbKhlx.Text.Trim() & "','" & cmbKhlb.Text.Substring(0, 1).ToString.Trim & "','" & txtsh.Text & "','" & txtZh.Text & "',"
-                        strsql = strsql & "'" & IIf(chkFwtx.Checked = True, "Y", "N") & "','" & cmbxsj.Text.Trim() & "'," & txtRate.Text.ToString.Trim & ","
-                        strsql = strsql & "'" & cmbwxfljj.Text.Trim & "'," & txtwxfljjl.Text.ToString.Trim & ","
+                        strsql = strsql & "fremind,fxsj,frate,fwxfljj,fwxfljjl,fjtbh,fjtmc)values("
+                        strsql = strsql & "@p0,@p1,@p2,@p3,"
+                        strsql = strsql & "@p4,@p5,@p6,@p7,"
+                        strsql = strsql & "@p8,@p9,@p10,@p11,"
+                        strsql = strsql & "@p12,@p13,@p14,@p15,"
+                        strsql = strsql & "'" & IIf(chkFwtx.Checked = True, "Y", "N") & "',@p16,@p17,"
+                        strsql = strsql & "@p18,@p19,"
 
-                        strsql = strsql & "'" & strJtbh.Trim & "','" & strJtmc.Trim & "') " & vbCrLf
+                        strsql = strsql & "@p20,@p21) " & vbCrLf
                         strsql = strsql & "insert into tb_crmkhxxls(fkhh,fpzh,fdph,fbgmk,fbgnr,fczy,fbgsj) values " & vbCrLf
-                        strsql = strsql & "('" & txtKhh.Text.Trim() & "','" & txtPzh.Text.Trim() & "','" & txtVin.Text.Trim() & "','车辆信息新建'," & vbCrLf
+                        strsql = strsql & "(@p0,@p22,@p23,'车辆信息新建'," & vbCrLf
                         strsql = strsql & "'新建客户','" & gPara.gstrUserName.Trim & "',getdate())" & vbCrLf
                     Else
-                        strsql = "update tb_kh set fkhmc='" & txtKhmc.Text.Trim() & "',fpydm='" & txtKhpy.Text.Trim() & "',fprovince='" & cmbProvince.Text.Trim() & "',"
-                        strsql = strsql & "farea='" & cmbArea.Text.Trim() & "',fcity='" & cmbCity.Text & "',fyb='" & txtYb.Text.Trim() & "',fdz='" & txtDz.Text.Trim() & "',"
-                        strsql = strsql & "flxr='" & txtLxr.Text.Trim() & "',fdhqh='" & txtDhqh.Text.Trim() & "',fdh='" & txtLxdh.Text.Trim() & "',fsfzh='" & TxtSFZH.Text & "',"
+                        strsql = "update tb_kh set fkhmc=@p1,fpydm=@p2,fprovince=@p3,"
+                        strsql = strsql & "farea=@p4,fcity=@p5,fyb=@p6,fdz=@p7,"
+                        strsql = strsql & "flxr=@p8,fdhqh=@p9,fdh=@p10,fsfzh=@p11,"
                         strsql = strsql & vbCrLf
-                        strsql = strsql & "fkhlx='" & cmbKhlx.Text.Trim() & "',flb='" & cmbKhlb.Text.Substring(0, 1).ToString.Trim & "',fsh='" & txtsh.Text & "',fzh='" & txtZh.Text & "',"
-                        strsql = strsql & "fremind ='" & IIf(chkFwtx.Checked = True, "Y", "N") & "',fxsj='" & cmbxsj.Text.Trim() & "',frate=" & txtRate.Text.ToString.Trim & ","
-                        strsql = strsql & "fwxfljj='" & cmbwxfljj.Text.Trim & "',fwxfljjl=" & txtwxfljjl.Text.ToString.Trim & "," & vbCrLf
-                        strsql = strsql & "fjtbh='" & strJtbh.Trim & "',fjtmc='" & strJtmc.Trim & "' " & vbCrLf
-                        strsql = strsql & " where fkhh='" & txtKhh.Text.Trim() & "' " & vbCrLf
+                        strsql = strsql & "fkhlx=@p12,flb=@p13,fsh=@p14,fzh=@p15,"
+                        strsql = strsql & "fremind ='" & IIf(chkFwtx.Checked = True, "Y", "N") & "',fxsj=@p16,frate=@p17,"
+                        strsql = strsql & "fwxfljj=@p18,fwxfljjl=@p19," & vbCrLf
+                        strsql = strsql & "fjtbh=@p20,fjtmc=@p21 " & vbCrLf
+                        strsql = strsql & " where fkhh=@p0 " & vbCrLf
                     End If
                     strsql = strsql & "insert into tb_cl(fkhh,fkhmc,fpzh,fdph,fcllx,ffdjh,fclxz,fclyt,flzrq,fgcrq,fgls,fhbgl,fxsgls,fbxkh,fbygls,fbytxrq,fesc,fys,"
-                    strsql = strsql & "fbzxsbz,fsbbz,fxlbz,fspbz,flxr,fsfzh,fmobile,fdhqh,flxdh,fprovince,farea,fcity,fyb,flxdz,femail,fjlr,fjlrq)values('"
-                    strsql = strsql & txtKhh.Text.Trim() & "','" & txtKhmc.Text.Trim() & "','" & txtPzh.Text.Trim() & "','" & txtVin.Text & "','" & cmbCllx.Text.Trim.Split("|"c)(0).Trim & "'," & vbCrLf
-                    strsql = strsql & "'" & TxtFDJH.Text.Trim & "','" & cmb_clxz.Text.Trim & "','" & cmbClyt.Text.Trim & "'," & vbCrLf
-                    strsql = strsql & "'" & dtpGcrq.Text.Trim() & "','" & dtpSprq.Text.Trim() & "'," & txtGls.Text.ToString.Trim() & "," & vbCrLf
-                    strsql = strsql & txtHbgls.Text.ToString.Trim & "," & txtXslc.Text.Trim & ",'" & txtBxkh.Text.Trim() & "',"
-                    strsql = strsql & txt_txbygls.Text.ToString.Trim & ",'" & txt_txbyrq.Text.Trim & "'," & IIf(chkEsc.Checked = True, 1, 0).ToString.Trim & ","
-                    strsql = strsql & "'" & cmbYs.Text.Trim & "'," & IIf(chkBzxs.Checked = True, 1, 0).ToString.Trim & "," & vbCrLf
+                    strsql = strsql & "fbzxsbz,fsbbz,fxlbz,fspbz,flxr,fsfzh,fmobile,fdhqh,flxdh,fprovince,farea,fcity,fyb,flxdz,femail,fjlr,fjlrq)values("
+                    strsql = strsql & "@p0,@p1,@p22,@p24,@p25," & vbCrLf
+                    strsql = strsql & "@p26,@p27,@p28," & vbCrLf
+                    strsql = strsql & "@p29,@p30,@p31," & vbCrLf
+                    strsql = strsql & "@p32,@p33,@p34,"
+                    strsql = strsql & "@p35,@p36," & IIf(chkEsc.Checked = True, 1, 0).ToString.Trim & ","
+                    strsql = strsql & "@p37," & IIf(chkBzxs.Checked = True, 1, 0).ToString.Trim & "," & vbCrLf
                     strsql = strsql & IIf(chkSbbz.Checked = True, 1, 0).ToString.Trim & "," & IIf(chkxlbz.Checked = True, 1, 0).ToString.Trim & "," & vbCrLf
-                    strsql = strsql & IIf(chkSp.Checked = True, 1, 0).ToString.Trim & ",'" & txtLxr_CL.Text.Trim & "','" & txtSfzh_CL.Text.Trim & "'," & vbCrLf
-                    strsql = strsql & "'" & txtMobile_CL.Text.Trim & "','" & txtDhqh_cl.Text.Trim & "','" & txtLxdh_Cl.Text.Trim & "','" & cmbProvince_CL.Text.Trim() & "'," & vbCrLf
-                    strsql = strsql & "'" & cmbArea_CL.Text.Trim() & "','" & cmbCity_CL.Text.Trim() & "','" & txtYb_CL.Text.Trim() & "'," & vbCrLf
-                    strsql = strsql & "'" & txtLxdz_cl.Text.Trim() & "','" & txtEmail_CL.Text.Trim() & "','" & gPara.gstrUserName.Trim() & "',getdate()) " & vbCrLf
+                    strsql = strsql & IIf(chkSp.Checked = True, 1, 0).ToString.Trim & ",@p38,@p39," & vbCrLf
+                    strsql = strsql & "@p40,@p41,@p42,@p43," & vbCrLf
+                    strsql = strsql & "@p44,@p45,@p46," & vbCrLf
+                    strsql = strsql & "@p47,@p48,'" & gPara.gstrUserName.Trim() & "',getdate()) " & vbCrLf
 
-                    If Not ExecuteSQLCommand(strsql) Then
+                    If Not ExecuteSQLCommand(strsql, txtKhh.Text.Trim(), txtKhmc.Text.Trim(), txtKhpy.Text.Trim(), cmbProvince.Text.Trim(), _
+                        cmbArea.Text.Trim(), cmbCity.Text, txtYb.Text.Trim(), txtDz.Text.Trim(), txtLxr.Text.Trim(), txtDhqh.Text.Trim(), txtLxdh.Text.Trim(), TxtSFZH.Text, _
+                        cmbKhlx.Text.Trim(), cmbKhlb.Text.Substring(0, 1).ToString.Trim, txtsh.Text, txtZh.Text, cmbxsj.Text.Trim(), txtRate.Text.ToString.Trim, _
+                        cmbwxfljj.Text.Trim, txtwxfljjl.Text.ToString.Trim, strJtbh.Trim, strJtmc.Trim, _
+                        txtPzh.Text.Trim(), txtVin.Text.Trim(), _
+                        txtVin.Text, cmbCllx.Text.Trim.Split("|"c)(0).Trim, TxtFDJH.Text.Trim, cmb_clxz.Text.Trim, cmbClyt.Text.Trim, dtpGcrq.Text.Trim(), dtpSprq.Text.Trim(), _
+                        txtGls.Text.ToString.Trim(), txtHbgls.Text.ToString.Trim, txtXslc.Text.Trim, txtBxkh.Text.Trim(), txt_txbygls.Text.ToString.Trim, txt_txbyrq.Text.Trim, cmbYs.Text.Trim, _
+                        txtLxr_CL.Text.Trim, txtSfzh_CL.Text.Trim, txtMobile_CL.Text.Trim, txtDhqh_cl.Text.Trim, txtLxdh_Cl.Text.Trim, cmbProvince_CL.Text.Trim(), _
+                        cmbArea_CL.Text.Trim(), cmbCity_CL.Text.Trim(), txtYb_CL.Text.Trim(), txtLxdz_cl.Text.Trim(), txtEmail_CL.Text.Trim()) Then
                         MsgBox("新建车辆信息失败!", MsgBoxStyle.Exclamation, "系统提示")
                         Exit Sub
                     Else
