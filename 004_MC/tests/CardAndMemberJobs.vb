@@ -246,6 +246,40 @@ Public Class CardAndMemberJobs
         Assert.Equal("保险续保|张一|BX-1301|3000", Scalar("select foperationtype+'|'+frecmperson+'|'+fconcid+'|'+cast(cast(fdealmoney as int) as varchar) from tb_card_recm_operation where fcmpno='10001' and frecmpzh='苏A13001'"))
     End Sub
 
+    ''' <summary>
+    ''' The customer and car form (frmCustomerCarManage_Edit) keeps an apostrophe in a name or address
+    ''' when it edits a customer, edits a customer's car, or adds a customer.
+    ''' </summary>
+    <Fact>
+    Public Sub ACustomerEditKeepsAnApostropheInTheName()
+        Dim frm As Form = Opened(New frmCustomerCarManage_Edit("KH", GetDataset("select * from tb_kh where fkhh='K1301'").Tables(0), GetDataset("select * from tb_cl where fpzh='苏A13001'").Tables(0)))
+        C(frm, "txtKhmc").Text = "O'Brien"
+        Answered(DialogResult.OK, Sub() Press(frm, "btnOk_Click"))
+        Assert.Equal("O'Brien", Scalar("select fkhmc from tb_kh where fkhh='K1301'"))
+    End Sub
+
+    <Fact>
+    Public Sub ACustomerCarEditKeepsAnApostropheInTheNameAndAddress()
+        Dim frm As Form = Opened(New frmCustomerCarManage_Edit("CL", GetDataset("select * from tb_kh where fkhh='K1301'").Tables(0), GetDataset("select * from tb_cl where fpzh='苏A13001'").Tables(0)))
+        C(frm, "txtKhmc").Text = "O'Brien"
+        C(frm, "txtDz").Text = "O'Connell路1号"
+        Answered(DialogResult.OK, Sub() Press(frm, "btnOk_Click"))
+        Assert.Equal("O'Brien|O'Connell路1号|O'Brien", Scalar("select k.fkhmc+'|'+k.fdz+'|'+c.fkhmc from tb_kh k join tb_cl c on c.fkhh=k.fkhh where c.fpzh='苏A13001'"))
+    End Sub
+
+    <Fact>
+    Public Sub ANewCustomerKeepsAnApostropheInTheName()
+        Dim frm As Form = Opened(New frmCustomerCarManage_Edit("NK", GetDataset("select * from tb_kh where fkhh='K1301'").Tables(0), GetDataset("select * from tb_cl where fpzh='苏A13001'").Tables(0)))
+        Dim khh As String = C(frm, "txtKhh").Text
+        C(frm, "txtKhmc").Text = "O'Brien"
+        C(frm, "cmbProvince").Text = "江苏"
+        C(frm, "cmbArea").Text = "南京"
+        C(frm, "txtYb").Text = "210000"
+        C(frm, "txtDz").Text = "中山路2号"
+        Answered(DialogResult.OK, Sub() Press(frm, "btnOk_Click"))
+        Assert.Equal("O'Brien", Scalar("select fkhmc from tb_kh where fkhh='" & khh & "'"))
+    End Sub
+
     <Fact>
     Public Sub CardSelectionListsTheValidCardsOfAPlate()
         Dim frm As Form = Opened(New frmSelCard)

@@ -61,3 +61,22 @@ GO
 delete from tb_jswts where fjsdjh='JS1303'
 insert into tb_jswts(fjsdjh,fwtsh,fkhh,fkhmc,fpzh,fywjd,fxlrq,fjsrq,fxllx,fgls,fdph,fzje) values('JS1303','WT1303','K1303','王三','苏A13003','已结算','2025-11-02','2025-11-03','保养',15000,'LSV13000000000003',680)
 GO
+-- the customer and car edit form (frmCustomerCarManage_Edit): the columns it reads and writes, its
+-- province, area and car-nature lists, and customer K1301 with the address it asks for
+if not exists (select * from syscolumns where name='farea' and id=object_id('tb_kh')) alter table tb_kh add farea varchar(30) not null default '', fdhqh varchar(10) not null default '', fkhlx varchar(30) not null default '', fsh varchar(30) not null default '', fzh varchar(30) not null default '', fremind varchar(1) not null default 'N', fxsj varchar(30) not null default '', frate decimal(18,2) not null default 0, fwxfljj varchar(30) not null default '', fwxfljjl decimal(18,2) not null default 0, fjtbh varchar(20) not null default '', fjtmc varchar(100) not null default ''
+GO
+if not exists (select * from syscolumns where name='fhbgl' and id=object_id('tb_cl')) alter table tb_cl add fhbgl decimal(18,2) not null default 0, fxsgls decimal(18,2) not null default 0, fbxkh varchar(30) not null default '', fesc int not null default 0, fxlbz int not null default 0, fspbz int not null default 0, farea varchar(30) not null default '', fcfdphbz varchar(1) not null default ''
+GO
+if object_id('tb_crmprovince') is null create table tb_crmprovince (fprovinceID int not null, fprovinceName varchar(30) not null default '')
+if object_id('tb_crmArea') is null create table tb_crmArea (fAreaID int not null, fAreaName varchar(30) not null default '', fprovinceID int not null)
+if object_id('tb_crmclxz') is null create table tb_crmclxz (fclxz varchar(20) not null)
+GO
+delete from tb_crmprovince
+insert into tb_crmprovince(fprovinceID,fprovinceName) values(32,'江苏')
+delete from tb_crmArea
+insert into tb_crmArea(fAreaID,fAreaName,fprovinceID) values(3201,'南京',32)
+delete from tb_crmclxz
+insert into tb_crmclxz(fclxz) values('私家车')
+update tb_kh set fprovince='江苏',farea='南京',fyb='210000',fdz='中山路1号' where fkhh='K1301'
+update tb_cl set fclyt='家庭用车' where fpzh='苏A13001'
+GO
