@@ -403,6 +403,11 @@ Public Class FrmIcMemberTcth
             MsgBox("请选择要退回的套餐", MsgBoxStyle.Exclamation, "系统提示")
             Exit Sub
         End If
+        ' The card read above must be the card of the ticked packages (the grid's fmcardno is without PIcStart).
+        If flag = "T" And PIcType <> "C" AndAlso Me.ds.Tables(0).Select("fsel='√' and fmcardno<>'" & Replace(strCardno.Trim.Substring(0, PIcLen).Substring(PIcStart.Trim.Length), "'", "''") & "'").Length > 0 Then
+            MsgBox("该卡与之前所读的卡号不一致!", MsgBoxStyle.Critical, "系统提示")
+            Exit Sub
+        End If
 
         Dim strFfgsq As String = IIf(Me.ds.Tables(0).Compute("sum(fgsmoney)", "fsel='√'") Is DBNull.Value, "0.00", Me.ds.Tables(0).Compute("sum(fgsmoney)", "fsel='√'"))
         Dim strFfdjq As String = IIf(Me.ds.Tables(0).Compute("sum(fdjmoney)", "fsel='√'") Is DBNull.Value, "0.00", Me.ds.Tables(0).Compute("sum(fdjmoney)", "fsel='√'"))
