@@ -363,6 +363,86 @@ Public Class FrmIcMemberJlkf
         strWriteGSQ = TxtGsq2.Text '售后本次工时券
         strWriteDJQ = TxtDjq2.Text '售后本次代金券
         strWriteMoney = TxtJe2.Text '售后本次现金
+        '生成新单号
+        TxtDjh.Text = F_CreatMaxDjh("会员兑换").Trim
+        strVacardno = TxtDjh.Text.Trim
+        strConType = "礼品兑换"
+        strConDjh = F_CreatMaxDjh("储值登记")
+        Try
+            subBeginTransaction()
+            '写会员兑换表
+            strSql = "insert into tb_card_exchange(fmcardno,fcmpno,fpzh,fconsumeDjh,fconsumeType,fuser)" & vbCrLf
+            strSql = strSql & "values('" & Replace(PIcStart.Trim & TxtIckh.Text.Trim, "'", "''") & "','" & gPara.gstrSSTCODE.Trim.Trim & "'," & vbCrLf
+            strSql = strSql & "'" & Replace(TxtPzh.Text.Trim, "'", "''") & "','" & strVacardno & "','" & strConType & "','" & gPara.gstrUserName.Trim & "')" & vbCrLf
+            subExcuteSQL(strSql)
+            '写消费单据明细
+            strSql = "insert into tb_card_exchangedetail(fitem,fmcardno,fpzh,ftype,fprice,fValue," & vbCrLf
+            strSql = strSql & "fExchangeDate,fconsumeDjh,fconsumeType,fcmpno)" & vbCrLf
+            strSql = strSql & "values('积分兑换" & strDhfs.Trim & "','" & Replace(strCardNo, "'", "''") & "','" & Replace(strPzh, "'", "''") &
+            "','积分'," & douDhdj.ToString.Trim & "," & TxtdhJf.Text.Trim & "," & vbCrLf
+            strSql = strSql & "getdate(),'" & strVacardno & "','" & strConType & "','" & gPara.gstrSSTCODE.Trim & "')"
+            subExcuteSQL(strSql)
+            Dim strMyBzsm As String = ""
+            strMyBzsm = "兑换【" & strDhfs.Trim & "】,每个积分可兑换【" & douDhdj.ToString.Trim & "】元," & _
+               "参与兑换积分数量【" & TxtdhJf.Text.Trim & "】 "
+            '处理IC卡软件中项目数量
+            LookItem("积分", 0, douDhdj, "F", strMyBzsm)
+            ''----------------------修改卡片资料-----------------------------------------
+            strSql = "update tb_card_member set fpoint=" & CDbl(IIf(TxtJf2.Text.Trim = "", "0", TxtJf2.Text.Trim)) & ","
+            strSql = strSql & "fgsmoney=" & CDbl(IIf(TxtGsq2.Text.Trim = "", "0", TxtGsq2.Text.Trim)) & ","
+            strSql = strSql & "fdjmoney=" & CDbl(IIf(TxtDjq2.Text.Trim = "", "0", TxtDjq2.Text.Trim)) & ","
+            strSql = strSql & "fmoney=" & CDbl(IIf(TxtJe2.Text.Trim = "", "0", TxtJe2.Text.Trim)) & "" & vbCrLf
+            strSql = strSql & "where fmcardno='" & Replace(PIcStart.Trim & TxtIckh.Text.Trim, "'", "''") & "' and fcmpno='" & gPara.gstrSSTCODE.Trim & "' "
+            subExcuteSQL(strSql)
+            ''------------------------流水账新增--------------------------------------
+            strSql = " insert into Tb_card_operate(fmcardno, Foperno,Fopertype,Fdate, Fuser,fcmpno,"
+            strSql = strSql & "fvaliddate,fclsno,fdjh,fpoint,fknmoney,fgsmoney,fdjmoney,fxllx,fgsf,fclf,fzje,fdpstType,fmoney)" & vbCrLf
+            strSql = strSql & "  values('" & Replace(PIcStart.Trim & TxtIckh.Text.Trim, "'", "''") & "','" & TxtDjh.Text.Trim & "','礼品兑换',getdate(),"
+            strSql = strSql & "  '" & gPara.gstrUserName.Trim.Trim & "','" & gPara.gstrSSTCODE.Trim & "',"
+            strSql = strSql & "'" & strValidate.Trim & "'," & strClsno & ",'" & TxtDjh.Text.Trim & "',"
+            strSql = strSql & " " & CDbl(IIf(TxtJf2.Text.Trim = "", "0", TxtJf2.Text.Trim)) & ","
+            strSql = strSql & " " & CDbl(IIf(TxtJe2.Text.Trim = "", "0", TxtJe2.Text.Trim)) & ","
+            strSql = strSql & " " & CDbl(IIf(TxtGsq2.Text.Trim = "", "0", TxtGsq2.Text.Trim)) & ","
+            strSql = strSql & " " & CDbl(IIf(TxtDjq2.Text.Trim = "", "0", TxtDjq2.Text.Trim)) & ","
+            strSql = strSql & " '',0,0,0,'兑换'," & CDbl(IIf(TxtAddJe.Text.Trim = "", "0", TxtAddJe.Text.Trim)) & ")"
+            subExcuteSQL(strSql)
+
+            strSql = " insert into Tb_card_operate(fmcardno,Foperno,Fopertype,Fdate,Fuser,fcmpno,fvaliddate,fclsno,fdjh,"
+            strSql = strSql & "fmoney,fknmoney,fgsmoney,fdjmoney,fpoint,fconsumeMoney,ftjcs,fremark,fdpstType)"
+            strSql = strSql & " values('" & Replace(PIcStart.Trim & TxtIckh.Text.Trim, "'", "''") & "','" & strConDjh & "','维修保养',getdate(),"
+            strSql = strSql & "  '" & gPara.gstrUserName & "','" & gPara.gstrSSTCODE.Trim & "','" & strDay.Trim & "',"
+            strSql = strSql & strClsno.Trim & ",'" & TxtDjh.Text.Trim & "',"
+            strSql = strSql & " " & CDbl(IIf(TxtAddJe.Text.Trim = "", "0", TxtAddJe.Text.Trim)) & ","
+            strSql = strSql & " " & CDbl(IIf(TxtJe2.Text.Trim = "", "0", TxtJe2.Text.Trim)) & ","
+            strSql = strSql & " " & CDbl(IIf(TxtGsq2.Text.Trim = "", "0", TxtGsq2.Text.Trim)) & ","
+            strSql = strSql & " " & CDbl(IIf(TxtDjq2.Text.Trim = "", "0", TxtDjq2.Text.Trim)) & ","
+            strSql = strSql & " " & CDbl(IIf(TxtJf2.Text.Trim = "", "0", TxtJf2.Text.Trim)) & "," & TxtdhJf.Text.Trim & ",1,'来源：积分兑换','储值')" & vbCrLf
+            subExcuteSQL(strSql)
+
+            strSql = " insert into tb_card_itemdetail(Fdjh,Fpackno,Fpackname,Fmcardno,Fitemno,Fitemtype,Fitemname,Fprice,Fqty," & vbCrLf
+            strSql = strSql & "Fremark,Fcmpno,Fvalidlimit,Flimitdate,flimittype,fvaliddays,fopername)" & vbCrLf
+            strSql = strSql & "select '" & strConDjh.Trim & "',fpackno=case when '" & strDhfs.Trim & "'='现金' then 'XJ000001' when '" & strDhfs.Trim & "'='代金券' then 'DJQ00001' when  '" & strDhfs.Trim & "'='工时券' then 'GSQ00001' end,"
+            strSql = strSql & "Fpackname='" & strDhfs & "','" & Replace(PIcStart.Trim & TxtIckh.Text.Trim, "'", "''") & "',"
+            strSql = strSql & "case when '" & strDhfs.Trim & "'='现金' then 'XJ000001' when '" & strDhfs.Trim & "'='代金券' then 'DJQ00001' when  '" & strDhfs.Trim & "'='工时券' then 'GSQ00001' end as fitemno," & vbCrLf
+            strSql = strSql & "fitemtype='" & strDhfs & "',fitemname=case when '" & strDhfs & "'='现金' then '预充值' else '" & strDhfs & "' end ,1," & txtJl.Text.Trim & "," & vbCrLf
+            strSql = strSql & " '积分兑换发放的套餐','" & gPara.gstrSSTCODE & "',fvalidlimit='T','" & strDay & "',flimittype='指定日期',fvaliddays=0,fopername='奖励扣分'" & vbCrLf
+            ''流水表
+            subExcuteSQL(strSql)
+            strSql = " insert into tb_card_itemdetail_flow(Fdjh,Fpackno,Fpackname,Fmcardno,Fitemno,Fitemtype,Fitemname,Fprice,Fqty," & vbCrLf
+            strSql = strSql & "Fremark,Fcmpno,Fvalidlimit,Flimitdate,flimittype,fvaliddays,fopername,fczy,fconsumetype)" & vbCrLf
+            strSql = strSql & "select '" & strConDjh.Trim & "',fpackno=case when '" & strDhfs.Trim & "'='现金' then 'XJ000001' when '" & strDhfs.Trim & "'='代金券' then 'DJQ00001' when  '" & strDhfs.Trim & "'='工时券' then 'GSQ00001' end,"
+            strSql = strSql & "Fpackname='" & strDhfs & "','" & Replace(PIcStart.Trim & TxtIckh.Text.Trim, "'", "''") & "',"
+            strSql = strSql & "case when '" & strDhfs.Trim & "'='现金' then 'XJ000001' when '" & strDhfs.Trim & "'='代金券' then 'DJQ00001' when  '" & strDhfs.Trim & "'='工时券' then 'GSQ00001' end as fitemno," & vbCrLf
+            strSql = strSql & "fitemtype='" & strDhfs & "',fitemname=case when '" & strDhfs & "'='现金' then '预充值' else '" & strDhfs & "' end ,1," & txtJl.Text.Trim & "," & vbCrLf
+            strSql = strSql & " '积分兑换发放的套餐','" & gPara.gstrSSTCODE & "',fvalidlimit='T','" & strDay & "',flimittype='指定日期',fvaliddays=0,fopername='奖励扣分','" & gPara.gstrUserName.Trim & "','储值'"
+            subExcuteSQL(strSql)
+
+            subEndTransaction()
+        Catch ex As Exception
+            MsgBox("项目兑换失败!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "系统提示")
+            Exit Sub
+        End Try
+        btnDh.Enabled = False
         ''写卡
         If PIcType = "T" Then
             ''初始化接触式IC卡
@@ -420,80 +500,6 @@ Public Class FrmIcMemberJlkf
             rd_swr4442("PP", 142, 8, strWriteDJQ, "代金券")
             rd_swr4442("PP", 150, 8, strWriteMoney, "储值金额")
         End If
-        '生成新单号
-        TxtDjh.Text = F_CreatMaxDjh("会员兑换").Trim
-        strVacardno = TxtDjh.Text.Trim
-        strConType = "礼品兑换"
-        strConDjh = F_CreatMaxDjh("储值登记")
-        subBeginTransaction()
-        '写会员兑换表
-        strSql = "insert into tb_card_exchange(fmcardno,fcmpno,fpzh,fconsumeDjh,fconsumeType,fuser)" & vbCrLf
-        strSql = strSql & "values('" & Replace(PIcStart.Trim & TxtIckh.Text.Trim, "'", "''") & "','" & gPara.gstrSSTCODE.Trim.Trim & "'," & vbCrLf
-        strSql = strSql & "'" & Replace(TxtPzh.Text.Trim, "'", "''") & "','" & strVacardno & "','" & strConType & "','" & gPara.gstrUserName.Trim & "')" & vbCrLf
-        funExcuteSQL(strSql)
-        '写消费单据明细
-        strSql = "insert into tb_card_exchangedetail(fitem,fmcardno,fpzh,ftype,fprice,fValue," & vbCrLf
-        strSql = strSql & "fExchangeDate,fconsumeDjh,fconsumeType,fcmpno)" & vbCrLf
-        strSql = strSql & "values('积分兑换" & strDhfs.Trim & "','" & Replace(strCardNo, "'", "''") & "','" & Replace(strPzh, "'", "''") &
-        "','积分'," & douDhdj.ToString.Trim & "," & TxtdhJf.Text.Trim & "," & vbCrLf
-        strSql = strSql & "getdate(),'" & strVacardno & "','" & strConType & "','" & gPara.gstrSSTCODE.Trim & "')"
-        funExcuteSQL(strSql)
-        Dim strMyBzsm As String = ""
-        strMyBzsm = "兑换【" & strDhfs.Trim & "】,每个积分可兑换【" & douDhdj.ToString.Trim & "】元," & _
-           "参与兑换积分数量【" & TxtdhJf.Text.Trim & "】 "
-        '处理IC卡软件中项目数量
-        LookItem("积分", 0, douDhdj, "F", strMyBzsm)
-        ''----------------------修改卡片资料-----------------------------------------
-        strSql = "update tb_card_member set fpoint=" & CDbl(IIf(TxtJf2.Text.Trim = "", "0", TxtJf2.Text.Trim)) & ","
-        strSql = strSql & "fgsmoney=" & CDbl(IIf(TxtGsq2.Text.Trim = "", "0", TxtGsq2.Text.Trim)) & ","
-        strSql = strSql & "fdjmoney=" & CDbl(IIf(TxtDjq2.Text.Trim = "", "0", TxtDjq2.Text.Trim)) & ","
-        strSql = strSql & "fmoney=" & CDbl(IIf(TxtJe2.Text.Trim = "", "0", TxtJe2.Text.Trim)) & "" & vbCrLf
-        strSql = strSql & "where fmcardno='" & Replace(PIcStart.Trim & TxtIckh.Text.Trim, "'", "''") & "' and fcmpno='" & gPara.gstrSSTCODE.Trim & "' "
-        funExcuteSQL(strSql)
-        ''------------------------流水账新增--------------------------------------
-        strSql = " insert into Tb_card_operate(fmcardno, Foperno,Fopertype,Fdate, Fuser,fcmpno,"
-        strSql = strSql & "fvaliddate,fclsno,fdjh,fpoint,fknmoney,fgsmoney,fdjmoney,fxllx,fgsf,fclf,fzje,fdpstType,fmoney)" & vbCrLf
-        strSql = strSql & "  values('" & Replace(PIcStart.Trim & TxtIckh.Text.Trim, "'", "''") & "','" & TxtDjh.Text.Trim & "','礼品兑换',getdate(),"
-        strSql = strSql & "  '" & gPara.gstrUserName.Trim.Trim & "','" & gPara.gstrSSTCODE.Trim & "',"
-        strSql = strSql & "'" & strValidate.Trim & "'," & strClsno & ",'" & TxtDjh.Text.Trim & "',"
-        strSql = strSql & " " & CDbl(IIf(TxtJf2.Text.Trim = "", "0", TxtJf2.Text.Trim)) & ","
-        strSql = strSql & " " & CDbl(IIf(TxtJe2.Text.Trim = "", "0", TxtJe2.Text.Trim)) & ","
-        strSql = strSql & " " & CDbl(IIf(TxtGsq2.Text.Trim = "", "0", TxtGsq2.Text.Trim)) & ","
-        strSql = strSql & " " & CDbl(IIf(TxtDjq2.Text.Trim = "", "0", TxtDjq2.Text.Trim)) & ","
-        strSql = strSql & " '',0,0,0,'兑换'," & CDbl(IIf(TxtAddJe.Text.Trim = "", "0", TxtAddJe.Text.Trim)) & ")"
-        funExcuteSQL(strSql)
-
-        strSql = " insert into Tb_card_operate(fmcardno,Foperno,Fopertype,Fdate,Fuser,fcmpno,fvaliddate,fclsno,fdjh,"
-        strSql = strSql & "fmoney,fknmoney,fgsmoney,fdjmoney,fpoint,fconsumeMoney,ftjcs,fremark,fdpstType)"
-        strSql = strSql & " values('" & Replace(PIcStart.Trim & TxtIckh.Text.Trim, "'", "''") & "','" & strConDjh & "','维修保养',getdate(),"
-        strSql = strSql & "  '" & gPara.gstrUserName & "','" & gPara.gstrSSTCODE.Trim & "','" & strDay.Trim & "',"
-        strSql = strSql & strClsno.Trim & ",'" & TxtDjh.Text.Trim & "',"
-        strSql = strSql & " " & CDbl(IIf(TxtAddJe.Text.Trim = "", "0", TxtAddJe.Text.Trim)) & ","
-        strSql = strSql & " " & CDbl(IIf(TxtJe2.Text.Trim = "", "0", TxtJe2.Text.Trim)) & ","
-        strSql = strSql & " " & CDbl(IIf(TxtGsq2.Text.Trim = "", "0", TxtGsq2.Text.Trim)) & ","
-        strSql = strSql & " " & CDbl(IIf(TxtDjq2.Text.Trim = "", "0", TxtDjq2.Text.Trim)) & ","
-        strSql = strSql & " " & CDbl(IIf(TxtJf2.Text.Trim = "", "0", TxtJf2.Text.Trim)) & "," & TxtdhJf.Text.Trim & ",1,'来源：积分兑换','储值')" & vbCrLf
-        funExcuteSQL(strSql)
-
-        strSql = " insert into tb_card_itemdetail(Fdjh,Fpackno,Fpackname,Fmcardno,Fitemno,Fitemtype,Fitemname,Fprice,Fqty," & vbCrLf
-        strSql = strSql & "Fremark,Fcmpno,Fvalidlimit,Flimitdate,flimittype,fvaliddays,fopername)" & vbCrLf
-        strSql = strSql & "select '" & strConDjh.Trim & "',fpackno=case when '" & strDhfs.Trim & "'='现金' then 'XJ000001' when '" & strDhfs.Trim & "'='代金券' then 'DJQ00001' when  '" & strDhfs.Trim & "'='工时券' then 'GSQ00001' end,"
-        strSql = strSql & "Fpackname='" & strDhfs & "','" & Replace(PIcStart.Trim & TxtIckh.Text.Trim, "'", "''") & "',"
-        strSql = strSql & "case when '" & strDhfs.Trim & "'='现金' then 'XJ000001' when '" & strDhfs.Trim & "'='代金券' then 'DJQ00001' when  '" & strDhfs.Trim & "'='工时券' then 'GSQ00001' end as fitemno," & vbCrLf
-        strSql = strSql & "fitemtype='" & strDhfs & "',fitemname=case when '" & strDhfs & "'='现金' then '预充值' else '" & strDhfs & "' end ,1," & txtJl.Text.Trim & "," & vbCrLf
-        strSql = strSql & " '积分兑换发放的套餐','" & gPara.gstrSSTCODE & "',fvalidlimit='T','" & strDay & "',flimittype='指定日期',fvaliddays=0,fopername='奖励扣分'" & vbCrLf
-        ''流水表
-        funExcuteSQL(strSql)
-        strSql = " insert into tb_card_itemdetail_flow(Fdjh,Fpackno,Fpackname,Fmcardno,Fitemno,Fitemtype,Fitemname,Fprice,Fqty," & vbCrLf
-        strSql = strSql & "Fremark,Fcmpno,Fvalidlimit,Flimitdate,flimittype,fvaliddays,fopername,fczy,fconsumetype)" & vbCrLf
-        strSql = strSql & "select '" & strConDjh.Trim & "',fpackno=case when '" & strDhfs.Trim & "'='现金' then 'XJ000001' when '" & strDhfs.Trim & "'='代金券' then 'DJQ00001' when  '" & strDhfs.Trim & "'='工时券' then 'GSQ00001' end,"
-        strSql = strSql & "Fpackname='" & strDhfs & "','" & Replace(PIcStart.Trim & TxtIckh.Text.Trim, "'", "''") & "',"
-        strSql = strSql & "case when '" & strDhfs.Trim & "'='现金' then 'XJ000001' when '" & strDhfs.Trim & "'='代金券' then 'DJQ00001' when  '" & strDhfs.Trim & "'='工时券' then 'GSQ00001' end as fitemno," & vbCrLf
-        strSql = strSql & "fitemtype='" & strDhfs & "',fitemname=case when '" & strDhfs & "'='现金' then '预充值' else '" & strDhfs & "' end ,1," & txtJl.Text.Trim & "," & vbCrLf
-        strSql = strSql & " '积分兑换发放的套餐','" & gPara.gstrSSTCODE & "',fvalidlimit='T','" & strDay & "',flimittype='指定日期',fvaliddays=0,fopername='奖励扣分','" & gPara.gstrUserName.Trim & "','储值'"
-        funExcuteSQL(strSql)
-
-        subEndTransaction()
         MsgBox("项目兑换成功!", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "系统提示")
         BtnPrint.Enabled = True
         btnDh.Enabled = False
