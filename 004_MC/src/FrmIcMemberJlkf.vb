@@ -75,6 +75,7 @@ Public Class FrmIcMemberJlkf
                 MsgBox("读取[IC卡卡号]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "系统提示")
                 Exit Sub
             End If
+            strIckh = strIckh.Substring(0, 11).Trim
         ElseIf PIcType = "M" Then
             '初始化接触式IC卡
             If IcDevice_Prepare() = False Then

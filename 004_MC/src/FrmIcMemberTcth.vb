@@ -104,6 +104,7 @@ Public Class FrmIcMemberTcth
                 MsgBox("读取[IC卡卡号]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
                 Exit Sub
             End If
+            ichkh = ichkh.Substring(0, 11).Trim
         ElseIf PIcType = "M" Then
             If IcDevice_Prepare() = False Then
                 MsgBox("读卡失败!请检查读卡器设备是否正确连接!", MsgBoxStyle.Critical, "系统提示")
