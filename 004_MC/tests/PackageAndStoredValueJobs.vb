@@ -132,6 +132,31 @@ Public Class PackageAndStoredValueJobs
     End Sub
 
     <Fact>
+    Public Sub APackageReturnTakesOnlyTheCardOfTheTickedPackages()
+        ' A return needs the card on the reader (no 凭卡套餐退回 row): another member's card is refused.
+        Dim before As String = Environment.GetEnvironmentVariable("MC_CARD_FILE")
+        Dim card As String = IO.Path.Combine(IO.Path.GetTempPath(), "mc-card-" & Guid.NewGuid().ToString("N") & ".txt")
+        Try
+            PutCard(card, "14000000002")
+            PIcType = "F"
+            Dim frm As FrmIcMemberTcth = Opened(New FrmIcMemberTcth)
+            C(frm, "TxtHykh").Text = "14000000001"
+            C(frm, "chkFfrq").Checked = False
+            Assert.Equal("", Pressed(frm, "BtnSelect_Click"))
+            Dim grid As DataGridView = C(frm, "DgvCardPack")
+            grid.CurrentCell = grid.Rows(0).Cells(1)
+            Press(frm, "DgvCardPack_CellClick", New DataGridViewCellEventArgs(1, 0))
+            Assert.Contains("该卡与之前所读的卡号不一致!", Answered(DialogResult.Yes, Sub() Press(frm, "btnTh_Click")))
+            Assert.Equal("1|200", Scalar("select cast(count(*) as varchar)+'|'+(select cast(cast(fmoney as int) as varchar) from tb_card_member where fmcardno='14000000001') from tb_card_operate where foperno='CZ1401'"))
+            PutCard(card, "14000000001")
+            Assert.Contains("套餐退回成功!", Answered(DialogResult.Yes, Sub() Press(frm, "btnTh_Click")))
+        Finally
+            Environment.SetEnvironmentVariable("MC_CARD_FILE", before)
+            IO.File.Delete(card)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AGiftIsCollectedFromTheCardsPackageButNotMoreThanItHolds()
         Dim frm As FrmIcMemberTclq = Opened(New FrmIcMemberTclq)
         C(frm, "TxtIckh").Text = "14000000001"
@@ -210,6 +235,17 @@ Public Class PackageAndStoredValueJobs
         Dim detail As New FrmLookDepositeDetail("CZ1401", "开卡储值", "会员储值")
         Opened(detail)
         Assert.Equal("200.00", C(detail, "TxtJe").Text)
+    End Sub
+
+    ''' <summary>A new contactless card with the number, on the reader of the card file.</summary>
+    Private Sub PutCard(ByVal file As String, ByVal number As String)
+        Environment.SetEnvironmentVariable("MC_CARD_FILE", file)
+        IO.File.Delete(file)
+        Assert.True(dev_init())
+        Assert.NotEqual("-1", m1_getCarNo())
+        Assert.True(m1_init(True))
+        Assert.True(rf_WriteText(36, number))
+        rf_closeDevice()
     End Sub
 
 End Class
