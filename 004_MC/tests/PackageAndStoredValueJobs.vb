@@ -207,6 +207,25 @@ Public Class PackageAndStoredValueJobs
     End Sub
 
     <Fact>
+    Public Sub AContactlessCardIsReadOnTheExchangeAndReturnScreens()
+        Dim before As String = Environment.GetEnvironmentVariable("MC_CARD_FILE")
+        Dim card As String = IO.Path.Combine(IO.Path.GetTempPath(), "mc-card-" & Guid.NewGuid().ToString("N") & ".txt")
+        Try
+            PutCard(card, "14000000001")
+            PIcType = "F"
+            Dim jlkf As FrmIcMemberJlkf = Opened(New FrmIcMemberJlkf)
+            Assert.Equal("", Pressed(jlkf, "BtnRead_Click"))
+            Assert.Equal("14000000001|300.00", C(jlkf, "TxtIckh").Text & "|" & C(jlkf, "TxtJf1").Text)
+            Dim tcth As FrmIcMemberTcth = Opened(New FrmIcMemberTcth)
+            Assert.Equal("", Pressed(tcth, "BtnRead_Click"))
+            Assert.Equal("14000000001", C(tcth, "TxtHykh").Text)
+        Finally
+            Environment.SetEnvironmentVariable("MC_CARD_FILE", before)
+            IO.File.Delete(card)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TheExchangeListOffersTheClassesItemsStillValidAndReturnsTheChoice()
         Dim frm As FrmLookExchangItem = Opened(New FrmLookExchangItem("郑十四", "", 1, ""))
         Dim grid As DataGridView = C(frm, "dgvExchangeItem")
