@@ -226,6 +226,38 @@ Public Class PackageAndStoredValueJobs
     End Sub
 
     <Fact>
+    Public Sub AnExchangeTheDatabaseRefusesLeavesTheCardAndTheBalances()
+        ' The exchange bill number the form takes next is already used, so its first insert fails.
+        Dim before As String = Environment.GetEnvironmentVariable("MC_CARD_FILE")
+        Dim card As String = IO.Path.Combine(IO.Path.GetTempPath(), "mc-card-" & Guid.NewGuid().ToString("N") & ".txt")
+        Try
+            PutCard(card, "14000000001")
+            Assert.True(dev_init())
+            Assert.NotEqual("-1", m1_getCarNo())
+            Assert.True(rf_WriteText(45, "300.00"))
+            rf_closeDevice()
+            Dim taken As String = F_CreatMaxDjh("会员兑换")
+            subExcuteSQL("update tb_card_djbh set flsh=flsh-1 where fdjlx='会员兑换'")
+            subExcuteSQL("insert into tb_card_exchange(fmcardno,fcmpno,fconsumeDjh,fconsumeType) values('14000000002','10001','" & taken & "','礼品兑换')")
+            PIcType = "F"
+            Dim frm As FrmIcMemberJlkf = Opened(New FrmIcMemberJlkf)
+            Assert.Equal("", Pressed(frm, "BtnRead_Click"))
+            C(frm, "TxtdhJf").Text = "100"
+            Press(frm, "TxtdhJf_Validating")
+            Dim said As String = Answered(DialogResult.Yes, Sub() Press(frm, "btnDh_Click"))
+            Assert.Contains("项目兑换失败!", said)
+            Assert.Equal("300|0|0", Scalar("select cast(cast(fpoint as int) as varchar)+'|'+cast(cast(fdjmoney as int) as varchar)+'|'+(select cast(count(*) as varchar) from tb_card_operate where fmcardno='14000000001' and foperno<>'CZ1401') from tb_card_member where fmcardno='14000000001'"))
+            Assert.True(dev_init())
+            Assert.NotEqual("-1", m1_getCarNo())
+            Assert.Equal("300.00", rf_ReadText(45).TrimEnd(ChrW(0)))
+            rf_closeDevice()
+        Finally
+            Environment.SetEnvironmentVariable("MC_CARD_FILE", before)
+            IO.File.Delete(card)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TheExchangeListOffersTheClassesItemsStillValidAndReturnsTheChoice()
         Dim frm As FrmLookExchangItem = Opened(New FrmLookExchangItem("郑十四", "", 1, ""))
         Dim grid As DataGridView = C(frm, "dgvExchangeItem")

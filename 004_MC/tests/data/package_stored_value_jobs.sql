@@ -20,6 +20,7 @@ insert into tb_card_operation(fopername,fcmpno,fIsNeedDjh,fDataSource,fsuitableP
 delete from tb_card_itemdetail where fcmpno='10001'
 delete from tb_card_itemdetail_flow where fcmpno='10001'
 delete from tb_card_operate where fcmpno='10001'
+delete from tb_card_exchange where fcmpno='10001'
 insert into tb_card_operate(fmcardno,foperno,fopertype,fdate,fuser,fcmpno,fclsno,fdjh,fmoney,fconsumemoney,fremark,fdpsttype) values('14000000001','CZ1401','会员储值','2026-11-01 10:00','郑十四','10001',1,'',200,200,'开卡储值','储值')
 insert into tb_card_itemdetail(fdjh,fmcardno,fpackno,fpackname,fitemno,fitemtype,fitemname,fprice,fqty,fvalidlimit,fcmpno) values('CZ1401','14000000001','XTCZ0001','现金储值','XJ000001','现金','预充值',1,200,'F','10001')
 insert into tb_card_itemdetail(fdjh,fmcardno,fpackno,fpackname,fitemno,fitemtype,fitemname,fprice,fqty,fvalidlimit,fcmpno) values('JF1401','14000000001','','','','积分','积分',1,300,'F','10001')
