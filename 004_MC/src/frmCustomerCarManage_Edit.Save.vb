@@ -118,6 +118,12 @@ Partial Public Class frmCustomerCarManage_Edit
             End If
         End If
 
+        ' The customer's values, @p0 to @p21 of every statement below; the car's follow from @p22 on.
+        Dim khValues() As Object = {txtKhh.Text.Trim(), txtKhmc.Text.Trim(), txtKhpy.Text.Trim(), cmbProvince.Text.Trim(), _
+            cmbArea.Text.Trim(), cmbCity.Text, txtYb.Text.Trim(), txtDz.Text.Trim(), txtLxr.Text.Trim(), txtDhqh.Text.Trim(), txtLxdh.Text.Trim(), TxtSFZH.Text, _
+            cmbKhlx.Text.Trim(), cmbKhlb.Text.Substring(0, 1).ToString.Trim, txtsh.Text, txtZh.Text, cmbxsj.Text.Trim(), txtRate.Text.ToString.Trim, _
+            cmbwxfljj.Text.Trim, txtwxfljjl.Text.ToString.Trim, strJtbh.Trim, strJtmc.Trim}
+
         Select Case strtype
             Case "KH"
 
@@ -131,10 +137,7 @@ Partial Public Class frmCustomerCarManage_Edit
                 strsql = strsql & "fjtbh=@p20,fjtmc=@p21 " & vbCrLf
                 strsql = strsql & " where fkhh=@p0 " & vbCrLf
 
-                If Not ExecuteSQLCommand(strsql, txtKhh.Text.Trim(), txtKhmc.Text.Trim(), txtKhpy.Text.Trim(), cmbProvince.Text.Trim(), _
-                    cmbArea.Text.Trim(), cmbCity.Text, txtYb.Text.Trim(), txtDz.Text.Trim(), txtLxr.Text.Trim(), txtDhqh.Text.Trim(), txtLxdh.Text.Trim(), TxtSFZH.Text, _
-                    cmbKhlx.Text.Trim(), cmbKhlb.Text.Substring(0, 1).ToString.Trim, txtsh.Text, txtZh.Text, cmbxsj.Text.Trim(), txtRate.Text.ToString.Trim, _
-                    cmbwxfljj.Text.Trim, txtwxfljjl.Text.ToString.Trim, strJtbh.Trim, strJtmc.Trim) Then
+                If Not ExecuteSQLCommand(strsql, khValues) Then
                     MsgBox("编辑客户信息失败!", MsgBoxStyle.Exclamation, "系统提示")
                     Exit Sub
                 Else
@@ -171,14 +174,11 @@ Partial Public Class frmCustomerCarManage_Edit
                     strsql = strsql & "flxdz=@p45,femail=@p46,fcfdphbz='F' "
                     strsql = strsql & "where fpzh=@p47 " & vbCrLf
 
-                    If Not ExecuteSQLCommand(strsql, txtKhh.Text.Trim(), txtKhmc.Text.Trim(), txtKhpy.Text.Trim(), cmbProvince.Text.Trim(), _
-                        cmbArea.Text.Trim(), cmbCity.Text, txtYb.Text.Trim(), txtDz.Text.Trim(), txtLxr.Text.Trim(), txtDhqh.Text.Trim(), txtLxdh.Text.Trim(), TxtSFZH.Text, _
-                        cmbKhlx.Text.Trim(), cmbKhlb.Text.Substring(0, 1).ToString.Trim, txtsh.Text, txtZh.Text, cmbxsj.Text.Trim(), txtRate.Text.ToString.Trim, _
-                        cmbwxfljj.Text.Trim, txtwxfljjl.Text.ToString.Trim, strJtbh.Trim, strJtmc.Trim, _
+                    If Not ExecuteSQLCommand(strsql, khValues.Concat(New Object() {
                         txtVin.Text, cmbCllx.Text.Trim.Split("|"c)(0).Trim, TxtFDJH.Text.Trim, cmb_clxz.Text.Trim, cmbClyt.Text.Trim, dtpGcrq.Text.Trim(), dtpSprq.Text.Trim(), _
                         txtGls.Text.ToString.Trim(), txtHbgls.Text.ToString.Trim, txtXslc.Text.Trim, txtBxkh.Text.Trim(), txt_txbygls.Text.ToString.Trim, txt_txbyrq.Text.Trim, cmbYs.Text.Trim, _
                         txtLxr_CL.Text.Trim, txtSfzh_CL.Text.Trim, txtMobile_CL.Text.Trim, txtDhqh_cl.Text.Trim, txtLxdh_Cl.Text.Trim, cmbProvince_CL.Text.Trim(), _
-                        cmbArea_CL.Text.Trim(), cmbCity_CL.Text.Trim(), txtYb_CL.Text.Trim(), txtLxdz_cl.Text.Trim(), txtEmail_CL.Text.Trim(), txtPzh.Text.Trim()) Then
+                        cmbArea_CL.Text.Trim(), cmbCity_CL.Text.Trim(), txtYb_CL.Text.Trim(), txtLxdz_cl.Text.Trim(), txtEmail_CL.Text.Trim(), txtPzh.Text.Trim()}).ToArray()) Then
                         MsgBox("编辑车辆信息失败!", MsgBoxStyle.Exclamation, "系统提示")
                         Exit Sub
                     Else
@@ -198,10 +198,7 @@ Partial Public Class frmCustomerCarManage_Edit
 
                 strsql = strsql & "@p20,@p21) " & vbCrLf
 
-                If Not ExecuteSQLCommand(strsql, txtKhh.Text.Trim(), txtKhmc.Text.Trim(), txtKhpy.Text.Trim(), cmbProvince.Text.Trim(), _
-                    cmbArea.Text.Trim(), cmbCity.Text, txtYb.Text.Trim(), txtDz.Text.Trim(), txtLxr.Text.Trim(), txtDhqh.Text.Trim(), txtLxdh.Text.Trim(), TxtSFZH.Text, _
-                    cmbKhlx.Text.Trim(), cmbKhlb.Text.Substring(0, 1).ToString.Trim, txtsh.Text, txtZh.Text, cmbxsj.Text.Trim(), txtRate.Text.ToString.Trim, _
-                    cmbwxfljj.Text.Trim, txtwxfljjl.Text.ToString.Trim, strJtbh.Trim, strJtmc.Trim) Then
+                If Not ExecuteSQLCommand(strsql, khValues) Then
                     MsgBox("新建客户信息失败!", MsgBoxStyle.Exclamation, "系统提示")
                     Exit Sub
                 Else
@@ -258,15 +255,12 @@ Partial Public Class frmCustomerCarManage_Edit
                     strsql = strsql & "@p44,@p45,@p46," & vbCrLf
                     strsql = strsql & "@p47,@p48,'" & gPara.gstrUserName.Trim() & "',getdate()) " & vbCrLf
 
-                    If Not ExecuteSQLCommand(strsql, txtKhh.Text.Trim(), txtKhmc.Text.Trim(), txtKhpy.Text.Trim(), cmbProvince.Text.Trim(), _
-                        cmbArea.Text.Trim(), cmbCity.Text, txtYb.Text.Trim(), txtDz.Text.Trim(), txtLxr.Text.Trim(), txtDhqh.Text.Trim(), txtLxdh.Text.Trim(), TxtSFZH.Text, _
-                        cmbKhlx.Text.Trim(), cmbKhlb.Text.Substring(0, 1).ToString.Trim, txtsh.Text, txtZh.Text, cmbxsj.Text.Trim(), txtRate.Text.ToString.Trim, _
-                        cmbwxfljj.Text.Trim, txtwxfljjl.Text.ToString.Trim, strJtbh.Trim, strJtmc.Trim, _
+                    If Not ExecuteSQLCommand(strsql, khValues.Concat(New Object() {
                         txtPzh.Text.Trim(), txtVin.Text.Trim(), _
                         txtVin.Text, cmbCllx.Text.Trim.Split("|"c)(0).Trim, TxtFDJH.Text.Trim, cmb_clxz.Text.Trim, cmbClyt.Text.Trim, dtpGcrq.Text.Trim(), dtpSprq.Text.Trim(), _
                         txtGls.Text.ToString.Trim(), txtHbgls.Text.ToString.Trim, txtXslc.Text.Trim, txtBxkh.Text.Trim(), txt_txbygls.Text.ToString.Trim, txt_txbyrq.Text.Trim, cmbYs.Text.Trim, _
                         txtLxr_CL.Text.Trim, txtSfzh_CL.Text.Trim, txtMobile_CL.Text.Trim, txtDhqh_cl.Text.Trim, txtLxdh_Cl.Text.Trim, cmbProvince_CL.Text.Trim(), _
-                        cmbArea_CL.Text.Trim(), cmbCity_CL.Text.Trim(), txtYb_CL.Text.Trim(), txtLxdz_cl.Text.Trim(), txtEmail_CL.Text.Trim()) Then
+                        cmbArea_CL.Text.Trim(), cmbCity_CL.Text.Trim(), txtYb_CL.Text.Trim(), txtLxdz_cl.Text.Trim(), txtEmail_CL.Text.Trim()}).ToArray()) Then
                         MsgBox("新建车辆信息失败!", MsgBoxStyle.Exclamation, "系统提示")
                         Exit Sub
                     Else
