@@ -252,7 +252,7 @@ Public Class CardAndMemberJobs
     ''' </summary>
     <Fact>
     Public Sub ACustomerEditKeepsAnApostropheInTheName()
-        Dim frm As Form = Opened(New frmCustomerCarManage_Edit("KH", GetDataset("select * from tb_kh where fkhh='K1301'").Tables(0), GetDataset("select * from tb_cl where fpzh='苏A13001'").Tables(0)))
+        Dim frm As Form = CustomerCarForm("KH")
         C(frm, "txtKhmc").Text = "O'Brien"
         Answered(DialogResult.OK, Sub() Press(frm, "btnOk_Click"))
         Assert.Equal("O'Brien", Scalar("select fkhmc from tb_kh where fkhh='K1301'"))
@@ -260,7 +260,7 @@ Public Class CardAndMemberJobs
 
     <Fact>
     Public Sub ACustomerCarEditKeepsAnApostropheInTheNameAndAddress()
-        Dim frm As Form = Opened(New frmCustomerCarManage_Edit("CL", GetDataset("select * from tb_kh where fkhh='K1301'").Tables(0), GetDataset("select * from tb_cl where fpzh='苏A13001'").Tables(0)))
+        Dim frm As Form = CustomerCarForm("CL")
         C(frm, "txtKhmc").Text = "O'Brien"
         C(frm, "txtDz").Text = "O'Connell路1号"
         Answered(DialogResult.OK, Sub() Press(frm, "btnOk_Click"))
@@ -269,7 +269,7 @@ Public Class CardAndMemberJobs
 
     <Fact>
     Public Sub ANewCustomerKeepsAnApostropheInTheName()
-        Dim frm As Form = Opened(New frmCustomerCarManage_Edit("NK", GetDataset("select * from tb_kh where fkhh='K1301'").Tables(0), GetDataset("select * from tb_cl where fpzh='苏A13001'").Tables(0)))
+        Dim frm As Form = CustomerCarForm("NK")
         Dim khh As String = C(frm, "txtKhh").Text
         C(frm, "txtKhmc").Text = "O'Brien"
         C(frm, "cmbProvince").Text = "江苏"
@@ -279,6 +279,11 @@ Public Class CardAndMemberJobs
         Answered(DialogResult.OK, Sub() Press(frm, "btnOk_Click"))
         Assert.Equal("O'Brien", Scalar("select fkhmc from tb_kh where fkhh='" & khh & "'"))
     End Sub
+
+    ''' <summary>The customer and car form in the given mode, on customer K1301 and car 苏A13001.</summary>
+    Private Function CustomerCarForm(ByVal type As String) As Form
+        Return Opened(New frmCustomerCarManage_Edit(type, GetDataset("select * from tb_kh where fkhh='K1301'").Tables(0), GetDataset("select * from tb_cl where fpzh='苏A13001'").Tables(0)))
+    End Function
 
     <Fact>
     Public Sub CardSelectionListsTheValidCardsOfAPlate()

@@ -129,15 +129,8 @@ Public Class DepositFormsTests
         Dim sql As String = "insert into tb_card_packagesetdetail(fpackno,fpackname,fitemtype,fitemname,fqty,fcalcrate,fcalctype,fminmoney,fmaxmoney,fcmpno) values('P1','保养套餐',@p0,@p0,@p1,@p2,@p3,@p4,@p5,'I001')"
         subExcuteSQL(sql, "工时券", 50, 2, "", 0, 0)
         subExcuteSQL("insert into tb_card_package(fpackno,fpackname,fisvalid,fcmpno) values('P1','保养套餐','F','I001')")
-        Dim before As String = Environment.GetEnvironmentVariable("MC_CARD_FILE")
-        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "mc-card-" & Guid.NewGuid().ToString("N") & ".txt")
-        Try
-            Environment.SetEnvironmentVariable("MC_CARD_FILE", file)
-            Assert.True(dev_init())
-            Assert.NotEqual("-1", m1_getCarNo())
-            Assert.True(m1_init(True))
-            Assert.True(rf_WriteText(36, Card))
-            rf_closeDevice()
+        OnACardFile(Sub(file)
+            PutCard(file, Card)
             PIcType = "F"
             Dim frm As Form = Opened(New FrmIcDepositRegister)
             Assert.Equal("", Pressed(frm, "BtnRead_Click"))
@@ -150,11 +143,7 @@ Public Class DepositFormsTests
             Assert.Contains("IC卡积分写入失败!", Answered(DialogResult.Yes, Sub() write.PerformClick()))
             Assert.False(write.Enabled)
             Assert.Equal("1", Scalar("select count(*) from tb_card_operate where fmcardno='" & Card & "'"))
-        Finally
-            Environment.SetEnvironmentVariable("MC_CARD_FILE", before)
-            IO.File.Delete(file)
-            IO.File.Delete(file & ".new")
-        End Try
+        End Sub)
     End Sub
 
     <Fact>

@@ -84,15 +84,8 @@ Public Class PackageAndStoredValueJobs
     Public Sub ADepositWhoseCardWriteFailsIsNotSavedAgain()
         ' The card read (a contactless one) is taken off the reader and a new card put on before
         ' the deposit is saved, so the card write fails after the deposit is in the database.
-        Dim before As String = Environment.GetEnvironmentVariable("MC_CARD_FILE")
-        Dim card As String = IO.Path.Combine(IO.Path.GetTempPath(), "mc-card-" & Guid.NewGuid().ToString("N") & ".txt")
-        Try
-            Environment.SetEnvironmentVariable("MC_CARD_FILE", card)
-            Assert.True(dev_init())
-            Assert.NotEqual("-1", m1_getCarNo())
-            Assert.True(m1_init(True))
-            Assert.True(rf_WriteText(36, "14000000002"))
-            rf_closeDevice()
+        OnACardFile(Sub(card)
+            PutCard(card, "14000000002")
             PIcType = "F"
             Dim frm As FrmIcDepositRegister_CZ = Opened(New FrmIcDepositRegister_CZ)
             Assert.Equal("", Pressed(frm, "BtnRead_Click"))
@@ -105,11 +98,7 @@ Public Class PackageAndStoredValueJobs
             Assert.False(write.Enabled)
             Assert.Equal("300", Scalar("select cast(fmoney as int) from tb_card_member where fmcardno='14000000002'"))
             Assert.Equal("1", Scalar("select count(*) from tb_card_operate where fmcardno='14000000002'"))
-        Finally
-            Environment.SetEnvironmentVariable("MC_CARD_FILE", before)
-            IO.File.Delete(card)
-            IO.File.Delete(card & ".new")
-        End Try
+        End Sub)
     End Sub
 
     <Fact>
@@ -134,9 +123,7 @@ Public Class PackageAndStoredValueJobs
     <Fact>
     Public Sub APackageReturnTakesOnlyTheCardOfTheTickedPackages()
         ' A return needs the card on the reader (no 凭卡套餐退回 row): another member's card is refused.
-        Dim before As String = Environment.GetEnvironmentVariable("MC_CARD_FILE")
-        Dim card As String = IO.Path.Combine(IO.Path.GetTempPath(), "mc-card-" & Guid.NewGuid().ToString("N") & ".txt")
-        Try
+        OnACardFile(Sub(card)
             PutCard(card, "14000000002")
             PIcType = "F"
             Dim frm As FrmIcMemberTcth = Opened(New FrmIcMemberTcth)
@@ -150,10 +137,7 @@ Public Class PackageAndStoredValueJobs
             Assert.Equal("1|200", Scalar("select cast(count(*) as varchar)+'|'+(select cast(cast(fmoney as int) as varchar) from tb_card_member where fmcardno='14000000001') from tb_card_operate where foperno='CZ1401'"))
             PutCard(card, "14000000001")
             Assert.Contains("套餐退回成功!", Answered(DialogResult.Yes, Sub() Press(frm, "btnTh_Click")))
-        Finally
-            Environment.SetEnvironmentVariable("MC_CARD_FILE", before)
-            IO.File.Delete(card)
-        End Try
+        End Sub)
     End Sub
 
     <Fact>
@@ -208,9 +192,7 @@ Public Class PackageAndStoredValueJobs
 
     <Fact>
     Public Sub AContactlessCardIsReadOnTheExchangeAndReturnScreens()
-        Dim before As String = Environment.GetEnvironmentVariable("MC_CARD_FILE")
-        Dim card As String = IO.Path.Combine(IO.Path.GetTempPath(), "mc-card-" & Guid.NewGuid().ToString("N") & ".txt")
-        Try
+        OnACardFile(Sub(card)
             PutCard(card, "14000000001")
             PIcType = "F"
             Dim jlkf As FrmIcMemberJlkf = Opened(New FrmIcMemberJlkf)
@@ -219,18 +201,13 @@ Public Class PackageAndStoredValueJobs
             Dim tcth As FrmIcMemberTcth = Opened(New FrmIcMemberTcth)
             Assert.Equal("", Pressed(tcth, "BtnRead_Click"))
             Assert.Equal("14000000001", C(tcth, "TxtHykh").Text)
-        Finally
-            Environment.SetEnvironmentVariable("MC_CARD_FILE", before)
-            IO.File.Delete(card)
-        End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub AnExchangeTheDatabaseRefusesLeavesTheCardAndTheBalances()
         ' The exchange bill number the form takes next is already used, so its first insert fails.
-        Dim before As String = Environment.GetEnvironmentVariable("MC_CARD_FILE")
-        Dim card As String = IO.Path.Combine(IO.Path.GetTempPath(), "mc-card-" & Guid.NewGuid().ToString("N") & ".txt")
-        Try
+        OnACardFile(Sub(card)
             PutCard(card, "14000000001")
             Assert.True(dev_init())
             Assert.NotEqual("-1", m1_getCarNo())
@@ -251,10 +228,7 @@ Public Class PackageAndStoredValueJobs
             Assert.NotEqual("-1", m1_getCarNo())
             Assert.Equal("300.00", rf_ReadText(45).TrimEnd(ChrW(0)))
             rf_closeDevice()
-        Finally
-            Environment.SetEnvironmentVariable("MC_CARD_FILE", before)
-            IO.File.Delete(card)
-        End Try
+        End Sub)
     End Sub
 
     <Fact>
@@ -286,17 +260,6 @@ Public Class PackageAndStoredValueJobs
         Dim detail As New FrmLookDepositeDetail("CZ1401", "开卡储值", "会员储值")
         Opened(detail)
         Assert.Equal("200.00", C(detail, "TxtJe").Text)
-    End Sub
-
-    ''' <summary>A new contactless card with the number, on the reader of the card file.</summary>
-    Private Sub PutCard(ByVal file As String, ByVal number As String)
-        Environment.SetEnvironmentVariable("MC_CARD_FILE", file)
-        IO.File.Delete(file)
-        Assert.True(dev_init())
-        Assert.NotEqual("-1", m1_getCarNo())
-        Assert.True(m1_init(True))
-        Assert.True(rf_WriteText(36, number))
-        rf_closeDevice()
     End Sub
 
 End Class

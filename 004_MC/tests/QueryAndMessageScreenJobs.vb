@@ -505,31 +505,30 @@ Public Class QueryAndMessageScreenJobs
         Assert.Equal("300.00|30.00|270.00", Scalar("select cast(cast(fbmoney as decimal(9,2)) as varchar)+'|'+cast(cast(fdiscmoney as decimal(9,2)) as varchar)+'|'+cast(cast(famoney as decimal(9,2)) as varchar) from tb_card_packagedetail where fcmpno='10001'"))
     End Sub
 
+    ''' <summary>Saves package 保养套餐 holding one of the item (or item set) in 套餐信息定义.</summary>
+    Private Sub SaveAPackageOfOne(ByVal item As String)
+        Dim frm As frmIcPackageEdit = Opened(New frmIcPackageEdit(""))
+        C(frm, "txttcmc").Text = "保养套餐"
+        C(frm, "txtxmbh").Text = item
+        Press(frm, "txtxmbh_Validating")
+        C(frm, "txtdcsl").Text = "1"
+        Answered(DialogResult.Yes, Sub() Press(frm, "btnZhIn_Click"))
+        Assert.Contains("保存套餐信息成功!", Answered(DialogResult.OK, Sub() Press(frm, "BtnOk_Click")))
+    End Sub
+
     <Fact>
     Public Sub ASetItemKeepsThePriceAndDiscountOfItsMembers()
         subExcuteSQL("insert into tb_card_item(fitemno,fitemname,fitemtype,fcmpno,fitempydm,fsetbz) values('XMJ00001','保养项目集','项目集','10001','BYXMJ','T')")
         subExcuteSQL("insert into tb_card_itemset(fsetno,fsetname,fitemno,fitemtype,fitemname,fprice,fqty,fbmoney,famoney,fcmpno) values('XMJ00001','保养项目集','GSQ00001','工时券','工时券',120,1,120,100,'10001')")
         subExcuteSQL("insert into tb_card_itemset(fsetno,fsetname,fitemno,fitemtype,fitemname,fprice,fqty,fbmoney,famoney,fcmpno) values('XMJ00001','保养项目集','GSQ00002','工时券','保养工时',80,1,80,50,'10001')")
-        Dim frm As frmIcPackageEdit = Opened(New frmIcPackageEdit(""))
-        C(frm, "txttcmc").Text = "保养套餐"
-        C(frm, "txtxmbh").Text = "XMJ00001"
-        Press(frm, "txtxmbh_Validating")
-        C(frm, "txtdcsl").Text = "1"
-        Answered(DialogResult.Yes, Sub() Press(frm, "btnZhIn_Click"))
-        Assert.Contains("保存套餐信息成功!", Answered(DialogResult.OK, Sub() Press(frm, "BtnOk_Click")))
+        SaveAPackageOfOne("XMJ00001")
         Assert.Equal("200.00|25.00|50.00", Scalar("select cast(cast(fbmoney as decimal(9,2)) as varchar)+'|'+cast(cast(fdiscrate as decimal(9,2)) as varchar)+'|'+cast(cast(fdiscmoney as decimal(9,2)) as varchar) from tb_card_packagedetail where fcmpno='10001' and fitemno='XMJ00001'"))
     End Sub
 
     <Fact>
     Public Sub APackageOfAnItemNamedWithAnApostropheIsSaved()
         subExcuteSQL("insert into tb_card_item(fitemno,fitemname,fitemtype,fcmpno,fitempydm) values('GSQ00003','O''Brien工时','工时券','10001','OBGS')")
-        Dim frm As frmIcPackageEdit = Opened(New frmIcPackageEdit(""))
-        C(frm, "txttcmc").Text = "保养套餐"
-        C(frm, "txtxmbh").Text = "GSQ00003"
-        Press(frm, "txtxmbh_Validating")
-        C(frm, "txtdcsl").Text = "1"
-        Answered(DialogResult.Yes, Sub() Press(frm, "btnZhIn_Click"))
-        Assert.Contains("保存套餐信息成功!", Answered(DialogResult.OK, Sub() Press(frm, "BtnOk_Click")))
+        SaveAPackageOfOne("GSQ00003")
         Assert.Equal("O'Brien工时|O'Brien工时", Scalar("select a.fitemname+'|'+b.fitemname from tb_card_packagedetail a join tb_card_packagesetdetail b on a.fpackno=b.fpackno where a.fcmpno='10001'"))
     End Sub
 
@@ -537,13 +536,7 @@ Public Class QueryAndMessageScreenJobs
     Public Sub ASetItemWithAMemberNamedWithAnApostropheIsSaved()
         subExcuteSQL("insert into tb_card_item(fitemno,fitemname,fitemtype,fcmpno,fitempydm,fsetbz) values('XMJ00001','保养项目集','项目集','10001','BYXMJ','T')")
         subExcuteSQL("insert into tb_card_itemset(fsetno,fsetname,fitemno,fitemtype,fitemname,fprice,fqty,fbmoney,famoney,fcmpno) values('XMJ00001','保养项目集','GSQ00002','工时券','O''Brien工时',80,1,80,50,'10001')")
-        Dim frm As frmIcPackageEdit = Opened(New frmIcPackageEdit(""))
-        C(frm, "txttcmc").Text = "保养套餐"
-        C(frm, "txtxmbh").Text = "XMJ00001"
-        Press(frm, "txtxmbh_Validating")
-        C(frm, "txtdcsl").Text = "1"
-        Answered(DialogResult.Yes, Sub() Press(frm, "btnZhIn_Click"))
-        Assert.Contains("保存套餐信息成功!", Answered(DialogResult.OK, Sub() Press(frm, "BtnOk_Click")))
+        SaveAPackageOfOne("XMJ00001")
         Assert.Equal("XMJ00001|O'Brien工时", Scalar("select fsetno+'|'+fitemname from tb_card_packagesetdetail where fcmpno='10001'"))
     End Sub
 

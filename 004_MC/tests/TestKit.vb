@@ -99,6 +99,34 @@ Module TestKit
         Next
     End Sub
 
+    ''' <summary>
+    ''' Runs the body with the card reader stand-in on a card file of its own (MC_CARD_FILE), which
+    ''' is put back and removed (with a .new one beside it) afterwards.
+    ''' </summary>
+    Public Sub OnACardFile(ByVal body As Action(Of String))
+        Dim before As String = Environment.GetEnvironmentVariable("MC_CARD_FILE")
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "mc-card-" & Guid.NewGuid().ToString("N") & ".txt")
+        Try
+            Environment.SetEnvironmentVariable("MC_CARD_FILE", file)
+            body(file)
+        Finally
+            Environment.SetEnvironmentVariable("MC_CARD_FILE", before)
+            IO.File.Delete(file)
+            IO.File.Delete(file & ".new")
+        End Try
+    End Sub
+
+    ''' <summary>A new contactless card with the number, on the reader of the card file.</summary>
+    Public Sub PutCard(ByVal file As String, ByVal number As String)
+        Environment.SetEnvironmentVariable("MC_CARD_FILE", file)
+        IO.File.Delete(file)
+        Assert.True(dev_init())
+        Assert.NotEqual("-1", m1_getCarNo())
+        Assert.True(m1_init(True))
+        Assert.True(rf_WriteText(36, number))
+        rf_closeDevice()
+    End Sub
+
     ''' <summary>The form made and loaded as the menu opens it.</summary>
     Public Function Opened(Of T As Form)(ByVal frm As T) As T
         Made(frm)
