@@ -197,7 +197,7 @@ Partial Public Class frmLookDjh
             str_sql = "select a.fxsdh,convert(char(10),a.fqdrq,120)as fqdrq,a.fxsgw,isnull(c.fkhmc,'') as fkhmc,isnull(c.fdph,'') as fdph "
             str_sql = str_sql + "from tb_carxsd a with(nolock) join tb_carbxxs b with(nolock) on a.fcmpno=b.fcmpno and a.fxsdh=b.fxsdh " & vbCrLf
             str_sql = str_sql + "join tb_carkhxx c with(nolock) on a.fcmpno=c.fcmpno and a.fxsdh=c.fxsdh " & vbCrLf
-            str_sql = str_sql + "where a.fzfbz='F' and a.fylpbz='F' and a.fcjbz='2' and a.fhxbz='F' and a.ftype='整车销售' " & vbCrLf
+            str_sql = str_sql + "where a.fzfbz='F' and a.fbxtjbz='F' and a.fcjbz='2' and a.fhxbz='F' and a.ftype='整车销售' " & vbCrLf
             str_sql = str_sql + "and a.fxsdh not in(select fdjh from tb_carsqshxm with(nolock) where fcmpno='" & gPara.gstrSSTCODE.Trim.Replace("'", "''") & "' "
             str_sql = str_sql + "and fywlx='订单审核' and fthbz='F' and fclshbz='F') and a.fcmpno='" & gPara.gstrSSTCODE.Trim.Replace("'", "''") & "' "
         End If

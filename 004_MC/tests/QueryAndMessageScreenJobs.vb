@@ -592,6 +592,12 @@ Public Class QueryAndMessageScreenJobs
     End Sub
 
     <Fact>
+    Public Sub TheInsuranceLookUpListsTheOrdersWhoseInsuranceIsNotDone()
+        Dim frm As frmLookDjh = Opened(New frmLookDjh("查找销售单", "车辆保险"))
+        Assert.Equal("XS1601|周一", String.Join("|", CType(C(frm, "ListView1"), ListView).Items.Cast(Of ListViewItem).Select(Function(i) i.Text & "|" & i.SubItems(3).Text).ToArray))
+    End Sub
+
+    <Fact>
     Public Sub TheDailyWorkMenuKeepsTheChosenScreensOfTheUser()
         gPara.gstrUserID = "1602"
         Dim frm As frmDayWorkMenu = Opened(New frmDayWorkMenu)

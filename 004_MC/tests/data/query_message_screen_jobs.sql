@@ -83,6 +83,20 @@ insert into tb_card_itemdetail(fno,fmcardno,fitemno,fitemtype,fitemname,fprice,f
 delete from tb_jszxx where fjsdjh like 'JS16%'
 insert into tb_jszxx(fjsdjh,fwtsh,fpzh,fjsrq,fzje,ffjsbz) values('JS16061','WT16061','苏A16002','2026-06-20 15:00',800,'F')
 insert into tb_jszxx(fjsdjh,fwtsh,fpzh,fjsrq,fzje,ffjsbz) values('JS16062','WT16062','苏A16002','2026-06-21 15:00',900,'T')
+-- two car sales orders with an insurance sale: XS1601 has its gifts (fylpbz) but not its insurance
+-- (fbxtjbz) done, XS1602 the other way round
+if object_id('tb_carxsd') is null create table tb_carxsd (fxsdh varchar(20) not null, fqdrq datetime null, fxsgw varchar(30) not null default '', fcmpno varchar(8) not null, ftype varchar(20) not null default '', fzfbz char(1) not null default 'F', fcjbz char(1) not null default '', fhxbz char(1) not null default 'F', fylpbz char(1) not null default 'F', fbxtjbz char(1) not null default 'F')
+if object_id('tb_carbxxs') is null create table tb_carbxxs (fxsdh varchar(20) not null, fcmpno varchar(8) not null)
+if object_id('tb_carkhxx') is null create table tb_carkhxx (fxsdh varchar(20) not null, fcmpno varchar(8) not null, fkhmc varchar(120) not null default '', fdph varchar(17) not null default '')
+if object_id('tb_carsqshxm') is null create table tb_carsqshxm (fdjh varchar(20) not null, fcmpno varchar(8) not null, fywlx varchar(20) not null default '', fthbz char(1) not null default 'F', fclshbz char(1) not null default 'F')
+delete from tb_carxsd where fxsdh like 'XS16%'
+delete from tb_carbxxs where fxsdh like 'XS16%'
+delete from tb_carkhxx where fxsdh like 'XS16%'
+insert into tb_carxsd(fxsdh,fqdrq,fxsgw,fcmpno,ftype,fcjbz,fylpbz,fbxtjbz) values('XS1601','2026-06-01','张三','10001','整车销售','2','T','F')
+insert into tb_carxsd(fxsdh,fqdrq,fxsgw,fcmpno,ftype,fcjbz,fylpbz,fbxtjbz) values('XS1602','2026-06-02','张三','10001','整车销售','2','F','T')
+insert into tb_carbxxs(fxsdh,fcmpno) select fxsdh,fcmpno from tb_carxsd where fxsdh like 'XS16%'
+insert into tb_carkhxx(fxsdh,fcmpno,fkhmc) values('XS1601','10001','周一')
+insert into tb_carkhxx(fxsdh,fcmpno,fkhmc) values('XS1602','10001','吴二')
 GO
 delete from sys_right where fuserid='1602'
 delete from sys_daywork where fuserid='1602'
