@@ -501,6 +501,7 @@ Partial Public Class FrmIcDepositRegister
             Try : report.SetParameterValue(names(i), values(i)) : Catch ex As Exception : report.SetParameterValue(names(i), "") : End Try
         Next
         report.Show(True)
+        If report IsNot fst_tcff Then report.Dispose()
     End Sub
 
 End Class
