@@ -371,7 +371,7 @@ Public Class frmIcDiscrule
         If Dgv.SelectedRows.Count = 0 Then Exit Sub
         If MsgBox("是否确定删除积分规则【" & Dgv.SelectedRows(0).Cells("colrulemc").Value.ToString.Trim & "】?", MsgBoxStyle.YesNo + MsgBoxStyle.Information + MsgBoxStyle.DefaultButton2, "系统提示") = MsgBoxResult.No Then Exit Sub
         sql = "delete from Tb_card_discrule where fcmpno='" & gPara.gstrSSTCODE.Trim & "' " & vbNewLine
-        sql = sql & "and fruleno='" & TxtXh.Text.Trim & "'"
+        sql = sql & "and fruleno='" & Dgv.SelectedRows(0).Cells("colruleno").Value.ToString.Trim & "'"
         If Not ExecuteSQLCommand(sql) Then MsgBox("删除积分规则失败!", MsgBoxStyle.Critical, "系统提示") : Exit Sub
         Call Bind()
         BtnCancel_Click(Nothing, Nothing)

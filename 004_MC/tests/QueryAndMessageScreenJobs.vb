@@ -300,6 +300,16 @@ Public Class QueryAndMessageScreenJobs
     End Sub
 
     <Fact>
+    Public Sub ThePointRuleNamedInTheQuestionIsTheOneDeleted()
+        subExcuteSQL("insert into tb_card_discrule(fruleno,frulemc,fcmpno) values('XZ1601','保养积分','10001'); insert into tb_card_discrule(fruleno,frulemc,fcmpno) values('XZ1602','洗车积分','10001')")
+        Dim frm As frmIcDiscrule = Opened(New frmIcDiscrule)
+        Dim grid As DataGridView = C(frm, "Dgv")
+        grid.CurrentCell = grid.Rows(1).Cells("colrulemc")
+        Assert.Contains("是否确定删除积分规则【洗车积分】?", Answered(DialogResult.Yes, Sub() Press(frm, "BtnDel_Click")))
+        Assert.Equal("保养积分", Scalar("select frulemc from tb_card_discrule where fcmpno='10001'"))
+    End Sub
+
+    <Fact>
     Public Sub APointExchangeRangeIsSavedAndAnOverlapAsked()
         Dim frm As frmIcjfkfsz = Opened(New frmIcjfkfsz)
         Press(frm, "btnAdd_Click")
