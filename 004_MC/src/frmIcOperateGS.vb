@@ -138,7 +138,7 @@ Public Class FrmIcOperateGS
 
     Private Sub BtnLost_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnLost.Click
         Dim Sql, strMcard, Reason, Remark, Oper As String
-        Dim intSxf As Integer
+        Dim intSxf As Double
         Dim strBillCode As String = ""
         Reason = ""
         Oper = "挂失"
@@ -164,7 +164,7 @@ Public Class FrmIcOperateGS
             End If
         End If
 
-        ' The fee goes into an Integer, so a fractional fee is rounded (12.6 becomes 13). Text
+        ' The fee goes into a Double, so its cents are kept as typed (12.50 stays 12.5). Text
         ' that is not a number throws here, outside the Try block. Choosing 否 has already cleared
         ' the fee text, so 0 is recorded.
         If Me.CmbGssfsf.Text.Trim() = "" Then intSxf = 0 Else intSxf = IIf(Me.TxtGssxf.Text.Trim() = "", "0", Me.TxtGssxf.Text.Trim())

@@ -232,7 +232,7 @@ Public Class FrmIcOperateJG
     End Sub
 
     Private Sub BtnJg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnJg.Click
-        Dim i As Integer = 0
+        Dim i As Double = 0
         Dim strPZH As String
         Dim strDjh As String = "", strSql As String = "", strTime As String = ""
         Me.toolStrip1.Focus()
@@ -250,8 +250,8 @@ Public Class FrmIcOperateJG
             End If
         End If
 
-        ' An empty fee is recorded as 0. A numeric fee is stored in an Integer, so "12.5" becomes
-        ' 12 and "0.4" becomes 0, which is then rejected.
+        ' An empty fee is recorded as 0. A numeric fee is kept with its cents, so "12.5" stays
+        ' 12.5, and one of 0 or less is rejected.
         If Me.TxtJgSxf.Text.Trim = "" Then
             i = 0
         ElseIf Not IsNumeric(Me.TxtJgSxf.Text.Trim) Then

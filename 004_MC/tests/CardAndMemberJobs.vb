@@ -117,6 +117,25 @@ Public Class CardAndMemberJobs
     End Sub
 
     <Fact>
+    Public Sub ALossAndAnUnlockRecordTheirFeesWithCents()
+        Dim gs As Form = Opened(New FrmIcOperateGS)
+        C(gs, "TxtGsickh").Text = "13000000001"
+        Press(gs, "TxtGsickh_Validating")
+        C(gs, "TxtLostReason").Text = "钱包丢失"
+        C(gs, "CmbGssfsf").Text = "是"
+        C(gs, "TxtGssxf").Text = "12.50"
+        Assert.Contains("挂失成功!", Answered(DialogResult.Yes, Sub() Press(gs, "BtnLost_Click")))
+        Dim jg As Form = Opened(New FrmIcOperateJG)
+        C(jg, "TxtJgIckh").Text = "13000000001"
+        Answered(DialogResult.OK, Sub() Press(jg, "TxtJgIckh_Validating"))
+        C(jg, "TxtJgRemark").Text = "卡已找回"
+        C(jg, "CmbJgSxf").Text = "是"
+        C(jg, "TxtJgSxf").Text = "0.50"
+        Assert.Contains("解挂成功!", Answered(DialogResult.Yes, Sub() Press(jg, "BtnJg_Click")))
+        Assert.Equal("12.50|0.50", Scalar("select max(case when fopertype='挂失' then cast(fsxf as varchar) end)+'|'+max(case when fopertype='解挂' then cast(fsxf as varchar) end) from tb_card_operate where fmcardno='13000000001'"))
+    End Sub
+
+    <Fact>
     Public Sub InitialisingACardRemovesTheMemberAndItsRecords()
         Dim frm As Form = Opened(New frmIcCsh)
         C(frm, "TxtIckh").Text = "1300"
