@@ -458,12 +458,12 @@ namespace SendMessage
             if (dgvMessage.Rows[e.RowIndex].Cells["colChoice"].Value.ToString() == "√")
             {
                 dgvMessage.Rows[e.RowIndex].Cells["colChoice"].Value = "";
-                dataTable.Rows[e.RowIndex]["fchoice"] = "";
+                ((DataRowView)dgvMessage.Rows[e.RowIndex].DataBoundItem).Row["fchoice"] = "";
             }
             else
             {
                 dgvMessage.Rows[e.RowIndex].Cells["colChoice"].Value = "√";
-                dataTable.Rows[e.RowIndex]["fchoice"] = "√";
+                ((DataRowView)dgvMessage.Rows[e.RowIndex].DataBoundItem).Row["fchoice"] = "√";
                 
             }
             // The choice cell stays read-only between clicks, so it changes only through this

@@ -368,12 +368,12 @@ namespace SendMessage
                 if (this.dgvMessage.Rows[e.RowIndex].Cells["colChoice"].Value.ToString() == "√")
                 {
                     this.dgvMessage.Rows[e.RowIndex].Cells["colChoice"].Value = "";
-                    this.dataTable.Rows[e.RowIndex]["fchoice"] = "";
+                    ((DataRowView)this.dgvMessage.Rows[e.RowIndex].DataBoundItem).Row["fchoice"] = "";
                 }
                 else
                 {
                     this.dgvMessage.Rows[e.RowIndex].Cells["colChoice"].Value = "√";
-                    this.dataTable.Rows[e.RowIndex]["fchoice"] = "√";
+                    ((DataRowView)this.dgvMessage.Rows[e.RowIndex].DataBoundItem).Row["fchoice"] = "√";
                 }
                 this.dgvMessage.Rows[e.RowIndex].Cells["colChoice"].ReadOnly = true;
             }

@@ -239,5 +239,24 @@ if object_id('tb_cl') is null create table tb_cl (fpzh varchar(20) not null defa
             Assert.Equal("1", Scalar("select count(*) from tb_sendMessage where fstatus='1' and fpzh='A3'"));
             Assert.Equal("2", Scalar("select count(*) from tb_card_member_info where ftype in ('客户生日','客户保险')"));
         }
+
+        [Fact]
+        public void ReissueChoiceOnASortedGridTicksOnlyTheClickedCustomer()
+        {
+            DataTable dt = Rows(new[] { "张三", "A1", "13800000001", "C1" }, new[] { "李四", "A2", "13800000002", "C2" });
+            foreach (DataRow r in dt.Rows) r["fchoice"] = "";
+            Click(() =>
+            {
+                MessageSend_Reissue f = new MessageSend_Reissue(dt, Conn, "sms_test");
+                f.Shown += (s, e) =>
+                {
+                    DataGridView g = (DataGridView)f.Controls.Find("dgvMessage", true)[0];
+                    g.Sort(g.Columns["colPzh"], System.ComponentModel.ListSortDirection.Descending);
+                    g.CurrentCell = g.Rows[0].Cells["colChoice"];
+                };
+                return f;
+            }, "dgvMessage_CellClick", new DataGridViewCellEventArgs(0, 0));
+            Assert.Equal("|√", dt.Rows[0]["fchoice"] + "|" + dt.Rows[1]["fchoice"]);
+        }
     }
 }
