@@ -2678,7 +2678,8 @@ namespace VALRABEX
                 catch (Exception oo)
                 {
                     e = oo;
-                    MessageBox.Show(e.ToString());
+                    PubConstant.WriteErrorTextNew("插入基础数据失败,文件名:" + filename + ",对应表名:" + table, e.ToString().Trim());
+                    return false;
                 }
 
                 DbHelperSQL.ExecuteSql("truncate table " + table, PublicClass.ConnectString);
@@ -2792,7 +2793,8 @@ namespace VALRABEX
                 catch (Exception oo)
                 {
                     e = oo;
-                    MessageBox.Show(e.ToString());
+                    PubConstant.WriteErrorTextNew("插入基础数据失败,文件名:" + filename + ",对应表名:" + table, e.ToString().Trim());
+                    return false;
                 }
 
                 DbHelperSQL.ExecuteSql("truncate table " + table, PublicClass.ConnectString);
@@ -2909,7 +2911,8 @@ namespace VALRABEX
                 catch (Exception oo)
                 {
                     e = oo;
-                    MessageBox.Show(e.ToString());
+                    PubConstant.WriteErrorTextNew("插入未结算的委托书信息失败,文件名:" + filename + ",对应表名:" + table, e.ToString().Trim());
+                    return false;
                 }
 
                 DbHelperSQL.ExecuteSql("truncate table tb_wts", PublicClass.ConnectString);

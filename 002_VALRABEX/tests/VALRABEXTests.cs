@@ -157,5 +157,20 @@ namespace VALRABEX.Tests
                          Rows(Sql("select balance_no,ro_no,total_amount from TT_BALANCE_ACCOUNTS"), "balance_no", "ro_no", "total_amount"));
             Assert.Equal("K01,配件总库|K02,油品库", Rows(Sql("select fckdm,fckmc from tb_ck"), "fckdm", "fckmc"));
         }
+
+        [Fact]
+        public void DataCollectionKeepsTheOpenOrdersWhenTheirReplyIsCutOff()
+        {
+            Sql("insert into tb_wts(fwtsh,fpzh) values('RO202612003','沪A12345')");
+            File.WriteAllText(Path.Combine(Application.StartupPath, "Log", "repairWjs_cut.txt"),
+                              "<?xml version=\"1.0\" encoding=\"UTF-8\"?><response><result>success</result><TT_BALANCE_ACCOUNTS><roNo>RO2026");
+            var form = new frmDataCollection();
+            Call(form, "frmDataCollection_Load");
+            object imported = null;
+            Club.Modal(() => imported = form.GetType().GetMethod("InsertDataTableXml_WJS", BindingFlags.Instance | BindingFlags.NonPublic)
+                                            .Invoke(form, new object[] { "repairWjs_cut.txt", "TT_BALANCE_ACCOUNTSTMP" }));
+            Assert.Equal(false, imported);
+            Assert.Equal("RO202612003", Rows(Sql("select fwtsh from tb_wts"), "fwtsh"));
+        }
     }
 }
