@@ -452,10 +452,10 @@ Public Class FrmIcMemberJlkf
                 Exit Sub
             End If
             rd_beep(10)
-            rd_swr4428("PP", 120, 8, strWritePoint, "积分")
-            rd_swr4428("PP", 128, 8, strWriteGSQ, "工时券")
-            rd_swr4428("PP", 136, 8, strWriteDJQ, "代金券")
-            rd_swr4428("PP", 144, 8, strWriteMoney, "储值金额")
+            If Not rd_swr4428("PP", 120, 8, strWritePoint, "积分") Then Exit Sub
+            If Not rd_swr4428("PP", 128, 8, strWriteGSQ, "工时券") Then Exit Sub
+            If Not rd_swr4428("PP", 136, 8, strWriteDJQ, "代金券") Then Exit Sub
+            If Not rd_swr4428("PP", 144, 8, strWriteMoney, "储值金额") Then Exit Sub
         ElseIf PIcType = "F" Then
             ''初始化非接触式IC卡
             If dev_init() = False Then
@@ -496,10 +496,10 @@ Public Class FrmIcMemberJlkf
                 Exit Sub
             End If
             rd_beep(10)
-            rd_swr4442("PP", 126, 8, strWritePoint, "积分")
-            rd_swr4442("PP", 136, 8, strWriteGSQ, "工时券")
-            rd_swr4442("PP", 142, 8, strWriteDJQ, "代金券")
-            rd_swr4442("PP", 150, 8, strWriteMoney, "储值金额")
+            If Not rd_swr4442("PP", 126, 8, strWritePoint, "积分") Then Exit Sub
+            If Not rd_swr4442("PP", 136, 8, strWriteGSQ, "工时券") Then Exit Sub
+            If Not rd_swr4442("PP", 142, 8, strWriteDJQ, "代金券") Then Exit Sub
+            If Not rd_swr4442("PP", 150, 8, strWriteMoney, "储值金额") Then Exit Sub
         End If
         MsgBox("项目兑换成功!", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "系统提示")
         BtnPrint.Enabled = True
