@@ -497,7 +497,7 @@ Public Class FrmIcMemberJlkf
             End If
             rd_beep(10)
             If Not rd_swr4442("PP", 126, 8, strWritePoint, "积分") Then Exit Sub
-            If Not rd_swr4442("PP", 136, 8, strWriteGSQ, "工时券") Then Exit Sub
+            If Not rd_swr4442("PP", 134, 8, strWriteGSQ, "工时券") Then Exit Sub
             If Not rd_swr4442("PP", 142, 8, strWriteDJQ, "代金券") Then Exit Sub
             If Not rd_swr4442("PP", 150, 8, strWriteMoney, "储值金额") Then Exit Sub
         End If
