@@ -272,7 +272,7 @@ Public Class frmIChycz
             If Not IcDevice_Prepare() Then Exit Sub
             rd_beep(10)
             '余额写入
-            Call rd_swr4428("PP", 144, 8, strWriteMoney, "储值金额")
+            If Not rd_swr4428("PP", 144, 8, strWriteMoney, "储值金额") Then Exit Sub
         ElseIf PIcType = "F" Then
             '非接触式IC卡
             If Not dev_init() Then
@@ -295,7 +295,7 @@ Public Class frmIChycz
             If Not IcDevice_Prepare() Then Exit Sub
             rd_beep(10)
             '余额写入
-            Call rd_swr4442("PP", 150, 8, strWriteMoney, "储值金额")
+            If Not rd_swr4442("PP", 150, 8, strWriteMoney, "储值金额") Then Exit Sub
         Else
         End If
         MsgBox("储值成功!", 64 + 0, "系统提示")
