@@ -460,6 +460,7 @@ Public Class FrmIcFYwjs_WK
         Dim strSql As String
         Dim strValiddate As String = ""
         Dim strCardState As String = ""
+        strSuccFlag = "T"
 
         If strFlag = "ICKH" Then
 
