@@ -56,6 +56,7 @@ Partial Public Class FrmIcFYwjs
     '///////////敬告系统客服，更改此程序，请充分验证，全程测试，不要有误差浪费客户金钱：
     Private Function get_cardInfo(ByVal strCardPara As String, ByVal strFlag As String, ByVal strParaFromFlag As String) As Boolean
         Dim strSql, strState As String
+        strSuccFlag = "T"
         If strFlag = "ICKH" Then
             strSql = " select a.fmcardno,a.fcardnoold,a.Fclsno,convert(char(10),a.fissudate,120) as fissudate, " & vbCrLf
             strSql += "convert(char(10),a.fvaliddate,120) as fvaliddate,a.ffree,a.Fcardmoney,a.fdeposit,a.fdpstmoney,a.fprocess," & vbCrLf
