@@ -45,6 +45,25 @@ Public Class PackageAndStoredValueJobs
     End Sub
 
     <Fact>
+    Public Sub AStoredValueWhoseCardWriteFailsIsNotSavedAgain()
+        ' The card read (a contactless one) is taken off the reader and a new card put on before
+        ' the deposit is saved, so the card write fails after the deposit is in the database.
+        OnACardFile(Sub(card)
+            PutCard(card, "14000000001")
+            PIcType = "F"
+            Dim frm As frmIChycz = Opened(New frmIChycz)
+            Assert.Equal("", Pressed(frm, "BtnRead_Click"))
+            C(frm, "TxtConsumeMoney").Text = "500"
+            Press(frm, "TxtConsumeMoney_Validating")
+            Environment.SetEnvironmentVariable("MC_CARD_FILE", card & ".new")
+            Dim write As ToolStripButton = C(frm, "BtnWrite")
+            Assert.Contains("IC卡储值金额写入失败!", Answered(DialogResult.OK, Sub() write.PerformClick()))
+            Assert.False(write.Enabled)
+            Assert.Equal("700", Scalar("select cast(fmoney as int) from tb_card_member where fmcardno='14000000001'"))
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub APackageIsIssuedToTheCardsItemsAndBalances()
         Dim frm As FrmIcDepositRegister = Opened(New FrmIcDepositRegister)
         C(frm, "TxtIckh").Text = "14000000001"
