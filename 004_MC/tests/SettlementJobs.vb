@@ -100,6 +100,24 @@ Public Class SettlementJobs
         Assert.Equal("T", Scalar("select ffjsbz from tb_jswts where fwtsh='W2026001'"))
     End Sub
 
+    <Fact>
+    Public Sub AnUndoWhoseCardWriteFailsLeavesTheSettlementAndThePoints()
+        ' The contactless card's points sector has another key, so its number reads but the points cannot be written.
+        Dim pay As FrmIcYwjs = CardOrder()
+        Spend(pay, "积分", 100)
+        Assert.Contains("当前会员结算成功!", Answered(DialogResult.Yes, Sub() Press(pay, "BtnJS_Click")))
+        OnACardFile(Sub(card)
+            PutCard(card, "15000000001")
+            IO.File.WriteAllLines(card, IO.File.ReadAllLines(card).Select(Function(l) If(l.StartsWith("m1.47="), "m1.47=A0A1A2A3A4A5" & l.Substring(18), l)).ToArray)
+            PIcType = "F"
+            Dim frm As FrmIcFYwjs = Opened(New FrmIcFYwjs)
+            Type(frm, "txtWtsh", "W2026001")
+            C(frm, "txtRemark").Text = "客户取消"
+            Assert.Contains("IC卡积分写入失败!", Answered(DialogResult.Yes, Sub() Press(frm, "BtnJS_Click")))
+            Assert.Equal("917|1", Scalar("select cast(cast(fpoint as int) as varchar)+'|'+(select cast(count(*) as varchar) from tb_jszxx where fwtsh='W2026001') from tb_card_member where fmcardno='15000000001'"))
+        End Sub)
+    End Sub
+
     ''' <summary>
     ''' FrmIcYwjs_WK opened, card 15000000002 typed, its order B26030001 (保养, labour 150, parts 260)
     ''' picked in the BRADETO DMS look-up that the settings select, and settled.
