@@ -200,69 +200,74 @@ Public Class frmIChycz
         End If
 
         strHyCzDjh = F_CreatMaxDjh("储值登记")
-        subBeginTransaction()
+        Try
+            subBeginTransaction()
 
-        '充值明细
-        strSql = " insert into Tb_card_operate(fmcardno, Foperno,Fopertype, Fdate, Fuser, fcmpno,fvaliddate,fclsno,fdjh,"
-        strSql += "fmoney,fknmoney,fgsmoney,fdjmoney,fpoint,fconsumeMoney,ftjcs,fremark,fdpstType)"
-        strSql &= " values('" & (PIcStart.Trim & TxtIckh.Text.Trim).Replace("'", "''") & "','" & strHyCzDjh & "','会员储值','" & dtNow & "',"
-        strSql &= "  '" & strUser & "','" & gPara.gstrSSTCODE.Trim & "','" & strValidate.Trim & "'," & intClass & ",'',"
-        strSql &= "  " & (dblNum + dblZsje).ToString & "," & dblNowMoney & "," & dblNowGsMoney & "," & dblNowDjMoney & ","
-        strSql &= " " & dblNowPoint & "," & dblNum.ToString & ",'0','" & TxtRemark.Text.Trim.Replace("'", "''") & "','储值')" & vbCrLf
-        FunExcuteSQL(strSql)
+            '充值明细
+            strSql = " insert into Tb_card_operate(fmcardno, Foperno,Fopertype, Fdate, Fuser, fcmpno,fvaliddate,fclsno,fdjh,"
+            strSql += "fmoney,fknmoney,fgsmoney,fdjmoney,fpoint,fconsumeMoney,ftjcs,fremark,fdpstType)"
+            strSql &= " values('" & (PIcStart.Trim & TxtIckh.Text.Trim).Replace("'", "''") & "','" & strHyCzDjh & "','会员储值','" & dtNow & "',"
+            strSql &= "  '" & strUser & "','" & gPara.gstrSSTCODE.Trim & "','" & strValidate.Trim & "'," & intClass & ",'',"
+            strSql &= "  " & (dblNum + dblZsje).ToString & "," & dblNowMoney & "," & dblNowGsMoney & "," & dblNowDjMoney & ","
+            strSql &= " " & dblNowPoint & "," & dblNum.ToString & ",'0','" & TxtRemark.Text.Trim.Replace("'", "''") & "','储值')" & vbCrLf
+            subExcuteSQL(strSql)
 
-        '储值金额作为预充值，优先进行抵扣
-        strSql = " insert into Tb_card_ItemDetail(Fdjh,Fpackno,Fpackname,Fmcardno,Fitemno,flimittype,fvaliddays,fsetNum,fopername, " & vbCrLf
-        strSql &= " fxllx,fminmoney,fmaxmoney,fcalctype,fcalcmoney,fcalcrate,Fitemtype,Fitemname,Fprice,Fqty,Fbmoney,Fdiscrate,Fdiscmoney, " & vbCrLf
-        strSql &= " Famoney,Fremark,Fcmpno,Fgwh,Fpjdm,Fsetno,Fvalidlimit,Flimitdate) " & vbCrLf
-        strSql &= " values('" & strHyCzDjh & "','XTCZ0001','现金储值','" & (PIcStart.Trim & TxtIckh.Text.Trim).Replace("'", "''") & "', " & vbCrLf
-        strSql &= " 'XJ000001','指定日期',0,0,'','',0.00,0.00,'按次',0.00,0.00,'现金','预充值',1,'" & dblNum.ToString & "',0.00,0.00,0.00, " & vbCrLf
-        strSql &= " 0.00,'" & IIf(TxtRemark.Text.Trim = "", "会员储值", TxtRemark.Text.Trim.Replace("'", "''")) & "','" & gPara.gstrSSTCODE.Trim & "','','','','T','2050-12-31') " & vbCrLf
-        FunExcuteSQL(strSql)
-
-        '赠送余额根据实际情况发放
-        If dblZsje > 0 Then
-            ''赠送比例
+            '储值金额作为预充值，优先进行抵扣
             strSql = " insert into Tb_card_ItemDetail(Fdjh,Fpackno,Fpackname,Fmcardno,Fitemno,flimittype,fvaliddays,fsetNum,fopername, " & vbCrLf
             strSql &= " fxllx,fminmoney,fmaxmoney,fcalctype,fcalcmoney,fcalcrate,Fitemtype,Fitemname,Fprice,Fqty,Fbmoney,Fdiscrate,Fdiscmoney, " & vbCrLf
             strSql &= " Famoney,Fremark,Fcmpno,Fgwh,Fpjdm,Fsetno,Fvalidlimit,Flimitdate) " & vbCrLf
             strSql &= " values('" & strHyCzDjh & "','XTCZ0001','现金储值','" & (PIcStart.Trim & TxtIckh.Text.Trim).Replace("'", "''") & "', " & vbCrLf
-            strSql &= " 'XJ000001','指定日期',0,0,'','',0.00,0.00,'比率',0.00,0.00,'现金','充值赠送',1,'" & dblZsje.ToString & "',0.00,0.00,0.00, " & vbCrLf
-            strSql &= " 0.00,'" & TxtRemark.Text.Trim.Replace("'", "''") & "','" & gPara.gstrSSTCODE.Trim & "','','','','T','2050-12-31') " & vbCrLf
-            FunExcuteSQL(strSql)
-        End If
+            strSql &= " 'XJ000001','指定日期',0,0,'','',0.00,0.00,'按次',0.00,0.00,'现金','预充值',1,'" & dblNum.ToString & "',0.00,0.00,0.00, " & vbCrLf
+            strSql &= " 0.00,'" & IIf(TxtRemark.Text.Trim = "", "会员储值", TxtRemark.Text.Trim.Replace("'", "''")) & "','" & gPara.gstrSSTCODE.Trim & "','','','','T','2050-12-31') " & vbCrLf
+            subExcuteSQL(strSql)
 
-        '明细流水
-        '会员储值
-        strSql = " insert into Tb_card_ItemDetail_flow(Fdjh,Fpackno,Fpackname,Fmcardno,Fitemno,flimittype,fczy,fconsumeType, " & vbCrLf
-        strSql &= " fconsumetime,fvaliddays,fopername,fxllx,fminmoney,fmaxmoney,fcalctype,fcalcmoney,fcalcrate,Fitemtype,Fitemname, " & vbCrLf
-        strSql &= " Fprice,Fqty,fbmoney,Fdiscrate,Fdiscmoney,Famoney,Fremark,Fcmpno,Fgwh,Fpjdm,Fvalidlimit,Fsetno,Flimitdate) " & vbCrLf
-        strSql &= " values('" & strHyCzDjh & "','XTCZ0001','现金储值','" & (PIcStart.Trim & TxtIckh.Text.Trim).Replace("'", "''") & "', " & vbCrLf
-        strSql &= " 'XJ000001','指定日期','" & gPara.gstrUserName.Trim & "','储值','" & dtNow & "',0,'会员储值','',0.00, " & vbCrLf
-        strSql &= " 0.00,'按次',0.00,0.00,'现金','预充值',1,'" & dblNum.ToString & "',0.00,0.00,0.00,0.00,'" & _
-                    IIf(TxtRemark.Text.Trim = "", "会员储值", TxtRemark.Text.Trim.Replace("'", "''")) & "', " & vbCrLf
-        strSql &= " '" & gPara.gstrSSTCODE.Trim & "','','','T','','2050-12-31') " & vbCrLf
-        FunExcuteSQL(strSql)
+            '赠送余额根据实际情况发放
+            If dblZsje > 0 Then
+                ''赠送比例
+                strSql = " insert into Tb_card_ItemDetail(Fdjh,Fpackno,Fpackname,Fmcardno,Fitemno,flimittype,fvaliddays,fsetNum,fopername, " & vbCrLf
+                strSql &= " fxllx,fminmoney,fmaxmoney,fcalctype,fcalcmoney,fcalcrate,Fitemtype,Fitemname,Fprice,Fqty,Fbmoney,Fdiscrate,Fdiscmoney, " & vbCrLf
+                strSql &= " Famoney,Fremark,Fcmpno,Fgwh,Fpjdm,Fsetno,Fvalidlimit,Flimitdate) " & vbCrLf
+                strSql &= " values('" & strHyCzDjh & "','XTCZ0001','现金储值','" & (PIcStart.Trim & TxtIckh.Text.Trim).Replace("'", "''") & "', " & vbCrLf
+                strSql &= " 'XJ000001','指定日期',0,0,'','',0.00,0.00,'比率',0.00,0.00,'现金','充值赠送',1,'" & dblZsje.ToString & "',0.00,0.00,0.00, " & vbCrLf
+                strSql &= " 0.00,'" & TxtRemark.Text.Trim.Replace("'", "''") & "','" & gPara.gstrSSTCODE.Trim & "','','','','T','2050-12-31') " & vbCrLf
+                subExcuteSQL(strSql)
+            End If
 
-        '赠送
-        If dblZsje > 0 Then
+            '明细流水
+            '会员储值
             strSql = " insert into Tb_card_ItemDetail_flow(Fdjh,Fpackno,Fpackname,Fmcardno,Fitemno,flimittype,fczy,fconsumeType, " & vbCrLf
             strSql &= " fconsumetime,fvaliddays,fopername,fxllx,fminmoney,fmaxmoney,fcalctype,fcalcmoney,fcalcrate,Fitemtype,Fitemname, " & vbCrLf
             strSql &= " Fprice,Fqty,fbmoney,Fdiscrate,Fdiscmoney,Famoney,Fremark,Fcmpno,Fgwh,Fpjdm,Fvalidlimit,Fsetno,Flimitdate) " & vbCrLf
             strSql &= " values('" & strHyCzDjh & "','XTCZ0001','现金储值','" & (PIcStart.Trim & TxtIckh.Text.Trim).Replace("'", "''") & "', " & vbCrLf
             strSql &= " 'XJ000001','指定日期','" & gPara.gstrUserName.Trim & "','储值','" & dtNow & "',0,'会员储值','',0.00, " & vbCrLf
-            strSql &= " 0.00,'比率',0.00,0.00,'现金','充值赠送',1,'" & dblZsje.ToString & "',0.00,0.00,0.00,0.00,'" & _
-                        IIf(TxtRemark.Text.Trim = "", "储值赠送", TxtRemark.Text.Trim.Replace("'", "''")) & "', " & vbCrLf
-            strSql &= " '" & gPara.gstrSSTCODE.Trim & " ','','','T','','2050-12-31') " & vbCrLf
-            FunExcuteSQL(strSql)
-        End If
+            strSql &= " 0.00,'按次',0.00,0.00,'现金','预充值',1,'" & dblNum.ToString & "',0.00,0.00,0.00,0.00,'" & _
+                        IIf(TxtRemark.Text.Trim = "", "会员储值", TxtRemark.Text.Trim.Replace("'", "''")) & "', " & vbCrLf
+            strSql &= " '" & gPara.gstrSSTCODE.Trim & "','','','T','','2050-12-31') " & vbCrLf
+            subExcuteSQL(strSql)
 
-        '充值金额
-        strSql = "update tb_card_member set fmoney=fmoney+(" & (dblNum + dblZsje).ToString & ") " & _
-                 "where fmcardno='" & (PIcStart.Trim & TxtIckh.Text.Trim).Replace("'", "''") & "'"
-        FunExcuteSQL(strSql)
+            '赠送
+            If dblZsje > 0 Then
+                strSql = " insert into Tb_card_ItemDetail_flow(Fdjh,Fpackno,Fpackname,Fmcardno,Fitemno,flimittype,fczy,fconsumeType, " & vbCrLf
+                strSql &= " fconsumetime,fvaliddays,fopername,fxllx,fminmoney,fmaxmoney,fcalctype,fcalcmoney,fcalcrate,Fitemtype,Fitemname, " & vbCrLf
+                strSql &= " Fprice,Fqty,fbmoney,Fdiscrate,Fdiscmoney,Famoney,Fremark,Fcmpno,Fgwh,Fpjdm,Fvalidlimit,Fsetno,Flimitdate) " & vbCrLf
+                strSql &= " values('" & strHyCzDjh & "','XTCZ0001','现金储值','" & (PIcStart.Trim & TxtIckh.Text.Trim).Replace("'", "''") & "', " & vbCrLf
+                strSql &= " 'XJ000001','指定日期','" & gPara.gstrUserName.Trim & "','储值','" & dtNow & "',0,'会员储值','',0.00, " & vbCrLf
+                strSql &= " 0.00,'比率',0.00,0.00,'现金','充值赠送',1,'" & dblZsje.ToString & "',0.00,0.00,0.00,0.00,'" & _
+                            IIf(TxtRemark.Text.Trim = "", "储值赠送", TxtRemark.Text.Trim.Replace("'", "''")) & "', " & vbCrLf
+                strSql &= " '" & gPara.gstrSSTCODE.Trim & " ','','','T','','2050-12-31') " & vbCrLf
+                subExcuteSQL(strSql)
+            End If
 
-        subEndTransaction()
+            '充值金额
+            strSql = "update tb_card_member set fmoney=fmoney+(" & (dblNum + dblZsje).ToString & ") " & _
+                     "where fmcardno='" & (PIcStart.Trim & TxtIckh.Text.Trim).Replace("'", "''") & "'"
+            subExcuteSQL(strSql)
+
+            subEndTransaction()
+        Catch ex As Exception
+            MsgBox("储值失败!", 16 + 0, "系统提示")
+            Exit Sub
+        End Try
         BtnWrite.Enabled = False
 
         '1.卡改写 (the cash after this deposit, in cents as the other card writes keep it)

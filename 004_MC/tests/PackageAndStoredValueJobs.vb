@@ -64,6 +64,19 @@ Public Class PackageAndStoredValueJobs
     End Sub
 
     <Fact>
+    Public Sub AStoredValueTheDatabaseRefusesIsNotCreditedNorShownAsSaved()
+        ' The remark is longer than its column, so the stored value's first insert fails.
+        Dim frm As frmIChycz = Opened(New frmIChycz)
+        C(frm, "TxtIckh").Text = "14000000001"
+        Press(frm, "TxtIckh_Validating")
+        C(frm, "TxtConsumeMoney").Text = "500"
+        C(frm, "TxtRemark").Text = New String("a"c, 201)
+        Dim said As String = Answered(DialogResult.OK, Sub() Press(frm, "BtnWrite_Click"))
+        Assert.Contains("储值失败!", said)
+        Assert.Equal("200|1", Scalar("select cast(cast(fmoney as int) as varchar)+'|'+(select cast(count(*) as varchar) from tb_card_operate where fmcardno='14000000001') from tb_card_member where fmcardno='14000000001'"))
+    End Sub
+
+    <Fact>
     Public Sub APackageIsIssuedToTheCardsItemsAndBalances()
         Dim frm As FrmIcDepositRegister = Opened(New FrmIcDepositRegister)
         C(frm, "TxtIckh").Text = "14000000001"
