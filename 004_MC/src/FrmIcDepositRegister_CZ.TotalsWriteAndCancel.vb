@@ -261,10 +261,10 @@ Partial Public Class FrmIcDepositRegister_CZ
             rd_beep(10)
             ' Four 8-long fields sit back to back, starting at 120; the "M" card uses the same
             ' layout starting at 126.
-            rd_swr4428("PP", 120, 8, strWritePoint, "积分")
-            rd_swr4428("PP", 128, 8, strWriteGSQ, "工时券")
-            rd_swr4428("PP", 136, 8, strWriteDJQ, "代金券")
-            rd_swr4428("PP", 144, 8, strWriteMoney, "储值金额")
+            If Not rd_swr4428("PP", 120, 8, strWritePoint, "积分") Then Exit Sub
+            If Not rd_swr4428("PP", 128, 8, strWriteGSQ, "工时券") Then Exit Sub
+            If Not rd_swr4428("PP", 136, 8, strWriteDJQ, "代金券") Then Exit Sub
+            If Not rd_swr4428("PP", 144, 8, strWriteMoney, "储值金额") Then Exit Sub
 
         ElseIf modPublic.PIcType = "F" Then
             ' Each Exit Sub in this branch also skips the success message and the lock-down below.
@@ -306,10 +306,10 @@ Partial Public Class FrmIcDepositRegister_CZ
                 Exit Sub
             End If
             rd_beep(10)
-            rd_swr4442("PP", 126, 8, strWritePoint, "积分")
-            rd_swr4442("PP", 134, 8, strWriteGSQ, "工时券")
-            rd_swr4442("PP", 142, 8, strWriteDJQ, "代金券")
-            rd_swr4442("PP", 150, 8, strWriteMoney, "储值金额")
+            If Not rd_swr4442("PP", 126, 8, strWritePoint, "积分") Then Exit Sub
+            If Not rd_swr4442("PP", 134, 8, strWriteGSQ, "工时券") Then Exit Sub
+            If Not rd_swr4442("PP", 142, 8, strWriteDJQ, "代金券") Then Exit Sub
+            If Not rd_swr4442("PP", 150, 8, strWriteMoney, "储值金额") Then Exit Sub
         Else
 
         End If

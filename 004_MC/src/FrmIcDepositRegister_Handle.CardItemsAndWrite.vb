@@ -729,10 +729,10 @@ Partial Public Class FrmIcDepositRegister_Handle              '普通卡，钱�
         If PIcType = "T" Then
             If IcDevice_Prepare() = False Then Exit Sub
             rd_beep(10)
-            rd_swr4428("PP", 120, 8, strWritePoint, "积分")
-            rd_swr4428("PP", 128, 8, strWriteGSQ, "工时券")
-            rd_swr4428("PP", 136, 8, strWriteDJQ, "代金券")
-            rd_swr4428("PP", 144, 8, strWriteMoney, "储值金额")
+            If Not rd_swr4428("PP", 120, 8, strWritePoint, "积分") Then Exit Sub
+            If Not rd_swr4428("PP", 128, 8, strWriteGSQ, "工时券") Then Exit Sub
+            If Not rd_swr4428("PP", 136, 8, strWriteDJQ, "代金券") Then Exit Sub
+            If Not rd_swr4428("PP", 144, 8, strWriteMoney, "储值金额") Then Exit Sub
         ElseIf PIcType = "F" Then
             If dev_init() = False Or m1_getCarNo() = "-1" Then
                 MsgBox("读取[IC卡]失败!请确认[IC卡]是否正确放置到[非接触式读卡器]上!", MsgBoxStyle.Critical, "系统提示")
@@ -748,10 +748,10 @@ Partial Public Class FrmIcDepositRegister_Handle              '普通卡，钱�
         ElseIf PIcType = "M" Then
             If IcDevice_Prepare() = False Then Exit Sub
             rd_beep(10)
-            rd_swr4442("PP", 126, 8, strWritePoint, "积分")
-            rd_swr4442("PP", 134, 8, strWriteGSQ, "工时券")
-            rd_swr4442("PP", 142, 8, strWriteDJQ, "代金券")
-            rd_swr4442("PP", 150, 8, strWriteMoney, "储值金额")
+            If Not rd_swr4442("PP", 126, 8, strWritePoint, "积分") Then Exit Sub
+            If Not rd_swr4442("PP", 134, 8, strWriteGSQ, "工时券") Then Exit Sub
+            If Not rd_swr4442("PP", 142, 8, strWriteDJQ, "代金券") Then Exit Sub
+            If Not rd_swr4442("PP", 150, 8, strWriteMoney, "储值金额") Then Exit Sub
         End If
         MsgBox("套餐发放成功!", MsgBoxStyle.Information, "系统提示")
 

@@ -207,18 +207,18 @@ Partial Public Class FrmIcOperateFK
                 Exit Sub
             End If
 
-            rd_swr4428("PP", 27, 11, strCardno, "卡号")        'address范围0-255
-            rd_swr4428("PP", 38, 14, strPzh, "牌照号")
-            rd_swr4428("PP", 52, 8, strCmpno, "维修站编号")
-            rd_swr4428("PP", 60, 40, Me.TxtFkKhmc.Text.Trim, "客户名称")
-            rd_swr4428("PP", 100, 8, strIssudate, "发卡日期")
-            rd_swr4428("PP", 108, 2, CStr(intlsno).Trim, "会员级别")
-            rd_swr4428("PP", 110, 10, strState, "卡状态")
-            rd_swr4428("PP", 120, 8, "0", "积分")
-            rd_swr4428("PP", 128, 8, "0", "工时券")
-            rd_swr4428("PP", 136, 8, "0", "代金券")
-            rd_swr4428("PP", 144, 8, "0", "储值金额")
-            rd_swr4428("PP", 152, 8, strValidate, "卡有效日期")
+            If Not rd_swr4428("PP", 27, 11, strCardno, "卡号") Then Exit Sub        'address范围0-255
+            If Not rd_swr4428("PP", 38, 14, strPzh, "牌照号") Then Exit Sub
+            If Not rd_swr4428("PP", 52, 8, strCmpno, "维修站编号") Then Exit Sub
+            If Not rd_swr4428("PP", 60, 40, Me.TxtFkKhmc.Text.Trim, "客户名称") Then Exit Sub
+            If Not rd_swr4428("PP", 100, 8, strIssudate, "发卡日期") Then Exit Sub
+            If Not rd_swr4428("PP", 108, 2, CStr(intlsno).Trim, "会员级别") Then Exit Sub
+            If Not rd_swr4428("PP", 110, 10, strState, "卡状态") Then Exit Sub
+            If Not rd_swr4428("PP", 120, 8, "0", "积分") Then Exit Sub
+            If Not rd_swr4428("PP", 128, 8, "0", "工时券") Then Exit Sub
+            If Not rd_swr4428("PP", 136, 8, "0", "代金券") Then Exit Sub
+            If Not rd_swr4428("PP", 144, 8, "0", "储值金额") Then Exit Sub
+            If Not rd_swr4428("PP", 152, 8, strValidate, "卡有效日期") Then Exit Sub
 
         ElseIf PIcType = "F" Then '非接触式
 
@@ -339,18 +339,18 @@ Partial Public Class FrmIcOperateFK
                 Exit Sub
             End If
 
-            rd_swr4442("PP", 33, 11, strCardno, "卡号")        'address范围0-255
-            rd_swr4442("PP", 44, 14, strPzh, "牌照号")
-            rd_swr4442("PP", 58, 8, strCmpno, "维修站编号")
-            rd_swr4442("PP", 66, 40, Me.TxtFkKhmc.Text.Trim, "客户名称")
-            rd_swr4442("PP", 106, 8, strIssudate, "发卡日期")
-            rd_swr4442("PP", 114, 2, CStr(intlsno).Trim, "会员级别")
-            rd_swr4442("PP", 116, 10, strState, "卡状态")
-            rd_swr4442("PP", 126, 8, "0", "积分")
-            rd_swr4442("PP", 134, 8, "0", "工时券")
-            rd_swr4442("PP", 142, 8, "0", "代金券")
-            rd_swr4442("PP", 150, 8, "0", "储值金额")
-            rd_swr4442("PP", 158, 8, strValidate, "卡有效日期")
+            If Not rd_swr4442("PP", 33, 11, strCardno, "卡号") Then Exit Sub        'address范围0-255
+            If Not rd_swr4442("PP", 44, 14, strPzh, "牌照号") Then Exit Sub
+            If Not rd_swr4442("PP", 58, 8, strCmpno, "维修站编号") Then Exit Sub
+            If Not rd_swr4442("PP", 66, 40, Me.TxtFkKhmc.Text.Trim, "客户名称") Then Exit Sub
+            If Not rd_swr4442("PP", 106, 8, strIssudate, "发卡日期") Then Exit Sub
+            If Not rd_swr4442("PP", 114, 2, CStr(intlsno).Trim, "会员级别") Then Exit Sub
+            If Not rd_swr4442("PP", 116, 10, strState, "卡状态") Then Exit Sub
+            If Not rd_swr4442("PP", 126, 8, "0", "积分") Then Exit Sub
+            If Not rd_swr4442("PP", 134, 8, "0", "工时券") Then Exit Sub
+            If Not rd_swr4442("PP", 142, 8, "0", "代金券") Then Exit Sub
+            If Not rd_swr4442("PP", 150, 8, "0", "储值金额") Then Exit Sub
+            If Not rd_swr4442("PP", 158, 8, strValidate, "卡有效日期") Then Exit Sub
         ElseIf PIcType = "C" Then
 
             '二代证开卡直上传发卡数据到系统，不发行IC卡
