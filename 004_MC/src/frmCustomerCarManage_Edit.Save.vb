@@ -109,7 +109,7 @@ Partial Public Class frmCustomerCarManage_Edit
             MsgBox("牌照号[" & txtPzh.Text.Trim & "] 已经对应客户[" & dr(0)("fkhh").ToString.Trim & "]!", MsgBoxStyle.Exclamation, "系统提示")
             Exit Sub
         Else
-            If Not (txtPzh.Text.Trim() = "") Then
+            If Not (txtPzh.Text.Trim() = "") And Not (txtVin.Text.Trim() = "") Then
                 dr = _mdst.Tables(0).Select("fpzh<>'" & txtPzh.Text.Trim.Replace("'", "''") & "' and fdph='" & txtVin.Text.Trim.Replace("'", "''") & "'")
                 If dr.Length > 0 Then
                     MsgBox("底盘号[" & txtVin.Text.Trim & "] 已经对应车辆 [" & dr(0)("fpzh").ToString.Trim & "],请核对!", MsgBoxStyle.Exclamation, "系统提示")

@@ -287,6 +287,15 @@ Public Class CardAndMemberJobs
     End Sub
 
     <Fact>
+    Public Sub ACarWithoutAVinIsSavedBesideAnotherCarWithoutAVin()
+        subExcuteSQL("update tb_cl set fdph='' where fpzh='苏A13002'")
+        Dim frm As Form = CustomerCarForm("CL")
+        C(frm, "txtVin").Text = ""
+        Assert.DoesNotContain("底盘号", Answered(DialogResult.OK, Sub() Press(frm, "btnOk_Click")))
+        Assert.Equal("", Scalar("select fdph from tb_cl where fpzh='苏A13001'"))
+    End Sub
+
+    <Fact>
     Public Sub ANewCustomerKeepsAnApostropheInTheName()
         Dim frm As Form = CustomerCarForm("NK")
         Dim khh As String = C(frm, "txtKhh").Text
