@@ -37,8 +37,8 @@ namespace OpenMas
             byteOutput = new MemoryStream();
             try
             {
-                // After this write the position sits at the end, so later writes through Content
-                // append to these bytes.
+                // Later writes through Content rewind first, so they replace these bytes rather
+                // than append to them.
                 byteOutput.Write(content, 0, content.Length);
             }
             catch (IOException ex)
@@ -103,9 +103,11 @@ namespace OpenMas
             {
                 try
                 {
-                    // Appends instead of replacing. A null value throws here, the catch swallows
-                    // it, and the content is left unchanged.
+                    // Replaces the old bytes. A null value throws at the Write before any byte
+                    // changes, the catch swallows it, and the content is left unchanged.
+                    byteOutput.Position = 0;
                     byteOutput.Write(value, 0, value.Length);
+                    byteOutput.SetLength(value.Length);
                 }
                 catch (Exception)
                 {

@@ -116,6 +116,18 @@ namespace OpenMas.Tests
         }
 
         [Fact]
+        public void MmsPartContentIsReplacedNotAppended()
+        {
+            var builder = new MmsBuilder();
+            MmsContent text = MmsContent.CreateFromstring("八折");
+            text.ContentType = MmsConst.TEXT;
+            text.ContentId = "t1.txt";
+            text.Content = MmsContent.CreateFromstring("九折").Content;
+            builder.AddContent(text);
+            Assert.Equal("九折", MmsBuilder.BuildXmlToContent(builder.BuildContentToXml()).Single().ContentString);
+        }
+
+        [Fact]
         public void SystemServiceListsTheCentres()
         {
             var sys = new SystemService(Url + "sys");
