@@ -3,6 +3,7 @@ using System.Data;
 using System.IO;
 using System.Net;
 using System.Text;
+using System.Web;
 using System.Xml;
 using System.Windows.Forms;
 using DBUtility;
@@ -279,8 +280,8 @@ namespace VALRABEX
                     return "登录失败,请注册DMS系统";
                 }
                 builder.Append("action=loginASC&");
-                builder.Append("username=" + strUserName + "&");
-                builder.Append("password=" + strPassword + "&");
+                builder.Append("username=" + HttpUtility.UrlEncode(strUserName, Encoding.GetEncoding("GBK")) + "&");
+                builder.Append("password=" + HttpUtility.UrlEncode(strPassword, Encoding.GetEncoding("GBK")) + "&");
                 builder.Append("factoryid=" + strSSTNO);
 
                 string strXml = string.Empty;

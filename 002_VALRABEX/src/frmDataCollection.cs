@@ -8,6 +8,7 @@ using System.Drawing;
 using System.IO;
 using System.Net;
 using System.Text;
+using System.Web;
 using System.Windows.Forms;
 using System.Xml;
 using DBUtility;
@@ -1517,8 +1518,8 @@ namespace VALRABEX
             string dmsFactoryId = Convert.ToString(DbHelperSQL.GetSingle(sql, PublicClass.ConnectString)).Trim();
 
             strDatas.AppendLine("action=loginASC");
-            strDatas.AppendLine("username=" + dmsUser);
-            strDatas.AppendLine("password=" + dmsPwd);
+            strDatas.AppendLine("username=" + HttpUtility.UrlEncode(dmsUser, Encoding.GetEncoding("GBK")));
+            strDatas.AppendLine("password=" + HttpUtility.UrlEncode(dmsPwd, Encoding.GetEncoding("GBK")));
             strDatas.AppendLine("factoryid=" + dmsFactoryId);
 
             File.WriteAllText(Application.StartupPath + @"\Analysis\login.ini", strDatas.ToString(), Encoding.GetEncoding("gb2312"));

@@ -77,6 +77,13 @@ namespace VALRABEX.Tests
         }
 
         [Fact]
+        public void PasswordWithAmpersandPercentAndPlusLogsIn()
+        {
+            Sql("update tb_ywcs set fcsvalue='gm03' where fcsmc='DMS用户名'; update tb_ywcs set fcsvalue='GM+20&%26' where fcsmc='DMS密码'");
+            Assert.Equal("", PublicClass.LoginSuccess());
+        }
+
+        [Fact]
         public void BrandsAreCopied()
         {
             Assert.True(GMCls.AddPp());

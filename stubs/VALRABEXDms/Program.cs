@@ -92,7 +92,8 @@ static class Program
         }
     }
 
-    // "a=1&b=%D5%C5" with single-byte characters as they are and double-byte ones as GBK %XX%YY.
+    // "a=1&b=%D5%C5" with double-byte characters as GBK %XX%YY; as a form parser reads it, any %XX is a
+    // GBK byte and '+' a space; other single-byte characters are as they are.
     static Dictionary<string, string> Parse(string body)
     {
         var p = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
@@ -105,7 +106,7 @@ static class Program
             for (int i = 0; i < v.Length; i++)
             {
                 if (v[i] == '%' && i + 2 < v.Length && byte.TryParse(v.Substring(i + 1, 2), NumberStyles.HexNumber, null, out byte b)) { bytes.Add(b); i += 2; }
-                else bytes.Add((byte)v[i]);
+                else bytes.Add(v[i] == '+' ? (byte)' ' : (byte)v[i]);
             }
             p[pair.Substring(0, eq).Trim()] = gbk.GetString(bytes.ToArray());
         }
