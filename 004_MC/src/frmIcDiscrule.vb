@@ -412,7 +412,9 @@ Public Class frmIcDiscrule
 
         MFlag = "Edit"
         If rbtBl.Checked = True Then
+            Dim strDczgjf As String = txtDczgjf.Text
             InitValueBl("T")
+            txtDczgjf.Text = strDczgjf
             InitValueJe("F")
             InitValueFw("F")
         End If

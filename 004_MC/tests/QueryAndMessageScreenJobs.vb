@@ -300,6 +300,15 @@ Public Class QueryAndMessageScreenJobs
     End Sub
 
     <Fact>
+    Public Sub APointRuleByRatioEditedAndSavedKeepsItsHighestPoints()
+        subExcuteSQL("insert into tb_card_discrule(fruleno,frulemc,fyhtj,fjfsl,fHighTotal,fjsgs,fcmpno) values('XZ1601','保养积分','按比率',1.5,500,'总金额','10001')")
+        Dim frm As frmIcDiscrule = Opened(New frmIcDiscrule)
+        Press(frm, "BtnEdit_Click")
+        Press(frm, "BtnOk_Click")
+        Assert.Equal("500.00", Scalar("select cast(cast(fHighTotal as decimal(9,2)) as varchar) from tb_card_discrule where fcmpno='10001'"))
+    End Sub
+
+    <Fact>
     Public Sub ThePointRuleNamedInTheQuestionIsTheOneDeleted()
         subExcuteSQL("insert into tb_card_discrule(fruleno,frulemc,fcmpno) values('XZ1601','保养积分','10001'); insert into tb_card_discrule(fruleno,frulemc,fcmpno) values('XZ1602','洗车积分','10001')")
         Dim frm As frmIcDiscrule = Opened(New frmIcDiscrule)
